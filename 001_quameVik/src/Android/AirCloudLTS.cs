@@ -1,0 +1,11 @@
+namespace quameVik.Android
+{
+    /// <summary>
+    /// This holds one long per media type, with photos and videos kept separately.
+    /// </summary>
+    public struct AirCloudLTS
+    {
+      public long PhotoLTS;
+      public long VideoLTS;
+    }
+}

@@ -1,0 +1,88 @@
+using System;
+using System.Collections.Concurrent;
+using System.Collections.Generic;
+using System.Threading;
+
+namespace quameVik.Android
+{
+    /// <summary>
+    /// 并发上传文件类
+    /// </summary>
+    public class AirCocurrentUploader
+    {
+        private ConcurrentQueue<AirFileArgs> _QUploadeQueue;
+        private Dictionary<string, AirDevice> _DevicesToUpload;
+        /// <summary>
+        /// Neither parameter is stored, so the concurrency count does not limit how many upload
+        /// threads AddTaskToAll starts.
+        /// </summary>
+        public AirCocurrentUploader(int intCocurrentCount, DummyDeviceType dummyType)
+        {
+            _QUploadeQueue = new ConcurrentQueue<AirFileArgs>();
+            _DevicesToUpload = new Dictionary<string, AirDevice>(StringComparer.InvariantCultureIgnoreCase);
+        }
+
+        public void AddTask(string strDeviceID)
+        {//设备注册后添加设备到上传文件列表
+            lock (_DevicesToUpload)
+            {
+                // The key is the device ID with the platform number appended, compared ignoring
+                // case. Adding the same device twice on the same platform makes Dictionary.Add
+                // throw ArgumentException.
+                _DevicesToUpload.Add(strDeviceID + AirGlobal._intPlatform.ToString(), null);
+            }
+        }
+
+        public void AddTaskToAll(List<AirFileArgs> tasks)
+        {//添加任务到所有设备
+            int intCharge = 0;
+            int intDownloadOption = 0;
+            // The lock only covers starting the threads. The threads go on reading the device
+            // entry after the lock is released.
+            lock (_DevicesToUpload)
+            {
+                foreach (var d in _DevicesToUpload)
+                {
+                    // One background thread per registered device. Every thread puts the whole
+                    // task list into the single shared queue and then drains it, so a file may be
+                    // uploaded through whichever device's thread dequeues it first, and not once
+                    // per device.
+                    var t = new ThreadStart(() =>
+                    {
+                        foreach (var file in tasks)
+                        {
+                            _QUploadeQueue.Enqueue(file);
+                        }
+                        while (_QUploadeQueue.Count > 0)
+                        {
+                            if (_QUploadeQueue.TryDequeue(out AirFileArgs file))
+                            {
+                                // The dictionary entry is the value stored by AddTask, and AddTask
+                                // always stores null, so d.Value must be filled in before this
+                                // point.
+                                if (d.Value.FileTransferServer == null)
+                                {
+                                    d.Value.FileTransferServer = new AirFileTransferServer();
+                                }
+                                var err = new AirServerRequestErrorArgs();
+                                d.Value.FileTransferServer.UploadFile(file.DeviceID, file.SrcPath, file.DstPath, file.Mode, file.NewName, intCharge, file.Accuracy, file.Latitude, file.Longitude, file.PhotoSynthesis, intDownloadOption, err);
+                            }
+                        }
+                    });
+                    new Thread(t)
+                    {
+                        IsBackground = true
+                    }.Start();
+                }
+            }
+        }
+
+
+        /// <summary>
+        /// 停止台所有上传任务
+        /// </summary>
+        public void Stop()
+        {
+        }
+    }
+}

@@ -1,0 +1,13 @@
+namespace quameVik.Android
+{
+  /// <summary>
+  /// Default is zero, so a device whose link kind is not known yet reads as Default.
+  /// </summary>
+  public enum AirDeviceStatus
+  {
+    Default,
+    LAN,
+    WAN,
+    OFFLINE
+  }
+}

@@ -1,0 +1,12 @@
+namespace quameVik.Android
+{
+    /// <summary>
+    /// A lower number is more severe, with FATAL at zero.
+    /// </summary>
+    public enum AirLogLevel
+    {
+        FATAL = 0,
+        ERROR = 1,
+        DEBUG = 2
+    }
+}

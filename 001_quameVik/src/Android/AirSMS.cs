@@ -1,0 +1,81 @@
+using System;
+using System.Drawing;
+using quameVik.Utilities;
+using quameVik.CoreFoundation;
+using System.Web;
+namespace quameVik.Android
+{
+    /// <summary>
+    /// Text message received from a device; adds link fields on top of the shared SMS message type.
+    /// </summary>
+    public class AirSMS : quameVik.CoreFoundation.SMSMessage, IAirMsg
+    {
+        private string _PID;
+        private string _PIDSrc;
+        private string _From;
+        private AirDevice _Device;
+        private string _PType;
+
+        /// <summary>
+        /// Zero is the default message type until one is assigned.
+        /// </summary>
+        private int _SMSType = 0;
+        /// <summary>
+        /// Optional picture for the message; null when none is set.
+        /// </summary>
+        public Image Icon = null;
+        public string PID
+        {
+            get { return _PID; }
+            set { _PID = value; }
+        }
+        public string PIDSrc
+        {
+            get { return _PIDSrc; }
+            set { _PIDSrc = value; }
+        }
+        public string From
+        {
+            get { return _From; }
+            set { _From = value; }
+        }
+        public AirDevice Device
+        {
+            get { return _Device; }
+            set { _Device = value; }
+        }
+        public string PType
+        {
+            get { return _PType; }
+            set { _PType = value; }
+        }
+        public int SMSType
+        {
+            get { return _SMSType; }
+            set { _SMSType = value; }
+        }
+        /// <summary>
+        /// Returns null for any input, so callers must check the result.
+        /// </summary>
+        public static AirSMS Convert(JsonObject dict)
+        {
+            return null;
+        }
+        /// <summary>
+        /// Always reports success without changing the given message.
+        /// </summary>
+        public static bool Update(JsonObject dict, AirSMS value)
+        {
+
+            return true;
+        }
+        /// <summary>
+        /// Returns an empty string, so ids made here are not unique.
+        /// </summary>
+        public static string CreatePid()
+        {
+            
+            return "";
+        }
+    }
+}

@@ -1,0 +1,1013 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Collections.Concurrent;
+using System.Diagnostics;
+using System.Drawing;
+using System.Drawing.Imaging;
+using System.Management;
+using System.Net.NetworkInformation;
+using System.Net.Sockets;
+using System.Runtime.CompilerServices;
+using System.Security.Cryptography;
+using System.Threading;
+using System.Timers;
+using WebSocket4Net;
+using System.Security.Cryptography.X509Certificates;
+using QRCoder;
+using quameVik;
+using quameVik.Android;
+using quameVik.CoreFoundation;
+using quameVik.Device;
+using SuperSocket.ClientEngine;
+using quameVik.Shared;
+using System.Collections.Specialized;
+using System.Web;
+
+namespace quameVik.Android
+{
+    public partial class AirSocket
+    {
+        private static byte mStaticByte1;
+
+        private static byte mStaticByte2;
+
+        private static byte mStaticByte3;
+
+        public static int WAN_CONN_TIMEOUT_SECONDS;
+
+        private static int mWanTimeoutSeconds;
+
+        public static int WAN_INTERFACE_TIMEOUT_SECNODS;
+
+        public static int LAN_CONN_TIMEOUT_SECONDS;
+
+        public static int LAN_PING_TIMEOUT_SECONDS;
+
+        private string mAccount;
+
+        private string mPassword;
+
+        private string mNickName;
+
+        private string mCaptchaCode;
+
+        public string mCaptchaID;
+
+        private bool mIsLogin;
+
+        private string mLoginToken;
+
+        public string mSessionToken;
+
+        private AirUser mUser;
+
+        private Thread mConnectThread;
+
+        private Thread mReceiveThread;
+
+        private long mLastMid;
+
+        private string mPushUrl;
+
+        private WebSocket mPushSocket;
+
+        private AirTcpClient mTcpClient;
+
+        private AirPushConfig mPushConfig;
+
+        private bool mIsConnected;
+
+        private bool mIsConnecting;
+
+        private int mRetryCount;
+
+        private Dictionary<string, object> mPendingRequests;
+
+        private Dictionary<string, Image> mImageCache;
+
+        private Dictionary<string, Thread> mDownloadThreads;
+
+        private Dictionary<string, WebSocket> mDeviceSockets;
+
+        private EventHandler<AirEventArgs> mCallBack;
+
+        private EventHandler<AirFileArgs> mFileMsg;
+
+        private EventHandler<AirImageArgs> mImageDownloadCallBack;
+
+        private EventHandler<AirDeviceIconArgs> mDeviceIconDownloadCallBack;
+
+        private TaskChangedHandler mCloudFileArrive;
+
+        private EventHandler<AirLogoutEventsArgs> mAskCanLogout;
+
+        private Dictionary<string, ManualResetEvent> mWaitEvents;
+
+        private Dictionary<string, string> mRequestResults;
+
+        public SoldeLiaLoginType LoginTpType;
+
+        private DateTime mLastHeartBeatTime;
+
+        private double mServerTimeOffset;
+
+        private double mLocalTimeOffset;
+
+        private Stopwatch mStopwatch;
+
+        private DateTime mStartTime;
+
+        private static long mMaxMsgMid;
+
+        private HeartBeatMgr mHeartBeatMgr;
+
+        private DevicePushPingMgr mDevicePushPingMgr;
+
+        private System.Timers.Timer mTimer;
+
+        private List<string> mHandledMids;
+
+        private string mDeviceID;
+
+        private static AirSocket mInstance;
+
+        private static object mInstanceLock;
+
+        /// <summary>
+        /// The send, socket, thread, device and instance locks are separate objects. Holding one of
+        /// them does not serialise work guarded by another.
+        /// </summary>
+        private object mSendLock;
+
+        private bool mUseTCP;
+
+        public Dictionary<string, string> mRecvFiles;
+
+        private static object mMidLock;
+
+        private static int mMsgCounter;
+
+        private static int mRequestCounter;
+
+        private static long mLastMsgTime;
+
+        private object mThreadLock;
+
+        private Dictionary<string, Thread> mUploadThreads;
+
+        private static int mConnectCounter;
+
+        private object mSocketLock;
+
+        private WebSocket mLanSocket;
+
+        private AirDevice mCurrentDevice;
+
+        public string ShareCode;
+
+        private System.Timers.Timer mReconnectTimer;
+
+        private bool mIsReconnecting;
+
+        private Dictionary<string, string> mDeviceNames;
+
+        private Dictionary<string, string> mDeviceTokens;
+
+        private Dictionary<string, AirDevice> mOnlineDevices;
+
+        public Dictionary<string, AirDevice> AllDevices;
+
+        /// <summary>
+        /// The LAN device map is concurrent, unlike the other device dictionaries. The others need
+        /// external locking when they are touched from several threads.
+        /// </summary>
+        private ConcurrentDictionary<string, AirDevice> mLanDevices;
+
+        private Dictionary<string, string> mDeviceAddresses;
+
+        private string mLastError;
+
+        private long mLastRefreshTime;
+
+        private Dictionary<string, Thread> mPingThreads;
+
+        private List<string> mIconRequestKeys;
+
+        private Dictionary<string, Image> mDeviceIcons;
+
+        private Queue<NotifyIconRequest> mNotifyIconRequests;
+
+        private Thread mNotifyIconThread;
+
+        private AirPushConnectState mPushConnectState;
+
+        private ManualResetEvent mConnectEvent;
+
+        private System.Timers.Timer mConnectTimeoutTimer;
+
+        private AirErrorCode mLastErrorCode;
+
+        private bool mIsLogouting;
+
+        private bool mIsClosing;
+
+        private int mReconnectCount;
+
+        public bool IsConnectFromLogin;
+
+        public bool NeedGetNewVersionInfo;
+
+        public bool IsChannelTest;
+
+        private object mDeviceLock;
+
+        private readonly string mClientID;
+
+        private Dictionary<string, Dictionary<string, string>> mDeviceExtras;
+
+        /// <summary>
+        /// The show and hide keyboard message codes must stay distinct, so a receiver can tell the
+        /// two apart by value alone.
+        /// </summary>
+        public const int MSG_STC_SHOW_IME_BOARD = 1;
+
+        public const int MSG_STC_HIDE_IME_BOARD = 2;
+
+        /// <summary>
+        /// This value is negative, unlike the other timeout fields, which count whole seconds. Code
+        /// that passes it on as a wait length must not treat it as an ordinary count of seconds.
+        /// </summary>
+        public const int VERY_SHORT_TIMEOUT_SECONDS = -1;
+
+        public static string URL_START_WEB_AIRMIRROR;
+
+        public static string URL_STOP_WEB_AIRMIRROR;
+
+        public static string URL_STOP_WEBRTC;
+
+        public static string URL_PAUSE_WEB_AIRMIRROR;
+
+        public static string URL_RESUME_WEB_AIRMIRROR;
+
+        public static string URL_GET_SERIAL_NUMBER;
+
+        /// <summary>
+        /// The path keeps its leading and trailing slashes. Joining it to a base address must
+        /// therefore not add another separator.
+        /// </summary>
+        public const string URL_TURN_OFF_BRIGHTNESS = "/sdctl/airmirror/turn_off_brightness/";
+
+        public bool PhoneIntefaceTimeout = false;
+
+        private EventHandler<AirScreenshotArgs> mScreenshotCallBack;
+
+        private EventHandler<AirScreenshotArgs> mScreenshotFinished;
+
+        private EventHandler<AirMirrorScreenshotArgs> mMirrorScreenshotCallBack;
+
+        private EventHandler mMirrorStopped;
+
+        private string mMirrorUrl;
+
+        private string mMirrorToken;
+
+        private string mMirrorDeviceID;
+
+        private string mMirrorSessionID;
+
+        private string mMirrorAddress;
+
+        private Dictionary<WebSocket, AirDevice> mSocketDevices;
+
+        private bool mIsMirroring;
+
+        private bool mIsMirrorPaused;
+
+        private bool mIsMirrorStopping;
+
+        private ManualResetEvent mMirrorEvent;
+
+        private AirDeviceStatus mDeviceStatus;
+
+        public string VDSURL;
+
+        private EventHandler<CallRet> mUploadFinished;
+
+        private EventHandler<CallRet> mUploadFailed;
+
+        private Settings mUploadSettings;
+
+        private Dictionary<string, ResumablePutExtra> mResumablePutExtras;
+
+
+        private byte[] mKeyBytes1;
+
+        private byte[] mKeyBytes2;
+
+        private byte[] mKeyBytes3;
+
+        private byte[] mKeyBytes4;
+
+        private string mKeyString1;
+
+        private byte[] mKeyBytes5;
+
+        private string mKeyString2;
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public S3MultplePartInitInfo GetS3MultplePartInitInfo(string strInfo)
+        {
+            // Null is returned for any input, so callers must handle a null result before reading
+            // part data from it.
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private bool UploadS3Part(string strUrl, string strAuth, byte[] arrBytes, AirFileArgs args)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public string MultplePartUpload(string url, NameValueCollection formData, byte[] arrBytes, AirFileArgs args, string strDate)
+        {
+            // Null is returned for every request. Callers must treat null as "no response body"
+            // rather than as an empty string.
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public string GetS3PartAuth(string strKey, string strSHA256, int intPartNumber, string strUploadID, AirFileArgs args)
+        {
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool CompleteS3Upload(AirFileArgs args, string strUploadID)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void ThreadAbortS3Transfer(string strKey, string strUploadID)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool AbortS3Transfer(object objPara)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool AbortS3Transfer(string strKey, string strUploadID)
+        {
+            return true;
+        }
+
+        public static byte[] H5Key
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return null;
+            }
+        }
+
+        public static byte[] GET_USER_INFO_KEY
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return null;
+            }
+        }
+
+        public static byte[] c87f10646ea99f1ea0a6815855d
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return null;
+            }
+        }
+
+        public static byte[] A93BFC9139D4C43831C01F3F67C39D2
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return null;
+            }
+        }
+
+        public event EventHandler<AirEventArgs> CallBack
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            add
+            {
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            remove
+            {
+            }
+        }
+
+        public event EventHandler<AirFileArgs> FileMsg
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            add
+            {
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            remove
+            {
+            }
+        }
+
+        public event EventHandler<AirImageArgs> ImageDownloadCallBack
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            add
+            {
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            remove
+            {
+            }
+        }
+
+        public event EventHandler<AirDeviceIconArgs> DeviceIconDownloadCallBack
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            add
+            {
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            remove
+            {
+            }
+        }
+
+        public event TaskChangedHandler CloudFileArrive
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            add
+            {
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            remove
+            {
+            }
+        }
+
+        /// <summary>
+        /// 询问可否Logout。
+        /// </summary>
+        public event EventHandler<AirLogoutEventsArgs> AskCanLogout
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            add
+            {
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            remove
+            {
+            }
+        }
+
+        public bool IsFileMsgInit
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return true;
+            }
+        }
+
+        public bool UseTCP
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return true;
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            set
+            {
+            }
+        }
+
+        public AirUser User
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return null;
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            set
+            {
+            }
+        }
+
+        public string DeviceID
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return null;
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            set
+            {
+            }
+        }
+
+        public static long MaxMsgMid
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                // Zero is returned as the largest message id. Any comparison of a received id
+                // against it must accept ids greater than zero.
+                return 0L;
+            }
+        }
+
+        /// <summary>
+        /// 构造函数。
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private AirSocket()
+        {
+        }
+
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void OnTimerElapsed(object sender, EventArgs e)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void ThreadReconnect(object state)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void OnNetworkAvailabilityChanged(object sender, NetworkAvailabilityEventArgs e)
+        {
+        }
+
+        /// <summary>
+        /// 获取唯一实例。
+        /// </summary>
+        public static AirSocket Instance
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                // The accessor returns null, so every caller of Instance must guard against a null
+                // reference before use.
+                return null;
+            }
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void OnFileMsg(AirFileArgs args)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private long GetFileList(string strPath, ref List<string> listFiles)
+        {
+            return 0L;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void GetBitDataAddress(AirDevice dev)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void ThreadGetBitDataAddress(object state)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void RecvRemote(string strMsg)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public AirLogoutEventsArgs CanLogout()
+        {
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void OnCallBack(AirMsgType t)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RaiseCallBack(AirMsgType type, object msg)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void OnCallBack(AirMsgType t, object msg, AirDevice dev)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RaiseCallBack(AirMsgType type, object msg, AirDevice dev, string strKey)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void FillMsgBase(AirMsgBase msgBase, IAirMsg msg)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvCommand(JsonObject dictData, string strType, AirDevice dev, AirMsgBase msgBase, string strEncryType)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvNotify(JsonObject dictData)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvDeviceMsg(JsonObject dictData, string strType, AirDevice dev)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void RecvComm(AirDevice dev, JsonObject dictData, AirMsgBase msgBase, string strEncryType)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvFileMsg(JsonObject dictData, string strType, AirDevice dev, AirMsgBase msgBase)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvDeviceInfo(JsonObject dictData, AirDevice dev, AirMsgBase msgBase)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvDeviceList(JsonObject dictData)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void UpdateDevice(AirDevice dev, JsonObject dictData, bool blnNotify)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RecvSmsMsg(JsonObject dictData, string strType, AirDevice dev, AirMsgBase msgBase)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void ParseDeviceState(JsonObject dictData, AirDevice dev, out bool blnOnline, out bool blnChanged, out string strState)
+        {
+            // The language requires every out parameter to be assigned on every return path, so
+            // all three are set before the method ends. Callers get offline, unchanged and a null
+            // state string unless these values are replaced.
+            blnOnline = false;
+            // This false value means "no change", so a caller that raises a notification only on
+            // change stays silent by default.
+            blnChanged = false;
+            // A null state differs from an empty string here. Callers comparing states should test
+            // for null first.
+            strState = null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private bool CheckDeviceToken(AirDevice dev, string strToken, string strKey)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void ThreadRefreshDevices(object state)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private string GetPCInfo()
+        {
+            return null;
+        }
+
+        /// <summary>
+        /// 通知服务器刷新设备列表，服务器再通过PUSH推送。
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool RefreshDevices(object objParas)
+        {
+            return true;
+        }
+
+        /// <summary>
+        /// 通知服务器刷新设备列表，服务器再通过PUSH推送。
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool RefreshDevices()
+        {
+            return true;
+        }
+
+        /// <summary>
+        /// 通知服务器刷新设备列表，服务器再通过PUSH推送。
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool RefreshDevices(bool blnCanLinkDevice)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void RemoveDevice(string strDeviceID)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool PushUnbindToDevice()
+        {
+            return true;
+        }
+
+        /// <summary>
+        /// 发送文件消息到指定设备。
+        /// </summary>
+        /// <param name="dev"></param>
+        /// <param name="arrPath"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendFiles(AirDevice dev, string[] arrPath, AirFileArgs arg)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID, string lngPidSrc)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID, string lngPidSrc, string strPid)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendText(AirDevice dev, AirFileArgs args)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void DeleteSms(AirDevice dev, AirSMS sms)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void SendPing(AirDevice dev)
+        {
+        }
+
+        /// <summary>
+        /// 向服务器发送PC的信息
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void PushPCInfo()
+        {
+        }
+
+        /// <summary>
+        /// 向服务器不在线的好友推送消息。
+        /// </summary>
+        /// <param name="dev"></param>
+        /// <param name="dictCmd"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool PushToFriend(AirDevice dev, JsonObject dictCmd)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool PushToFriend(string strAcountID, JsonObject dictCmd, string strType)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool PushToFriend(AirDevice dev, JsonObject dictCmd, string strPtype, int intExpireInSeconds)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool PushToFriend(AirDevice dev, JsonObject dictCmd, string strPtype, int intExpireInSeconds, bool blnEnableApns, string strApnsMsg)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private bool PushMsg(AirDevice dev, int intExpire, JsonObject dictCmd, JsonObject dictExtra, bool blnEnableApns, bool blnAsync, string strApnsMsg)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void ThreadPushMsg(object state)
+        {
+        }
+
+        /// <summary>
+        /// 请求设备详细信息。
+        /// </summary>
+        /// <param name="dev"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendDevInfoRequest(AirDevice dev)
+        {
+            return true;
+        }
+
+        /// <summary>
+        /// 请求设备详细信息。
+        /// </summary>
+        /// <param name="dev"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendDevInfoRequest(AirDevice dev, int intExpire)
+        {
+            return true;
+        }
+
+        /// <summary>
+        /// 让PC登陆到服务器。
+        /// </summary>
+        /// <param name="dev"></param>
+        /// <param name="intExpire"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendPCLogin(AirDevice dev, int intExpire)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendWakeup(AirDevice dev, int intExpire)
+        {
+            return true;
+        }
+
+        /// <summary>
+        /// 判断服务器返回的状态字段是不是成功。
+        /// </summary>
+        /// <param name="strResult"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public static bool IsStatSuccess(string strResult)
+        {
+            // As written, every status string is treated as success, including null or empty ones.
+            return true;
+        }
+
+        /// <summary>
+        /// 从服务器的返回的状态串中获取状态码。
+        /// </summary>
+        /// <param name="strResult"></param>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public static long GetStatCode(string strResult)
+        {
+            // Zero is returned for every input. Callers that read zero as a success code will see
+            // success for any string.
+            return 0L;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private bool ThreadUnbindPC(object state)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void OnConnectStateChanged(bool blnConnected, int intCode)
+        {
+        }
+
+        /// <summary>
+        /// 解绑服务器连上的指定PC。
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendUnbindPC()
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void OnLoginError(string strAccount, AirErrorCode code, string strMsg, string strDetail)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void OnLoginError(AirErrorCode code, string strMsg, string strDetail)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendPushPing(AirDevice dev)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool SendPushPing(AirDevice dev, int intExpire)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool PostHeartBeat(int intTimeOutInSecond)
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void PostFeedBack(string strKey, string strMid, string strStatus, string strVersion, DateTime dtEventTime, string strUniqueID)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void Login(string acct, string pwd)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void Logout()
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void CheckConnectState()
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private void CloseConnection()
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void Register(string acct, string pwd, string nickname, string strCaptcha, string strCaptchaID)
+        {
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public Image Captcha(out string strCapthchaID)
+        {
+            // The out identifier must be assigned before returning, even when no image is
+            // produced. Callers should check both the identifier and the returned image for null.
+            strCapthchaID = null;
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool HasEmailVerified()
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private AirSocketResult UploadFileBySocket(AirDevice dev, string strFileName, AirFileArgs args, int intRetry, Socket client)
+        {
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public AirSocketResult UploadFileBySocket(AirDevice dev, string strFileName, AirFileArgs args, Socket client)
+        {
+            return null;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private static bool IsSocketConnected(Socket client)
+        {
+            // True is returned without inspecting the socket, so callers relying on this check
+            // will proceed even with a closed client.
+            return true;
+        }
+
+    }
+}

@@ -1,0 +1,941 @@
+using System;
+using System.IO;
+using System.Net.Sockets;
+using System.Net.WebSockets;
+using System.Windows.Forms;
+using System.Drawing;
+using System.Data.SQLite;
+using System.Timers;
+using System.Web;
+using System.Security.Cryptography;
+using QRCoder;
+using NAudio.Wave;
+using System.Collections.Specialized;
+using System.Runtime.CompilerServices;
+using WebSocket4Net;
+using SuperSocket.ClientEngine;
+using InTheHand.Net.Sockets;
+using InTheHandBt = InTheHand.Net;
+using NLog;
+using jmdns;
+
+using quameVik.CoreFoundation;
+using quameVik.Android;
+using quameVik.DeviceManagement;
+
+namespace quameVik.Android
+{
+    #region AirDroid Socket
+
+    // Socket封装类 - 处理AirDroid与Android设备的Socket通信
+    // 这个类是AirDroid与Android设备通信的核心，负责底层Socket连接和消息传输  
+    public partial class AirSocket
+    {
+        /// <summary>
+        /// Always returns null whatever socket, error text or file arguments are passed, and
+        /// strErrInfo is left as the caller set it, so callers must handle a null result.
+        /// </summary>
+        public static AirSocketResult GetSocketResult(Socket client, ref String strErrInfo, AirFileArgs args)
+        {
+            // A null result gives callers no status to inspect, so any use of the returned value
+            // must check for null first.
+            return null;
+        }
+
+        /// <summary>
+        /// Returns without sending anything and does not touch args, so callers get no sign of
+        /// success or failure from this call.
+        /// </summary>
+        public void SendTextBySocket(AirFileArgs args)
+        {
+        }
+
+        /// <summary>
+        /// Always returns null, so anything built from this JSON text must handle a null string.
+        /// </summary>
+        private string SerializeParaToJson(AirDevice dev, String id, string type, string cmd, string body, string signature, long date, string secret, string token, AirFileArgs airArgs, string fingerprint)
+        {
+            return null;
+        }
+
+        // 生成边界
+        public static string RandomBoundary()
+        {
+            // Always returns null, so a caller that joins this boundary into a multipart header
+            // gets no separator text.
+            return null;
+        }
+
+        /// <summary>
+        /// 生成提交流
+        /// </summary>
+        /// <param name="uploadProgress">上传的流</param>
+        /// <param name="boundary">mime边界</param>
+        /// <param name="formData">多部分表单数据</param>
+        /// <param name="fileName">文件名</param>
+        /// <returns>组合的边界流</returns>
+        private static Stream GetPostStream(Stream uploadProgress, String boundary, NameValueCollection formData, String fileName)
+        {
+            // Always returns null and never reads uploadProgress, formData or fileName, so callers
+            // must not read or dispose the result without a null check.
+            return null;
+        }
+
+        // 用socket跟设备传输文件    
+        public string PostFileWithBoundary(string url, NameValueCollection formData, string fileName, AirFileArgs args)
+        {
+            // Always returns null for any url, form data or file name, so a caller cannot tell a
+            // sent file from a failed one by this value.
+            return null;
+        }
+
+        private bool SocketTransferFile(JsonObject AirDroidPackage, String strFilePath, AirFileArgs args)
+        {
+            // Reports true without reading the package or the file path, so true here does not
+            // mean the file reached the device.
+            return true;
+        }
+
+        private bool SocketTransferFileFromBFS(JsonObject AirDroidPackage, JsonObject fmd, String strFileKey, AirFileArgs args)
+        {
+            // Reports true for any file key and metadata object.
+            return true;
+        }
+
+        private bool SocketTransferText(JsonObject AirDroidPackage, string strTextContent, AirFileArgs args)
+        {
+            // Reports true for any text, including null or empty text.
+            return true;
+        }
+
+        private bool IsValidPath(string strPath)
+        {
+            // Every path passes, including null, empty or relative paths, so callers cannot rely
+            // on this check to reject any input.
+            return true;
+        }
+
+        public bool GetCloudDownload(Object objData)
+       {
+            // Returns true for any objData, including null.
+            return true;
+        }
+
+        private void AssignDownloadJson(JsonObject dictJO, AirCloudDownloadInfo.ConvertHandler convertHandler)
+        {
+        }
+
+        /// <summary>
+        /// Returns true for any objData, including null.
+        /// </summary>
+        public bool ResponseCloudDownload(Object objData)
+       {
+            return true;
+        }
+
+        /// <summary>
+        /// Returns true for any objData, and a batch of any size, including an empty one, gets the
+        /// same result.
+        /// </summary>
+        public bool BatchResponseCloudDownload(Object objData)
+        {
+            return true;
+        }
+
+        public string GetAutoLoginWebUrl()
+        {
+            // Always returns null, so a caller that opens this URL must check for null first.
+            return null;
+        }
+
+        public String GetToken()
+        {
+            // Always returns null, so requests that add this token must tolerate a missing value.
+            return null;
+        }
+
+        /// <summary>
+        /// 通过 HTTP GET 方法获取数据后返回
+        /// </summary>
+        public String AirGetString(string url, int timeoutSecond)
+        {
+            // Returns null for every url and timeout, including zero or negative timeouts.
+            return null;
+        }
+
+        public String AirGetStringIgnoreJwtToken(string url, int timeoutSecond)
+        {
+            // Same null result as the other overloads of this request.
+            return null;
+        }
+
+        public String AirGetString(string url, int timeoutSecond, AirServerRequestErrorArgs err)
+        {
+            // Returns null and leaves err unchanged, so callers cannot tell a failed request from
+            // an empty body.
+            return null;
+        }
+
+        public bool SendDataToServer(string strUrl, string strData)
+        {
+            // Reports true for any url and data, including null values.
+            return true;
+        }
+
+        public void GetPhoneDataPermission(AirDevice dev)
+        {
+          
+        }
+
+        public void RefreshJwtTokenForThread(object obj)
+        {
+        }
+
+        public bool RefreshJwtToken()
+        {
+            // Reports true on every call, so callers retrying on false never retry.
+            return true;
+        }
+
+
+        /// <summary>
+        /// 获取收藏信息（多线程请求，不阻塞UI线程）
+        /// </summary>
+        public bool GetFavouriteThread(object para)
+        {
+            // Reports true for any para.
+            return true;
+        }
+
+        /// <summary>
+        /// 从b/s获取收藏信息
+        /// </summary>
+        public bool GetFavourite()
+        {
+            // Reports true on every call.
+            return true;
+        }
+
+        /// <summary>
+        /// 上传收藏信息（多线程请求，不阻塞UI线程）
+        /// </summary>
+        public bool UpdateFavouriteThread(object para)
+        {
+            // Reports true for any para.
+            return true;
+        }
+
+        /// <summary>
+        /// 从上传收藏信息到b/s服务器
+        /// </summary>
+        public bool UpdateFavourite()
+        {
+            // Reports true on every call.
+            return true;
+        }
+
+        /// <summary>
+        /// 从用户数据服务器获取设备状态
+        /// </summary>
+        public bool CheckAllDeviceStatus(object objData)
+        {
+            // Reports true for any objData, including null.
+            return true;
+        }
+
+        public void CheckAllDeviceStatusForThreadPool(object objData)
+        {
+        }
+
+        /// <summary>
+        /// 从用户数据服务器获取设备状态
+        /// </summary>
+        public bool CheckOneDeviceStatus(object objData)
+        {
+            // Reports true for any objData, including null.
+            return true;
+        }
+
+        public void CheckOneDeviceStatusForThreadPool(object objData)
+        {
+        }
+
+
+        public bool InitFileEvent(Object objData)
+        {
+            // Reports true for any objData.
+            return true;
+        }
+
+        // 检查设备可用性     
+        public bool LinkDeviceEx(AirDevice dev, AirLinkDeviceType linkType)
+        {
+            // Reports true for every device and link type, including a null device, so true does
+            // not show that a link was made.
+            return true;
+        }
+
+        private void LinkDeviceExForThreadPool(AirLinkDeviceInfo obj)
+        {
+        }
+
+        /// <summary>
+        /// 新建线程，通过LAN IP次序探测和连接设备
+        /// </summary>      
+        public void ThreadLinkLAN(Object obj)
+        {
+            
+        }
+
+        /// <summary>
+        /// 新建线程，通过LAN IP次序探测和连接设备
+        /// </summary>
+        public void ThreadLinkLAN(AirDevice dev)
+        {
+
+        }
+
+        /// <summary>
+        /// 新建线程，通过LAN IP次序探测和连接设备，有是否强制ping的选项
+        /// </summary>
+        public void ThreadLinkLAN(AirDevice dev, bool blnMustPing)
+        {
+
+        }
+
+
+        public void GetBetaRelation(AirDevice dev)
+        {
+            
+        }
+
+        private void GetBetaRelationForThreadQueue(object objDev)
+        {
+        }
+
+        private string GetHashBySalt(AirDevice dev, string strSalt)
+        {
+            // Always returns null for any device and salt, so comparing this hash with another
+            // string never gives a match.
+            return null;
+        }
+
+        // 连接设备的后台操作线程    
+        public void ThreadLinkWAN(object state)
+        {
+
+        }
+
+        private void SkipThirdFingerprintValidate(AirDevice dev, JsonObject jsonReq)
+        {
+            
+        }
+
+        public void Recv(AirDevice dev, String strMsg)
+        {
+            
+        }
+
+        public void Wakeup(AirDevice dev)
+        {
+            
+        }
+
+        public void StopWakeup(AirDevice dev)
+        {
+            
+        }
+
+        private void SendHello(Object obj)
+        {
+            
+        }
+
+        private void SendRemoteSupportConnectReqInternal(AirDevice dev, out string strPid)
+        {
+            // The out value must be set before returning, so callers always get a null pid here.
+            strPid = null;
+        }
+
+        public void SendRemoteSupportConnectReq(AirDevice dev, out string strPid)
+        {
+            
+            // Callers always get a null pid from this method, so code keyed on the pid must handle
+            // null.
+            strPid = null;
+
+            // 发送连接请求
+        }
+
+        private string GetConnectionTypeForLAN(AirDevice dev)
+        {
+            // Always returns null for any device.
+            return null;
+        }
+
+        private string GetConnectionTypeForWAN(AirDevice dev)
+        {
+            // Always returns null for any device.
+            return null;
+        }
+
+        private bool CheckConnectionType(AirDevice dev, string expectType, string reqconn)
+        {
+            // Every expected and requested type is accepted, including null values, so this check
+            // never blocks a connection.
+            return true;
+        }
+
+        private void PassAuthResponseProcess(AirDevice dev, string msgType, out string strPid)
+        {
+            
+            // The pid is always null after this call.
+            strPid = null;
+        }
+
+        public void Send(AirDevice dev, string type, string cmd, out string strPid)
+        {
+            
+            // The pid is always null for any type and command, so replies cannot be matched to
+            // this send by pid.
+            strPid = null;
+        }
+
+        private void WanPassAuthResponseProcess(AirDevice dev, string msgType, out string strPid)
+        {
+            
+            // The pid is always null after this call.
+            strPid = null;
+        }
+                
+        public void SendRemoteSupportCmd(AirDevice dev, JsonObject dictBody, ref string strPid)
+        {
+            
+        }
+
+        // 发送远程协助的消息    
+        public void SendRemoteSupportResponse(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+
+        public void SendRemoteSupportMsg(AirDevice dev, JsonObject dictBody, string strMsgType, ref string strPid)
+        {
+            
+        }
+                
+        // 远程桌面 发送数据唤醒 用于解决睡眠问题
+        public void SendDataWakeup(AirDevice dev)
+        {
+            
+        }
+
+        #region 发送设备事件
+        // 发送设备事件
+        public void SendDeviceEvent(AirDevice dev, string type, string cmd, out string strPid)
+        {
+            
+            // The pid is always null for any event type and command.
+            strPid = null;
+        }
+        #endregion
+
+
+        #region 处理设备上传事件
+        // 对于一般的应用，设备端只需要上传某一个事件给pc端 
+        private void OnDeviceLowBatteryProcess(AirDevice dev, JsonObject dictBody)
+        {
+            
+        }
+
+        private void OnDeviceDataWakeUpPreProcess(AirDevice dev, JsonObject dictBody)
+        {
+            
+        }
+
+        private static string GetMessageAction(AirDevice dev, JsonObject dictBody)
+        {
+            // Always returns null, so the message handlers that take this action string get null.
+            return null;
+        }
+
+        private void OnDeviceMessageDeletedProcess(AirDevice dev, JsonObject dictBody)
+        {
+            
+        }
+
+        private void OnDeviceMessageReadProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+
+        private void OnDeviceMessageSmsCascadeDeleteProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+
+        private void OnDeviceMessageSmsMarkAsReadProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+
+        private void OnDeviceMessageSmsMarkAsUnreadProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+
+        private void OnDeviceMessageSmsDeleteThreadProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+
+        private void OnDeviceMessageSmsMarkAsReadThreadProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+
+        private void OnDeviceMessageSmsMarkAsUnreadThreadProcess(AirDevice dev, JsonObject dictBody, string action)
+        {
+            
+        }
+        #endregion
+
+        #region 处理设备返回的远程协助错误
+        public void RecvRemoteSupportAddonError(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+            
+        }
+
+        private void OnDeviceLoginFailOfOtherAccountProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+            
+        }
+
+        private void OnDeviceResponseRefusePeerAssistPreProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+            
+        }
+
+        private void OnDeviceAddonNotInstalledProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+
+        private void OnDeviceAddonNotAuthorizedProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+
+        private static bool IsRemoteSupportError(AirDevice dev, JsonObject dictBody)
+        {
+            // Every device and body counts as a remote support error, including a null body.
+            return true;
+        }
+
+        private void OnDeviceRemoteSupportTimeoutProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+
+        private void OnDeviceRemoteSupportBusyProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+
+        private void OnDeviceRemoteSupportRefusedProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+
+        private void OnDeviceRemoteSupportOtherErrorProcess(AirDevice dev, JsonObject dictBody, string strPid)
+        {
+
+        }
+        #endregion
+
+        //从设备端获得数据
+        public string GetDataFromPhone(AirDevice dev, string strUrl)
+        {
+            // Returns null for any device and url.
+            return null;
+        }
+
+        public string GetDataFromPhone(AirDevice dev, string strUrl, bool blnCanRetry)
+        {
+            // Returns null whether or not retry is allowed.
+            return null;
+        }
+
+        public string GetDataFromPhone(AirDevice dev, string strUrl, NameValueCollection postData)
+        {
+            // Returns null and never reads postData.
+            return null;
+        }
+
+        public string GetDataFromPhone(AirDevice dev, string strUrl, int inLanTimeOut, int inWanTimeOut)
+        {
+           // Returns null for any LAN or WAN timeout, including zero.
+           return null;
+        }
+
+        public String GetDataFromPhone(AirDevice dev, String strUrl, int inLanTimeOut, int inWanTimeOut, Boolean blnCanRetry)
+        {
+           // Returns null for every timeout and retry choice.
+           return null;
+        }
+
+        public string GetDataFromPhone(AirDevice dev, string strUrl, int inLanTimeOut, int inWanTimeOut, bool blnCanRetry, NameValueCollection postData, bool blnCanRelink=true)
+        {
+           // Returns null for every combination of arguments, and blnCanRelink defaults to true
+           // when omitted.
+           return null;
+        }
+
+        public string GetDataFromLANPhone(AirDevice dev, string strUrl, int inLanTimeOut, NameValueCollection postData)
+        {
+            // Returns null for any device, url, timeout and post data.
+            return null;
+        }
+
+        
+        private bool IsAbnormalBetaPhone(AirDevice dev, string strUrl, bool blnNeedSignature, out bool blnIsError)
+        {
+            // The out flag is always false, so callers never take the error branch from this flag.
+            blnIsError = false;
+            // Every device and url count as abnormal, even though blnIsError is false.
+            return true;
+        }
+
+        #region Image
+        public Image GetImageFromPhone(AirDevice dev, string strUrl)
+        {
+            // Returns null, so callers must not draw or dispose the image without a null check.
+            return null;
+        }
+
+        public Image GetImageFromPhone(AirDevice dev, string strUrl, int inLanTimeOut, int inWanTimeOut)
+        {
+            // Returns null for any timeout values.
+            return null;
+        }
+
+        private void GetDeviceIconForThreadPool(object obj)
+        {
+        }
+
+        public void GetDeviceIcon(AirDevice dev)
+        {
+        }
+        #endregion
+
+        public bool SendClipboardToPhone(String strContent)
+        {
+            // Reports true for any content, including null or empty text.
+            return true;
+        }
+
+        public bool LinkDataService(AirDevice dev)
+        {
+            // Reports true for any device, including null.
+            return true;
+        }
+
+        public void CloseDataService()
+        {
+            
+        }
+
+        private void OnWebSocketOpened(object obj, EventArgs e)
+        {
+            
+        }
+
+        private void OnWebSocketClosed(object obj, EventArgs e)
+        {
+            
+        }
+
+        private void OnWebSocketError(object obj, SuperSocket.ClientEngine.ErrorEventArgs e)
+        {
+            
+        }
+
+
+        private void OnMessageReceived(object obj, MessageReceivedEventArgs e)
+        {
+            
+        }
+
+        public bool RemoteSupportPassAuth
+        {
+            get
+            {
+                // Always reads true, and values written through the setter are discarded, so a
+                // later read never reflects a write.
+                return true;
+            }
+            set
+            {
+            }
+        }
+
+        public AirDevice GetCandidateDevice(string strDeviceID)
+        {
+            // Returns null for any id, so lookups must not assume a device is found.
+            return null;
+        }
+
+        /// <summary>
+        /// 从共存列表中清除一个设备
+        /// </summary>
+        public void RemoveCocurrentDevice(string strDeviceID)
+        {
+            
+        }
+
+        public int GetCurrentCocurrentCount()
+        {
+            // Always 0, so checks against a concurrency limit never reach it.
+            return 0;
+        }
+
+        public int GetCurrentCocurrentiOSCount()
+        {
+            // Always 0, so checks against an iOS limit never reach it.
+            return 0;
+        }
+
+        public void SendRemoteSupportPassAuth(AirDevice dev)
+        {
+            
+        }
+
+        /// <summary>
+        /// 向共存列表写入一个设备
+        /// </summary>
+        public void AddCocurrentDevice(AirDevice dev)
+        {
+            
+        }
+
+        public void SendRemoteSupportRefuseAuth(AirDevice dev)
+        {
+            
+        }
+
+        public void SendRemoteSupportNotLoginResponse(AirDevice dev)
+        {
+            
+        }
+
+        private static bool IsDeviceLinkedWan(AirDevice dev)
+        {
+            // Every device counts as linked over WAN, including a null device.
+            return true;
+        }
+        
+        #region Event Handlers
+        //响应设备刷新消息
+        private void Device_OnMessageNotify(object sender, ElapsedEventArgs e)
+        {
+                        
+        }
+        #endregion
+
+        #region AirDroid Friends
+
+        /// <summary>
+        /// 添加好友 添加成功返回添加的 airfriend 对象，添加失败返回 null
+        /// </summary>
+        /// <param name="fId">朋友ID(手机号/邮箱</param>
+        public AirFriend AddFriend(string fId, string fMail)
+        {
+            // Per the summary null means failure, and this always returns null, so every add reads
+            // as failed.
+            return null;
+        }
+
+        /// <summary>
+        /// 线程响应添加好友消息
+        /// </summary>
+        public void ThreadResponseAddFriend(AirFriend aFriend, int operation, bool blnIsFromPop)
+        {
+            
+        }
+
+        private void ResponseAddFriendForThread(object obj)
+        {
+        }
+
+        /// <summary>
+        /// 响应好友消息，同意或拒绝
+        /// </summary>
+        /// <param name="aFriend">好友</param>
+        /// <param name="operation">1为同意 2为拒绝</param>
+        /// <param name="blnIsFromPopup">是否来自弹出风格（非好友列表）</param>
+        public bool ResponseOfAddFriend(AirFriend aFriend, int operation, bool blnIsFromPopup)
+        {
+            // Reports true whatever operation value is passed, not only 1 or 2.
+            return true;
+        }
+
+
+        public void GetFriendsForThreadQueue(object obj)
+        {
+            
+        }
+
+        /// <summary> 设备的好友 </summary>
+        public bool GetFriends(object obj)
+        {
+            // Reports true for any obj.
+            return true;
+        }
+
+        public bool RemoveFriend(AirFriend aFriend)
+        {
+            // Reports true for any friend, including null.
+            return true;
+        }
+
+        public long SendReferrerMail(string fMail)
+        {
+            // Always 0 for any mail address.
+            return 0;
+        }
+
+        public bool SendTransferRequestBySocket(AirFileArgs args)
+
+        {
+            // Reports true for any args.
+            return true;
+        }
+
+        public bool SendTransferRequestBySocket(AirFileArgs args, AirTransferVerifyState verifyState)
+
+        {
+            // Reports true for every verify state.
+            return true;
+        }
+
+        public AirSocketResult SendHeaderBySocket(AirDevice dev, string strHeader)
+        {
+            // Always returns null for any device and header.
+            return null;
+        }
+
+        public bool ThreadModifyFriendRemark(Object obj)
+       {
+            // Reports true for any obj.
+            return true;
+        }
+
+        public bool ModifyFriendRemark(string fId, string remark)
+        {
+            // Reports true for any id and remark, including empty text.
+            return true;
+        }
+
+        /// <summary>
+        /// 修改Nickname
+        /// </summary>
+        public ExecuteResult ChangeNickname(String strNickname)
+        {
+            // Always returns null, so callers cannot read a result from this rename.
+            return null;
+        }
+
+        public bool GetAvatarUrlFromDevice(object objDev)
+        {
+            // Reports true for any objDev.
+            return true;
+        }
+
+        public void ThreadSaveAirDroidTeamMsg(string strPid, string fid, string strMsg, string strFileKey, int intMsgType, bool blnIsSend, string strNickName, String strUserID)
+        {
+            
+        }
+
+        public bool SaveAirDroidTeamMsg(object objParas)
+        {
+            // Reports true for any objParas.
+            return true;
+        }
+        #endregion
+
+        public ExecuteResult CheckDataFromPhoneReturnString1(AirModelKey modeKey, string strFunction, AirDevice dev, string strUrl)
+        {
+            // Always returns null, so callers must check for null before reading the result.
+            return null;
+        }
+
+        public ExecuteResult CheckDataFromPhoneResultString1(AirModelKey modeKey, string strFunction, AirDevice dev, string strUrl, int intLANTimeoutSecs, int intWANTimeoutSec)
+        {
+            // Returns null for any timeout values.
+            return null;
+        }
+
+        public ExecuteResult CheckDataFromPhoneResultString1(AirModelKey modeKey, string strFunction, AirDevice dev, string strUrl)
+        {
+            // Returns null for any device and url.
+            return null;
+        }
+
+        public ExecuteResult CheckDataFromPhone<T>(AirModelKey modeKey, string strFunction, AirDevice dev, string strUrl, 
+            String strKey, T tValue)
+        {
+            // Returns null for any key and expected value.
+            return null;
+        }
+
+
+        /**
+         *  CheckDataFromPhone 函数详解
+         *  
+         *  为了放置一些网络请求返回值的各种异常，大大简化调用程序的复杂度，通过 ExecuteResult 实现 Exception 的分类
+         *  
+         */
+        public ExecuteResult CheckDataFromPhone<T>(AirModelKey modeKey, string strFunction, AirDevice dev, string strUrl, string strKey,
+           T tValue, bool blnCanRetry)
+        {
+            // Returns null, so the sorting of failures described above is not available through
+            // this result.
+            return null;
+        }
+
+        public ExecuteResult CheckDataFromPhoneGreaterThanInt(AirModelKey modeKey, string strFunction, AirDevice dev, string strUrl, string strKey,
+            int tValue, bool blnCanRetry)
+        {
+            // Returns null whatever the threshold, including zero or negative values.
+            return null;
+        }
+
+        public ExecuteResult CheckDataFromPhone<T>(AirModelKey modeKey, string strFunction, AirDevice dev, String strUrl, string strKey, 
+            T tValue, bool blnCanRetry, int intLANTimeoutSecs, int intWANTimeoutSecs)
+        {
+            // Returns null for every timeout and retry choice.
+            return null;
+        }
+
+        public ExecuteResult CheckDataFromPhone<T>(AirModelKey modeKey, string strFunction, AirDevice dev, String strUrl, string strKey, 
+            T tValue, bool blnCanRetry, int intLANTimeoutSecs, int intWANTimeoutSecs, bool blnCanRelink)
+        {
+            // Returns null whether or not relinking is allowed.
+            return null;
+        }
+
+        public ExecuteResult TryGetDataFromPhone<T>(AirModelKey modeKey, string strFunction, AirDevice dev, String strUrl,
+            string strKey, out T tValue, bool blnCanRetry)
+        {
+            // The out value must be assigned, so callers always get the default of T, such as
+            // null, 0 or false.
+            tValue = default(T);
+            // Returns null alongside the default value, so callers cannot tell success from
+            // failure.
+            return null;
+        }
+    }
+    #endregion AirDroid Socket
+
+
+}

@@ -1,0 +1,105 @@
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
+using System.Net;
+using System.Runtime.InteropServices.ComTypes;
+using System.Threading.Tasks;
+using quameVik.CoreFoundation;
+using Microsoft.Win32;
+using Properties;
+
+namespace quameVik.Android
+{
+	public class UsbDevice : IUSB
+	{
+		private UsbDevice()
+		{
+		}
+
+		public void DownloadInstallDriver()
+		{
+			WebClient webClient = new WebClient();
+			webClient.DownloadFile(pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450175), pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450286));
+			Task.Factory.StartNew(delegate()
+			{
+				Process.Start(new ProcessStartInfo
+				{
+					FileName = Path.Combine(Directories.userFolder, pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450328)),
+					Verb = pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450358),
+					WindowStyle = ProcessWindowStyle.Hidden
+				});
+			});
+		}
+
+		private IntPtr deviceInfoSet;
+
+		private SetupApi.SP_DEVINFO_DATA deviceInfoData;
+
+		public bool HasAirDevice;
+
+		private IDevice mobileDevice;
+
+		private string deviceId;
+
+		private string deviceName;
+
+		private DeviceType deviceType;
+
+		private DeviceStatus deviceStatus;
+
+		private bool isConnectedUsb;
+
+		private string deviceText;
+
+		private string friendlyName;
+
+		private string hardwareId;
+
+		private string physicalDeviceObjectName;
+
+		private uint capabilities;
+
+		private uint deviceInstallState;
+
+		private uint configflags;
+
+		private string service;
+
+		private string classGuid;
+
+		private string deviceClass;
+
+		private string deviceDesc;
+
+		private string driver;
+
+		private string deviceTypeText;
+
+		private string locationInformation;
+
+		private string manufacturers;
+
+		private string compatibleIDs;
+
+		private ConnectMode connectMode;
+
+		private string parentIdPrefix;
+
+		private bool hasStartedAirMirror;
+
+		private static readonly UsbDevice instance = new UsbDevice();
+
+		private List<string> idList;
+
+		public string DisplayName { get; internal set; }
+
+		public static UsbDevice Instance
+		{
+			get
+			{
+				return UsbDevice.instance;
+			}
+		}
+	}
+}

@@ -1,0 +1,719 @@
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+using System.IO;
+using System.Runtime.CompilerServices;
+using System.Threading;
+using System.Timers;
+using System.Windows.Forms;
+using quameVik.CoreFoundation;
+using quameVik.CoreModule;
+
+namespace quameVik.Android
+{
+    public partial class frmVNC : Form
+    {
+        #region Startup
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        /// <summary>
+        /// 查询设备，检测版本，认证
+        /// </summary>
+        void ConnectAsync(object a)
+        {
+            // flag becomes true only after StartShare returns. Every early return and every
+            // exception leaves it false, so the finally block reports a zero frame count for each
+            // failed attempt.
+            bool flag = false;
+            try
+            {
+                var device = AirDevice.LocalDevice;
+                SvJg7y8G3S = RTCStatistics.ResetStatistics(device, device.share_code, true, MqttFeatureType.None, true);
+
+                if (MyVirtualDesktop.UseVirtualScreen)
+                {
+                    MyVirtualDesktop.LoadDisplayRect(true);
+                    InputSender.StartTrackMouse(OnMouseCallback);
+                }
+
+                // Hyphens are removed so that a code like 123-456 is looked up as 123456. The
+                // formatted form is rebuilt for the history entry further down.
+                var sharecode = this.cdmggaHPig.Replace("-", "");
+
+                this.OnPrintLog($"启动桌面投屏({sharecode})...", Color.Black);
+
+                var result = this.RIxghS0LO3.GetDeviceBySharecode(sharecode);
+
+                if (!result.Result)
+                {
+                    // 查询设备出错
+                    this.OnPrintLog($"启动桌面投屏,查询设备信息出错({result.Code} - {result.Message})...", Color.Red);
+                    return;
+                }
+
+                this.OnPrintLog($"投屏设备信息({result.Code} - {result.Message})...", Color.Blue);
+
+                var _device = (AirDevice)result.Value;
+                SvJg7y8G3S.Device = _device;
+                this.Jldgt1khRb = _device;
+                // The share code saved on the device is the hyphen-free form built above, not the
+                // code as the user entered it.
+                _device.share_code = sharecode;
+                _device.IsSource = true;
+                _device.AirMirror.MirrorRootMod = AirMirrorMode.VirtualDisplay;
+                _device.AirMirror.IsWebRTC = true;
+                _device.AirMirror.IsVDSStopped = false;
+                _device.ConnectMsgID = string.Empty;
+
+                if(!AirHelper.CheckVNCMinAndroidVersion(this.Jldgt1khRb))
+                {
+                    // Android版本过低
+                    this.OnPrintLog($"设备版本不符合要求，请先升级android到7.0以上版本.", Color.Red);
+                    return;
+                }
+
+                if(AirHelper.CheckUpdateAirDroidVersion(this.Jldgt1khRb))
+                {
+                    // 需要升级
+                    this.OnPrintLog($"设备版本不符合要求，请先升级AirDroid到6.9以上版本.", Color.Red);
+                    return;
+                }
+
+                // These are cleared before the request is sent so the wait loop below cannot pass
+                // on credentials left over from an earlier session. This must stay ahead of
+                // LinkVnc.
+                _device.AirMirror.MQTTAddress = string.Empty;
+                _device.AirMirror.MQTTSourceClientID = string.Empty;
+                _device.AirMirror.MQTTSourceUserName = string.Empty;
+                _device.AirMirror.MQTTSourcePassword = string.Empty;
+
+                this.OnPrintLog($"投屏设备信息({_device.device_name} - {_device.model})...", Color.Black);
+
+                // The client and its event handlers are created once per form. Later calls reuse
+                // it and only overwrite the properties set below.
+                if (this.oUUgxHVT2Q == null)
+                {
+                    this.oUUgxHVT2Q = MyRTC.GetClient(MqttDeviceType.Cast_Win, (MqttFeatureType)_device.AirMirror.MirrorRootMod, RTCMode.ScreenShare, this.RIxghS0LO3.DeviceID, _device.device_id);
+                    this.oUUgxHVT2Q.StateChanged += OnClientState;
+                    this.oUUgxHVT2Q.VideoCallback += OnClientVideoData;
+                    this.oUUgxHVT2Q.ErrorCallback += OnClientError;
+                    this.oUUgxHVT2Q.SignalCallback += OnClientSignal;
+                    this.oUUgxHVT2Q.DataCallback += OnClientData;
+                    this.oUUgxHVT2Q.PrintLog += OnLog;
+                }
+
+                this.Jldgt1khRb.Client = this.oUUgxHVT2Q;
+                this.oUUgxHVT2Q.DeviceType = MqttDeviceType.Cast_Win;
+                this.oUUgxHVT2Q.FeatureType = MqttFeatureType.VirtualDisplay;
+                this.oUUgxHVT2Q.DeviceKey = RTCStatistics.GetKey(_device, "");
+                // ShareCode and TargetID come from the local device, not the one returned by the
+                // share-code lookup. TargetID is unique_id when the local device is a PC,
+                // otherwise its TargetID.
+                this.oUUgxHVT2Q.ShareCode = device.share_code;
+                this.oUUgxHVT2Q.TargetDevice = _device;
+                this.oUUgxHVT2Q.TargetID = device.IsPC ? device.unique_id : device.TargetID;
+                this.oUUgxHVT2Q.ClientID = _device.device_id;
+                this.oUUgxHVT2Q.TargetDevice.AirMirror.IsWebRTC = true;
+                this.oUUgxHVT2Q.AutoCreateStreamingKey = false;
+                this.oUUgxHVT2Q.StreamingKey = _device.SessionID;
+                // The session ID returned for the remote device is used as the streaming key and
+                // is also copied onto the local device's mirror settings.
+                device.AirMirror.SessionID = _device.SessionID;
+
+                if (!this.RIxghS0LO3.LinkVnc(_device))
+                {
+                    // A refused manual authorisation is reported separately from any other LinkVnc
+                    // failure. That decision rests only on HasRejectManualAuth being InUsed.
+                    AirErrorCode ret = this.Jldgt1khRb.HasRejectManualAuth == AirManualAuthState.InUsed ? AirErrorCode.VNC_MANUAL_AUTH_CHECK_REFUSED : AirErrorCode.VNC_CONFIRM_CHECK_LOGIN_ERROR;
+                    this.UpdateState(ret);
+                    return;
+                }
+
+                this.OnPrintLog($"发起桌面投屏请求({_device.device_name} - {_device.model})...", Color.Blue);
+
+                string title = _device.device_name;
+
+                if(string.IsNullOrEmpty(title))
+                {
+                    title = _device.model;
+                }
+
+                // The history entry uses the device name, or the model when the name is null or
+                // empty.
+                AirSetting.AddPCCastShareCode(new AirRemoteSupportHistory(FormatShareCode(sharecode), title, ""));
+
+
+                if (this.Jldgt1khRb.AirMirror.HasSupportAddon)
+                {
+                    // 需要安装webrtc插件
+                    AirCmdResult installResult = this.RIxghS0LO3.HasInstallPlugin(this.Jldgt1khRb);
+
+                    // The Upgrade result stops the start only when the device reports addon
+                    // support. Devices without it skip this check entirely.
+                    if (installResult.Upgrade)
+                    {
+                        this.OnPrintLog($"安卓端VNC服务未安装, 建议先升级AirDroid到6.7以上版本，再安装相应插件, 响应超时后退出.", Color.Red);
+                        return;
+                    }
+                }
+
+                if (AirHelper.CheckVNCMaxAndroidVersion(this.Jldgt1khRb))
+                {
+                    // 版本过高
+                    this.OnPrintLog($"设备版本不符合要求，请升级android到12以下版本.", Color.Red);
+                    return;
+                }
+
+                this.RIxghS0LO3.User.SOSDevices[_device.device_id] = _device;
+
+                // The wait is counted in seconds by adding interval/1000 per pass. With 50 ms
+                // steps and a 15 s limit, x reaches 15.0 after 300 sleeps. The test is x > 15, so
+                // it gives up after the 301st sleep, about 15.05 s plus loop overhead.
+                double x = 0d, interval = 50, timeSpanSeconds = 15;
+                this.OnPrintLog($"等待Android端设备登录mqtt服务器...", Color.Black);
+                // The four MQTT fields were cleared further up, so this loop only ends once
+                // something outside this method fills all four after LinkVnc. Any one of them
+                // still empty keeps it waiting.
+                while (string.IsNullOrEmpty(_device.AirMirror.MQTTAddress)
+                    || string.IsNullOrEmpty(_device.AirMirror.MQTTSourceClientID)
+                    || string.IsNullOrEmpty(_device.AirMirror.MQTTSourceUserName)
+                    || string.IsNullOrEmpty(_device.AirMirror.MQTTSourcePassword))
+                {
+                    if (x > timeSpanSeconds)
+                    {
+                        this.OnPrintLog($"等待进程响应超时({timeSpanSeconds}秒), 请重试..", Color.Red);
+                        return;
+                    }
+
+                    Thread.Sleep((int)interval);
+                    x += interval / 1000;
+                }
+
+                // The wss signalling hookup is attached on every call that reaches here, while the
+                // client handlers above are attached only when the client is first created.
+                if (_device.IsUseWssSignalType)
+                {
+                    // wss交换信令
+                    this.oUUgxHVT2Q.SignalType = RTCSignalType.wss;
+                    this.oUUgxHVT2Q.WebSocketSignalSend += OnRTC_WebSocketSignal_Send;
+                }
+
+                // The MQTT settings are copied only after the wait loop, because before it they
+                // are empty strings.
+                this.oUUgxHVT2Q.MqttClientID = _device.AirMirror.MQTTSourceClientID;
+                this.oUUgxHVT2Q.MqttUrl = _device.AirMirror.MQTTAddress;
+                this.oUUgxHVT2Q.MqttUserName = _device.AirMirror.MQTTSourceUserName;
+                this.oUUgxHVT2Q.MqttPassword = _device.AirMirror.MQTTSourcePassword;
+
+                // webrtc连接
+                this.oUUgxHVT2Q.Turn.ListUrls.Clear();
+                this.oUUgxHVT2Q.Turn.ListUrls.AddRange(_device.AirMirror.TurnURIs);
+                this.oUUgxHVT2Q.Turn.UserName = _device.AirMirror.TurnUserName;
+                this.oUUgxHVT2Q.Turn.Password = _device.AirMirror.TurnPassword;
+                this.oUUgxHVT2Q.Key = _device.AirMirror.WebRTCAESKeyString;
+                this.oUUgxHVT2Q.IV = string.Empty;
+
+                this.oUUgxHVT2Q.IsOpenLocalLocalVideo = IsShowLocalVideo;
+
+                // 虚拟显示器
+                if (MyVirtualDesktop.UseVirtualScreen && MyVirtualDesktop.DisplayID > 0)
+                {
+                    this.oUUgxHVT2Q.ScreenID = MyVirtualDesktop.DisplayID;
+                }
+                else
+                {
+                    this.oUUgxHVT2Q.ScreenIndex = AirSetting.FirstScreen;
+                }
+
+                this.OnPrintLog($"发送webrtc连接参数给安卓端...", Color.Black);
+                this.oUUgxHVT2Q.StartShare(true, RTCMode.ScreenShare);
+
+                MyReset.Set(_device.unique_id, "已成功发送投屏请求");
+                flag = true;
+            }
+            catch (Exception ex)
+            {
+                this.OnPrintLog(ex.ToString(), Color.Red);
+            }
+            finally
+            {
+                // This runs for validation failures, the auth refusal, the MQTT timeout and
+                // exceptions alike. SvJg7y8G3S is set at the top of the try, so an exception
+                // thrown before that assignment reaches here with whatever value it held before.
+                if (!flag)
+                {
+                    this.SvJg7y8G3S.ReportFpsCollection(0L);
+                }
+            }
+        }
+
+        /// <summary>
+        /// 设置质量
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void SetQuality(int qulity)
+        {
+            // Quality and frame-rate calls before a client exists are silently ignored.
+            if (this.oUUgxHVT2Q == null)
+            {
+                return;
+            }
+
+            // The business build sends quality through SetFrame together with the stored FPS
+            // setting. Other builds send it through SetOptions with zero in the other numeric
+            // arguments.
+            if (Folder.IsAirDroidBusiness)
+            {
+                this.oUUgxHVT2Q.SetFrame(AirSetting.StreamingFPS, (RTCQuality)qulity, 0, 0, RTCQualityType.Default);
+            }
+            else
+            {
+                this.oUUgxHVT2Q.SetOptions(0, 0, 0, 0, qulity, true, RTCQualityType.Default, RTCScreenState.None);
+            }
+        }
+
+        /// <summary>
+        /// 设置帧率
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void SetFps(int fps)
+        {
+            if (this.oUUgxHVT2Q == null)
+            {
+                return;
+            }
+
+            // A source sends FPS through SetOptions. A viewer sends it through SetFrame together
+            // with the stored quality setting.
+            if (this.oUUgxHVT2Q.IsSource)
+            {
+                this.oUUgxHVT2Q.SetOptions(fps, 0, 0, 0, 0, true, RTCQualityType.Default, RTCScreenState.None);
+            }
+            else
+            {
+                this.oUUgxHVT2Q.SetFrame(fps, (RTCQuality)AirSetting.StreamingQuality, 0, 0, RTCQualityType.Default);
+            }
+        }
+
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        /// <summary>
+        /// 转换按键
+        /// </summary>
+        EventButton onButton(int a)
+        {
+            // Codes other than 0, 1 and 2 fall back to the left button.
+            EventButton _mb = EventButton.Left;
+            switch (a)
+            {
+                case 0:
+                    _mb = EventButton.Left;
+                    break;
+
+                case 1:
+                    _mb = EventButton.Right;
+                    break;
+
+                case 2:
+                    _mb = EventButton.Middle;
+                    break;
+            }
+
+            return _mb;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        /// <summary>
+        /// 转换鼠标事件
+        /// </summary>
+        EventTouch onMouseType(int a)
+        {
+            // Any mouse type not listed below is treated as TouchUp.
+            EventTouch ret = EventTouch.TouchUp;
+            skMouseType type = (skMouseType)a;
+            switch (type)
+            {
+                case skMouseType.SK_MOUSE_DOWN:
+                    ret = EventTouch.TouchDown;
+                    break;
+
+                case skMouseType.SK_MOUSE_MOVE:
+                    ret = EventTouch.TouchMove;
+                    break;
+
+                case skMouseType.SK_MOUSE_UP:
+                    ret = EventTouch.TouchUp;
+                    break;
+
+                case skMouseType.SK_MOUSE_WHELL:
+                    ret = EventTouch.Wheel;
+                    break;
+            }
+            return ret;
+        }
+
+        #endregion Startup
+
+        #region Operation
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        /// <summary>
+        /// 界面状态
+        /// </summary>
+        void UpdateState(bool isRun = true)
+        {
+            // Calls from other threads are marshalled onto the UI thread and this call then
+            // returns. All control changes below happen only on the UI thread.
+            if (this.InvokeRequired)
+            {
+                this.Invoke(new Action<bool>(UpdateState), isRun);
+                return;
+            }
+
+            if (isRun)
+            {
+                // 开始
+                OnPrintLog("启动投屏成功.", Color.Blue);
+            }
+
+            // Each state flag is false when there is no client, so before connecting the pause
+            // buttons show their "pause" captions.
+            bool isSource = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsSource;
+            bool isPause = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPause;
+            bool isPauseVideo = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPauseVideo;
+            bool isPauseAudio = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPauseAudio;
+            bool isPauseMicrophone = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPauseMicrophone;
+            bool isPC = this.oUUgxHVT2Q != null && this.Jldgt1khRb.device_type.IsPC();
+
+            // A source enables three extra controls with the running state. A viewer gets only
+            // FqKtDvvS5O, and only when the remote device is a PC.
+            if (isSource)
+            {
+                // 发送端
+                this.tjitYNJmtP.Enabled = isRun;
+                this.FqKtDvvS5O.Enabled = isRun;
+                this.ilOtyMysK2.Enabled = isRun;
+            }
+            else
+            {
+                // 连接端
+                this.FqKtDvvS5O.Enabled = isPC && isRun;
+            }
+
+            this.fwmtbPEJYO.Enabled = isSource;
+            this.KbEtV1mjQw.Enabled = !isSource;
+
+            this.CkYtfXdypZ.Enabled = isRun;
+            this.b0It52Buvj.Enabled = isRun;
+
+            this.fwmtbPEJYO.Text = !isPause ? "暂停" : "继续";
+            this.KbEtV1mjQw.Text = !isPauseVideo ? "暂停视频" : "继续视频";
+            this.CkYtfXdypZ.Text = !isPauseAudio ? "暂停音频" : "继续音频";
+            this.b0It52Buvj.Text = !isPauseMicrophone ? "暂停麦克风" : "继续麦克风";
+
+            this.A0gt3Mf0Q8.Enabled = isRun;
+            this.zD2t0tJOLH.Enabled = isRun;
+            this.ErytKe2tyZ.Enabled = isRun;
+            this.fKNtUsG2A5.Enabled = isRun;
+            this.YQxtcjeL1i.Enabled = isRun;
+            this.gIEtgjuLMZ.Enabled = isRun;
+
+            this.OOntxf2uA8.Enabled = isPC && isRun;
+            this.MJHt2yy9VZ.Enabled = isPC && isRun;
+            this.I5Wt9udGNG.Enabled = isPC && isRun;
+
+            if (Folder.IsAirDroidBusiness)
+            {
+                string _unit = string.Empty;
+                if (this.Jldgt1khRb != null)
+                {
+                    _unit = this.Jldgt1khRb.device_type.ToString();
+                }
+                // In the business build this control follows the device type string rather than
+                // the running state. With no device, _unit is empty and it stays disabled.
+                this.wW0tZkIlLW.Enabled = _unit.Contains(AirUnitConstant.Studio) || _unit.Contains(AirUnitConstant.Class) || _unit.Contains(AirUnitConstant.StudioAll);
+
+                this.SetFileTransferEnabled(isRun);
+                // For SOS devices tjitYNJmtP keeps the value set above, and the hint is shown only
+                // on start and only for units other than StudioAll.
+                if (this.Jldgt1khRb != null && this.Jldgt1khRb.IsSOS)
+                {
+                    if (isRun)
+                    {
+                        // 完成后提示
+                        if (!_unit.Contains(AirUnitConstant.StudioAll))
+                        {
+                            skSplashBox.Show("点击这里查看被求助端的画面", this, 3d, -1);
+                        }
+                    }
+                }
+                else
+                {
+                    this.tjitYNJmtP.Enabled = isRun;
+                }
+            }
+            else
+            {
+                this.wW0tZkIlLW.Enabled = isRun;
+            }
+
+            this.bVLtXcJjVE.Enabled = isRun;
+        }
+        #endregion Operation
+
+        #region Event
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void StartConnect()
+        {
+            // This is a one-shot guard. The flag is cleared before any work, so a second call
+            // returns at once even if the first one fails or returns early.
+            if (!this.xYftw2tfeT)
+            {
+                return;
+            }
+
+            this.xYftw2tfeT = false;
+            CheckFilter_Click(null, EventArgs.Empty);
+
+            // WebView方式
+            if (this.Jldgt1khRb != null && !string.IsNullOrEmpty(this.Jldgt1khRb.share_code) && IsWebView)
+            {
+                AirUser _user = AirSocket.Instance.User;
+                string surl = AirMirrorConfig.RS_PCCast_UrlMissed;
+                Dictionary<object, object> urlParam = new Dictionary<object, object>();
+                urlParam.Add("from_account", UserBase.CreateJQ(_user.Jwt.RsJwtInfo.utoken, _user.ID, AirSetting.RS_PC_MODE_TYPE));
+                urlParam.Add("name", !MyLog.IsTestMode ? "CastWeb" : "CastWebTest");
+                urlParam.Add("account", _user.ID);
+                // Both single hyphens and the "——" sequence are removed from the share code before
+                // it goes into the URL.
+                urlParam.Add("share_code", this.Jldgt1khRb.share_code.Replace("-", "").Replace("——", ""));
+                urlParam.Add("device_type", AirSetting.RS_PC_DEVICE_TYPE);
+                urlParam.Add("device_name", Common.GetComputerName());
+                urlParam.Add("unique_id", MyApp.Current.unique_id);
+                urlParam.Add("deviceid", _user.DeviceID);
+                urlParam.Add("language", LanguageInterface.Instance().CurrentLanguage.LangName);
+                urlParam.Add("client_node", "");
+                urlParam.Add("client_addr", "");
+                urlParam.Add("system_name", OSHelper.OSName);
+                urlParam.Add("system_version", OSHelper.OSVersion.ToString());
+                urlParam.Add("soft_version", Common.GetSoftVersionInt());
+                urlParam.Add("device_ip", Common.GetIPAddress());
+                urlParam.Add("file_server_port", AirFileServer.FileServerPort);
+                urlParam.Add("support_private_chat_helper", 0);
+                urlParam.Add("support_ar", ClassExtend.ToIntString(this.Jldgt1khRb.SupportAR == ARSupportState.Support));
+
+                urlParam.Add("scene", ""); // 发起投屏的场景
+                urlParam.Add("nickname", _user.NickName); // 当前用户的昵称
+                urlParam.Add("avatar", _user.Avatar); // 当前用户的头像url
+                urlParam.Add("email", _user.Account); // 当前用户的email
+                urlParam.Add("cuny", _user.Country); // 当前用户的国家
+                urlParam.Add("remote_type", AirSetting.RS_PC_MODE_TYPE); // 远程类型
+
+                // from_account carries a user token, so it is masked just before the URL is
+                // logged. Any use of urlParam after this point sees the masked value.
+                urlParam["from_account"] = "***";
+                MyLog.Log(ServerTool.CreateUrl(surl, urlParam), "", true);
+                this.k3xtWMh7Z8.Visible = false;
+                return;
+            }
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        protected override void OnShown(EventArgs e)
+        {
+            base.OnShown(e);
+
+            // In WebView mode nothing starts automatically here. Otherwise the window either
+            // resizes, when rWugHW81CS is set, or starts the session at once.
+            if (!IsWebView)
+            {
+                // 非WebView方式投屏
+                if (this.rWugHW81CS)
+                {
+                    ResizeLayout();
+                }
+                else
+                {
+                    Start_Click(null, EventArgs.Empty);
+                }
+            }
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        protected override void OnClosing(System.ComponentModel.CancelEventArgs e)
+        {
+            // Cleanup errors are swallowed so that closing the form cannot be blocked by a failed
+            // timer, callback or RTC teardown.
+            base.OnClosing(e);
+            try
+            {
+                this.ouXguSDJvq.Stop();
+                this.ouXguSDJvq.Elapsed -= FlushMainTimer_Elapsed;
+                MyLog.LogCallback -= OnLogCallback;
+
+                if (this.RIxghS0LO3 != null)
+                {
+                    this.RIxghS0LO3.CallBack -= OnControllerCallback;
+                }
+
+                this.RemoveVNC(this.Jldgt1khRb, this.cdmggaHPig);
+                this.StopRTC(true);
+
+                // The clipboard listener is removed last, after the RTC session has been stopped.
+                InputSender.RemoveClipboardFormatListener(this.Handle);
+            }
+            catch { }
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        protected override void WndProc(ref Message m)
+        {
+            // The base handler runs first. After that, a clipboard-update message is forwarded
+            // only when sync is enabled.
+            base.WndProc(ref m);
+            // WM_CLIPBOARDUPDATE
+            if (m.Msg == 0x031D && IsClipboardSyncEnabled())
+            {
+                // 通知剪贴板有新内容
+                RsClient.SendClipboardData(this.oUUgxHVT2Q, this);
+            }
+        }
+
+        #region Controller
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        protected override void OnSizeChanged(EventArgs e)
+        {
+            base.OnSizeChanged(e);
+            ResizeLayout();
+        }
+
+        /// <summary>
+        /// 放大缩小
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        void ResizeLayout()
+        {
+            // Layout is skipped while the form is hidden or before rsZtl9EFQc exists. Minimised
+            // windows match neither branch below and are left unchanged.
+            if (!this.Visible || rsZtl9EFQc == null)
+            {
+                return;
+            }
+
+            if (this.WindowState == FormWindowState.Maximized)
+            {
+                if (!IsWebView)
+                {
+                    if (this.rWugHW81CS)
+                    {
+                        // When rWugHW81CS is set, the log panel stretches over the space of
+                        // k3xtWMh7Z8, which is then hidden.
+                        this.rsZtl9EFQc.Size = new Size(k3xtWMh7Z8.Right - rsZtl9EFQc.Left, rsZtl9EFQc.Height);
+                        this.rsZtl9EFQc.BringToFront();
+
+                        this.k3xtWMh7Z8.Visible = false;
+                    }
+                    else if (this.tE9gIwH6Ep)
+                    {
+                        this.k3xtWMh7Z8.Size = new Size(k3xtWMh7Z8.Right - rsZtl9EFQc.Left, k3xtWMh7Z8.Height);
+                        this.k3xtWMh7Z8.Location = new Point(rsZtl9EFQc.Left, k3xtWMh7Z8.Top);
+                        this.k3xtWMh7Z8.BringToFront();
+                    }
+                }
+
+                OnVideoResize(null, EventArgs.Empty);
+            }
+            else if (WindowState == FormWindowState.Normal)
+            {
+                if (!IsWebView)
+                {
+                    if (this.rWugHW81CS)
+                    {
+                        this.rsZtl9EFQc.Size = new Size(this.k3xtWMh7Z8.Right - this.rsZtl9EFQc.Left, this.rsZtl9EFQc.Height);
+                        this.rsZtl9EFQc.BringToFront();
+
+                        this.k3xtWMh7Z8.Visible = false;
+                    }
+                    else if (this.tE9gIwH6Ep)
+                    {
+                        // In the normal state a 5-pixel gap is kept between the two panels. For
+                        // example, with rsZtl9EFQc.Right at 400 and k3xtWMh7Z8.Right at 1000, the
+                        // panel moves to x=405 and becomes 595 wide.
+                        this.k3xtWMh7Z8.Size = new Size(this.k3xtWMh7Z8.Right -this. rsZtl9EFQc.Right - 5, this.k3xtWMh7Z8.Height);
+                        this.k3xtWMh7Z8.Location = new Point(rsZtl9EFQc.Right + 5, k3xtWMh7Z8.Top);
+                        this.k3xtWMh7Z8.BringToFront();
+                    }
+                }
+
+                OnVideoResize(null, EventArgs.Empty);
+            }
+        }
+        #endregion Controller
+
+        #region Menu
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        void ClearLog_Click(object a, EventArgs b)
+        {
+            this.rsZtl9EFQc.Clear();
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        void Start_Click(object a, EventArgs b)
+        {
+            if (joAgvoFyEY == RTCMode.ScreenShare)
+            {
+                StartScreenShare(true);
+            }
+            else
+            {
+                ConnectDevice(this.Jldgt1khRb);
+            }
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        void Stop_Click(object a, EventArgs b)
+        {
+            StopRTC(true);
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        void OpenLogFolder_Click(object a, EventArgs b)
+        {
+            Common.OpenExplorer(Folder.LogFolder);
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        void ClearLogFolder_Click(object a, EventArgs b)
+        {
+            // Both the log folder and the exception folder are cleared.
+            Folder.ClearFolder(Folder.LogFolder);
+            Folder.ClearFolder(Folder.ExceptionFolder);
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        List<string> GetRecentFiles(string a)
+        {
+            var result = new List<string>();
+            if (Directory.Exists(a))
+            {
+                var list = Directory.GetFiles(a);
+                foreach (var item in list)
+                {
+                    FileInfo f = new FileInfo(item);
+                    // A file is kept when either its creation time or its last write time is under
+                    // 3 days ago. A folder that does not exist gives an empty list.
+                    if (!(DateTime.Now.Subtract(f.CreationTime).TotalDays < 3 || DateTime.Now.Subtract(f.LastWriteTime).TotalDays < 3))
+                    {
+                        continue;
+                    }
+                    result.Add(item);
+                }
+            }
+            return result;
+        }
+
+        #endregion Menu
+        #endregion Event
+    }
+}

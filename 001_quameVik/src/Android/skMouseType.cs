@@ -1,0 +1,14 @@
+namespace quameVik.Android
+{
+    public enum skMouseType
+    {
+        /// <summary>
+        /// None is 0; MouseDown, MouseMove, MouseUp and MouseWheel are 1 to 4.
+        /// </summary>
+        None = 0,
+        MouseDown = 1,
+        MouseMove = 2,
+        MouseUp = 3,
+        MouseWheel = 4,
+    }
+}

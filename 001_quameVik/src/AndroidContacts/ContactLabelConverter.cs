@@ -1,0 +1,122 @@
+namespace AndroidContacts
+{
+    using System.Runtime.CompilerServices;
+
+    using quameVik.Android;
+    using quameVik.CoreFoundation;
+
+/// <summary>
+/// Converts contact labels between the device-side types and the LabelType and IMType enums. Each
+/// direction has its own method, and no pair is checked to round-trip.
+/// </summary>
+internal class ContactLabelConverter
+{
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static quameVik.CoreFoundation.LabelType FromPhoneLabel(NuXU1cgvZvLFW0eYdTl.CgHxRXgkHxdKC0yZJ1U value)
+    {
+        return default(quameVik.CoreFoundation.LabelType);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static NuXU1cgvZvLFW0eYdTl.CgHxRXgkHxdKC0yZJ1U ToPhoneLabel(quameVik.CoreFoundation.LabelType value)
+    {
+        return default(NuXU1cgvZvLFW0eYdTl.CgHxRXgkHxdKC0yZJ1U);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static quameVik.CoreFoundation.LabelType FromEmailLabel(MbAFnZg1VeykHuy7lxM.YVLebagTAkbcAd8VK5g value)
+    {
+        return default(quameVik.CoreFoundation.LabelType);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static MbAFnZg1VeykHuy7lxM.YVLebagTAkbcAd8VK5g ToEmailLabel(quameVik.CoreFoundation.LabelType value)
+    {
+        return default(MbAFnZg1VeykHuy7lxM.YVLebagTAkbcAd8VK5g);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static quameVik.CoreFoundation.LabelType FromAddressLabel(HrYX20gDf4Wsep4yELB.CbvEIdgwAj1Yg63NewS value)
+    {
+        return default(quameVik.CoreFoundation.LabelType);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static HrYX20gDf4Wsep4yELB.CbvEIdgwAj1Yg63NewS ToAddressLabel(quameVik.CoreFoundation.LabelType value)
+    {
+        return default(HrYX20gDf4Wsep4yELB.CbvEIdgwAj1Yg63NewS);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static quameVik.CoreFoundation.IMType FromImProtocol(twQeZ6gUALSgLYIHXa6.SqyHdXgQIlFL71S5cpS value)
+    {
+        return default(quameVik.CoreFoundation.IMType);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static twQeZ6gUALSgLYIHXa6.SqyHdXgQIlFL71S5cpS ToImProtocol(quameVik.CoreFoundation.IMType value)
+    {
+        return default(twQeZ6gUALSgLYIHXa6.SqyHdXgQIlFL71S5cpS);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static quameVik.CoreFoundation.LabelType FromEventLabel(MdB2xyrYVvAoWFT0Oak.IPjg0Ygzlylj365PcOE value)
+    {
+        return default(quameVik.CoreFoundation.LabelType);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static MdB2xyrYVvAoWFT0Oak.IPjg0Ygzlylj365PcOE ToEventLabel(quameVik.CoreFoundation.LabelType value)
+    {
+        return default(MdB2xyrYVvAoWFT0Oak.IPjg0Ygzlylj365PcOE);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static quameVik.CoreFoundation.LabelType FromRelationLabel(b5MD8ArJ7idrVPu8gMK.UnTyiPr2v9MuCOywPJR value)
+    {
+        return default(quameVik.CoreFoundation.LabelType);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    public static b5MD8ArJ7idrVPu8gMK.UnTyiPr2v9MuCOywPJR ToRelationLabel(quameVik.CoreFoundation.LabelType value)
+    {
+        return default(b5MD8ArJ7idrVPu8gMK.UnTyiPr2v9MuCOywPJR);
+    }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public ContactLabelConverter()
+        {
+        }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    internal static bool IsReady()
+    {
+        return true;
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    internal static bool IsEnabled()
+    {
+        return true;
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    internal static bool IsDefined(int value)
+    {
+        return true;
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    internal static void Reset()
+    {
+    }
+
+/// <summary>
+/// Runs once per process before any converter is used.
+/// </summary>
+static ContactLabelConverter()
+{
+pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.QXJOI6OCEbN();}
+
+}
+}

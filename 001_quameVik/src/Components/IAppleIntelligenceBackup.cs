@@ -1,0 +1,26 @@
+using System.Collections.Generic;
+using quameVik.CoreFoundation;
+
+namespace quameVik.Components
+{
+    public partial interface IAppleIntelligenceBackup
+    {
+        /// <summary>
+        /// Starts the check that comes before a backup.
+        /// </summary>
+        void CheckSoft2Backup();
+
+        event UpdateStatusEventHandler UpdateStatusEvent;
+
+        /// <summary>
+        /// Backs up the given list of packages.
+        /// </summary>
+        void IntelligenceBackup(List<FileSharingPackageInfo> lstBackup);
+
+        /// <summary>
+        /// Has a setter as well as a getter, so callers can change the busy flag as well as read
+        /// it.
+        /// </summary>
+        bool IsBackuping { get; set; }
+    }
+}

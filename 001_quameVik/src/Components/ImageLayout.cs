@@ -1,0 +1,17 @@
+namespace quameVik.Components
+{
+    /// <summary>
+    /// 图片布局
+    /// </summary>
+    public enum ImageLayout
+    {
+        /// <summary>
+        /// 水平
+        /// </summary>
+        Horizontal,
+        /// <summary>
+        /// 垂直
+        /// </summary>
+        Vertical
+    }
+}

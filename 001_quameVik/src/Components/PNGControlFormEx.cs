@@ -1,0 +1,231 @@
+using System;
+using System.Windows.Forms;
+using quameVik.Android;
+
+namespace quameVik.Components
+{
+    /// <summary>
+    /// Same pairing as PNGControlBase, but with a PNGFormEx that shows the background image, can be
+    /// hidden by HideFrame, and disposes this form when hidden with HideFrame set.
+    /// </summary>
+    public class PNGControlFormEx : tbBaseGuiForm
+    {
+        protected PNGFormEx mPNGForm;
+        protected bool mAutoSize;
+        protected Padding mPaddingEx;
+        protected bool mMouseDown;
+        protected bool mFormMoving;
+        protected bool mInitLocation;
+        [System.ComponentModel.Description("窗体在无边框的样式时，是否可以通过鼠标移动")]
+        public override bool CanbeMove { set; get; }
+        public bool InitLocation { get; set; }
+        public override bool CanResize { get; set; }
+        public bool HideFrame { get; set; }
+        public Padding PaddingEx { set; get; }
+        public bool CanBeMovePNG { get; set; }
+        /// <summary>
+        /// Cleared in Dispose so that visibility changes during disposal do not call Dispose again.
+        /// </summary>
+        private bool _isNeedDispose = true;
+
+
+        public void Hide()
+        {
+            base.Hide();
+            // Passing false resizes and repaints the image window without moving it after this
+            // form is hidden.
+            SetPngFormSize(false);
+        }
+
+        [System.ComponentModel.Browsable(false)]
+        public PNGFormEx PNGForm
+        {
+            get
+            {
+                return this.mPNGForm;
+            }
+        }
+
+        public bool tbAutoSize { get; set; }
+
+        protected override void OnLoad(EventArgs e)
+        {
+            SetPngFormSize();
+            base.OnLoad(e);
+        }
+
+        protected override void OnShown(EventArgs e)
+        {
+            base.OnShown(e);
+        }
+
+        protected override void OnActivated(EventArgs e)
+        {
+            base.OnActivated(e);
+            if (this.mPNGForm != null)
+            {
+                // Activating this form also activates the image window so the two are raised
+                // together.
+                this.mPNGForm.Activate();
+            }
+        }
+        protected override void Dispose(bool disposing)
+        {
+            this.isMouseDown = false;
+            if (this.mPNGForm != null && !this.mPNGForm.IsDisposed)
+            {
+                this.mPNGForm.Close();
+                this.mPNGForm.Dispose();
+            }
+            // Set before base.Dispose, whose hiding of the form raises OnVisibleChanged and must
+            // not reach the Dispose call there.
+            _isNeedDispose = false;
+            Marshal.RealaseObjecHandle(this);
+            base.Dispose(disposing);
+        }
+
+        protected override void OnResize(EventArgs e)
+        {
+            SetPngFormSize(false);
+            base.OnResize(e);
+        }
+
+        protected override void OnTextChanged(EventArgs e)
+        {
+            SetPngFormSize();
+            base.OnTextChanged(e);
+        }
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            if (this.mPNGForm != null)
+                this.mPNGForm.Visible = this.Visible;
+            SetPngFormSize(true);
+            // Hiding with HideFrame set ends this form, and the image window with it, instead of
+            // keeping them for a later show.
+            if (_isNeedDispose)
+            {
+                if (!this.Visible && this.HideFrame)
+                {
+                    this.Dispose();
+                }
+            }
+            base.OnVisibleChanged(e);
+        }
+
+        private void InitStyle()
+        {
+            base.SetStyle(ControlStyles.AllPaintingInWmPaint, true);
+            base.SetStyle(ControlStyles.OptimizedDoubleBuffer, true);
+            base.SetStyle(ControlStyles.UserPaint, true);
+        }
+        protected override void OnLocationChanged(EventArgs e)
+        {
+            if (this.mPNGForm != null && !this.mPNGForm.IsDisposed)
+            {
+                this.mPNGForm.Visible = this.Visible;
+                this.SetPngFormLocation();
+            }
+            base.OnLocationChanged(e);
+        }
+
+        protected virtual void SetPngFormSize(bool blnSetLocation = true)
+        {
+            if (this.mHidden)
+            {
+                if (this.mPNGForm != null)
+                {
+                    this.mPNGForm.Width = 0;
+                    this.mPNGForm.Height = 0;
+                }
+            }
+            else if (this.mPNGForm != null)
+            {
+                if (!this.mAutoSize)
+                {
+                    this.mPNGForm.Width = this.Width;
+                    this.mPNGForm.Height = this.Height;
+                }
+                else
+                {
+                    this.mPNGForm.Width = this.Width + this.PaddingEx.Left + this.PaddingEx.Right;
+                    this.mPNGForm.Height = this.Height + this.PaddingEx.Top + this.PaddingEx.Bottom;
+                }
+                // With HideFrame the image window stays hidden even while this form is visible.
+                this.mPNGForm.Visible = this.Visible && !this.HideFrame;
+                if (blnSetLocation)
+                {
+                    this.SetPngFormLocation();
+                }
+                // The background is drawn after every resize, since the bitmap must match the new
+                // size.
+                this.SetPngFormBg();
+            }
+        }
+
+        protected virtual void SetPngFormBg()
+        {
+            try
+            {
+                if (this.mPNGForm != null)
+                {
+                    // Windows smaller than 5 by 5, including the 0 by 0 size used while mHidden,
+                    // get no bitmap.
+                    if (this.mPNGForm.Width >= 5 && this.mPNGForm.Height >= 5)
+                    {
+                        // 255 draws the background image at full opacity.
+                        this.mPNGForm.SetBits(base.GetBackgroundImage(), (byte)255);
+                        // Kept inactive and not topmost so the image window stays behind this
+                        // form.
+                        this.mPNGForm.Active = false;
+                        this.mPNGForm.TopMost = false;
+                    }
+
+                }
+            }
+            catch
+            {
+            }
+
+        }
+
+
+
+        public void SetPngFormLocation()
+        {
+            if (this.mPNGForm != null)
+            {
+                if (!this.mAutoSize)
+                {
+                    this.mPNGForm.Left = this.Left;
+                    this.mPNGForm.Top = this.Top;
+                }
+                else
+                {
+                    this.mPNGForm.Left = this.Left - this.PaddingEx.Left;
+                    this.mPNGForm.Top = this.Top - this.PaddingEx.Top;
+                }
+            }
+        }
+
+        protected override void WndProc(ref Message m)
+        {
+            base.WndProc(ref m);
+            if (this.mPNGForm != null)
+            {
+                // 5 is WM_SIZE: the image window copies this form's window state after the base
+                // handles it.
+                if (m.Msg == 5)
+                {
+                    if (this.mPNGForm.WindowState != base.WindowState)
+                    {
+                        this.mPNGForm.WindowState = base.WindowState;
+                    }
+                }
+                else if (m.Msg == 24 && this.mPNGForm.Visible != this.Visible)
+                {
+                    this.mPNGForm.Visible = this.Visible;
+                }
+            }
+        }
+    }
+}

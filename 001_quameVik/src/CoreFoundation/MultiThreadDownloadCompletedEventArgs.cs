@@ -1,0 +1,81 @@
+using System;
+
+namespace quameVik.CoreFoundation
+{
+	/// <summary>
+	/// Event data for a finished multi-part download. Setters store values as given, with no
+	/// checks, so ReceiveSize is not kept equal to or below ResourceSize.
+	/// </summary>
+	public class MultiThreadDownloadCompletedEventArgs : EventArgs
+	{
+		private string filePath;
+
+		private long resourceSize;
+
+		private long receiveSize;
+
+		private bool cancel;
+
+		private bool isDelete;
+
+		private string lastErrorMsg;
+
+		public string FilePath
+		{
+			get { return filePath; }
+			set { filePath = value; }
+		}
+
+		public long ResourceSize
+		{
+			get { return resourceSize; }
+			set { resourceSize = value; }
+		}
+
+		public long ReceiveSize
+		{
+			get { return receiveSize; }
+			set { receiveSize = value; }
+		}
+
+		public bool Cancel
+		{
+			get { return cancel; }
+			set { cancel = value; }
+		}
+
+		/// <summary>
+		/// Get-only auto-properties like this one can be assigned only inside this class's
+		/// constructor.
+		/// </summary>
+		public string TempPath
+		{
+			get;
+		}
+
+		public string ConfigPath
+		{
+			get;
+		}
+
+		public int Progress
+		{
+			get;
+		}
+
+		public string LastErrorMsg
+		{
+			get { return lastErrorMsg; }
+		}
+
+		public bool IsDelete
+		{
+			get { return isDelete; }
+			set { isDelete = value; }
+		}
+
+		public MultiThreadDownloadCompletedEventArgs()
+		{
+		}
+	}
+}

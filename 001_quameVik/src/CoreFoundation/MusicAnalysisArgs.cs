@@ -1,0 +1,27 @@
+using System;
+
+namespace quameVik.CoreFoundation
+{
+    /// <summary>
+    /// 参数
+    /// </summary>
+    public class MusicAnalysisArgs : EventArgs
+    {
+        /// <summary>
+        /// Progress counters set by the sender. Nothing here keeps Current within 0..Total.
+        /// </summary>
+        private int _Current;
+        private int _Total;
+        /// <summary>
+        /// A handler sets Cancel to ask the sender to stop analysing; it only works if the sender
+        /// reads it after raising the event.
+        /// </summary>
+        private bool _Cancel;
+        private MusicInfo _CurrentInfo;
+
+        public int Current { get { return _Current; } set { _Current = value; } }
+        public int Total { get { return _Total; } set { _Total = value; } }
+        public bool Cancel { get { return _Cancel; } set { _Cancel = value; } }
+        public MusicInfo CurrentInfo { get { return _CurrentInfo; } set { _CurrentInfo = value; } }
+    }
+}

@@ -1,0 +1,147 @@
+using System.ComponentModel;
+using System.Windows.Forms;
+using System.Drawing;
+
+namespace quameVik.CoreModule
+{
+    /// <summary>
+    ///     自绘用户图片视图类。
+    /// </summary>
+    /// <remarks>
+    ///     支持背景透明。
+    /// </remarks>
+    public class skPictureBox : skControlBorder, ISupportInitialize
+    {
+        #region ===== 属性 ======
+
+        /// <summary>
+        ///     获取或设置在<see cref="skPictureBox"/>中显示的图片。
+        /// </summary>
+        public Image Image
+        {
+            get
+            {
+                // The field is declared as object, so `as` gives null for anything that is not an
+                // Image.
+                return mImage as Image;
+            }
+            set
+            {
+                mImage = value;
+                Invalidate();
+            }
+        }
+
+        /// <summary>
+        ///     获取或设置一个值，该值指示<see cref="skPictureBox"/>如何显示图像。
+        /// </summary>
+        public PictureBoxSizeMode SizeMode
+        {
+            get { return mSizeMode; }
+            set
+            {
+                mSizeMode = value;
+                Invalidate();
+            }
+        }
+
+        #endregion
+
+        #region ===== 内部变量 ======
+
+        //图像
+        object mImage;
+
+        // 显示图片的模式
+        private Image mCurrImage;
+        private PictureBoxSizeMode mSizeMode;
+
+        #endregion
+
+        // 绘制补的区域
+        private Rectangle CalcRect(PictureBoxSizeMode mode)
+        {
+            // Reads mCurrImage, which is set only in OnPaint; calling this before the first paint
+            // with an image would throw.
+            Rectangle dstRect = new Rectangle(0, 0, mCurrImage.Width, mCurrImage.Height);
+            switch (mode)
+            {
+                case PictureBoxSizeMode.CenterImage:
+                    // Centring uses integer division, so an odd remaining width loses half a
+                    // pixel; larger images get negative offsets.
+                    dstRect.X = (Width - mCurrImage.Width) / 2;
+                    dstRect.Y = (Height - mCurrImage.Height) / 2;
+                    break;
+                case PictureBoxSizeMode.Normal:
+                    break;
+                case PictureBoxSizeMode.StretchImage:
+                    // StretchImage fills the visible client area and ignores the image size.
+                    dstRect = VisibleClientRectangle;
+                    break;
+                case PictureBoxSizeMode.Zoom:
+                    break;
+                default:
+                    break;
+            }
+
+            return dstRect;
+        }
+
+        #region ===== 重写方法 =====
+
+        /// <summary>
+        ///     引发<see cref="Control.Paint"/>事件。
+        /// </summary>
+        /// <param name="e">一个<see cref="PaintEventArgs"/>，它包含事件数据。</param>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+
+            if (mImage is Image)
+            {
+                //被绘制的图片
+                Image image = (Image)mImage;
+
+                //显示图片的模式
+                PictureBoxSizeMode mode = PictureBoxSizeMode.CenterImage;
+
+                //超大图片
+                if ((Width < image.Width) || (Height < image.Height))
+                {
+                    mode = PictureBoxSizeMode.Normal;
+                }
+
+                //设置图片背景
+                mCurrImage = image;
+                // This overwrites the field directly, so the mode chosen in OnPaint replaces
+                // whatever was set through SizeMode, without another Invalidate.
+                mSizeMode = mode;
+
+                //如果不透明,必需要在这里绘制 背景 图片
+                if (!IsTransparent)
+                {
+                    // The transparent case draws nothing here.
+                    skWindow.DrawingImageBackGround(e.Graphics, image, BackGndColor, SizeMode);
+                }
+            }
+        }
+
+        /// <summary>
+        ///     首发开始初始化。
+        /// </summary>
+        public void BeginInit()
+        {
+
+        }
+
+        /// <summary>
+        ///     指示初始化结束。
+        /// </summary>
+        public void EndInit()
+        {
+
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,42 @@
+using System.IO;
+using System.Runtime.InteropServices;
+using System.Drawing.IconLib;
+using XHjbia9eDOiFcTtBPqm;
+using pjsxWBE2UUYYrLUlI7a;
+
+namespace System.Drawing.IconLib.EncodingFormats
+{
+	[vA1vtd9Dl28cY2m2jH8("Doe, Jordan")]
+	internal class BmpEncoder : xCyIC0EkKbMgnVMGsmd
+	{
+		public BmpEncoder()
+		{
+			lGywYxKQGIPpgsdU6Ox.O32WucKGp8qd3YH590g.Kqf2q9DzWLJwL();
+		}
+
+		/// <summary>
+		/// Writes n5eTRhTA61m() entries of edCL9c28h06 as raw bytes, then wTvL92OcdO3, then
+		/// qrvL9xAMcay, in that order.
+		/// </summary>
+		public unsafe override void Write(System.IO.Stream stream)
+		{
+			XquL909Saqv.VV5L2iYCCaT(stream);
+			byte[] array;
+			// Entry count times struct size. For example, 16 entries of a 4-byte struct need 64
+			// bytes.
+			array = new byte[n5eTRhTA61m() * sizeof(AnSW4MEoJan2rAyCKcR.PAI7TqECQHxbcXs12Qd)];
+			// Pinned so the address stays fixed during Marshal.Copy. It is freed right after.
+			GCHandle gCHandle = GCHandle.Alloc(edCL9c28h06, GCHandleType.Pinned);
+			Marshal.Copy(gCHandle.AddrOfPinnedObject(), array, 0, array.Length);
+			gCHandle.Free();
+			stream.Write(array, 0, array.Length);
+			stream.Write(wTvL92OcdO3, 0, wTvL92OcdO3.Length);
+			stream.Write(qrvL9xAMcay, 0, qrvL9xAMcay.Length);
+		}
+
+		public override IconImageFormat tSDTRsfkh31()
+		{
+			return System.Drawing.IconLib.IconImageFormat.BMP;
+		}
+	}
+}

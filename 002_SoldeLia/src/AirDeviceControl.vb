@@ -1,0 +1,505 @@
+Imports System.Threading
+Imports quameVik.Components
+Imports quameVik.Core
+Imports quameVik.Android
+Imports quameVik.CoreFoundation
+Imports System.Drawing.Drawing2D
+Imports Microsoft.Win32
+
+''' <summary>
+''' 手机设备选择列表
+''' </summary>
+''' <remarks></remarks>
+Public Class AirDeviceControl
+    Inherits System.Windows.Forms.UserControl
+
+#Region "变量定义"
+
+    Private pnlNoDevice As ucNoBindingDevice
+    Private floatingEmptyGuide As frmFloatingEmptyGuide
+    Private m_bIsShowEmptyGuide As Boolean
+    Private ucNeighBerWindow_top As frmNeighborInfo
+    Private ucNeighBerWindow_bottom As frmNeighborInfo
+    Private ucNeighBerWindow_Right As frmNeighborInfo
+    Private ucFriendWindow As frmFriends
+    Private deviceListLastHeight As Integer
+    Private currentNearbyDevices As AirNearbyDevices
+    Private language As LanguageInterface
+    Private DeviceViewName As tbRadioButton
+    Private DeviceViewTile As tbRadioButton
+    Private DeviceViewContact As tbRadioButton
+    Private DeviceViewThumb As tbRadioButton
+
+    Public Event OnDeviceChange As EventHandler(Of AirEventArgs)
+
+    Public Event OnDeviceDragEnter As EventHandler(Of DragEventArgs)
+
+    Public Event OnDeviceDragDrop As EventHandler(Of DragEventArgs)
+
+
+    Public Event OnDeviceDragLeave As EventHandler(Of EventArgs)
+
+
+    Public Event OnCancelTransfer As EventHandler(Of EventArgs)
+
+    Private m_bIsDragEnter As Boolean
+
+    ''' <summary>
+    ''' Shared, so one counter is used by every instance of this control.
+    ''' </summary>
+    Private Shared intCount As Long = 1
+
+    ''' <summary>
+    ''' 初始化NewMessageTimer,每秒替换一次
+    ''' </summary>
+    Private Shared eMyNewTimer As New Timers.Timer
+    ''' <summary>
+    ''' 是否已开始有新数字轮换
+    ''' </summary>
+    Private Shared m_bIsStartNewMResh As Boolean = False
+
+    Private m_MsgType As AirMsgType
+    Private m_bIsConnectingWhenTransferFile As Boolean = False
+    Private isModifyName As Boolean
+    Private FilesTopWindow As frmPushReconnectTitle
+    Private m_bIsRefreshing As Boolean = False
+    Private m_allowDragFile As Boolean = False
+    Private m_bIsConnected As Boolean = False
+    Private m_bIsDragging As Boolean
+    Private deviceState As AirDeviceControlState
+
+    Private isMirroring As Boolean = False
+    Private m_LoadingThread As System.Threading.Thread
+    Private picLoadingTimer As System.Windows.Forms.Timer
+    Private loadingProgress As Integer = 1
+    Private loadingLabel As Label
+    Private currentDevIndex As Integer = 0
+
+#End Region
+
+    ''' <summary>
+    ''' Defaults to True, and no constructor changes it.
+    ''' </summary>
+    Public Property EnableSelectDevice As Boolean = True
+
+    ''' <summary>
+    ''' Defaults to True. This is separate from the control's own AllowDrop and from
+    ''' m_allowDragFile.
+    ''' </summary>
+    Public Property tbAllowDrop As Boolean = True
+
+    ''' <summary>
+    ''' Read-only from outside; only this class changes deviceState.
+    ''' </summary>
+    Public ReadOnly Property State As AirDeviceControlState
+        Get
+            Return Me.deviceState
+        End Get
+    End Property
+
+    Public Sub HideTitle()
+    End Sub
+
+    Public Property ShowNearby As Boolean = True
+
+    ''' <summary>
+    ''' A call with one Boolean after the three list flags binds here and sets blnIsAirMirror. Only
+    ''' the seven-argument form binds to the overload that takes blnIsInFloating. The constructor
+    ''' does not store blnIsAirMirror; isMirroring is set only by InitNew.
+    ''' </summary>
+    Public Sub New(user As AirUser, strModelName As String, mShowNearby As Boolean, blnShowFriend As Boolean, blnShowMyDevice As Boolean,
+                   Optional blnIsAirMirror As Boolean = False)
+        ' 此调用是设计器所必需的。
+        InitializeComponent()
+        ' 新增，加载多语言
+        language = LanguageExport.GetCurrentLanguage()
+        ' 在 InitializeComponent() 调用之后添加任何初始化。
+        pnlDgv.Visible = True
+        ' Only the two constructors that take mShowNearby assign ShowNearby. The other two leave
+        ' it at its default of True.
+        ShowNearby = mShowNearby
+        ' Painting happens only in WM_PAINT through an off-screen buffer, and every resize
+        ' repaints the whole control. This avoids flicker when the lists redraw. All four
+        ' constructors set the same styles.
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+    End Sub
+
+    Public Sub New(user As AirUser, strModelName As String, mShowNearby As Boolean, blnShowFriend As Boolean, blnShowMyDevice As Boolean,
+                   ByVal blnIsInFloating As Boolean,
+                   blnIsAirMirror As Boolean)
+        ' 此调用是设计器所必需的。
+        InitializeComponent()
+        ' 新增，加载多语言
+        language = LanguageExport.GetCurrentLanguage()
+        ' 在 InitializeComponent() 调用之后添加任何初始化。
+        pnlDgv.Visible = True
+        ShowNearby = mShowNearby
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+    End Sub
+
+    ''' <summary>
+    ''' New(user, name, True) binds here with blnIsAirMirror = True. New(user, name, True, False)
+    ''' binds to the next overload, with blnIsInFloating = True and blnIsAirMirror = False.
+    ''' </summary>
+    Public Sub New(user As AirUser, strModelName As String, Optional blnIsAirMirror As Boolean = False)
+        ' 此调用是设计器所必需的。
+        InitializeComponent()
+        ' 新增，加载多语言
+        language = LanguageExport.GetCurrentLanguage()
+        ' 在 InitializeComponent() 调用之后添加任何初始化。
+        pnlDgv.Visible = True
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+
+    End Sub
+
+    Public Sub New(user As AirUser, strModelName As String, ByVal blnIsInFloating As Boolean, blnIsAirMirror As Boolean)
+        ' 此调用是设计器所必需的。
+        InitializeComponent()
+        ' 新增，加载多语言
+        language = LanguageExport.GetCurrentLanguage()
+        ' 在 InitializeComponent() 调用之后添加任何初始化。
+        pnlDgv.Visible = True
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+    End Sub
+
+    ''' <summary>
+    ''' The constructors ignore user and blnIsAirMirror, so mirroring, drag and connection state
+    ''' come only from this call. Until it runs, m_allowDragFile and m_bIsConnected stay False.
+    ''' </summary>
+    Public Sub InitNew(user As AirUser, strModelName As String, blnIsAirMirror As Boolean)
+        Me.isMirroring = blnIsAirMirror
+        ' Dropping files is allowed only outside mirroring and only with a user. A Nothing user
+        ' turns it off in either mode.
+        m_allowDragFile = Not blnIsAirMirror AndAlso user IsNot Nothing
+        ' Connected status here depends only on whether a user was passed, not on any device
+        ' state.
+        m_bIsConnected = user IsNot Nothing
+
+        Me.Controls.Add(pnlNoDevice)
+
+        ' In mirroring mode the empty panel's cancel is wired to HideEmptyGuide and the
+        ' drag-and-drop timer is not started. Outside mirroring the timer starts and no cancel
+        ' handler is attached.
+        If blnIsAirMirror Then
+            ' Each InitNew call in mirroring mode adds another subscription, so calling it twice
+            ' makes HideEmptyGuide run twice per cancel.
+            AddHandler pnlNoDevice.OnCancel, AddressOf HideEmptyGuide
+        Else
+            ' Starting a Windows Forms timer that is already running has no further effect, so
+            ' repeated calls are harmless here.
+            tmrDragAndDrop.Start()
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' dgv and dev must not be Nothing; Width and Name are read without a check. The row takes the
+    ''' grid's width at the time it is created.
+    ''' </summary>
+    Private Sub AddRow(dgv As tbDataGridViewEx, dev As AirFriend, index As Integer)
+        Dim r As New tbDataGridViewContactRow(dgv.Width, index)
+        ' The friend's name is used both as the row key and as the visible title.
+        r.Name = dev.Name
+        r.Title = dev.Name
+        r.Icon = dev.Icon
+        dgv.Rows.Add(r)
+    End Sub
+
+    Private Sub InitDeviceList()
+    End Sub
+
+    Private Sub InitFriendList()
+    End Sub
+
+    Private c_bPauseDragAndDropRefresh As Boolean = False
+    Public Sub OnFriendChanged(sender As Object, e As AirFriendArgs)
+
+    End Sub
+
+    Private Function CvtContactRowToFriend(a As tbDataGridViewContactRow) As AirFriend
+        Return Nothing
+
+    End Function
+
+    Private Function CvtFriendToContactRow(a As AirFriend) As tbDataGridViewContactRow
+        Return Nothing
+
+    End Function
+    ''' <summary>
+    ''' eMyNewTimer is a shared System.Timers.Timer, so this handler runs on a thread-pool thread
+    ''' unless a SynchronizingObject is set. Any control access from here must be marshalled to the
+    ''' UI thread.
+    ''' </summary>
+    Private Sub eMyNewTimer_Elapsed(sender As Object, e As Timers.ElapsedEventArgs)
+
+    End Sub
+    Private Function FindDgv(devtype As String) As tbDataGridViewEx
+        Return Nothing
+    End Function
+
+    Private Sub HideEmptyGuide()
+    End Sub
+
+    Private Function NewRadioBtnOnPannel(pannel As Panel, name As String, text As String,
+                                          f As Font, normal As Image, modes As Type(),
+                                          sz As Size, selectImg As Image,
+                                       Optional selectImageBrush As Image = Nothing,
+                                       Optional onClick As EventHandler = Nothing,
+                                       Optional tag As Object = Nothing, Optional showText As Boolean = True) As tbRadioButton
+        Return Nothing
+
+    End Function
+
+    Private Sub NearbyDevicesReflash(sender As Object, args As EventArgs)
+
+
+    End Sub
+
+    Private Sub InitNearbyDevices()
+    End Sub
+
+    Private Sub RefreshNearbyDevices()
+    End Sub
+
+    Private Sub BtnModelName_Clicked(sender As Object, args As EventArgs)
+    End Sub
+
+    Private Sub m_deviceOnThumbImageChanged()
+    End Sub
+
+    Private Sub ShowNearbyMessage(strMsg As String)
+    End Sub
+
+    Private Sub AirNearbyDevices_OnNearbyDevicesChanged(sender As Object, e As AirNearbyDevicesChangedEventArgs)
+
+    End Sub
+
+    Private Sub AirNearbyDevices_OnNearbyDevicesCleared(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub AirNearbyDevices_OnNearbyDevicesRefreshed(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub AirNearbyDevices_OnNearbyDevicesError(sender As Object, e As AirNearbyDevicesErrorEventArgs)
+
+    End Sub
+
+    Private Sub UpdateNearbyView()
+    End Sub
+
+    Public Sub SelectDevice(index As Integer)
+    End Sub
+
+    Public Sub SelectDeviceInFileTransfer(index As Integer)
+    End Sub
+
+    Public Sub SelectDeviceInAirMirror(index As Integer)
+    End Sub
+
+    Public Sub SelectNearbyDevice(index As Integer)
+    End Sub
+
+    Public Function GetSelectedDevice() As AirDevice
+        Return Nothing
+    End Function
+
+    Public Sub SelectDevice(device As AirDevice)
+    End Sub
+
+    Public Sub UpdateFileTransferProgress(dev As AirDevice, intProgress As Integer, strSpeed As String, intTotalCount As Integer, intCurrentIndex As Integer, blnHasFileTransfering As Boolean, deviceType As AirDeviceStatus)
+    End Sub
+
+    Public Sub UpdateFileTransferTaskCount(dev As AirDevice, intTotalCount As Integer, intCurrentIndex As Integer, blnHasFileTransfering As Boolean, deviceType As AirDeviceControlState)
+    End Sub
+
+    Public Sub EndTransferFile(dev As AirDevice, deviceType As AirDeviceControlState)
+    End Sub
+
+    Public Sub TransferFileFailed(dev As AirDevice, deviceType As AirDeviceControlState)
+    End Sub
+
+    Public Sub TransferFileConnecting(dev As AirDevice, deviceType As AirDeviceControlState)
+    End Sub
+
+    Public Sub TransferFileFailed(dev As AirFriend)
+    End Sub
+
+    Public Sub UpdateFileTransferTaskCount(dev As AirFriend, intTotalCount As Integer, intCurrentIndex As Integer, blnHasFileTransfering As Boolean)
+    End Sub
+
+    Public Sub UpdateFileTransferProgress(aFriend As AirFriend, intProgress As Integer, strSpeed As String, intTotalCount As Integer, intCurrentIndex As Integer)
+    End Sub
+
+    Public Sub EndTransferFile(aFriend As AirFriend)
+    End Sub
+
+    Public Sub SelectNoDeviceRow()
+    End Sub
+
+    Public Sub EnsureHomePageVisible()
+    End Sub
+
+    Private Sub AddDeviceRow(dgv As tbDataGridViewEx, dev As AirDevice, index As Integer)
+    End Sub
+
+    Private Sub InsertDeviceRow(dgv As tbDataGridViewEx, dev As AirDevice, index As Integer)
+    End Sub
+
+    Private Sub UpdateDeviceRow(dgv As tbDataGridViewEx, dev As AirDevice, index As Integer)
+    End Sub
+
+    Private Sub Dgv_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    End Sub
+
+    Private Sub Device_OnDeviceChanged(sender As Object, e As AirEventArgs)
+    End Sub
+
+    Private Sub Device_OnStatusChanged(sender As Object, e As AirDeviceStatusArgs)
+    End Sub
+
+    Public Sub SetDeviceBadgeNumber(dev As AirDevice, intNumber As Integer)
+    End Sub
+
+    Public Sub SetAirMirrorConnectStatus(dev As AirDevice, blnIsConnected As Boolean)
+    End Sub
+
+    Private Sub Device_OnDeviceAdded(sender As Object, e As AirEventArgs)
+    End Sub
+
+    Private Sub Device_OnDeviceRemoved(sender As Object, e As AirEventArgs)
+    End Sub
+
+    Private Sub Device_OnDeviceUpdated(sender As Object, e As AirEventArgs)
+    End Sub
+
+    Private Sub DevicesOnUnreadMsgRefresh(sender As Object, e As AirUnreadMsgArgs)
+    End Sub
+
+    Private Sub RefreshDeviceList()
+    End Sub
+
+    Private Sub UpdateDeviceListHeight()
+    End Sub
+
+    Private Sub Devices_DragEnter(sender As Object, e As DragEventArgs)
+    End Sub
+
+    Private Sub Devices_DragDrop(sender As Object, e As DragEventArgs)
+    End Sub
+
+    Private Sub Devices_DragLeave(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Row_DragEnter(sender As Object, e As DragEventArgs)
+    End Sub
+
+    Private Sub Row_DragDrop(sender As Object, e As DragEventArgs)
+    End Sub
+
+    Private Sub Row_DragLeave(sender As Object, e As EventArgs)
+    End Sub
+
+    Public Function GetFriendByMousePos(pos As Point, deviceType As AirDeviceControlState) As AirFriend
+        Return Nothing
+    End Function
+
+    Public Function GetDeviceByMousePos(pos As Point, deviceType As AirDeviceControlState) As AirDevice
+        Return Nothing
+    End Function
+
+    Private Sub Dgv_MouseMove(sender As Object, e As MouseEventArgs)
+    End Sub
+
+    Private Sub Dgv_MouseLeave(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub m_deviceOnThumbImageChanged(sender As Object, args As EventArgs)
+
+    End Sub
+
+    Public Sub AddRecentTransferDevice(dev As AirDevice, blnForceTop As Boolean, blnCanSelectDevcie As Boolean)
+    End Sub
+
+    Public Sub mDeviceControl_OnPhotoLoaded(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub ReplaceDevice(oldDev As AirDevice, newDev As AirDevice)
+    End Sub
+
+    Public Sub TopRow(dev As AirDevice)
+    End Sub
+
+    Private Sub OnRenameClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnDeleteClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnViewNameClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnViewTileClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnViewThumbClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub ShowModifyNameWindow()
+    End Sub
+
+    Private Sub ModifyNameWindow_Closed(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Me_OnModifyName(sender As Object)
+
+    End Sub
+
+    Public Sub ClearSelection()
+    End Sub
+
+    Private Sub SelectedBackColor(ByVal isSelect As Boolean)
+
+    End Sub
+
+    Private Sub pnlDgv_Sort(ByVal sender As Object, ByVal e As DataGridViewSortCompareEventArgs)
+
+    End Sub
+
+
+    Private Sub FriendsOnUnreadMsgRrefresh(ByVal sender As Object, ByVal e As AirUnreadMsgArgs)
+    End Sub
+
+    Private Sub picLoadingTimer_Tick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub RefreshUnreadMessages()
+    End Sub
+
+    Private Sub dgvFriends_OnAniFinish(sender As Object, e As EventArgs)
+    End Sub
+
+    Public Sub GoToSystemNotification()
+    End Sub
+
+    Public Sub GoToHomePage()
+    End Sub
+
+    Public Sub GoToNearby()
+    End Sub
+
+    ''' <summary>
+    ''' 跳转到USB连接
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub GoToUSB()
+    End Sub
+
+    Private Function FindFriendRow(dgv As tbDataGridViewEx, devtype As String, iIdx As Integer) As tbDataGridViewContactRow
+
+        Return Nothing
+    End Function
+
+End Class

@@ -1,0 +1,73 @@
+''' <summary>
+''' Shows one face string. It raises ItemSelected with that string when clicked.
+''' </summary>
+Public Class CtrlFaceItem
+    Inherits Control
+
+    Private fFont As Font
+    Private Text_ As String
+    Private IsMouseOver As Boolean
+    Private IsMouseDown As Boolean
+
+    Public Event ItemSelected As ItemSelectedHandler
+    Public Delegate Sub ItemSelectedHandler(ByVal faceString As String)
+
+    Public Sub New(ByVal faceString As String)
+        Me.Text_ = faceString
+        ' The font is taken at construction; later changes to Font are not used when painting.
+        Me.fFont = Me.Font
+    End Sub
+
+    Protected Overrides Sub OnPaint(e As PaintEventArgs)
+        MyBase.OnPaint(e)
+        If Not String.IsNullOrEmpty(Text_) Then
+            ' The text and the border are drawn only while the mouse is over the control.
+            ' Otherwise only the base paint runs.
+            If IsMouseOver Then
+                e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
+                e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+
+                e.Graphics.DrawString(Text_, fFont, Brushes.AliceBlue, Me.ClientRectangle,
+                                      New StringFormat() With {.Alignment = StringAlignment.Center,
+                                      .LineAlignment = StringAlignment.Center})
+
+                If Me.IsMouseDown Then
+                    ' The border follows ClipRectangle; 2 is taken off so the right and bottom
+                    ' edges stay inside. On a partial repaint the border matches the clipped area,
+                    ' not the whole control.
+                    e.Graphics.DrawRectangle(Pens.BlueViolet, New Rectangle(e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 2, e.ClipRectangle.Height - 2))
+                Else
+                    e.Graphics.DrawRectangle(Pens.Aqua, New Rectangle(e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 2, e.ClipRectangle.Height - 2))
+                End If
+
+            End If
+        End If
+    End Sub
+
+    Protected Sub OnMyMouseClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseClick
+        RaiseEvent ItemSelected(Me.Text_)
+    End Sub
+
+    Protected Sub OnMyMouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
+        ' The pressed state is updated only on mouse move, so pressing without moving does not
+        ' change it.
+        Me.IsMouseDown = e.Button = System.Windows.Forms.MouseButtons.Left
+        Me.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' MouseHover fires only after the pointer rests, so the highlight appears with a delay.
+    ''' </summary>
+    Protected Sub OnMyMouseHover(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseHover
+        Me.IsMouseOver = True
+        Me.Invalidate()
+    End Sub
+
+    Protected Sub OnMyMouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseLeave
+        Me.IsMouseOver = False
+        Me.Invalidate()
+    End Sub
+
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class Form1
+    Inherits AirDroid_Form.AirForm
+
+End Class

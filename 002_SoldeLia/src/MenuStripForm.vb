@@ -1,0 +1,8 @@
+''' <summary>
+''' A ToolStrip subclass that adds no members, so it behaves exactly as ToolStrip.
+''' </summary>
+Public Class MenuStripForm
+    Inherits ToolStrip
+
+
+End Class

@@ -1,0 +1,210 @@
+Namespace My.Resources
+
+    Partial Friend Module Resources
+
+        Friend ReadOnly Property pic_brokennet() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property pic_compurter_link() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property pic_compurter_link_dis() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property pic_computer_illustration() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property pic_share_screen() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property pic_qrcode_bg_grey() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property ic_share_computer() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_audio() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_close() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_continue() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_microphone_close() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_microphone_open() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_pause() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_sound_close() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_sound_open() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_switchscreen() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property ic_screen_sharing() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property ic_screen_sharing_stop() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_audio_open() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property icon_pause_screenshot_pc() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property icon_cast_disconnected_pc() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property icon_cast_screenshot_auth_pc() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property bg_cast_history() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_history() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_history_open() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property ic_set_swipedown() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property ic_set_swipeup() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property bg_tip1() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_stop_recording() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_nav_disable() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property btn_4_ic_nav_expand() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property gif_casting_green() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property ic_airplay_unselected() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Friend ReadOnly Property icon_pause_screenshot_full_pc() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+    End Module
+End Namespace

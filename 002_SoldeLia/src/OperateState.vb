@@ -1,0 +1,9 @@
+''' <summary>
+''' None is zero, so an unset value means no operation.
+''' </summary>
+Enum OperateState
+    None
+    NewFolder
+    Rename
+
+End Enum

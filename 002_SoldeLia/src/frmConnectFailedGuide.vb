@@ -1,0 +1,51 @@
+Imports quameVik.Android
+
+Public Class frmConnectFailedGuide
+    Inherits frmAirBase
+
+    Private _moduleType As ModuleType
+    Public Event OnRetry As EventHandler
+
+    Public Sub New(application As IApplication, moduleType As ModuleType)
+        MyBase.New(application)
+        InitializeComponent()
+        _moduleType = moduleType
+    End Sub
+
+    ''' <summary>
+    ''' Read only in InitControls and SetInterface, so set it before they run. False hides the retry
+    ''' button and leaves its caption unset.
+    ''' </summary>
+    Public Property CanRetry As Boolean = True
+
+    Protected Overrides Sub InitControls()
+        btnRetry.Visible = CanRetry
+    End Sub
+
+    Protected Overrides Sub SetInterface()
+        MyBase.SetInterface()
+        Text = LNG("开启投屏", "Start Mirroring")
+        If CanRetry Then
+            btnRetry.Text = LNG("我已授权，重试", "I have authorized, retry")
+        End If
+
+        lblHowAuthContent.Text = LNG("前往设置", "setting")
+        Me.Icon = My.Resources.air_icon
+
+        ' Edu builds show a different guide picture. The link text stays the same.
+        If UserPrefs.IsEdu Then
+            lblHowAuthContent.Text = LNG("前往设置", "setting")
+            picHowAuth.Image = My.Resources.open_screen_edu_failed_guide
+        End If
+    End Sub
+
+    Private Sub OpenSetting(a As Object, c As LinkLabelLinkClickedEventArgs) Handles lblHowAuthContent.LinkClicked
+        CloseCommand = True
+        Device.showSetting()
+    End Sub
+
+    Private Sub Retry(a As Object, c As EventArgs) Handles btnRetry.Click
+        CloseCommand = True
+        RaiseEvent OnRetry(Me, EventArgs.empty)
+    End Sub
+End Class

@@ -1,0 +1,28 @@
+Public Class frmExitHint
+    Inherits frmPngBase
+
+
+    Public Sub New()
+        Me.InitializeComponent()
+    End Sub
+
+#Region "private methods"
+
+
+
+    Public Event NormalClick As EventHandler
+
+    Private Sub BtnPaint_Normal(sender As Object, e As EventArgs)
+        ' Passes the original sender through, so handlers see the control that raised it.
+        RaiseEvent NormalClick(sender, e)
+    End Sub
+#End Region
+
+    Private Sub frmExitHint_KeyDown(sender As Object, e As KeyEventArgs)
+        ' Escape closes and disposes the hint.
+        If btnClose IsNot Nothing AndAlso e.KeyCode = Keys.Escape Then
+            Me.Close()
+            Me.Dispose()
+        End If
+    End Sub
+End Class

@@ -1,0 +1,24 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFeedback
+    Inherits frmPngBase
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+    End Sub
+
+    Friend WithEvents pnlContainer As quameVik.Components.tbPanel
+    Friend WithEvents picIcon As System.Windows.Forms.PictureBox
+    Friend WithEvents lblInfo As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnmini As quameVik.Components.tbButton
+    Friend WithEvents btnclose As quameVik.Components.tbButton
+    Private WithEvents WebBrowser As quameVik.Components.tbWebBrowserEx
+End Class

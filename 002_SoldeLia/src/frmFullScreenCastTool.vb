@@ -1,0 +1,273 @@
+''' <summary>
+''' Toolbar that holds no device logic: each button only raises an event for the host window to act
+''' on.
+''' </summary>
+Public Class frmFullScreenCastTool
+    Public Event ListeningClick As EventHandler
+    Public Event MicrophoneClick As EventHandler
+    Public Event RotateClick As EventHandler
+    Public Event FitClick As EventHandler '窗口缩放事件
+    Public Event CloseScreenClick As EventHandler
+    Public Event CloseClick As EventHandler
+    Public Event ControlClick As EventHandler '控制栏展开折叠事件
+    Public Event BackClick As EventHandler
+    Public Event HomeClick As EventHandler
+    Public Event TaskListClick As EventHandler
+    Public Event ControlCenterClick As EventHandler
+    Public Event NotificationClick As EventHandler
+    Public Event SendUp As EventHandler
+    Public Event SendDown As EventHandler
+    Public Event ControlTipClick As EventHandler
+    Public Event ControlTipMouseEnter As EventHandler
+    Public Event CoordinateTipMouseEnter As EventHandler
+    Public Event ShortcutKeyClick As EventHandler(Of quameVik.Android.AirShortcutKeyArgs)
+    ''' <summary>
+    ''' Declaring KeyDown and KeyUp here shadows the Form events of the same names. Subscribers
+    ''' through this type get these events, not the base ones.
+    ''' </summary>
+    Public Event KeyDown As EventHandler(Of KeyEventArgs)
+    Public Event KeyUp As EventHandler(Of KeyEventArgs)
+
+    ''' <summary>
+    ''' Set once in the constructor from the btnFit layout.
+    ''' </summary>
+    Private intToolWidth As Integer
+    Private blnToolShown As Boolean
+    Private blnControlShown As Boolean
+    Private blnKeyPressed As Boolean
+    Private mLanguage As quameVik.CoreFoundation.LanguageInterface
+    Public mHasEnter As Boolean
+
+    ''' <summary>
+    ''' Tool width covers five button slots of btnFit.Width plus 15 spacing, offset by btnFit.Left.
+    ''' For example, width 30 and left 10 give 45 * 5 + 10 = 235.
+    ''' </summary>
+    Public Sub New(ByVal dev As quameVik.Android.AirDevice)
+
+        ' 此调用是设计器所必需的。
+        InitializeComponent()
+
+        ' 在 InitializeComponent() 调用之后添加任何初始化。
+
+        Me.intToolWidth = (Me.btnFit.Width + 15) * 5 + Me.btnFit.Left
+        ' Subscribed through the type, not through dev, so settings changes arrive whichever
+        ' device is shown.
+        AddHandler quameVik.Android.AirSetting.SettingsChanged, AddressOf OnSettingsChanged
+        ' Runs after InitializeComponent so the buttons the tooltip describes already exist.
+        RefreshShortcutToolTip()
+
+
+    End Sub
+
+    Public Sub SwitchDevice(ByVal dev As quameVik.Android.AirDevice)
+        ' RemoveHandler before AddHandler keeps a single subscription when SwitchDevice is called
+        ' again with the same device. Removing a handler that was never added does nothing.
+        RemoveHandler dev.ShortcutKeyChanged, AddressOf OnSettingsChanged
+        AddHandler dev.ShortcutKeyChanged, AddressOf OnSettingsChanged
+        RefreshShortcutToolTip()
+
+    End Sub
+
+    Private Sub RefreshShortcutMenu()
+    End Sub
+
+    Public Sub RefreshShortcutToolTip()
+
+    End Sub
+
+    ''' <summary>
+    ''' Handles both AirSetting.SettingsChanged and the device ShortcutKeyChanged event, so its
+    ''' signature has to fit both.
+    ''' </summary>
+    Private Sub OnSettingsChanged(ByVal a As Object, ByVal c As quameVik.Android.SettingsChangedEventArgs)
+    End Sub
+
+
+    Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+#Region "Control Button"
+
+    Private Sub OnListeningClick(ByVal a As Object, ByVal c As EventArgs)
+    End Sub
+
+    Private Sub OnMicrophoneClick(ByVal a As Object, ByVal c As EventArgs)
+    End Sub
+
+    Private Sub OnRotationClick(ByVal a As Object, ByVal c As EventArgs) Handles btnRotation.Click
+    End Sub
+
+
+    Private Sub OnFitClick(ByVal a As Object, ByVal c As EventArgs) Handles btnFit.Click
+
+    End Sub
+
+    Private Sub OnCloseScreenClick(ByVal a As Object, ByVal c As EventArgs) Handles btnCloseScreen.Click
+    End Sub
+
+
+    Private Sub OnExitClick(ByVal a As Object, ByVal c As EventArgs) Handles btnExit.Click
+    End Sub
+
+
+#End Region
+
+    Public Sub SetListeningState(ByVal blnEnable As Boolean)
+    End Sub
+
+    Public Sub SetShortcutKeyState()
+
+    End Sub
+
+    Public Sub SetFitState(ByVal blnEnable As Boolean)
+    End Sub
+
+    Private Sub OnControlHelpClick(ByVal a As Object, ByVal c As EventArgs) Handles btnControlHelp.Click
+    End Sub
+
+    Private Sub ShowControlToolTip(ByVal intFruntWidth As Integer)
+
+    End Sub
+
+    Public Sub SwitchMicrophoneEnable(ByVal blnEnable As Boolean)
+    End Sub
+
+    Public Sub SwitchListeningEnable(ByVal blnEnable As Boolean)
+    End Sub
+
+    Private Sub OnControlClick(ByVal a As Object, ByVal c As EventArgs) Handles btnControl.Click
+    End Sub
+
+    Private Sub OnHomeClick(ByVal a As Object, ByVal c As EventArgs) Handles btnHome.Click
+
+    End Sub
+
+    Private Sub OnTaskClick(ByVal a As Object, ByVal c As EventArgs) Handles btnTask.Click
+
+    End Sub
+
+    Private Sub OnControlCenterClick(ByVal a As Object, ByVal c As EventArgs) Handles btnControlCenter.Click
+    End Sub
+
+
+
+    Public Sub ShowListeningLoading(ByVal blnIsLoading As Boolean)
+
+    End Sub
+
+    Public Sub ShowMicrophoneLoading(ByVal blnIsLoading As Boolean)
+
+    End Sub
+
+    Private Sub OnBackClick(ByVal a As Object, ByVal c As EventArgs) Handles btnBack.Click
+    End Sub
+
+    Public Sub ShowTool()
+
+    End Sub
+
+    Public Sub HideTool()
+
+    End Sub
+
+    Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
+        ' Returning True marks every command key as handled, so shortcuts, Tab navigation and
+        ' mnemonics never reach the buttons on this form.
+        Return True
+    End Function
+
+    Private Sub OnControlTipClick(ByVal a As Object, ByVal c As EventArgs)
+    End Sub
+
+    Private Sub OnCoordinateTipMouseEnter(ByVal a As Object, ByVal c As EventArgs)
+    End Sub
+
+    Private Sub ShortcutKeyMenuItemClicked(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub OnToolKeyDown(ByVal sender As Object, ByVal e As EventArgs)
+
+    End Sub
+
+    Private Sub OnToolKeyUp(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub OnSendUp(ByVal sender As Object, ByVal e As EventArgs)
+
+
+    End Sub
+
+
+    Private Sub OnFitMenuClick(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+
+    Private Sub OnUpClick(ByVal a As Object, ByVal c As EventArgs) Handles btnUp.Click
+
+    End Sub
+
+
+    Private Sub OnDownClick(ByVal a As Object, ByVal c As EventArgs) Handles btnDown.Click
+
+    End Sub
+
+    Private Sub OnToolEvent(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+
+    Protected Overrides Sub OnShown(ByVal e As EventArgs)
+    End Sub
+
+    Public Sub ShowControl()
+
+    End Sub
+
+    Public Sub HideControl()
+    End Sub
+
+    Private Sub OnToolEvent1(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+
+    Private Sub OnToolEvent2(ByVal a As Object, ByVal c As EventArgs)
+
+
+    End Sub
+    Private Sub OnToolEvent3(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+    Private Sub OnToolEvent4(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+    Private Sub OnToolEvent5(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+    Private Sub OnToolEvent6(ByVal a As Object, ByVal c As EventArgs)
+    End Sub
+    Private Sub OnToolEvent7(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+    Private Sub OnToolEvent8(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+
+
+    Private Sub OnFormKeyDown(ByVal a As Object, ByVal c As Windows.Forms.KeyEventArgs)
+    End Sub
+
+    Private Sub OnFormKeyUp(ByVal a As Object, ByVal c As System.Windows.Forms.KeyEventArgs)
+
+    End Sub
+
+    Private Sub OnMenuItemEvent1(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+
+    Private Sub OnMenuItemEvent2(ByVal a As Object, ByVal c As EventArgs)
+
+    End Sub
+
+End Class

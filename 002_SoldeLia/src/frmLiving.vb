@@ -1,0 +1,2 @@
+Public Class frmLiving
+End Class

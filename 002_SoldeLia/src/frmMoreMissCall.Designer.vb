@@ -1,0 +1,23 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMoreMissCall
+    Inherits frmMsgBase
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+    End Sub
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+    End Sub
+    Friend WithEvents pnlContent As System.Windows.Forms.Panel
+    Friend WithEvents lblMissCount As System.Windows.Forms.LinkLabel
+    Friend WithEvents picIcon As quameVik.Components.tbPictureBox
+    Friend WithEvents btnClose As quameVik.Components.tbButton
+    Friend WithEvents lblTimeFrom As quameVik.Components.tbLabel
+End Class

@@ -1,0 +1,41 @@
+Imports quameVik.Components
+Partial Public Class frmNearbyTransferListHome
+    ''' <summary>
+    ''' One pointer window and one list per form, reused each time the view switches rather than
+    ''' recreated.
+    ''' </summary>
+    Private frmTriangle As New frmNearbyNoDeviceGuideTriangle(True)
+    Private frmTransferList As New frmNearbyTransferList
+
+    Public Sub New()
+
+        ' この呼び出しは、Windows フォーム デザイナで必要です。
+        Call Me.InitializeComponent()
+
+    End Sub
+
+    Private Sub lblGuide_LinkClicked(a As Object, c As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        Call apvAppPasswayJump.Instance.Jump()
+        Call Me.Close()
+        Return
+    End Sub
+
+    Private Sub ShowTransferList(a As Object, c As System.EventArgs)
+        ' Discovery is started when the list replaces the guide and stopped when the guide
+        ' replaces the list.
+        Call frmMain.NoPaddingDockContentsPanel.Controls.Remove(Me.frmTriangle)
+        Call NearbyTransferManager.Instance.HideGuide()
+        Call NearbyTransferManager.Instance.StartDiscovery()
+        Call frmMain.NoPaddingDockContentsPanel.Controls.Add(Me.frmTransferList)
+        Call Me.frmTransferList.RefreshList()
+        Return
+    End Sub
+
+    Private Sub ShowNoDeviceGuide(a As Object, c As System.EventArgs)
+        Call frmMain.NoPaddingDockContentsPanel.Controls.Add(Me.frmTriangle)
+        Call NearbyTransferManager.Instance.StopDiscovery()
+        Call frmMain.NoPaddingDockContentsPanel.Controls.Remove(Me.frmTransferList)
+        Return
+    End Sub
+
+End Class

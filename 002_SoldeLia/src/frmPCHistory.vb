@@ -1,0 +1,91 @@
+Imports quameVik.Android
+Imports quameVik.Components
+Imports quameVik
+Imports quameVik.CoreModule
+Imports quameVik.CoreFoundation
+
+Public Class frmPCHistory
+    Inherits tbBaseGuiForm
+    Public Event HistorySelected As EventHandler
+    Public Event HistoryHide As EventHandler
+    Public Event HistoryClear As EventHandler
+    Public ReadOnly Property SelectedHistory As AirRemoteSupportHistory
+        Get
+            ' Nothing when Tag holds anything other than an AirRemoteSupportHistory.
+            Return TryCast(Me.Tag, AirRemoteSupportHistory)
+        End Get
+    End Property
+    Private lstHistory As List(Of ucRemoteSupportHistory)
+
+    Private BaseWidth As Integer
+    Private Baseheight As Integer
+    Public Sub New(Optional is_dpi As Boolean = False)
+        ' This call is required by the designer.
+        InitializeComponent()
+        ' Add any initialization after the InitializeComponent() call.
+        Me.txtForeColor = Color.White
+        Me.txtHandle = New IntPtr(&HFFFFFF)
+        LoadDefaultLanguage()
+        InitBaseSize()
+    End Sub
+    Private Sub LoadDefaultLanguage()
+    End Sub
+    Private Sub InitBaseSize()
+        ' Reference size the zoom helper scales from on resize.
+        Me.BaseWidth = 400
+        Me.Baseheight = 480
+
+    End Sub
+    Public Sub ShowDPI()
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
+        Me.MaximizeBox = True
+    End Sub
+
+    Protected Overrides Sub OnResize(e As EventArgs)
+        MyBase.OnResize(e)
+        ' Skipped until the handle exists, so a resize during construction does not zoom controls.
+        If Me.IsHandleCreated Then
+            ZoomWidthByCtrlsOnResize(Me, Me.GetAllCtrlVisible(), BaseWidth, Baseheight)
+        End If
+    End Sub
+
+    Public Sub ChangePosition(width As Integer, height As Integer, newDpi As UInteger)
+        If Me.IsHandleCreated Then
+
+            ZoomWidthByCtrlsOnDpiChange(Me, Me.GetAllCtrlVisible(), width, height, newDpi)
+        End If
+    End Sub
+
+    Private Function GetControlName(c As Control) As String
+        ' A blank or whitespace-only name falls back to the type name.
+        If c.Name.Trim().Length > 0 Then
+            Return c.Name
+        End If
+
+        Return c.[GetType]().Name
+    End Function
+
+    Public Function GetAllCtrlVisible() As Dictionary(Of String, Control)
+        Dim lstCtrls As New Dictionary(Of String, Control)
+        ' Only direct children of the form are collected, so controls inside pnlMain are not keys.
+        ' When two controls share a key, only the last one is kept.
+        For Each c As Control In Me.Controls
+            lstCtrls(GetControlName(c)) = c
+        Next
+        Return lstCtrls
+    End Function
+
+    Private Sub ucRemoteSupportHistory_HistoryHide(sender As Object, e As EventArgs)
+        RaiseEvent HistoryHide(Me, e)
+    End Sub
+
+    Private Sub ucRemoteSupportHistory_HistorySelected(sender As Object, e As EventArgs)
+        RaiseEvent HistorySelected(Me, e)
+    End Sub
+
+    Private Sub lnkClear_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs)
+        ' The sender here is the link label, not the form as with the other two events.
+        RaiseEvent HistoryClear(Me.lnkClear, e)
+        Return
+    End Sub
+End Class

@@ -1,0 +1,54 @@
+Imports System.Net.Sockets
+Imports quameVik.CoreModule
+Imports quameVik.Android
+Imports quameVik.WebRTC
+Imports System.Drawing.Drawing2D
+Imports AirDroid_CefSharp
+Imports System.Media
+Imports quameVik.Components
+Imports System.Web
+Imports System.IO
+Imports CefSharp.WinForms
+
+Public Class frmPCSource
+    Inherits frmPngBase
+#Region "Properties"
+    ''' <summary>
+    ''' Shared by every frmPCSource in the process, so entries outlive any single window; the
+    ''' dictionary holds at most one form per String key.
+    ''' </summary>
+    Private Shared mShownForms As New Dictionary(Of String, frmPCSource)
+    Private Shared mInstance As frmPCSource = Nothing
+    ''' <summary>
+    ''' Shared, so every instance that locks on it contends for the same monitor.
+    ''' </summary>
+    Private Shared locker As Object = New Object
+
+    Private mAnnotationHelper As AnnotationHelper
+    Private mAnnotationWaterMarker As AnnotationWaterMarker
+
+#Region "Shared Control"
+    Public Property mPCFormState As PCFormState
+#End Region
+
+#Region "Local Control"
+    Private FormatedString As String = ""
+    Private strScreenCaptureFolderPath As String
+    Private WithEvents strScreenCaptureFile As FileStream
+    ''' <summary>
+    ''' Starts True while the main-body flag below starts False.
+    ''' </summary>
+    Private pnlCodeTextBoxShowing As Boolean = True
+    Private pnlMainBodyShowing As Boolean = False
+    Private WithEvents mHistory As frmHistory
+
+#Region "Events"
+    Public Event OnShowDeviceInfo(sender As Object, e As skItemInfo)
+    Public Event OnHideDeviceInfo(sender As Object, e As EventArgs)
+    Public Event OnCasting As EventHandler(Of AirEventArgs(Of Boolean))
+#End Region
+
+#End Region
+#End Region
+
+End Class

@@ -1,0 +1,258 @@
+Imports quameVik.CoreModule
+Imports System.Timers
+Imports quameVik.Android
+
+Partial Public Class frmPCSource
+    Inherits frmPngBase
+
+    ''' <summary>
+    ''' These fields are Shared, so every instance of this form reads and writes the same state.
+    ''' </summary>
+    Private Shared mShownForms As New Dictionary(Of String, frmPCSource)
+    ''' <summary>
+    ''' This timer is shared by all instances and fires every 1000 ms. System.Timers.Timer raises
+    ''' Elapsed on a thread-pool thread, so any handler that touches controls must marshal to the UI
+    ''' thread.
+    ''' </summary>
+    Private Shared updateScreenTime As System.Timers.Timer = New System.Timers.Timer(1000)
+    Private Shared mDevice As Object = Nothing
+    Private Shared mRemoteDevices As New Dictionary(Of String, String)
+    Private Shared mIsConnecting As Boolean = False
+    Private Shared mRetryCount As Integer = 0
+    Private Shared mLastState As Object = Nothing
+    ''' <summary>
+    ''' This one lock object is shared across instances because the state it guards is also Shared.
+    ''' </summary>
+    Private Shared mLocker As Object = New Object()
+
+    ''' <summary>
+    ''' Starts as True, so a form that has not been shown yet counts as closed.
+    ''' </summary>
+    Public Property IsClosed As Boolean = True
+    ''' <summary>
+    ''' The lookup key is the full type name, e.g. "SoldeLia.frmPCSource", so there is at most one
+    ''' entry per form type. The app argument plays no part in the lookup.
+    ''' </summary>
+    Public Shared Function GetInstance(ByVal app As IApplication) As frmPCSource
+        Dim formName As String = GetType(frmPCSource).ToString
+        ' Returns Nothing when no form is registered under the key, so callers must check before
+        ' use.
+        If mShownForms.ContainsKey(formName) Then
+            Return mShownForms(formName)
+        Else
+            Return Nothing
+        End If
+    End Function
+
+    Public Event OnShowDeviceInfo(sender As Object, e As ShowDeviceInfoEventArgs)
+    Public Event OnHideDeviceInfo(sender As Object, e As EventArgs)
+    Public Event OnCastingScreen(sender As Object, e As CastingScreenEventArgs)
+
+    Public Sub New(ByVal app As IApplication)
+        MyBase.New()
+        InitializeComponent()
+        RegisterResize()
+
+        Me.SetInterface()
+    End Sub
+
+#Region "IInterfaceSupportable"
+    Protected Overrides Sub SetInterface()
+
+    End Sub
+
+#End Region
+
+#Region "Form"
+    Private Sub pnlLivefInit(ByVal sender As Object, ByVal e As EventArgs)
+
+    End Sub
+
+    Private Sub pnlCastInfo(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub ChangeBackColor(Optional ByVal blnServerBackColor As Boolean = True)
+
+    End Sub
+    Protected Overrides Sub OnShown(ByVal e As System.EventArgs)
+        MyBase.OnShown(e)
+
+    End Sub
+    Public Sub ChangePosition(ByVal offset As Integer)
+
+
+    End Sub
+
+    Private Sub ChangePCState(Optional ByVal state As PCFormState = PCFormState.Successfu)
+
+    End Sub
+    ''' <summary>
+    ''' A Windows Forms timer ticks on the UI thread, unlike the shared System.Timers.Timer above.
+    ''' </summary>
+    Private UpdateTimer As System.Windows.Forms.Timer
+    Private Sub pnlConnection_Load(ByVal sender As Object, ByVal item As quameVik.CoreModule.skItemInfo)
+
+    End Sub
+    Protected Overrides Sub InitControls()
+    End Sub
+    Private Sub lnkLiving_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Function GetLivingURL(ByVal code As String) As String
+        Return Nothing
+    End Function
+#End Region
+
+    Public Sub ChangePosition(ByVal bIsHighDPI As Boolean)
+
+    End Sub
+
+    Private Sub frmPCSource_ShowDeviceInfo(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub frmPCSource_HideDeviceInfo(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub btnHistory_Click(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub btnCreate_Click(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub btnReturn_Click(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub btnStop_Click(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub txtCode_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtCode.KeyPress
+    End Sub
+    Private Sub textBox1_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtCode.KeyDown
+    End Sub
+    Private Sub textBox1_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
+    End Sub
+    Private Sub picConnecting_Click(ByVal sender As Object, ByVal e As EventArgs) Handles picConnecting.Click, lblConnecting.Click
+        ' A click only stops the connection while the connecting indicator is visible. Clicking
+        ' the label or a hidden indicator otherwise does nothing.
+        If Me.picConnecting.Visible = False Then
+        Else
+            Me.StopConnect()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Returning True for every key marks Tab, Enter, Escape and the arrows as handled, so they
+    ''' never move focus or close the form. The base class never sees them.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        Return True
+    End Function
+
+    Private Sub ChangeOnPCConnectState(ByVal state As PCFormState)
+    End Sub
+    Public Function RTCScreenToScreen(ByVal DisplayIndex As Integer) As Integer
+    End Function
+
+#Region "Get Monitor First Frame Time"
+    Private Sub FlushMinicapLable(Optional ByVal firstTime As Boolean = True)
+
+    End Sub
+
+    Private Sub ShowMessage(ByVal strMsg As String, Optional ByVal icon As tbMessageBoxIcon = tbMessageBoxIcon.PopupsError, Optional ByVal isTryAgen As Boolean = False, Optional ByVal isCancel As Boolean = True)
+    End Sub
+
+    Private Sub OnTimedEvent(source As Object, e As ElapsedEventArgs)
+
+    End Sub
+#End Region
+
+#Region "AROB015 RTC Form"
+
+    Private Sub ChangeBitrate(ByVal sender As Object, ByVal e As AirEventArgs(Of Integer))
+    End Sub
+    Private Sub InputReceived(ByVal sender As Object, ByVal e As AirEventArgs(Of Boolean))
+    End Sub
+    Private Sub Input(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Public Sub frmToolOnStopScreen(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub ResetConnectionLogo(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+#End Region
+    Private Sub InitServer(ByVal obj As Object)
+    End Sub
+
+    Private Sub ServerStateChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private currPCBackColor As Color
+    Private Sub FlushControls()
+    End Sub
+
+    Private Sub ChangeConnectionCode(ByVal strNewCode As String, ByVal colorNewCode As Color)
+    End Sub
+
+#Region "MobileSourceCtrl"
+
+
+
+
+    Public Sub GetDevice(Optional ByVal blnRetry As Boolean = False)
+    End Sub
+
+    Private Sub HandlePCMsgTimeout()
+    End Sub
+    Private Sub HandleAPIError(ByVal errorCode As AirErrorCode)
+    End Sub
+
+    Private Sub UpdateTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub CheckConnectStatus(ByVal sender As Object, ByVal e As AirEventArgs)
+    End Sub
+    Private Sub CloseConnectingActionLogo(ByVal blnClose As Boolean)
+    End Sub
+    Private Sub EnabledMirrorWindowLogo(ByVal blnEnabled As Boolean)
+    End Sub
+
+    Private Sub HandleCnFailErr(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+    Private Sub AddMouseHandlers(ByVal ctrl As Control)
+    End Sub
+
+    Private Sub WndMouseClickHandler(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+    Private Sub WndMouseDownHandler(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+    Private Sub WndMouseUpHandler(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+
+    Private Sub MouseClickHandler(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub btnControl_MouseClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub btnControl_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    ''' <summary>
+    ''' When no key is passed, the default is -1 cast to AirMsgType, which marks that no key was
+    ''' supplied.
+    ''' </summary>
+    Private Sub KeyClickHandler(Optional ByVal key As AirMsgType = CType(-1, AirMsgType))
+
+    End Sub
+
+
+#End Region
+
+    Public Sub StopConnect(Optional ByVal blnShowMe As Boolean = False, Optional ByVal forceStop As Boolean = False)
+    End Sub
+
+    Private Sub ReconnectPhone(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub DisconnectPhone(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub InitRemoteDevices()
+
+    End Sub
+End Class

@@ -1,0 +1,587 @@
+Imports System.Web
+Imports System.Web.HttpUtility
+Imports System.Threading
+Imports quameVik.Android
+Imports quameVik.Components
+Imports quameVik
+Imports quameVik.Android.ApplicationData
+Imports System.Runtime.InteropServices
+
+Partial Public Class frmSOS
+
+    ''' <summary>
+    ''' Shared registry of open cast windows, keyed by share code or by lowercase type name. Each
+    ''' constructor adds to it.
+    ''' </summary>
+    Shared Sub New()
+        mCode = String.Empty
+        mShownForms = New Dictionary(Of String, frmSOS)
+        mRemoteDevices = New Dictionary(Of String, String)
+        mTotalFormCount = 0
+    End Sub
+
+#Region "  Var & Event  "
+
+#End Region
+
+#Region " Others "
+    Public ReadOnly Property USBDevices As Dictionary(Of String, AirDevice)
+        Get
+            Return USBController.USBDevices
+        End Get
+    End Property
+    Public ReadOnly Property USBButtons As List(Of CoreModule.skButton)
+        Get
+            Return USBController.USBButtons
+        End Get
+    End Property
+    Public Sub SetUSBDevice(devices As List(Of AirDevice))
+        USBController.SetDevices(devices)
+    End Sub
+#End Region
+
+#Region "   Functions   "
+    ''' <summary>
+    ''' The registry is cleared only after the loop, so it is not changed while being enumerated.
+    ''' </summary>
+    Public Shared Sub CloseAll()
+        For Each frm As frmSOS In mShownForms.Values
+            DebugWrite("Call close")
+            frm.Close()
+        Next
+        mShownForms.Clear()
+    End Sub
+    ''' <summary>
+    ''' Only the main panel is hidden; the forms stay open and stay registered.
+    ''' </summary>
+    Public Shared Sub HideAll()
+        For Each frm As frmSOS In mShownForms.Values
+            frm.pnlMain.Hide()
+        Next
+    End Sub
+    ''' <summary>
+    ''' Every key in mRemoteDevices must also be a key in mShownForms. The indexer throws
+    ''' KeyNotFoundException for a missing key, and ?. only guards a stored Nothing.
+    ''' </summary>
+    Public Shared Sub CloseRemote()
+        For Each device As String In mRemoteDevices.Keys
+            mShownForms(device)?.Close()
+            mDevice?.CloseConnection()
+        Next
+        mRemoteDevices.Clear()
+    End Sub
+    ''' <summary>
+    ''' The known type names match case-insensitively against lowercase keys, e.g. "AirMirror" and
+    ''' "AIRMIRROR" both look up "airmirror". Any other code is looked up exactly as passed. A
+    ''' Nothing argument throws on ToLower.
+    ''' </summary>
+    Public Shared Function HasForm(strShareCode As String) As Boolean
+        Select Case strShareCode.ToLower
+            Case AndroidType.AirMirror.ToString.ToLower
+                Return HasAirPlayForm()
+            Case AndroidType.IOS.ToString.ToLower
+                Return HasIOSForm()
+            ' Both USB variants check the Android USB key, because HasUSBForm gets True for
+            ' either.
+            Case AndroidType.USB.ToString.ToLower, AndroidType.USBAOA.ToString.ToLower
+                Return HasUSBForm(True)
+            ' A notification cast never reports an open form.
+            Case AndroidType.NotificationCast.ToString.ToLower
+                Return False
+        End Select
+        Return mShownForms.ContainsKey(strShareCode)
+    End Function
+    Public Shared Function HasAirPlayForm() As Boolean
+        Return mShownForms.ContainsKey(AndroidType.AirMirror.ToString.ToLower)
+    End Function
+    Public Shared Function HasIOSForm() As Boolean
+        Return mShownForms.ContainsKey(AndroidType.IOS.ToString.ToLower)
+    End Function
+    ''' <summary>
+    ''' True checks the USB key, False the USBAOA key.
+    ''' </summary>
+    Public Shared Function HasUSBForm(blnIsAndroid As Boolean) As Boolean
+        Return mShownForms.ContainsKey(If(blnIsAndroid, AndroidType.USB.ToString.ToLower, AndroidType.USBAOA.ToString.ToLower))
+    End Function
+
+
+    ''' <summary>
+    ''' Returns the first form whose device Tag equals the ID, or Nothing when none does. Each
+    ''' form's Device must be set and its Tag convertible to String, or the cast throws.
+    ''' </summary>
+    Public Shared Function HasSameDeviceForm(strDeviceID As String) As frmSOS
+        Dim frmResult As frmSOS = Nothing
+        For Each frm As frmSOS In mShownForms.Values
+            If CType(frm.Device.Tag, String) = strDeviceID Then
+                frmResult = frm
+                Exit For
+            End If
+        Next
+        Return frmResult
+    End Function
+    ''' <summary>
+    ''' At most one AirPlay form can be registered, since forms are keyed by type. This method does
+    ''' not remove that key from the registry itself.
+    ''' </summary>
+    Public Shared Sub CloseAllAirPlay()
+        Dim frm As frmSOS = Nothing
+        If mShownForms.TryGetValue(AndroidType.AirMirror.ToString.ToLower, frm) Then
+            frm?.Close()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The test is on the type of the Tag, not its value, so a Tag holding False also counts. Only
+    ''' a Tag that is not a Boolean, such as Nothing, is skipped.
+    ''' </summary>
+    Public Shared Function HasTopMoseForm() As Boolean
+        For Each item As KeyValuePair(Of String, frmSOS) In mShownForms
+            If TypeOf item.Value.btnTopMost.Tag Is Boolean Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+    ''' <summary>
+    ''' The AirMirror form wins when present; otherwise the form nearest the top of the screen
+    ''' (smallest Top) is returned. With no forms, FirstOrDefault yields an empty pair whose Value
+    ''' is Nothing, so the result is Nothing.
+    ''' </summary>
+    Public Shared Function GetOneOpenedForm() As frmSOS
+        Return If(mShownForms.ContainsKey(AndroidType.AirMirror.ToString.ToLower),
+            mShownForms(AndroidType.AirMirror.ToString.ToLower), mShownForms.OrderBy(Function(x) x.Value.Top).FirstOrDefault().Value)
+    End Function
+#End Region
+
+#Region " Form General Event "
+    ''' <summary>
+    ''' InitializeComponent must run first, because the rest of the constructor touches the
+    ''' designer's controls and registers this form in the shared registry.
+    ''' </summary>
+    Public Sub New(app As IApplication, Optional blnRefreshShareCode As Boolean = False)
+        ' This call is required by the Windows Form Designer.
+        MyBase.New()
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        mTotalFormCount += 1
+        Me.EnableDoubleBuffer(True)
+        ' The form is registered under the shared mCode, which starts as an empty string. The
+        ' indexer replaces any form already stored under the same key, so that earlier form stays
+        ' open but drops out of the registry.
+        mShownForms(mCode) = Me
+        Me.SetCenterLocation
+        Me.AddButtonMenu(btnclose)
+        Me.btnMax.Hide()
+        AddHandler g_Setting.SettingsChanged, AddressOf Me.OnSettingsChanged
+        AddHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
+        AddHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
+        Me.SetDragControl(Me.pnlTop)
+        Me.btnAddForm.Hide()
+        Me.picConnectType.Hide()
+    End Sub
+    ''' <summary>
+    ''' The VIP button is hidden after every settings change, whatever the refreshed user info
+    ''' shows.
+    ''' </summary>
+    Private Sub OnSettingsChanged(sender As Object, e As SettingsChangedEventArgs)
+        OnUserInfoRefresh()
+        Me.btnVip.Hide()
+    End Sub
+    ''' <summary>
+    ''' Brings back the Rotate button and hides the Up and Down buttons that are shown only during
+    ''' AirPlay.
+    ''' </summary>
+    Private Sub OnAirPlayEnded(sender As Object, e As EventArgs)
+        Me.btnRotate.Show()
+        Me.btnUp.Hide()
+        Me.btnDown.Hide()
+        If mblnManualResize Then
+            Me.ManualResume()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' These handlers are attached to shared AirPlay events in every constructor, so each open cast
+    ''' window reacts, not only the one showing AirPlay. While AirPlay runs, Up and Down take the
+    ''' place of Rotate.
+    ''' </summary>
+    Private Sub OnAirPlayStarted(sender As Object, e As EventArgs)
+        Me.btnRotate.Hide()
+        Me.btnUp.Show()
+        Me.btnDown.Show()
+        If Not mblnManualResize Then
+            Me.ManualRestore()
+        End If
+        Me.ManualLimit()
+
+    End Sub
+
+    Private Sub ShowGuide()
+
+    End Sub
+    Private Sub OnSkipGuide()
+
+    End Sub
+
+    Private Sub ShowShareCode()
+
+    End Sub
+
+    Private Sub OnShowWeb(sender As Object, args As EventArgs)
+    End Sub
+
+
+
+    Private Sub OnEnableBroadcast()
+
+    End Sub
+    Private Sub OnDisableBroadcast()
+
+    End Sub
+
+    Private Sub RefreshCode()
+
+    End Sub
+
+
+    Public Sub ShowSupport(dev As AirDevice)
+
+    End Sub
+
+    Private Sub SetDeviceNameLocation()
+
+    End Sub
+
+    Public ReadOnly Property Device As quameVik.Android.AirDevice
+#End Region
+
+#Region " Connection Event "
+    ''' <summary>
+    ''' Logging out closes every cast window, not only this one, and then the file receive window.
+    ''' </summary>
+    Private Sub OnLogout(sender As Object, e As AirLogoutEventsArgs)
+        DebugWrite("OnLogout")
+        CloseAll()
+
+        frmFileReceive.Close()
+    End Sub
+
+    Private Sub EnableMaxmize()
+    End Sub
+
+    Private Sub OnSupportConnectStatusChanged(sender As Object, e As AirEventArgs)
+    End Sub
+
+#End Region
+
+#Region "   Form UI Event   "
+    Private mblnFormLoaded As Boolean = False
+    Protected Overrides Sub OnSizeChanged(ByVal e As System.EventArgs)
+        MyBase.OnSizeChanged(e)
+    End Sub
+    Private Sub InitSize(nextSize As Size, Optional blnIsLoading As Boolean = False, Optional blnLimitSize As Boolean = False)
+
+    End Sub
+    Private Sub OnDevcieDisconnected(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnDisconnected(sender As Object, e As AirEventArgs)
+    End Sub
+    Private Sub RemoveForm()
+    End Sub
+    Private Sub ShowSOS()
+    End Sub
+    Private Sub ShowConnecting()
+    End Sub
+    Private Sub HideConnecting()
+    End Sub
+    ''' <summary>
+    ''' The control panel starts collapsed to zero width and hidden. The caption height is taken
+    ''' from the top panel's designed height.
+    ''' </summary>
+    Protected Overrides Sub InitControls()
+        mPad = 0
+        mCaptionHeight = pnlTop.Height
+        Me.SetDragControl(pnlTop)
+        lblTitle.AutoEllipsis = True
+        Me.pnlTop.BringToFront()
+        Me.pnlControlPanel.Width = 0
+        Me.pnlControlPanel.Visible = False
+    End Sub
+
+    Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
+    End Sub
+
+    Private Sub ShowUncheckedDeviceInfo()
+
+    End Sub
+
+    Private Sub ShowCheckedDeviceInfo()
+
+    End Sub
+
+    Private Sub HideDeviceInfo(sender As Object, args As EventArgs)
+    End Sub
+
+    Protected Overrides Sub SetInterface()
+        ' The base styling runs first so the colors set below are the ones that remain.
+        MyBase.SetInterface()
+        Me.tltShowDeviceInfo.SetToolTip(Me.btnShowDeviceInfo, Resources.ShowDeviceInfo)
+        Me.btnRotate.BackColor = Color.FromArgb(225, 225, 225)
+        Me.btnRotate.SetBorderColor(Color.FromArgb(200, 200, 200))
+        Me.btnUp.BackColor = Color.FromArgb(225, 225, 225)
+        Me.btnUp.SetBorderColor(Color.FromArgb(200, 200, 200))
+        Me.btnDown.BackColor = Color.FromArgb(225, 225, 225)
+        Me.btnDown.SetBorderColor(Color.FromArgb(200, 200, 200))
+
+        Me.pnlTool.BorderSize = 0
+        Me.pnlTool.BackColor = Me.pnlBottom.BackColor
+        Me.tlpTools.BackColor = Me.pnlBottom.BackColor
+        Me.btnShortCut.BackColor = Me.pnlBottom.BackColor
+        Me.btnShortCut.SetBorderColor(Color.Empty)
+        Me.tlpMain.BackColor = Color.FromArgb(225, 225, 225)
+        Me.tlpMain.Margin = New Padding(0)
+        Me.btnControlCenter.BackColor = Me.pnlRight.BackColor
+        Me.btnControlCenter.SetBorderColor(Color.Empty)
+        Me.btnNotification.BackColor = Me.pnlRight.BackColor
+        Me.btnNotification.SetBorderColor(Color.Empty)
+        Me.TbPanel10.BorderColor = Color.FromArgb(225, 225, 225)
+        Me.TbPanel11.BorderColor = Color.FromArgb(225, 225, 225)
+        Me.lnkOpration.LinkColor = Color.FromArgb(33, 130, 229)
+    End Sub
+    Private Sub RefreshShortcutToolTip()
+    End Sub
+    Private Sub SwitchView(viewStyle As ViewStyle)
+    End Sub
+    Private Sub btnSkip_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnUserInfoRefresh()
+    End Sub
+    Public Sub GetDevice()
+    End Sub
+    Private Sub ThreadGetDevice()
+    End Sub
+    Private Sub ThreadGenerateCode()
+    End Sub
+    Private Sub SetShareCode(strShareCode As String)
+    End Sub
+
+    Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs)
+        Me.Close()
+    End Sub
+
+    Private Sub btnMini_Click(sender As System.Object, e As System.EventArgs)
+        Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    Private Sub btnMax_Click(sender As System.Object, e As System.EventArgs)
+        Me.RestoreOrMaximize()
+    End Sub
+    Private Sub SetShortcutKeyState()
+    End Sub
+    Private Sub btnShowDeviceInfo_Click(sender As System.Object, e As System.EventArgs)
+    End Sub
+
+    Private Sub HideDeviceInfo()
+
+    End Sub
+
+    ''' <summary>
+    ''' Both the form and the top panel forward mouse input, so the window can be dragged from
+    ''' either.
+    ''' </summary>
+    Private Sub frmFloatingForm_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        CType(Me, IFloatingForm).ProcessDragEvent(e.Button)
+    End Sub
+
+
+    Private Sub pnlTop_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles pnlTop.MouseMove
+        CType(Me, IFloatingForm).ProcessDragEvent(e.Button)
+    End Sub
+
+    Private Sub frmSOS_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    End Sub
+
+    Private Sub lnkCastTrial_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    End Sub
+
+    Private Sub frmSOS_LocationChanged(sender As Object, e As EventArgs) Handles MyBase.LocationChanged
+    End Sub
+    Private Sub MoveTip()
+    End Sub
+#End Region
+
+#Region " Various "
+    Public Shared Function FlashTaskBar(hWnd As IntPtr, type As FlashType) As Boolean
+        Return True
+    End Function
+    Private Sub StartAnnotation(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub EndAnnotation(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnChildClosed(sender As Object, e As EventArgs)
+        DebugWrite("Child Close")
+        Me.RemoveForm
+    End Sub
+
+    Private Sub OnChildHide(sender As Object, e As EventArgs)
+    End Sub
+#End Region
+
+
+    Private Sub lblTitle_DoubleClick(sender As Object, e As EventArgs) Handles lblTitle.DoubleClick
+
+    End Sub
+
+    Private Sub lnkShowDeviceInfo_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    End Sub
+
+    Private Sub OnCallBack(sender As Object, e As AirEventArgs)
+    End Sub
+    Private Sub Rotate(Optional blnSetPrevSize As Boolean = True)
+    End Sub
+
+    Private Sub RotatePC(Optional blnSetPrevSize As Boolean = True)
+    End Sub
+
+
+    Private Sub OnAvatarChange(sender As Object, e As AirEventArgs)
+    End Sub
+
+    Private Sub LnkLogin_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+        AirServer.Login.ShowLoginForm()
+    End Sub
+
+    Private Sub btnAddForm_Click(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub btnBack_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub btnRotate_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub btnMute_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub btnControlHelp_Click(sender As Object, e As EventArgs)
+    End Sub
+
+
+    Private Sub SwitchMicrophoneEnable(blnEnable As Boolean)
+
+    End Sub
+
+    Private Sub btnListening_MoreClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub btnListening_Click(sender As Object, args As EventArgs)
+    End Sub
+
+    Private Sub btnMicrophone_MoreClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub ShowMicrophoneFailed(strMsg As String)
+    End Sub
+
+    Private Sub SwitchListening(blnEnable As Boolean)
+    End Sub
+    Private Sub DisableAllListening(sender As Object, args As EventArgs)
+    End Sub
+    Private Sub DisableAllMicrophone(sender As Object, args As EventArgs)
+    End Sub
+    Private Sub picUserIcon_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub GetTrialState()
+    End Sub
+    Private Sub DoGetTrialState()
+    End Sub
+    Private Sub btnQRCode_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub btnControl_Click(sender As Object, e As EventArgs)
+    End Sub
+    Public Sub SendControlLog(code As AirErrorCode, lngUseTime As Long)
+
+    End Sub
+    Private Sub btnListening_Click(sender As Object, e As MouseEventArgs)
+    End Sub
+    Private Sub btnSettings_Click(sender As System.Object, e As System.EventArgs)
+        AirServer.Settings.ShowSetting()
+    End Sub
+    Private Sub ShowAirPlaySetting(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub btnHome_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub GetPreferSize()
+
+    End Sub
+    Private Sub frmSOS_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    End Sub
+    Protected Overrides Sub OnLocationChanged(e As EventArgs)
+        ' The base call raises LocationChanged first; the tip is moved afterwards so it follows
+        ' the window's new position.
+        MyBase.OnLocationChanged(e)
+        MoveTip()
+    End Sub
+    Private Sub frmSOS_ManualResize(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub btnVip_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub btnTaskList_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub AutoLogin(handler As ParameterizedThreadStart, objParas As Object)
+
+    End Sub
+    Private Sub AutoLoginManageAccount(objObject As Object)
+    End Sub
+
+    Private Sub btnControlCenter_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub btnNotification_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub btnUp_Click(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub btnDown_Click(sender As Object, e As EventArgs)
+    End Sub
+    Public Sub btnTopMost_Click(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub ShowControlTip()
+
+    End Sub
+    Private Sub ForceShowControlTip()
+
+    End Sub
+
+    Private Sub tmrControlTip_Tick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub btnControlHelp_MouseEnter(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub btnShortCut_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub tsmiIME_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub btnCloseScreen_Click(sender As Object, e As EventArgs)
+    End Sub
+End Class

@@ -1,0 +1,73 @@
+Imports System.Drawing.Imaging
+Imports System.Windows.Forms
+Imports quameVik.Components
+Imports quameVik.CoreAudio
+Imports quameVik.Android
+
+Public Class frmUSBConnectFailGuide
+    Public Property Device As UsbDevice
+
+    Private frmHow As frmUSBHowAuthorization
+
+    Public Event OpenUSBDebug As EventHandler
+    Public Event FeedBack As EventHandler
+    Public Event RetryConnect As EventHandler
+
+    Sub New(ByVal dev As UsbDevice)
+
+        ' 此為設計工具所需的呼叫。
+        InitializeComponent()
+
+        ' 在 InitializeComponent() 呼叫之後加入任何初始設定。
+        Device = dev
+
+        ' Must run after InitializeComponent, which creates the labels whose designer text this
+        ' overwrites.
+        ResourceName()
+    End Sub
+
+    Private Sub ResourceName()
+        Me.Font = New Font(Res.FontFamilys, 9)
+
+        lblTitle.Text = Res.USBRetryTitle
+        lblConnectFailureHint1.Text = Res.USBRetryHint1
+        lblConnectFailureHint2.Text = Res.USBRetryHint2
+        lblConnectFailureHint3.Text = Res.USBRetryHint3
+        lblConnectFailureHint4.Text = Res.USBRetryHint4
+        lblConnectFailureHint5.Text = Res.USBRetryHint5
+        btnRetryConnect.Text = Res.USBRetryButton
+    End Sub
+
+    Private Sub pbHint_MouseClick(sender As Object, e As MouseEventArgs) Handles pbHint.MouseClick
+
+    End Sub
+
+    Private Sub btnTimer_Tick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub lblConnectFailureHint3_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblConnectFailureHint3.LinkClicked, lblConnectFailureHint4.LinkClicked
+
+    End Sub
+
+    ''' <summary>
+    ''' Handles the first hint's link, not the second. ShowDialog blocks until the guide closes;
+    ''' clearing frmHow afterwards makes the next click build a new guide.
+    ''' </summary>
+    Private Sub lblConnectFailureHint2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblConnectFailureHint1.LinkClicked
+
+        If frmHow IsNot Nothing Then
+            frmHow.BringToFront()
+        Else
+            frmHow = New frmUSBHowAuthorization()
+            frmHow.ShowDialog()
+            frmHow = Nothing
+        End If
+
+
+    End Sub
+
+    Private Sub lblLinkCheckUSBLine_LinkClicked(sender As Object, e As EventArgs)
+
+    End Sub
+End Class

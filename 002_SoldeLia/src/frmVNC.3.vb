@@ -1,0 +1,559 @@
+Imports quameVik.Android
+Imports SoldeLia.Helper
+
+''' <summary>
+''' VNC遥控窗体
+''' </summary>
+''' <remarks></remarks>
+Public Partial Class frmVNC
+    Inherits frmPngBase
+
+    ''' <summary>
+    ''' Runs once per application domain, before the first instance is created or any shared member
+    ''' is used, so every frmVNC works on these same collections and the one driver form.
+    ''' </summary>
+    Shared Sub New()
+        mDicFrmVncSelectDevice = New Dictionary(Of String, frmVNC)
+        mDicFrmVncAll = New List(Of frmVNC)
+        ' Starts as UnKnown. The value is shared by every window, not kept per device.
+        VNCDeviceStatus = AirDeviceStatus.UnKnown
+        mNeedUsbConnectedDevice = New Dictionary(Of String, String)
+        mConnectedDevice = New Dictionary(Of String, Boolean)
+        mHasInitUsbEvent = False
+        ' A single frmUSBDeviceControl serves all windows. It is built with Nothing and lives as
+        ' long as the type, not as long as any one frmVNC.
+        mDriverForm = New frmUSBDeviceControl(Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Both keys and values are strings, and each key can appear only once.
+    ''' </summary>
+    Private Shared mNeedUsbConnectedDevice As Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' Maps each string key to one Boolean, and each key can appear only once.
+    ''' </summary>
+    Private Shared mConnectedDevice As Dictionary(Of String, Boolean)
+
+    Private Shared mHasInitUsbEvent As Boolean
+
+    Private Shared mDriverForm As frmUSBDeviceControl
+
+    ''' <summary>
+    ''' Backing field for ConnectSucced. Writing it directly skips the setter and so never reaches
+    ''' SetConnectSuccess.
+    ''' </summary>
+    Private m_ConnectSucced As Boolean
+
+    ''' <summary>
+    ''' 是否内嵌显示
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property IsInline As Boolean = True
+
+    ''' <summary>
+    ''' 正常大小
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property NormalSize As Size
+
+    ''' <summary>
+    ''' 获取窗体的自定义标题栏目高度
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public ReadOnly Property TopHeight As Integer
+        Get
+            Return 0
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 所属的TabControl
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property TabControl As frmAirTabControl
+
+    ''' <summary>
+    ''' 是否可以显示授权窗口
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Private Property CanShowAuth As Boolean = True
+
+    ''' <summary>
+    ''' 是否正在连接中
+    '''只针对虚拟屏
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property IsConnecting As Boolean = True
+
+    ''' <summary>
+    ''' 是否连接成功
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property ConnectSucced As Boolean
+        Get
+            Return m_ConnectSucced
+        End Get
+        Set(ByVal value As Boolean)
+            ' Returns early when the value is unchanged, so SetConnectSuccess runs only on a real
+            ' transition and writing the same value again does nothing.
+            If m_ConnectSucced = value Then
+                Return
+            End If
+            ' The field is stored before SetConnectSuccess is called, so reading ConnectSucced
+            ' inside that call already gives the new value.
+            m_ConnectSucced = value
+            SetConnectSuccess(value)
+
+        End Set
+    End Property
+
+    Private Sub SetConnectSuccess(ByVal value As Boolean)
+
+    End Sub
+
+    ''' <summary>
+    ''' 获取窗体的工具栏目高度
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public ReadOnly Property ToolHeight As Integer
+        Get
+            Return 0
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 已连接的数量
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Shared ReadOnly Property ConnectedCount As Integer
+        Get
+            Return 0
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 获取窗体对应的设备
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Property Device As AirDevice
+
+    Public Property CloseParent As Boolean = True
+
+#Region " 事件 "
+
+    ''' <summary>
+    ''' 新的截图已产生
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Event NewScreenshotCallBack As EventHandler(Of AirMirrorScreenshotArgs)
+
+#End Region
+
+    ''' <summary>
+    ''' InitializeComponent must run before any control declared in the designer file is used,
+    ''' because until then those fields are Nothing.
+    ''' </summary>
+    Public Sub New(app As IApplication, sck As quameVik.Android.AirSocket, sosParent As Form)
+
+        InitializeComponent()
+
+    End Sub
+
+    ''' <summary>
+    ''' The base OnLoad runs first, so frmPngBase setup and the Load event handlers finish before
+    ''' anything this class does on load.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        MyBase.OnLoad(e)
+
+    End Sub
+
+    Private Sub TestVNC(sender As Object, e As KeyEventArgs)
+
+    End Sub
+
+    Protected Overrides Sub InitControls()
+
+    End Sub
+
+    Protected Overrides Sub BeforeFormShow()
+
+    End Sub
+
+    Protected Overrides Sub SetInterface()
+
+    End Sub
+
+    Public Shared Sub ShowVNC(sck As quameVik.Android.AirSocket, app As IApplication, sosParent As Form)
+
+    End Sub
+
+    ''' <summary>
+    ''' Holds at most one form per string key, because a dictionary cannot keep two entries under
+    ''' the same key.
+    ''' </summary>
+    Shared mDicFrmVncSelectDevice As Dictionary(Of String, frmVNC)
+
+    ''' <summary>
+    ''' A list, so unlike mDicFrmVncSelectDevice it has no one-form-per-key limit.
+    ''' </summary>
+    Shared mDicFrmVncAll As List(Of frmVNC)
+
+    ''' <summary>
+    ''' 是否右包含
+    ''' </summary>
+    ''' <param name="dev"></param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Shared Function IsContains(dev As AirDevice) As Boolean
+        Return True
+
+    End Function
+
+    ''' <summary>
+    ''' Can return Nothing, so callers must check the result before using the form.
+    ''' </summary>
+    Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice, blnIsInline As Boolean, app As IApplication, sosParent As Form) As frmVNC
+
+        Return Nothing
+
+    End Function
+
+    Public Shared Function ShowVNC(sck As quameVik.Android.AirSocket, dev As AirDevice) As Boolean
+
+        Return True
+    End Function
+
+    Public Shared Sub BringVNCToFront(dev As AirDevice)
+
+    End Sub
+
+    Public Sub ShowInitPhone()
+    End Sub
+
+    Public Sub HideInitPhone()
+    End Sub
+
+    Public Sub StopSendImage()
+
+    End Sub
+
+    Private Sub AddDicFrmVncSelectDevice()
+    End Sub
+
+    Private Sub RemoveDicFrmVncSelectDevice()
+
+    End Sub
+
+    Public Shared Sub ClearForm()
+
+    End Sub
+
+    Private Sub timrEndVnc_Tick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
+
+    End Sub
+
+    ''' <summary>
+    ''' 终止线程
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private Sub AbortThread()
+
+    End Sub
+
+    Public Shared Function IsFullAirMirro() As Boolean
+        Return True
+    End Function
+
+    Private Sub ShowTop()
+    End Sub
+
+    Public Sub CloseVNC(type As CloseVNCType)
+
+    End Sub
+
+    Public Function CloseVNC() As Boolean
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' 断开连接
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub StartCloseTimer()
+
+    End Sub
+
+    Private Sub StartVDSAuthTimer()
+
+    End Sub
+
+    Private Sub StopVDSAuthTimer()
+
+    End Sub
+
+    Private Sub tmrVDSAuth_Tick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' 最小化
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnMin_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' 最大化
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnMax_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' 正常大小
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnNormal_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' 内嵌在主窗体中
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnInMain_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub GotoEmbedded(Optional blnCanSwithToNormal As Boolean = True)
+    End Sub
+
+    Private Sub RefreshTopTitle()
+    End Sub
+
+    Private Sub RefreshTopTitle(strTitle As String)
+
+    End Sub
+
+    Private Sub InitMouseMove(conParan As Control)
+
+    End Sub
+
+    Private Sub frmLogin_MouseDown(sender As Object, e As MouseEventArgs)
+
+    End Sub
+
+    Private Sub frmLogin_MouseMove(sender As Object, e As MouseEventArgs)
+
+    End Sub
+
+    Private Sub frmLogin_MouseUp(sender As Object, e As MouseEventArgs)
+
+    End Sub
+
+#Region "连接手机"
+
+    Private Sub ShowInitialize()
+
+    End Sub
+
+    Private Sub mtimInitalize_Tick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub RefreshDevice()
+
+    End Sub
+
+    Private Sub StartInItalize()
+
+    End Sub
+
+    Private Sub ShowDeviceSelect()
+
+    End Sub
+
+    Private Sub DeviceSelectionChanged(sender As Object, e As EventArgs)
+
+    End Sub
+
+#End Region
+
+    Private Sub OnVerifyClosed(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub User_OnDeviceChange(sender As Object, e As quameVik.Android.AirEventArgs)
+
+    End Sub
+
+    Private Sub ConnectDevice(dev As AirDevice)
+
+    End Sub
+
+#Region "uc_ConnectDevice"
+
+    Private Sub ShowConnectDevice()
+    End Sub
+
+    Private Sub ShowConnectUSBiOSDevice()
+
+    End Sub
+
+    Private Sub ShowReconnectUSBiOSDevice()
+
+    End Sub
+
+    Private Sub ShowRestartComputer()
+
+    End Sub
+
+    Private Sub ShowUSBiOSConnectFailed()
+
+    End Sub
+
+    Private Sub ShowNeedInstallUSBiOSDeviceDriver()
+
+    End Sub
+
+    Private Sub ShowInstallingUSBiOSDeviceDriver()
+
+    End Sub
+
+    Private Sub ShowInstallingUSBAndroidDeviceDriver()
+
+    End Sub
+
+    Private Sub ShowUSBAndroidDeviceDriverInstallFailed()
+
+    End Sub
+
+    Private Sub ShowUSBAndroidDeviceADBConnectFailed()
+
+    End Sub
+
+    Private Sub ShowUSBAndroidDeviceConnectFailed()
+
+    End Sub
+
+    Private Sub HideConnectDevice()
+
+    End Sub
+#End Region
+
+#Region "uc_ManualAuth"
+    Private Sub ShowManualAuth()
+
+    End Sub
+
+    Private Sub ShowManualAuthFailed()
+
+    End Sub
+
+    Private Sub ShowManualAuthTimeout()
+
+    End Sub
+
+#End Region
+
+    Public Sub StartConnectDevice()
+
+    End Sub
+
+    Public Sub StartConnectUSBiOSDevice()
+    End Sub
+
+    Public Sub StartConnectUSBAndroidDevice()
+
+    End Sub
+
+    Public Sub StartInstallUSBAndroidDeviceDriver()
+
+    End Sub
+
+    Private Function LinDeviceVnc(dev As AirDevice) As Boolean
+
+        Return True
+    End Function
+
+    Private Function StartVNCServer(dev As AirDevice) As Boolean
+        Return True
+    End Function
+
+    Public Shared Function CanConnectVnc(dev As AirDevice) As Boolean
+
+        Return True
+    End Function
+
+    Public ReadOnly Property IsVirtualDisplay As Boolean
+        Get
+
+            Return True
+        End Get
+    End Property
+
+    Public ReadOnly Property IsCamera As Boolean
+        Get
+
+            Return True
+        End Get
+    End Property
+
+    Public ReadOnly Property IsAirMirror As Boolean
+        Get
+
+            Return True
+        End Get
+    End Property
+
+    Private Sub StartConnectVnc()
+
+    End Sub
+
+    Private Sub StartConnectUSBiOS()
+
+    End Sub
+
+End Class

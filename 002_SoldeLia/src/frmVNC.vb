@@ -1,0 +1,1451 @@
+Imports SoldeLia.VDSControl
+Imports SoldeLia.VDSControl.VDSControl
+Imports quameVik.Android
+Imports System.ServiceProcess
+Imports System.Management
+Imports SoldeLia.frmGameHelper
+Imports System.Drawing.Drawing2D
+Imports System.Threading
+Imports quameVik.CoreModule
+Imports quameVik.CoreModule.PrivilegeUtil
+''' <summary>
+''' Window that mirrors and controls one device; the shared members track which window is playing
+''' each device ID.
+''' </summary>
+Public Class frmVNC
+    Inherits frmPngBase
+
+
+    Shared ReadOnly Property ConnectedCount As Integer
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public Event ConnectSuccedChanged As EventHandler
+
+
+    Public Event OnDeviceConnected As EventHandler
+    Public Event OnDeviceDisconnected As EventHandler
+
+    Public Event OnFullScreen As EventHandler
+    Public Event OnStartAnnotation As EventHandler
+    Public Event OnEndAnnotation As EventHandler
+
+    Public Event WidthChanged As EventHandler(Of AirEventArgs(Of Integer))
+
+    Public Event TipSent As EventHandler(Of AirEventArgs(Of TipInfo))
+    Public Event ConnectErrorType As EventHandler(Of ConnectVncErrorType)
+    Private m_IsInitVariable As Boolean = False
+
+    Public Sub New(app As IApplication, sck As AirSocket, sosParent As Form)
+
+        ' 此调用是设计器所必需的。
+        Me.SuspendLayout()
+        InitializeComponent()
+
+        Me.TopMost = False
+        ' The window is owned by the host's parent form, so it stays in front of it and is
+        ' minimized and closed with it. sosParent must not be Nothing; if it has no parent form,
+        ' the window has no owner.
+        Me.Owner = sosParent.ParentForm
+
+
+
+        ' 在 InitializeComponent() 调用之后添加任何初始化。
+    End Sub
+
+    ''' <summary>
+    ''' Shared event raised after a form is added to or removed from the playing list.
+    ''' </summary>
+    Shared Event PlayingListChanged As EventHandler
+
+    ''' <summary>
+    ''' Holds at most one form per device ID. The dictionary is not thread-safe and these shared
+    ''' methods take no lock, so calls must come from one thread at a time.
+    ''' </summary>
+    Shared ReadOnly Property DictPlayingVNC() As New Dictionary(Of String, frmVNC)
+    Private Shared mDictVNC As New Dictionary(Of String, frmVNC)
+    Private Shared mListVNC As New List(Of frmVNC)
+    Public Shared VNCDeviceStatus As AirDeviceStatus = Nothing
+    Private Shared mDictDeviceName As New Dictionary(Of String, String)
+    Private Shared mDictDeviceState As New Dictionary(Of String, Boolean)
+    Private Shared mblnIsShowingTip As Boolean = False
+    ''' <summary>
+    ''' Shared field initializers run once when the class is first used, so touching any shared
+    ''' member of frmVNC creates this form.
+    ''' </summary>
+    Private Shared mUSBDeviceControl As New frmUSBDeviceControl(Nothing)
+
+    ''' <summary>
+    ''' Replaces or adds the form for its device ID without telling the server or raising
+    ''' PlayingListChanged; AddPlayingVNC does both.
+    ''' </summary>
+    Shared Sub UpdatePlaying(vnc As frmVNC)
+        If DictPlayingVNC.ContainsKey(vnc.Device.ID) Then
+            DictPlayingVNC(vnc.Device.ID) = vnc
+        Else
+            DictPlayingVNC.Add(vnc.Device.ID, vnc)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Registers the form as the one playing for its device; a second form for the same ID replaces
+    ''' the first. vnc.Device must be set, or the lookup throws.
+    ''' </summary>
+    Shared Sub AddPlayingVNC(vnc As frmVNC)
+        If DictPlayingVNC.ContainsKey(vnc.Device.ID) Then
+            DictPlayingVNC(vnc.Device.ID) = vnc
+        Else
+            DictPlayingVNC.Add(vnc.Device.ID, vnc)
+        End If
+        ' The device is stored first, so the ID list sent to the server already includes it; a
+        ' replaced entry keeps one key, so the list has no duplicate IDs.
+        vnc.SendListeningToServer(DictPlayingVNC.Keys.ToList(), Nothing)
+        If vnc.GetDevice IsNot Nothing AndAlso vnc.GetDevice.IsIOS Then
+            frmAirPlay.AddIOSListeningVNC(vnc)
+        End If
+        ' Raised with Nothing as sender and args; handlers must read DictPlayingVNC to learn the
+        ' current list.
+        RaiseEvent PlayingListChanged(Nothing, Nothing)
+    End Sub
+
+    Shared Sub RemovePlayingVNC(vnc As frmVNC)
+        If DictPlayingVNC.ContainsKey(vnc.Device.ID) Then
+            DictPlayingVNC.Remove(vnc.Device.ID)
+
+            ' The list is taken after removal, so it no longer holds this device's ID; nothing is
+            ' sent when the device was not in the table.
+            vnc.SendListeningToClient(DictPlayingVNC.Keys.ToList())
+
+        End If
+        ' Raised even when nothing was removed, so listeners can see the event with an unchanged
+        ' list.
+        RaiseEvent PlayingListChanged(Nothing, Nothing)
+    End Sub
+
+    Public Shared Event OnConnectSuccess As EventHandler(Of AirEventArgs)
+
+    Public Event OnRemotePermissionDenied As EventHandler
+
+    Public Property IsInline As Boolean
+
+    Public Property NormalSize As Size
+
+    Public ReadOnly Property TopHeight As Integer
+
+    Public Property TabControl As frmAirTabControl
+
+    ''' <summary>
+    ''' Handles clauses on this field are rewired when a different host is assigned.
+    ''' </summary>
+    Public WithEvents ParentHostForm As IAirMirrorHost
+
+    Private Property IsLoaded As Boolean
+
+    Public Property ConnectSucced As Boolean
+
+    ''' <summary>
+    ''' Hides the Home, Back and Recent buttons when the screenshot helper finishes, but only if its
+    ''' package is listed in InstalledApps and all three buttons exist; otherwise none is hidden. A
+    ''' False argument leaves the buttons as they are.
+    ''' </summary>
+    Private Sub OnScreenshotMethodFinished(blnFinished As Boolean)
+        If blnFinished Then
+
+            ' Buttons are found by comparing each Tag with the DictWidgets entry for the widget
+            ' key, so a button whose Tag differs is treated as absent.
+            Dim bt = pnlWidgets.Controls.OfType(Of Button)().Where(Function(item) item.Tag = DictWidgets(WidgetKeyEnum.BottomStart)).FirstOrDefault()
+
+            Dim btnHome = pnlWidgets.Controls.OfType(Of Button)().Where(Function(item) item.Tag = DictWidgets(WidgetKeyEnum.BottomHome)).FirstOrDefault()
+            Dim btnBack = pnlWidgets.Controls.OfType(Of Button)().Where(Function(item) item.Tag = DictWidgets(WidgetKeyEnum.BottomReturn)).FirstOrDefault()
+            Dim btnMulti = pnlWidgets.Controls.OfType(Of Button)().Where(Function(item) item.Tag = DictWidgets(WidgetKeyEnum.BottomRecent)).FirstOrDefault()
+
+
+            If Me.Device.InstalledApps.Contains(AirMethod.ScreenshotMethod.ApplicationInfo.Package) AndAlso btnBack IsNot Nothing AndAlso btnHome IsNot Nothing AndAlso btnMulti IsNot Nothing Then
+
+                btnHome.Visible = False
+                btnBack.Visible = False
+                btnMulti.Visible = False
+
+            End If
+        End If
+    End Sub
+
+    Public ReadOnly Property ToolHeight As Integer
+
+    Private mDevice As AirDevice
+
+    Public Property Device As AirDevice
+        Get
+            Return mDevice
+        End Get
+        Set(value As AirDevice)
+            ' mDevice is stored before the checks below, so they read the new device; a Nothing
+            ' value throws on the next line.
+            mDevice = value
+
+            ' CloseParent is only ever set to True here and never cleared, so assigning a device
+            ' without the flag after one with it leaves it True.
+            If Device.CloseParent Then
+                CloseParent = True
+            End If
+
+            Dim objInstalledApps = GetValue("AirMirror_InstalledApps", String.Empty)
+
+
+            ' This guards only against Nothing or a non-string value; the cached text maps product
+            ' names to app lists and is parsed again on every assignment.
+            If objInstalledApps IsNot Nothing AndAlso TypeOf objInstalledApps Is String Then
+
+                Dim dictInstalledApps = parser.LoadFromString(objInstalledApps)
+                ' A device whose product name has no cached entry keeps its current InstalledApps
+                ' unchanged.
+                If dictInstalledApps.ContainsKey(Me.Device.ProductName) Then
+
+                    Dim lst = dictInstalledApps(Me.Device.ProductName)
+                    ' Each assignment of Device subscribes again in whichever branch runs, so
+                    ' assigning twice makes OnScreenshotMethodFinished run twice for each finished
+                    ' event.
+                    AddHandler AirMethod.ScreenshotMethod.OnFinished, AddressOf OnScreenshotMethodFinished
+
+
+                    ' AddRange appends, so names already in InstalledApps are duplicated;
+                    ' OnScreenshotMethodFinished checks this list for the helper package.
+                    Device.InstalledApps.AddRange(lst)
+
+                Else
+                    AddHandler AirMethod.ScreenshotMethod.OnFinished, AddressOf OnScreenshotMethodFinished
+
+                End If
+            Else
+                AddHandler AirMethod.ScreenshotMethod.OnFinished, AddressOf OnScreenshotMethodFinished
+
+            End If
+        End Set
+    End Property
+    Public Property CloseParent As Boolean
+
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        MyBase.OnLoad(e)
+    End Sub
+
+    Private Sub frmVNC_Load(sender As Object, e As EventArgs) Handles Me.Load
+
+    End Sub
+
+    Private Sub frmVNC_Paint(sender As Object, e As PaintEventArgs)
+
+    End Sub
+
+    Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
+        MyBase.OnFormClosing(e)
+    End Sub
+
+    Private Sub frmVNC_FormClosing(sender As Object, e As FormClosingEventArgs)
+
+    End Sub
+
+    Private Sub frmVNC_KeyDown(sender As Object, e As KeyEventArgs)
+
+    End Sub
+
+    Protected Overrides Sub InitControls()
+        MyBase.InitControls()
+    End Sub
+
+    Protected Overrides Sub BeforeFormShow()
+        MyBase.BeforeFormShow()
+    End Sub
+
+    Protected Overrides Sub SetInterface()
+        MyBase.SetInterface()
+    End Sub
+
+    Public Shared Sub ShowVNC(sck As AirSocket, app As IApplication, sosParent As Form)
+
+    End Sub
+
+    Public Shared Function IsContains(dev As AirDevice) As Boolean
+
+        Return True
+
+    End Function
+
+    Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice, blnIsInline As Boolean, app As IApplication, sosParent As Form) As frmVNC
+
+        Return Nothing
+
+    End Function
+
+    Public Shared Sub ResizeVNC(dev As AirDevice, sizeNew As Size, Optional bIsDpiRotate As Boolean = False)
+
+    End Sub
+
+    Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice) As Boolean
+
+        Return True
+    End Function
+
+    Public Shared Sub BringVNCToFront(dev As AirDevice)
+
+
+    End Sub
+
+    Public Sub ShowInitPhone()
+    End Sub
+    Public Sub HideInitPhone()
+    End Sub
+
+    Public Sub StopSendImage()
+
+    End Sub
+
+    Private Sub InitPhoneView()
+
+    End Sub
+
+    Private Sub ReleasePhoneView()
+
+    End Sub
+
+
+    Public Shared Sub ClearForm()
+    End Sub
+
+    Private Sub ParentForm_Closed(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
+        MyBase.BeforeFormClose(pblnCancelClose)
+    End Sub
+
+
+    Public Shared Function IsFullAirMirro() As Boolean
+
+    End Function
+
+
+    Private Sub ReleaseResources()
+        Try
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub CloseVNC(type As CloseVNCType)
+
+    End Sub
+
+
+    Public Function CloseVNC() As Boolean
+
+    End Function
+
+    Public Sub btnCancel_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub CloseConnection()
+
+    End Sub
+
+    Private Sub StopConnection()
+
+    End Sub
+
+    Private Sub DisposeControls()
+
+    End Sub
+
+    Private Sub OnMinimizeClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMaximizeClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnCloseClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnPopupClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnEmbedClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Public Sub GotoEmbedded(Optional blnCanSwithToNormal As Boolean = True)
+
+
+    End Sub
+
+    Private Sub DoGotoEmbedded()
+
+    End Sub
+
+
+    Public Property IsConnecting As Boolean
+    Private Sub SetTitle(strTitle As String)
+        Select Case True
+            Case Not Device.IsIOS
+
+        End Select
+    End Sub
+
+    Private Sub DisposeControl(ctlParent As Control)
+        ' The check uses the exact runtime type, so controls derived from TabPage are not skipped.
+        If ctlParent.GetType() Is GetType(TabPage) OrElse ctlParent.GetType Is GetType(ToolTip) Then
+            Exit Sub
+        End If
+
+        ' Leaves are disposed directly; a control with children is not disposed itself, only its
+        ' descendants.
+        If Not ctlParent.HasChildren Then
+            ctlParent.Dispose()
+            Exit Sub
+        End If
+
+
+        For Each ctrl In ctlParent.Controls
+            Dim ctl = CType(ctrl, Control)
+            DisposeControl(ctl)
+        Next
+
+    End Sub
+
+    Private Sub OnTitleMouseDown(sender As Object, e As MouseEventArgs)
+
+    End Sub
+
+    Private Sub OnTitleMouseClick(sender As Object, e As MouseEventArgs)
+    End Sub
+
+    Private Sub OnTitleMouseMove(sender As Object, e As MouseEventArgs)
+
+    End Sub
+
+    Private Sub InitTitleBar()
+
+    End Sub
+
+    Private Sub OnPrepareIOSConnect(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub ConnectIOSDevice()
+
+    End Sub
+
+    Private Sub ConnectAndroidDevice()
+
+    End Sub
+
+    Private Sub ConnectWifiDevice()
+
+    End Sub
+
+    Private Sub OnConnectTimerTick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnRefreshTimerTick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnDeviceStatusChanged(sender As Object, e As AirEventArgs)
+
+    End Sub
+
+
+    Private Sub SetDeviceInfo(dev As AirDevice)
+
+    End Sub
+
+    Private Sub ShowConnecting()
+
+    End Sub
+    Private Sub ShowConnected()
+
+    End Sub
+
+    Private Sub ShowDisconnected()
+
+    End Sub
+
+    Private Sub ShowConnectFailed()
+    End Sub
+
+    Private Sub ShowWaiting()
+
+    End Sub
+
+    Private Sub ShowAuthorizing()
+
+    End Sub
+
+
+    Private Sub ShowPermissionDenied()
+
+    End Sub
+
+    Private Sub ShowInstalling()
+
+    End Sub
+    Private Sub ShowInstallFailed()
+
+    End Sub
+    Private Sub ShowDriverMissing()
+
+    End Sub
+    Private Sub ShowUsbDebugOff()
+
+    End Sub
+    Private Sub ShowTrustRequired()
+    End Sub
+    Private Sub ShowRetry()
+
+    End Sub
+
+    Private Sub ShowRestart()
+
+    End Sub
+
+    Private Sub HideStatus()
+    End Sub
+    Private Sub SetStatusText(strText As String, clr As Color)
+
+    End Sub
+
+    Public Sub StartConnectUSBiOSDevice()
+
+    End Sub
+
+    Public Sub StartConnectUSBAndroidDevice()
+    End Sub
+    Public Sub StartInstallUSBAndroidDeviceDriver()
+
+    End Sub
+
+    Public Sub StartConnectDevice()
+    End Sub
+
+    Public Sub RestartConnectDevice()
+
+    End Sub
+    Private Function CheckDevice(dev As AirDevice) As Boolean
+        Return True
+    End Function
+
+
+    Public Shared Function CanConnectVnc(dev As AirDevice) As Boolean
+
+        Return True
+    End Function
+    Public ReadOnly Property IsVirtualDisplay As Boolean
+        Get
+
+            Return True
+        End Get
+    End Property
+    Public ReadOnly Property IsCamera As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+    Public ReadOnly Property IsAirMirror As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+
+    Private Sub ConnectReturnFailed(errorType As ConnectVncErrorType, result As InstallPluginResult)
+    End Sub
+
+    Private Function GetInitStateText(state As AirMirrorInitState, ByRef blnError As Boolean) As Object
+
+    End Function
+
+    Private Function GetVDSErrorText(err As VDSError) As Object
+
+    End Function
+
+    Private Sub ResetConnectState()
+    End Sub
+
+    Private Function GetConnectErrorType() As ConnectVncErrorType
+        Return Nothing
+    End Function
+#Region "Begin connect"
+
+    Private Sub BeginConnect()
+    End Sub
+
+    Private Sub BeginConnectUSB()
+    End Sub
+
+    Private Function CheckConnectCondition() As Boolean
+        Return True
+    End Function
+
+    Private Sub BeginConnectRemote()
+    End Sub
+
+#End Region
+
+    Private Sub InstallReturnFailed(errorType As ConnectVncErrorType, result As InstallPluginResult)
+
+    End Sub
+
+
+    Public Property ErrorType As ConnectVncErrorType
+
+
+    Public Sub InitDeviceVal()
+
+
+    End Sub
+
+    Private Sub InstallPlugin()
+
+    End Sub
+
+    Private Sub InstallDriver()
+
+    End Sub
+
+    Private Sub CheckDriver()
+
+
+    End Sub
+
+
+    Private Sub OnInstallDriverProgress(sender As Object, e As InstallDriverArg)
+    End Sub
+
+    Public Function CheckFormIsMinisize(ctl As Control) As Boolean
+
+        Return True
+
+    End Function
+
+
+    Private Sub OnAirPlayDeviceConnected(sender As Object, e As AirPlayDevice)
+
+
+    End Sub
+
+    Private Sub OnAirPlayDeviceDisconnected(sender As Object, e As AirPlayDevice)
+
+    End Sub
+    Private Sub OnUsbDeviceConnected(sender As Object, e As UsbDeviceArgs)
+
+    End Sub
+    Private Sub OnUsbDeviceDisconnected(sender As Object, e As UsbDeviceArgs)
+
+    End Sub
+
+
+    Private Sub RefreshDeviceState()
+
+    End Sub
+
+
+    Private Sub ChangeDevice(dev As AirDevice)
+
+
+    End Sub
+
+    Private Function IsDeviceOnline() As Boolean
+        Return True
+    End Function
+
+    Private Sub OnTopMaxTimerTick(sender As Object, e As EventArgs)
+
+    End Sub
+    Public Sub SetTopMax()
+
+    End Sub
+
+    Private Sub ShowConnectError(errorType As ConnectVncErrorType)
+    End Sub
+
+    Private Sub HandleConnectSuccess()
+
+    End Sub
+
+
+    Private Sub OnMirrorStateChanged(sender As Object, e As AirEventArgs)
+
+    End Sub
+    Private Sub OnScreenshotReceived(sender As Object, e As AirScreenshotArgs)
+
+    End Sub
+
+    Private Sub OnConnectError(code As AirErrorCode)
+
+    End Sub
+
+    Private Sub OnConnectCompleted(code As AirErrorCode, lngUseTime As Long)
+    End Sub
+    Public Shared Sub SendStreamingLog(rtcError As RTCError, dev As AirDevice)
+
+    End Sub
+    Public Sub SendControlLog(code As AirErrorCode, lngUseTime As Long)
+    End Sub
+    Private Sub OnVDSError(err As VDSError)
+
+    End Sub
+
+    Private Sub SendVDSLog(err As VDSError, lngUseTime As Long)
+
+
+    End Sub
+
+    Private Sub OnControlError(code As AirErrorCode)
+
+    End Sub
+    Private Sub OnControlCompleted(blnSucceed As Boolean, code As AirErrorCode, lngUseTime As Long)
+
+    End Sub
+
+    Private Sub SendConnectLog(code As AirErrorCode, lngUseTime As Long)
+
+
+    End Sub
+    Private Sub OnStreamingError(code As AirErrorCode)
+
+    End Sub
+
+    Private Sub OnStreamingCompleted(blnSucceed As Boolean, code As AirErrorCode, lngUseTime As Long)
+
+    End Sub
+
+    Private Sub ShowReconnect(Optional code As AirErrorCode = 40000)
+
+    End Sub
+
+
+    Private Sub Reconnect()
+
+    End Sub
+
+    Private Sub OnReconnectClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnCancelReconnectClick(sender As Object, e As EventArgs)
+    End Sub
+
+
+    Private Sub StartVDS()
+
+    End Sub
+
+    Private Sub StopVDS()
+
+    End Sub
+    Private Sub RestartVDS()
+
+    End Sub
+    Private Sub OnVDSTimerTick(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub StartMirror()
+
+    End Sub
+    Private Sub StopMirror()
+
+    End Sub
+    Private Sub RestartMirror()
+
+    End Sub
+
+    Private Sub OnMirrorTimerTick(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub StartControl()
+
+    End Sub
+
+    Private Sub StopControl()
+
+    End Sub
+
+    Private Sub RestartControl()
+
+    End Sub
+    Private Sub OnControlTimerTick(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub StartImageService()
+
+    End Sub
+
+
+    Private Sub StopImageService()
+
+    End Sub
+
+    Private Sub CheckImageService()
+
+
+    End Sub
+
+    Private Sub ShowImageServiceFailed()
+    End Sub
+    Private Sub ShowChannelFailed()
+    End Sub
+
+    Private Sub OnInstallPluginReturn(result As InstallPluginResult)
+
+    End Sub
+    Private Sub OnInstallApkReturn(result As InstallPluginResult)
+
+    End Sub
+    Private Sub OnInstallServiceReturn(result As InstallPluginResult)
+
+    End Sub
+
+
+    Private Sub ShowInstallGuide()
+
+    End Sub
+
+    Private Sub ShowErrorMessage(strTitle As String, strMessage As String)
+
+
+    End Sub
+
+    Private Sub ShowInstallResult(result As InstallPluginResult)
+
+
+    End Sub
+
+
+    Private Sub OnInstallGuideClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub ShowUsbDebugGuide()
+    End Sub
+
+    Private Sub ShowAuthorizeGuide()
+
+    End Sub
+
+    Private Sub ShowDriverGuide()
+    End Sub
+    Private Sub ShowPluginFailed(result As InstallPluginResult)
+
+    End Sub
+    Private Sub ShowTimeout()
+
+    End Sub
+
+    Private Sub OnTimeoutClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub ShowNetworkError()
+
+    End Sub
+
+    Private Sub OnNetworkErrorClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub ShowDeviceOffline()
+
+    End Sub
+
+    Private Sub OnDeviceOfflineClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub ShowPermissionGuide()
+
+    End Sub
+
+    Private Sub ShowAccessibilityGuide()
+
+    End Sub
+
+    Private Sub ShowScreenCaptureGuide()
+
+    End Sub
+
+    Private Sub ShowRootGuide()
+
+    End Sub
+
+    Private Sub ShowNoVipTip()
+
+    End Sub
+
+    Private Sub ShowFailed(Optional code As AirErrorCode = 0)
+
+    End Sub
+
+    Private Sub HideFailed()
+    End Sub
+
+    Private Sub OnFailedLinkClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub StartTiming()
+
+    End Sub
+
+    Private Sub StopTiming()
+
+    End Sub
+
+
+    Private Function GetElapsedTime() As Long
+
+        Return 0
+    End Function
+
+    Private Sub InitToolbar()
+
+    End Sub
+
+    Private Sub RefreshToolbar()
+
+    End Sub
+
+    Private Sub InitWidgets()
+
+
+    End Sub
+
+    Private Sub RefreshWidgets()
+
+    End Sub
+
+
+    Private Sub InitTipPanel()
+
+    End Sub
+
+    Private Sub OnTipCloseClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnTipLinkClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub ShowUsbTip()
+
+    End Sub
+
+    Private Sub HideUsbTip()
+
+    End Sub
+
+    Private Sub RefreshUsbTip()
+
+
+    End Sub
+
+
+#Region "USB"
+
+    Public Sub OnUsbChanged(sender As Object, e As UsbDeviceEventArgs)
+    End Sub
+    Public Sub OnUsbStateChanged(sender As Object, e As UsbDeviceEventArgs)
+    End Sub
+
+    Public Sub btnRetryADB_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub RetryADBThread(state As Object)
+    End Sub
+
+    Private Sub RetryADB()
+
+    End Sub
+    Private Sub CheckADBThread(state As Object)
+
+    End Sub
+
+
+    Private Sub OnAndroidUsbChanged(sender As Object, e As AndroidUsbEventArgs)
+
+    End Sub
+#End Region
+    Public ReadOnly Property IsFullScreen As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+
+    Property ChangingDevice() As Boolean
+
+    Public ReadOnly Property AirMirrorControl As AirMirrorControl
+
+    Private Sub OnMirrorScreenshot(sender As Object, e As AirMirrorScreenshotArgs)
+
+    End Sub
+
+
+    Private Sub StartCheckFrame()
+
+    End Sub
+
+    Private Sub StopCheckFrame()
+
+    End Sub
+
+    Private Sub OnCheckFrameElapsed(sender As Object, e As System.Timers.ElapsedEventArgs)
+
+    End Sub
+
+
+    Private Sub StartBluetooth()
+
+    End Sub
+
+    Private Sub OnBluetoothConnected(sender As Object, e As BluetoothDevice)
+
+    End Sub
+    Private Sub ShowBluetoothTip()
+
+    End Sub
+    Private Sub HideBluetoothTip()
+
+    End Sub
+    Private Sub OnBluetoothTipClick(sender As Object, e As EventArgs)
+
+
+    End Sub
+
+    Public Sub SwitchoverFullNormal(blnFull As Boolean, Optional isSwitchDevicesInFullScreen As Boolean = False)
+
+    End Sub
+
+    Private Sub SwitchToFull()
+
+    End Sub
+
+
+    Private Sub SwitchToNormal()
+
+    End Sub
+
+    Private Sub OnMirrorSizeChanged(sender As Object, e As EventArgs)
+
+
+    End Sub
+
+    Private Sub OnMirrorClick(sender As Object, e As EventArgs)
+
+
+    End Sub
+    Private Sub OnMirrorDoubleClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMirrorMouseEnter(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMirrorMouseLeave(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMirrorGotFocus(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMirrorLostFocus(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMirrorConnected(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub OnMirrorDisconnected(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnMirrorImageReceived(sender As Object, e As Image)
+
+    End Sub
+
+    Private Sub OnControlConnected(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnControlDisconnected(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnControlClosed(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub OnInputStarted(sender As Object, e As EventArgs)
+
+
+    End Sub
+
+    Private Sub OnInputStopped(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnKeyboardShown(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnKeyboardHidden(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnControlStateChanged(sender As Object, e As AirEventArgs(Of Boolean))
+    End Sub
+
+    Private Sub OnRefreshUI(sender As Object, e As RefreshUIArgs)
+
+    End Sub
+
+    Private Sub OnInputControlClosed(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public ReadOnly Property AirInputControl As AirInputControl
+        Get
+
+        End Get
+    End Property
+    Private Sub InitInputControl()
+    End Sub
+
+#Region "画笔"
+    Private Sub OnBrushClick(sender As Object, e As EventArgs)
+    End Sub
+
+#End Region
+
+    Private Sub OnBrushClosed(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnPromptMessage(sender As Object, e As AirEventArgs(Of PromptMessageState, Integer))
+    End Sub
+
+    Private Sub ShowPrompt()
+    End Sub
+
+    Private Sub SetNormalState(blnNormal As Boolean)
+
+    End Sub
+
+    Public Sub fullScreenVNCForm_NormalClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub ShowNormal()
+
+    End Sub
+
+    Private Sub SetFullState(blnFull As Boolean)
+    End Sub
+
+    Public Sub OnMouseDownEx(sender As Object, e As MouseEventArgs)
+
+    End Sub
+
+    Private Sub SetToolbarVisible(blnVisible As Boolean)
+
+    End Sub
+
+    Private Sub ShowFull()
+
+    End Sub
+
+    Private Sub HideFull()
+
+    End Sub
+
+    Public Sub fullScreenVNCForm_FullClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub OnFullFormClosed(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnFullFormResize(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub OnImageChanged(sender As Object, e As AirEventArgs(Of System.Drawing.Image))
+
+    End Sub
+
+    Private Sub OnScreenSizeChanged(sender As Object, e As AirEventArgs(Of Size))
+    End Sub
+
+    Private Sub OnRotationChanged(sender As Object, e As AirEventArgs(Of Integer))
+
+    End Sub
+
+
+    Private Sub ResizeForm(sizeNew As Size)
+
+    End Sub
+
+    Public Sub EnableListening(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub DisableListening(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnListeningStateChanged(sender As Object, e As AirEventArgs(Of Integer))
+
+    End Sub
+
+
+    Public Sub OnListeningClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub ListeningThread(state As Object)
+
+    End Sub
+
+    Public Sub OnMicrophoneClick(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub MicrophoneThread(state As Object)
+
+    End Sub
+
+    Public Sub HomeClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Public Sub SwichIME(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub BackClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Public Sub TaskListClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub ControlCenterClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Public Sub NotificationClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub ScreenOnAndOffClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub UpClick(sender As Object, e As EventArgs)
+    End Sub
+
+    Public Sub DownClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub ShortcutKeyClick(sender As Object, e As AirShortcutKeyArgs)
+
+    End Sub
+
+    Public Sub ControlHelpClick(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub ShowChildForm(frm As Form)
+    End Sub
+
+    Public Sub StartRemoteControl(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub OnRemoteSupportTip(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnTipLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    End Sub
+#Region "tbMessageBox close"
+    Private Sub OnPermissionMessageClosed(msg As tbMessageBox)
+
+    End Sub
+
+    Private Sub OnDriverMessageClosed(msg As tbMessageBox)
+
+
+    End Sub
+
+
+    Private Sub OnRestartMessageClosed(msg As tbMessageBox)
+
+    End Sub
+
+#End Region
+    Private Sub ShowRemoteControl(Optional blnShow As Boolean = True)
+
+    End Sub
+
+    Private Sub StartRemoteSupport()
+    End Sub
+
+    Private Sub StopRemoteSupport()
+
+    End Sub
+
+    Private Sub OnRemoteSupportStatusChanged(sender As Object, e As AirEventArgs)
+    End Sub
+
+    Private Sub ShowRemoteWaiting()
+    End Sub
+
+    Private Sub ShowRemoteAccepted()
+
+    End Sub
+
+    Private Sub ShowRemoteRejected()
+    End Sub
+
+    Private Sub ShowRemoteTimeout()
+    End Sub
+
+    Private Sub ShowRemoteDisconnected()
+
+    End Sub
+
+    Private Sub HideRemoteTip()
+
+    End Sub
+
+    Private Sub OnRemoteAcceptClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnRemoteRejectClick(sender As Object, e As EventArgs)
+
+
+    End Sub
+
+    Private Sub OnRemoteCancelClick(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub OnRemoteRetryClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub OnRemoteCloseClick(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+#Region "failed button click"
+    Public Sub btnRetry_Click(sender As Object, e As EventArgs)
+
+
+    End Sub
+
+    Public Sub btnRestart_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub btnRestartComputer_Click(sender As Object, e As EventArgs)
+
+
+    End Sub
+#End Region
+
+
+    Private Sub OnHelpClick(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub OnHelpLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    End Sub
+    Public Sub btnInstallDriver_Click(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub OnDriverTimerTick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub RestartComputer()
+    End Sub
+
+    Private Sub SetControlStyle(ctl As Control)
+
+    End Sub
+
+
+    Private Sub OnSettingsLoaded(sender As Object, e As AirEventArgs)
+    End Sub
+    Private Sub OnSettingsChanged(sender As Object, e As SettingsChangedEventArgs)
+    End Sub
+
+    Private Sub ApplySettings()
+
+    End Sub
+
+    Private Sub ApplyQuality()
+
+    End Sub
+
+
+    Private Sub ApplySound()
+
+    End Sub
+
+    Private Sub StartThread(threadStart As ParameterizedThreadStart, state As Object)
+
+    End Sub
+
+
+    Private Sub QualityThread(state As Object)
+
+
+    End Sub
+
+    Public Sub ShowQuality(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Public Sub Rotate()
+
+    End Sub
+
+    Private Sub OnQualityClosed(sender As Object, e As EventArgs)
+    End Sub
+    Private Sub DoRotate()
+
+    End Sub
+    Private Sub OnRotateTimerTick(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub InstallUsbDriver(dev As UsbDevice)
+
+    End Sub
+
+    Private Sub InstallUsbDriverThread(state As Object)
+    End Sub
+
+    Private Sub OnUsbDriverInstall(sender As Object, e As UsbDriverEventArgs)
+    End Sub
+
+    Public Sub OnDoDriverDownloadInstall(e As UsbDriverEventArgs)
+    End Sub
+
+
+End Class

@@ -1,0 +1,23 @@
+Public Class tbDataGridViewButtonColumnEx
+    Inherits quameVik.Components.tbDataGridViewColumn
+    Public Overrides Function Clone() As Object
+        Dim result As Object
+        ' Assumes the base Clone returns this type. The button text settings are then copied onto
+        ' the clone.
+        Dim dataGridViewButtonColumn As tbDataGridViewButtonColumnEx = CType(MyBase.Clone(), tbDataGridViewButtonColumnEx)
+        dataGridViewButtonColumn.Text = Me.Text
+        dataGridViewButtonColumn.UseColumnTextForButtonValue = Me.UseColumnTextForButtonValue
+        result = dataGridViewButtonColumn
+        Return result
+    End Function
+
+    Public Shadows Property CellTemplate() As tbDataGridViewButtonCellEx
+        Get
+            ' Throws if the template was set through the base property to another cell type.
+            Return CType(MyBase.CellTemplate, tbDataGridViewButtonCellEx)
+        End Get
+        Set(value As tbDataGridViewButtonCellEx)
+            MyBase.CellTemplate = value
+        End Set
+    End Property
+End Class

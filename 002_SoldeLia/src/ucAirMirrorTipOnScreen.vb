@@ -1,0 +1,98 @@
+Imports quameVik.Components
+
+''' <summary>
+''' Banner over the mirrored screen. Its one label docks to the top and cuts long text with an
+''' ellipsis instead of growing.
+''' </summary>
+Public Class ucAirMirrorTipOnScreen
+    Implements IAirMirrorTip
+
+    ''' <summary>
+    ''' This is the only member that stores what is set, so it is the only one that reads back a
+    ''' caller's value.
+    ''' </summary>
+    Public Property TipLocation As [Point] Implements IAirMirrorTip.TipLocation
+    Public Property TipDock As DockStyle Implements IAirMirrorTip.TipDock
+        Get
+            ' Nothing for DockStyle is DockStyle.None, and the setter discards its value.
+            Return Nothing
+        End Get
+        Set(value As DockStyle)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' This reads True whether or not the control has been disposed.
+    ''' </summary>
+    Public ReadOnly Property IsTipDisposed As Boolean Implements IAirMirrorTip.IsTipDisposed
+        Get
+            Return True
+        End Get
+    End Property
+    Public ReadOnly Property TipText As String Implements IAirMirrorTip.TipText
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Sub BringTipToFront() Implements IAirMirrorTip.BringTipToFront
+    End Sub
+
+    ''' <summary>
+    ''' TipSize, TipWidth, TipHeight and TipCursor read back the type default (empty size, 0,
+    ''' Nothing) whatever was set.
+    ''' </summary>
+    Public Property TipSize As Size Implements IAirMirrorTip.TipSize
+        Get
+            Return Nothing
+        End Get
+        Set(value As Size)
+        End Set
+    End Property
+    Public Property TipWidth As Integer Implements IAirMirrorTip.TipWidth
+        Get
+            Return Nothing
+        End Get
+        Set(value As Integer)
+        End Set
+    End Property
+    Public Property TipHeight As Integer Implements IAirMirrorTip.TipHeight
+        Get
+            Return Nothing
+        End Get
+        Set(value As Integer)
+        End Set
+    End Property
+    Public Property TipCursor As Cursor Implements IAirMirrorTip.TipCursor
+        Get
+            Return Nothing
+        End Get
+        Set(value As Cursor)
+        End Set
+    End Property
+    ''' <summary>
+    ''' Setting this has no effect, and reading it always gives True.
+    ''' </summary>
+    Public Property TipVisible As Boolean Implements IAirMirrorTip.TipVisible
+        Get
+            Return True
+        End Get
+        Set(value As Boolean)
+        End Set
+    End Property
+    Public Sub RefreshTip() Implements IAirMirrorTip.RefreshTip
+    End Sub
+    Public Sub SetText(strText As String) Implements IAirMirrorTip.SetText
+    End Sub
+
+    Public Sub CloseTip() Implements IAirMirrorTip.CloseTip
+    End Sub
+
+    Public Event OnTipClicked As EventHandler Implements IAirMirrorTip.OnTipClicked
+    Private Sub _Hide(sender As Object, e As EventArgs)
+        If TipDock = DockStyle.Top Then
+            Visible = False
+            RaiseEvent OnTipClicked(Nothing, Nothing)
+        End If
+    End Sub
+End Class
