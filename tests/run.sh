@@ -1,0 +1,24 @@
+#!/bin/bash
+# Builds everything and runs all tests under Mono (under xvfb-run where no display is set).
+# Ends with one line: "N passed, N failed".
+set -u
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all
+dotnet build SoldeLia.sln -c Debug -v q -clp:NoSummary || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
+runner=$(ls ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe)
+run=(mono "$runner")
+[ -z "${DISPLAY:-}" ] && run=(xvfb-run -a "${run[@]}")
+"${run[@]}" tests/quameVik.Tests/bin/Debug/net48/quameVik.Tests.dll tests/SoldeLia.Tests/bin/Debug/net48/SoldeLia.Tests.dll \
+  --inprocess --noheader --result=tests/TestResult.xml > tests/last-run.log 2>&1
+rc=$?
+grep -E "^\s*(Failed|Error) :|^\s*[0-9]+\) " tests/last-run.log | head -50
+python3 - <<'PY'
+import xml.etree.ElementTree as ET, sys
+try:
+    r = ET.parse('tests/TestResult.xml').getroot()
+    print(f"{r.get('passed')} passed, {r.get("failed")} failed")
+except Exception as e:
+    print("no test result:", e); print("0 passed, 1 failed")
+PY
+[ $rc -eq 0 ] || tail -30 tests/last-run.log
+exit $rc
