@@ -26,7 +26,7 @@ namespace quameVik
             /// </summary>
             public delegate void NewWindow2EventHandler(tbWebBrowserEx sender, ref object ppDisp, ref bool Cancel, uint dwFlags, string bstrUrlContext, string bstrUrl);
             public delegate void NewWindow3EventHandler(tbWebBrowserEx sender, object pDisp, ref bool Cancel, ref object dwFlags, ref object bstrUrlContext, ref object bstrUrl);
-            public delegate void NewMessageEventHandler(object src, NewMessageEventArgs arg);
+            public delegate void NewMessageEventHandler(object src, string message);
             public delegate void BeforeNavigate2EventHandler(tbWebBrowserEx sender, object pDisp, ref object URL, ref object Flags, ref object TargetFrameName, ref object PostData, ref object Headers, ref bool Cancel);
 
             public event WebBrowserNavigateErrorEventHandler NavigateError;
@@ -100,6 +100,19 @@ namespace quameVik
             }
 
             /// <summary>
+            /// Calls a script function of the loaded page with the given arguments and returns
+            /// its result; null while no document is loaded.
+            /// </summary>
+            public object InvokeScript(string scriptName, params object[] args)
+            {
+                if (this.Document == null)
+                {
+                    return null;
+                }
+                return this.Document.InvokeScript(scriptName, args);
+            }
+
+            /// <summary>
             /// The base sink is created first so the ActiveX instance exists before the connection
             /// point is attached.
             /// </summary>
@@ -123,6 +136,32 @@ namespace quameVik
                     cookie = null;
                 }
                 base.DetachSink();
+            }
+
+            /// <summary>
+            /// Called before BeforeNavigate2 is raised; derived browsers may set Cancel.
+            /// </summary>
+            protected virtual void OnBeforeNavigate2(tbWebBrowserEx sender, object pDisp, ref object URL, ref object Flags, ref object TargetFrameName, ref object PostData, ref object Headers, ref bool Cancel)
+            {
+            }
+
+            /// <summary>
+            /// Raises NewWindow2 for a page that wants to open a new window.
+            /// </summary>
+            protected virtual void OnNewWindow2(tbWebBrowserEx sender, ref object ppDisp, ref bool Cancel, uint dwFlags, string bstrUrlContext, string bstrUrl)
+            {
+                if (this.NewWindow2 != null)
+                {
+                    this.NewWindow2(sender, ref ppDisp, ref Cancel, dwFlags, bstrUrlContext, bstrUrl);
+                }
+            }
+
+            /// <summary>
+            /// Called for every navigation after the BeforeNavigate2 handlers; derived browsers
+            /// may inspect the URL and cancel the navigation.
+            /// </summary>
+            protected virtual void ProcessNavigateUrl(ref object URL, ref bool Cancel)
+            {
             }
 
             protected virtual void OnNavigateError(WebBrowserNavigateErrorEventArgs e)

@@ -24,10 +24,10 @@ Public Class AirAudioPlayer
     ''' </summary>
     Shared Sub New()
         _MediaPlayer = New Media.SoundPlayer
-        _StartTransfile.Write(My.Resources.start, 0, My.Resources.start.Length)
-        _EndTransfile.Write(My.Resources.[end], 0, My.Resources.[end].Length)
-        _Message.Write(My.Resources.message, 0, My.Resources.message.Length)
-        _Call.Write(My.Resources.[call], 0, My.Resources.[call].Length)
+        _StartTransfile.Write(My.Resources.audio_transfer_start, 0, My.Resources.audio_transfer_start.Length)
+        _EndTransfile.Write(My.Resources.audio_transfer_end, 0, My.Resources.audio_transfer_end.Length)
+        _Message.Write(My.Resources.audio_message, 0, My.Resources.audio_message.Length)
+        _Call.Write(My.Resources.audio_incoming_call, 0, My.Resources.audio_incoming_call.Length)
 
     End Sub
     Shared Sub PlayStartTransfile()

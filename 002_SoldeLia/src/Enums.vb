@@ -27,6 +27,9 @@ Public Enum AirAddFriendType
     RemoveFriend = 2
     VerifyFriend = 3
     InviteFriend = 4
+    ADD_FRIENDS_ACCOUNT = 5
+    ADD_FRIENDS_INVITE = 6
+    ADD_FRIENDS_SEARCH = 7
 End Enum
 
 Public Enum AirDataGridViewRowFocusType
@@ -71,6 +74,7 @@ Public Enum AirKnockOutType
     UNBIND_PC = 3
     JWT_TOKEN_FAILED = 4
     FORBIDDED = 5
+    LoginConflict = 6
 End Enum
 
 Public Enum AirMirrorHintButtonBg
@@ -86,6 +90,14 @@ Public Enum AirTabControlButtonType
     AirIME = 4
     AirMirror = 5
     FileManagment = 6
+    Books = 7
+    Chat = 8
+    ICloud = 9
+    Music = 10
+    Photos = 11
+    Ringtones = 12
+    Videos = 13
+    Videos1 = 14
 End Enum
 
 ''' <summary>
@@ -248,6 +260,13 @@ Public Enum EmojiGroupType
     Activity = 5
     TravelAndPlaces = 6
     ObjectsSymbols = 7
+    Food = 8
+    Lantern = 9
+    Norm = 10
+    Person = 11
+    Snow = 12
+    Sport = 13
+    Sun = 14
 End Enum
 
 Public Enum ExportType
@@ -302,6 +321,9 @@ Public Enum ImeMirrorSelectType
     None = 0
     AirIME = 1
     AirMirror = 2
+    Camera = 3
+    Ime = 4
+    ScreenShot = 5
 End Enum
 
 Public Enum ImportType
@@ -384,6 +406,12 @@ Public Enum ModuleType
     SendByEmail = 8
     VDS = 9
     Camera = 10
+    Alerts = 11
+    Message = 12
+    Mirror = 13
+    Network = 14
+    Screencast = 15
+    TV = 16
 End Enum
 
 Public Enum NeighborInfoType
@@ -512,6 +540,8 @@ End Enum
 Public Enum SettingType
     None = 0
     AirPlay = 1
+    BlueTooth = 2
+    BrushSetting = 3
 End Enum
 
 Public Enum SortType
@@ -538,6 +568,7 @@ Public Enum ThirdPartyType
     facebook = 0
     google = 1
     twitter = 2
+    WX = 3
 End Enum
 
 ''' <summary>
@@ -609,6 +640,8 @@ Public Enum USBConnectState
     Offline = 11
     Unauthorized = 12
     NoDevice = 13
+    ConnectState = 14
+    Device = 15
 End Enum
 
 ''' <summary>
@@ -624,6 +657,9 @@ Public Enum USBWebState
     ConnectFailed = -2
     InstallDriverFailed = -3
     NoAirDroidBiz = -4
+    Apk_Version_Low = 5
+    Connect_No_Support = 6
+    NEW_Connect_Support = 7
 End Enum
 
 Public Enum UninstallState
@@ -679,6 +715,7 @@ Public Enum frmToNewestType
     AirIME = 2
     AirCloud = 3
     VideoBackup = 4
+    VersionNot = 5
 End Enum
 
 Public Enum tbMessageBoxIcon
@@ -701,4 +738,6 @@ Public Enum ucViewType
     SourceSize = 1
     ZoomInOrOut = 2
     Disconnected = 3
+    TcpServer = 4
+    VNC = 5
 End Enum

@@ -44,4 +44,5 @@ Public Interface IApplication
     Function GetClickedItemName() As String
     Sub GotoSettings()
     Sub ExitApp()
+    Sub GotoAirMirror(device As quameVik.Android.AirDevice)
 End Interface

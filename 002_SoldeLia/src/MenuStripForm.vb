@@ -4,5 +4,8 @@
 Public Class MenuStripForm
     Inherits ToolStrip
 
+    Public Sub New()
+        MyBase.New()
+    End Sub
 
 End Class

@@ -4,7 +4,7 @@ Partial Public Class frmAbout
 
     Private mMouseDownPoint As Point
 
-    Public Sub New(ByVal app As IApplication)
+    Public Sub New(ByVal app As quameVik.Components.IApplication)
     End Sub
 
     ''' <summary>
@@ -34,7 +34,7 @@ Partial Public Class frmAbout
     ''' This is shared so a caller can open the window from an IApplication alone, without
     ''' holding a form instance.
     ''' </summary>
-    Public Shared Sub ShowAbout(ByVal mApplication As IApplication)
+    Public Shared Sub ShowAbout(ByVal mApplication As quameVik.Components.IApplication)
     End Sub
 
     ''' <summary>

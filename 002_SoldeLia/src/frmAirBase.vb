@@ -7,10 +7,10 @@ Imports quameVik.Android
 Public Class frmAirBase
     Inherits quameVik.Components.tbBaseGuiForm
 
-    Public mApplication As IApplication
+    Public mApplication As quameVik.Components.IApplication
     Private _Selected As Boolean
 
-    Public Sub New(ByVal app As IApplication)
+    Public Sub New(ByVal app As quameVik.Components.IApplication)
         mApplication = app
     End Sub
 

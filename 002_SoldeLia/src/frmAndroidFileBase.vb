@@ -5,7 +5,7 @@ Imports quameVik.Components
 Imports quameVik.CoreFoundation
 Imports quameVik.Device.Music
 
-Partial Class frmAndroidFileBase
+Partial Public Class frmAndroidFileBase
     Inherits frmAirBase
 
     Protected mDataObject As DataObject
@@ -67,7 +67,7 @@ Partial Class frmAndroidFileBase
     Public Sub New()
     End Sub
 
-    Public Sub New(application As IApplication, device As AirDevice)
+    Public Sub New(application As quameVik.Components.IApplication, device As AirDevice)
     End Sub
 
     ''' <summary>

@@ -27,7 +27,7 @@ Partial Public Class frmAndroidPlistEdit
     ''' </summary>
     Private Shared mdicOpenedFiles As Dictionary(Of String, frmAndroidPlistEdit) = New Dictionary(Of String, frmAndroidPlistEdit)()
 
-    Public Overloads Shared Sub Show(ByVal app As IApplication, parien As Object, ByVal strFileOniPhone As String, ByVal _iPhone As AirDevice,
+    Public Overloads Shared Sub Show(ByVal app As quameVik.Components.IApplication, parien As Object, ByVal strFileOniPhone As String, ByVal _iPhone As AirDevice,
                            parent As FrmAndroidFileBase, item As ListViewItem,
                            deleteHandler As Action(Of ListViewItem),
                            Optional strFileOnPC As String = "")
@@ -101,7 +101,7 @@ Err_GetColIndex:
     Public Event OnDeleteSuccess As Action(Of ListViewItem)
 
 
-    Public Sub New(app As IApplication, parent As FrmAndroidFileBase, item As ListViewItem)
+    Public Sub New(app As quameVik.Components.IApplication, parent As FrmAndroidFileBase, item As ListViewItem)
 
         ' 此调用是设计器所必需的。
         InitializeComponent()
@@ -113,7 +113,7 @@ Err_GetColIndex:
 
     End Sub
     Private FileItem As ListViewItem
-    Private m_app As IApplication
+    Private m_app As quameVik.Components.IApplication
     Private m_parent As FrmAndroidFileBase
 
     Private Sub ShowLoading()

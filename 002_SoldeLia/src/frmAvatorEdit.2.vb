@@ -14,12 +14,15 @@ Partial Public Class frmAvatorEdit : Inherits frmPngBase
 
     Private ReadOnly Property mUser() As quameVik.Android.AirUser
 
+    Private mApplication As quameVik.Components.IApplication
+
 #End Region
 
-    Public Sub New(ByVal mApplication As IApplication, ByVal strOriginAvatorPath As String)
+    Public Sub New(ByVal mApplication As quameVik.Components.IApplication, ByVal strOriginAvatorPath As String)
         MyBase.New()
 
         Me.InitializeComponent()
+        Me.mApplication = mApplication
         Me.wbAvator = New quameVik.Components.tbWebBrowserEx()
         Me.InitWebBrowser(Me.wbAvator)
         Me.pnlContainer.Controls.Add(Me.wbAvator)

@@ -1,17 +1,4 @@
-Public Class frmBindingDevice
-
-
-    Private Sub btnBinding_Click(sender As Object, e As EventArgs) Handles btnBinding.Click
-
-    End Sub
-
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Me.Close()
-    End Sub
-
-    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
-        Me.Close()
-    End Sub
+Partial Public Class frmBindingDevice
 
 #Region "拖动事件"
     Private Sub InitMouseMove()

@@ -2,7 +2,7 @@
 ''' Asks whether to bind a device. OK means bind, Cancel comes from "Not now", and No comes from the
 ''' title-bar close button.
 ''' </summary>
-Public Class frmBindingDevice
+Partial Public Class frmBindingDevice
 
     Sub New()
         ' 此调用是设计器所必需的。

@@ -1,5 +1,6 @@
 Partial Public Class frmColorAndWidthSetting
     Inherits SoldeLia.frmPngBase
+    Public Event SettingChanged As EventHandler
 
     ''' <summary>
     ''' One dialog is shared by every instance of this form, so it is seeded from this form's custom

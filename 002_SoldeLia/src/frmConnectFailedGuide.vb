@@ -6,7 +6,7 @@ Public Class frmConnectFailedGuide
     Private _moduleType As ModuleType
     Public Event OnRetry As EventHandler
 
-    Public Sub New(application As IApplication, moduleType As ModuleType)
+    Public Sub New(application As quameVik.Components.IApplication, moduleType As ModuleType)
         MyBase.New(application)
         InitializeComponent()
         _moduleType = moduleType

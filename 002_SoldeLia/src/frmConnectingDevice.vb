@@ -40,7 +40,7 @@ Partial Public Class frmConnectingDevice
     ''' The handle is created last, after controls and application are set, because it receives this
     ''' form.
     ''' </summary>
-    Public Sub New(ByVal application As IApplication, ByVal device As AirDevice, Optional ByVal blnShowCancel As Boolean = False)
+    Public Sub New(ByVal application As quameVik.Components.IApplication, ByVal device As AirDevice, Optional ByVal blnShowCancel As Boolean = False)
 
         ' 此调用是设计器所必需的。
         InitializeComponent()

@@ -7,7 +7,7 @@ Public Class frmCrossre
 
     Dim WithEvents CountElapsed As Timers.Timer
 
-    Public Sub New(app As IApplication)
+    Public Sub New(app As quameVik.Components.IApplication)
         MyBase.New
         InitializeComponent()
     End Sub

@@ -109,14 +109,14 @@ Public Class frmDeviceSelectButton : Inherits tbBaseGuiForm
     ''' <remarks></remarks>
     Protected Overrides Sub SetInterface()
 
-        Me.btnShowAllDevice.Image = ResourceSharp240.ic_device_select_arrow_down_base_white_30x30_down
-        Me.btnRemove.Image = ResourceSharp240.remove_menu_a13x13_base_dark
+        Me.btnShowAllDevice.Image = My.Resources.ResourceSharp240.ic_device_select_arrow_down_base_white_30x30_down
+        Me.btnRemove.Image = My.Resources.ResourceSharp240.remove_menu_a13x13_base_dark
 
         ' Pic is set on top of Image only in DragDropButton mode.
         If Settings.GUIMode = EnumGUIMode.DragDropButton Then
-            Me.btnShowDeviceSelectCMS.Pic = ResourceSharp240.ic_device_select_phone_amlogic_30x30_base_white
+            Me.btnShowDeviceSelectCMS.Pic = My.Resources.ResourceSharp240.ic_device_select_phone_amlogic_30x30_base_white
             Me.btnShowAllDevice.Pic = ResourceSharp230.Menu_BottomArrow
-            Me.btnRemove.Pic = ResourceSharp240.ic_device_select__remove_a26x26_base_white
+            Me.btnRemove.Pic = My.Resources.ResourceSharp240.ic_device_select__remove_a26x26_base_white
         End If
 
     End Sub

@@ -6,13 +6,13 @@ Public Class frmFileExist
     Inherits tbBaseGuiForm
     Private mOperate As DialogResult
     Private mblnUnPrompt As Boolean = True
-    Private mApplication As IApplication
+    Private mApplication As quameVik.Components.IApplication
     Private mblnHandled As Boolean = False
     ''' <summary>
     ''' When overwriting is not allowed, the replace button is hidden and every remaining button
     ''' moves up into the slot of the button below it.
     ''' </summary>
-    Public Sub New(app As IApplication, ByVal blnCanShowOverwirte As Boolean)
+    Public Sub New(app As quameVik.Components.IApplication, ByVal blnCanShowOverwirte As Boolean)
         mApplication = app
         InitializeComponent()
         If Not blnCanShowOverwirte Then

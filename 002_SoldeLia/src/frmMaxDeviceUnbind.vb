@@ -10,7 +10,7 @@ Public Class frmMaxDeviceUnbind
     Private done As Boolean
     Private errInfo As String
 
-    Public Sub New(ByVal mApplication As IApplication)
+    Public Sub New(ByVal mApplication As quameVik.Components.IApplication)
         MyBase.New()
         Me.FormMode = SoldeLiaType.Screening
         InitializeComponent()
@@ -71,7 +71,7 @@ Public Class frmMaxDeviceUnbind
     ''' 显示未开启通知的指导页面
     ''' </summary>
     ''' <remarks></remarks>
-    Public Shared Sub ShowOpenNotyGuidance(ByVal mApplication As IApplication, ByVal dev As AirDevice)
+    Public Shared Sub ShowOpenNotyGuidance(ByVal mApplication As quameVik.Components.IApplication, ByVal dev As AirDevice)
     End Sub
 
     Private Sub OnDgvSelectedChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

@@ -1,4 +1,4 @@
-Public Class frmMessageBox
+Partial Public Class frmMessageBox
 
     ''' <summary>
     ''' Callers tell the two buttons apart by Cancel versus Abort, so keep these results distinct.

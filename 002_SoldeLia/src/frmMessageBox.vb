@@ -4,7 +4,7 @@ Imports quameVik.Components
 ''' <summary>
 ''' Borderless message dialog with a custom title bar holding minimize and close buttons.
 ''' </summary>
-Public Class frmMessageBox
+Partial Public Class frmMessageBox
     Inherits SoldeLia.frmPngBase
 
     Public Sub New()
@@ -26,10 +26,6 @@ Public Class frmMessageBox
     End Sub
 
     Private Sub btnNO_Click(sender As Object, e As EventArgs)
-        DialogResult = DialogResult.Cancel
-    End Sub
-
-    Private Sub btnClose_Click(sender As Object, e As EventArgs)
         DialogResult = DialogResult.Cancel
     End Sub
 

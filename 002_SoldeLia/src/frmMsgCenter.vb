@@ -58,7 +58,7 @@ Public Class frmMsgCenter
     ''' <summary>
     ''' Always Nothing here, so text lookups through Language need a null check.
     ''' </summary>
-    Public ReadOnly Property Language As LanguageInterface
+    Public ReadOnly Property Language As LanguageInterface Implements IApplication.Language
         Get
             Return Nothing
         End Get
@@ -106,21 +106,21 @@ Public Class frmMsgCenter
     ''' <summary>
     ''' Always Nothing. Code that reads the clicked item must handle the absent case.
     ''' </summary>
-    Function GetClickedItem() As tbRadioButton
+    Function GetClickedItem() As tbRadioButton Implements IApplication.GetClickedItem
         Return Nothing
     End Function
 
     ''' <summary>
     ''' Always an empty string, matching GetClickedItem returning Nothing.
     ''' </summary>
-    Function GetClickedItemName() As String
+    Function GetClickedItemName() As String Implements IApplication.GetClickedItemName
         Return ""
     End Function
 #End Region
 
 #Region "Control Event Handler"
 
-    Sub GotoSettings()
+    Sub GotoSettings() Implements IApplication.GotoSettings
 
     End Sub
 
@@ -168,7 +168,7 @@ Public Class frmMsgCenter
     Sub GotoAirMirror(device As AirDevice) Implements IApplication.GotoAirMirror
 
     End Sub
-    Sub ExitApp()
+    Sub ExitApp() Implements IApplication.ExitApp
 
     End Sub
     ''' <summary>

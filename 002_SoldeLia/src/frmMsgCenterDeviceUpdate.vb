@@ -11,7 +11,7 @@ Public Class frmMsgCenterDeviceUpdate
 
     End Sub
 
-    Sub New(application As IApplication)
+    Sub New(application As quameVik.Components.IApplication)
 
         InitializeComponent()
 

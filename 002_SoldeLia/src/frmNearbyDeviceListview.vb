@@ -72,6 +72,8 @@ Public Class frmNearbyDeviceListview
         mTip.Visible = False
     End Sub
 
+    Private _isshown As Boolean
+
     Public Sub ShowMe()
         _isshown = False
     End Sub

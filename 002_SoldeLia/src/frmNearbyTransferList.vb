@@ -38,7 +38,7 @@ Public Class frmNearbyTransferList
 
 #End Region
 
-    Private mApp As IApplication
+    Private mApp As quameVik.Components.IApplication
 
     Public Event OnCancel As EventHandler(Of quameVik.CoreFoundation.DataTransferEventArgs)
 
@@ -559,11 +559,11 @@ Public Class frmNearbyTransferList
 
 #Region "属性"
 
-    Public Property mApplication As IApplication
+    Public Property mApplication As quameVik.Components.IApplication
         Get
             Return Me.mApp
         End Get
-        Set(ByVal value As IApplication)
+        Set(ByVal value As quameVik.Components.IApplication)
             Me.mApp = value
         End Set
     End Property

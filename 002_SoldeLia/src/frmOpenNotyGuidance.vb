@@ -4,10 +4,10 @@ Imports quameVik.Android.AirDevice
 Public Class frmOpenNotyGuidance
     Private Shared mForm1 As frmOpenNotyGuidance = Nothing
 
-    Dim m_apps As IApplication
+    Dim m_apps As quameVik.Components.IApplication
     Dim m_dev As quameVik.Android.AirDevice
 
-    Public Sub New(mApplication As IApplication, dev As quameVik.Android.AirDevice)
+    Public Sub New(mApplication As quameVik.Components.IApplication, dev As quameVik.Android.AirDevice)
 
         ' 此调用是设计器所必需的。
         InitializeComponent()
@@ -56,7 +56,7 @@ Public Class frmOpenNotyGuidance
     ''' <summary>
     ''' Every call builds a separate dialog; nothing limits this to one instance.
     ''' </summary>
-    Public Shared Sub ShowOpenNotyGuidance(mApplication As IApplication, dev As quameVik.Android.AirDevice)
+    Public Shared Sub ShowOpenNotyGuidance(mApplication As quameVik.Components.IApplication, dev As quameVik.Android.AirDevice)
         Dim mFormOpennotyGuidance = New frmOpenNotyGuidance(mApplication, dev)
 
         ' Without a current main form, the dialog's lifetime is not tied to any parent.

@@ -10,14 +10,9 @@ Imports System.Web
 Imports System.IO
 Imports CefSharp.WinForms
 
-Public Class frmPCSource
+Partial Public Class frmPCSource
     Inherits frmPngBase
 #Region "Properties"
-    ''' <summary>
-    ''' Shared by every frmPCSource in the process, so entries outlive any single window; the
-    ''' dictionary holds at most one form per String key.
-    ''' </summary>
-    Private Shared mShownForms As New Dictionary(Of String, frmPCSource)
     Private Shared mInstance As frmPCSource = Nothing
     ''' <summary>
     ''' Shared, so every instance that locks on it contends for the same monitor.
@@ -44,7 +39,6 @@ Public Class frmPCSource
 
 #Region "Events"
     Public Event OnShowDeviceInfo(sender As Object, e As skItemInfo)
-    Public Event OnHideDeviceInfo(sender As Object, e As EventArgs)
     Public Event OnCasting As EventHandler(Of AirEventArgs(Of Boolean))
 #End Region
 

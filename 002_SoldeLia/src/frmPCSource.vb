@@ -33,7 +33,7 @@ Partial Public Class frmPCSource
     ''' The lookup key is the full type name, e.g. "SoldeLia.frmPCSource", so there is at most one
     ''' entry per form type. The app argument plays no part in the lookup.
     ''' </summary>
-    Public Shared Function GetInstance(ByVal app As IApplication) As frmPCSource
+    Public Shared Function GetInstance(ByVal app As quameVik.Components.IApplication) As frmPCSource
         Dim formName As String = GetType(frmPCSource).ToString
         ' Returns Nothing when no form is registered under the key, so callers must check before
         ' use.
@@ -44,11 +44,10 @@ Partial Public Class frmPCSource
         End If
     End Function
 
-    Public Event OnShowDeviceInfo(sender As Object, e As ShowDeviceInfoEventArgs)
     Public Event OnHideDeviceInfo(sender As Object, e As EventArgs)
     Public Event OnCastingScreen(sender As Object, e As CastingScreenEventArgs)
 
-    Public Sub New(ByVal app As IApplication)
+    Public Sub New(ByVal app As quameVik.Components.IApplication)
         MyBase.New()
         InitializeComponent()
         RegisterResize()

@@ -6,7 +6,7 @@ Imports System.Web
 Public Class frmPCSourceFrame
     Inherits tbBaseGuiForm
 
-    Private mApplication As IApplication
+    Private mApplication As quameVik.Components.IApplication
     Private mLanguage As LanguageInterface
     Private Shared mInstance As frmPCSourceFrame = Nothing
     Private Shared ReadOnly mLockHelper As New Object

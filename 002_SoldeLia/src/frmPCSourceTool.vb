@@ -10,7 +10,7 @@ Public Class frmPCSourceTool
     Inherits tbBaseGuiForm
 
 #Region "消息定义"
-    Private moApplication As IApplication
+    Private moApplication As quameVik.Components.IApplication
     Public Event OnMICClick As EventHandler
     Public Event OnVoiceClick As EventHandler
     Public Event OnStopScreen As EventHandler

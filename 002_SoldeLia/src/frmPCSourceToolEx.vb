@@ -12,7 +12,7 @@ Imports System.Windows.Forms
 Public Class frmPCSourceToolEx
     Inherits tbBaseGuiForm
 
-    Private _app As quameVik.Android.IApplication
+    Private _app As quameVik.Components.IApplication
     Private _TextLang As quameVik.CoreFoundation.LanguageInterface
     Dim _flag As Object
     Dim _screenRotation As Integer

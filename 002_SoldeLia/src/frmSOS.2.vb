@@ -158,7 +158,7 @@ Partial Public Class frmSOS
     ''' InitializeComponent must run first, because the rest of the constructor touches the
     ''' designer's controls and registers this form in the shared registry.
     ''' </summary>
-    Public Sub New(app As IApplication, Optional blnRefreshShareCode As Boolean = False)
+    Public Sub New(app As quameVik.Components.IApplication, Optional blnRefreshShareCode As Boolean = False)
         ' This call is required by the Windows Form Designer.
         MyBase.New()
         InitializeComponent()

@@ -18,31 +18,21 @@ Partial Public Class frmSOS
     ''' </summary>
     Private Shared mDefaultSize As New Size(430, 660)
     Private Shared mCode As String = String.Empty
+    Private Shared mRemoteDevices As Dictionary(Of String, String)
+    Private Shared mTotalFormCount As Integer
+    Private Shared mDevice As Object = Nothing
+    Private mblnManualResize As Boolean = False
+    Private mPad As Integer
+    Private mCaptionHeight As Integer
+    Friend WithEvents pnlTop As New quameVik.Components.tbPanel()
+    Friend WithEvents lblTitle As New quameVik.Components.tbLabel()
 
     Public Event OnShowDeviceInfo As EventHandler
     Public Event OnHideDeviceInfo As EventHandler
 
-    ''' <summary>
-    ''' As a read-only auto-property, it can be assigned only inside the constructor.
-    ''' </summary>
-    Public ReadOnly Property USBDevices() As Dictionary(Of String, AirDevice)
-
-    Public ReadOnly Property USBButtons() As List(Of skButton)
-
-    Public ReadOnly Property Device() As AirDevice
-
-    Public Sub New(app As IApplication, Optional blnRefreshShareCode As Boolean = False)
-        MyBase.New()
-        ' Runs after the base constructor so the base form exists before the designer adds its
-        ' controls.
-        Me.InitializeComponent()
-    End Sub
 
 #Region "多窗口"
 
-    Public Sub SetUSBDevice(devices As List(Of AirDevice))
-
-    End Sub
 
 #End Region
 
@@ -50,34 +40,11 @@ Partial Public Class frmSOS
 
 #Region "普通窗口"
 
-    Public Overloads Shared Sub CloseAll() : End Sub
-    Public Overloads Shared Sub HideAll() : End Sub
-    Public Overloads Shared Sub CloseRemote() : End Sub
-    Public Overloads Shared Function HasForm(strShareCode As String) As Boolean
-        ' Nothing converted to Boolean is False, so this returns False.
-        Return Nothing : End Function
-    Public Overloads Shared Function HasAirPlayForm() As Boolean
-        Return Nothing : End Function
-    Public Overloads Shared Function HasIOSForm() As Boolean
-        Return Nothing : End Function
-    Public Overloads Shared Function HasUSBForm(blnIsAndroid As Boolean) As Boolean
-        Return Nothing : End Function
-    Public Overloads Shared Function HasSameDeviceForm(strDeviceID As String) As frmSOS
-        Return Nothing : End Function
-    Public Overloads Shared Sub CloseAllAirPlay() : End Sub
-    Public Overloads Shared Function HasTopMoseForm() As Boolean
-        Return Nothing : End Function
-    Public Overloads Shared Function GetOneOpenedForm() As frmSOS
-        Return Nothing : End Function
 
 #End Region
 
 #End Region
 
     Public Sub UpdateTitle() : End Sub
-    Public Sub ShowSupport(dev As AirDevice) : End Sub
-    Public Sub GetDevice() : End Sub
-    Public Sub SendControlLog(code As AirErrorCode, lngUseTime As Long) : End Sub
-    Public Sub btnTopMost_Click(sender As Object, e As EventArgs) : End Sub
 
 End Class

@@ -24,6 +24,7 @@ Partial Public Class frmSOSWebPage
     ''' </summary>
     Private WithEvents wbFeedback As selbeLia.WinForms.BrowserTabUserControl
     Public ShareCode As String
+    Private m_TabIndex As Integer
     Public Sub New(ByVal strUrl As String)
         MyBase.New()
         ' Set before InitializeComponent, so the value is already -1 while the designer code runs.
@@ -31,7 +32,7 @@ Partial Public Class frmSOSWebPage
         InitializeComponent()
 
     End Sub
-    Private m_App As IApplication
+    Private m_App As quameVik.Components.IApplication
     Private m_Language As quameVik.CoreFoundation.LanguageInterface
     Private m_bInstallJava As Boolean
     Private m_HasReadyCanCloseBrowser As Boolean

@@ -22,7 +22,7 @@ Public Class frmSite
         End Get
     End Property
 
-    Sub New(ByVal mApplication As IApplication, ByVal strUrl As String)
+    Sub New(ByVal mApplication As quameVik.Components.IApplication, ByVal strUrl As String)
         MyBase.New()
 
         Me.InitializeComponent()

@@ -244,6 +244,10 @@ Public Class frmUSBDevice
         Me.OnRefreshConnectState()
     End Sub
 
+    Private m_DragCusorPoint As Point
+    Private m_DragFormPoint As Point
+    Private isMouseDown As Boolean
+
     Private Sub frmFloatingForm_MouseDown(sender As Object, e As MouseEventArgs)
         If e.Button = MouseButtons.Left Then
             ' Cursor and window positions at the press are the reference for the drag.

@@ -17,6 +17,9 @@ Partial Public Class frmUSBDeviceControl
         InitializeComponent()
         If device IsNot Nothing Then
             mAssignedDevice = device
+            SharedCore.EventUsbChanged.Add(device.User.ClientId, AddressOf OnUsbChanged)
+
+            SharedCore.EventAndroidNeedEnableUsbDebug.Add(device.User.ClientId, AddressOf OnAndroidDeviceNeedEnableUsbDebug)
         End If
     End Sub
 
@@ -91,7 +94,7 @@ Partial Public Class frmUSBDeviceControl
     ''' Shared, so it can be raised without an instance.
     ''' </summary>
     Public Shared Sub RefreshConnectState()
-        RaiseEvent OnRefreshConnectState()
+        RaiseEvent OnRefreshConnectState(Nothing, EventArgs.Empty)
     End Sub
 
     Public Sub AddDevice(ByVal dev As quameVik.Android.UsbDevice, ByVal device As AirDevice)

@@ -6,7 +6,7 @@ Imports quameVik.CoreFoundation
 ''' Form for USB-connected devices. Its handlers are registered under the client id of the device's
 ''' user.
 ''' </summary>
-Public Class frmUSBDeviceControl
+Partial Public Class frmUSBDeviceControl
     Inherits SoldeLia.frmPngBase
 
 #Region "------- Delegates ------"
@@ -28,13 +28,6 @@ Public Class frmUSBDeviceControl
 
     Public Shared Event AllDeviceConnectEnd As EventHandler
     Public Shared Event OnRefreshConnectState(ByVal sender As Object, ByVal e As EventArgs)
-    Public Sub New(ByVal device As AirDevice)
-        InitializeComponent()
-        ' device.User must not be Nothing, because its ClientId is the registration key.
-        SharedCore.EventUsbChanged.Add(device.User.ClientId, AddressOf OnUsbChanged)
-
-        SharedCore.EventAndroidNeedEnableUsbDebug.Add(device.User.ClientId, AddressOf OnAndroidDeviceNeedEnableUsbDebug)
-    End Sub
 
 #End Region
 
@@ -42,33 +35,8 @@ Public Class frmUSBDeviceControl
 
 #Region "- initialize"
 
-    Protected Overrides Sub InitControls()
-        SetFormSize(500, 299)
-    End Sub
-
-    Protected Overrides Sub SetInterface()
-        MyBase.SetInterface()
-    End Sub
-
 #End Region
 
-    Public Sub OnUsbChanged(sender As Object, e As UsbDeviceEventArgs)
-        ' Invoke blocks the raising thread until the handler has finished on the UI thread, and it
-        ' needs the form's handle to exist.
-        Me.Invoke(
-                Sub()
-                    OnUsbChangedInvoke(sender, e)
-                End Sub
-        )
-    End Sub
-
-    Public Sub OnUsbChangedInvoke(sender As Object, e As UsbDeviceEventArgs)
-
-    End Sub
-
-    Public Sub OnUsbStateChanged(sender As Object, e As UsbDeviceEventArgs)
-
-    End Sub
 
 
 
@@ -82,35 +50,6 @@ Public Class frmUSBDeviceControl
 
     End Sub
 
-    Public Sub OnAndroidDeviceNeedEnableUsbDebug(ByVal sender As Object, ByVal e As AndroidUsbEventArgs)
-
-    End Sub
-
-    Public Shared Sub RefreshConnectState()
-
-    End Sub
-
-    Public Sub AddDevice(dev As UsbDevice, ByVal device As AirDevice)
-        ' Defaults to a device that is not connecting and is not forced in.
-        AddDevice(dev, False, False, device)
-    End Sub
-
-    Public Sub AddDevice(ByVal dev As UsbDevice, ByVal blnIsConnecting As Boolean, ByVal blnMustAdd As Boolean, ByVal device As AirDevice)
-
-
-    End Sub
-
-
-    Public Sub RemoveDevice(ByVal dev As UsbDevice)
-
-
-
-    End Sub
-
-    Public Sub RemoveDevice(ByVal strDeviceID As String)
-
-
-    End Sub
 
 
 
@@ -139,14 +78,7 @@ Public Class frmUSBDeviceControl
         e.Hander = "Handled"
     End Sub
 
-    Public Sub ShowProgress(ByVal args As UsbDriverEventArgs)
-
-    End Sub
 #End Region
-
-    Public Shared Sub ClearAllWindow()
-
-    End Sub
 
 
 End Class

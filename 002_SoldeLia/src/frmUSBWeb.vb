@@ -15,7 +15,7 @@ Imports selbeLia.WinForms
 Public Class frmUSBWeb
     Inherits tbBaseGuiForm
 
-    Private mApplication As IApplication
+    Private mApplication As quameVik.Components.IApplication
     Private mLanguage As LanguageInterface
     Private mblnReCallScript As Boolean = False
     Private mblnDeviceHadConnected As Boolean = False

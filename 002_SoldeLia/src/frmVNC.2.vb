@@ -31,7 +31,7 @@ Partial Public Class frmVNC
         ' An audio call is placed only when enabling. Disabling only turns audio off on the
         ' socket.
         If blnEnable Then
-            m_Socket.audio.AudioCall(AirAudioType.Webrtc, m_CurrentDevice)
+            m_Socket.audio.AudioCall(AirAudioType.Webrtc, mDevice)
         End If
         UpdateActionMenu(New AirToolBarItemButtonStatusChangedEventArgs(AirToolBarItem.Microphone, blnEnable, False))
     End Sub
@@ -116,10 +116,6 @@ Partial Public Class frmVNC
             Dim tabItm As TabControlButtonItem = CType(itm, TabControlButtonItem)
             tabItm.HightLightShortcutButton(e.ShortcutKeyId)
         End If
-    End Sub
-
-    Public Sub ControlHelpClick(sender As Object, e As EventArgs)
-
     End Sub
 
 #End Region
@@ -235,13 +231,13 @@ Partial Public Class frmVNC
             Dim miraConnected As DeviceViewModel = TryCast(mira, MiraDeviceViewModel).ConnectedMira
             ' Return unless the connected Mira exists and is the same object as the current
             ' device's ConnectedMira.
-            If Not (miraConnected IsNot Nothing AndAlso miraConnected Is Me.m_CurrentDevice.ConnectedMira) Then
+            If Not (miraConnected IsNot Nothing AndAlso miraConnected Is Me.mDevice.ConnectedMira) Then
                 Return
             End If
             ' Bonds are repaired only for Android versions from
             ' CustomAirMirrorRequirementOSVersion up to, but not including,
             ' ControlRequirementOSVersion.
-            If m_CurrentDevice.AndroidVersion >= quameVik.Android.OEMOptions.CustomAirMirrorRequirementOSVersion AndAlso m_CurrentDevice.AndroidVersion < quameVik.Android.OEMOptions.ControlRequirementOSVersion Then
+            If mDevice.AndroidVersion >= quameVik.Android.OEMOptions.CustomAirMirrorRequirementOSVersion AndAlso mDevice.AndroidVersion < quameVik.Android.OEMOptions.ControlRequirementOSVersion Then
                 TryCast(mira, MiraDeviceViewModel).RepairBondDevices()
                 Return
             End If
@@ -378,7 +374,7 @@ Partial Public Class frmVNC
 
     End Sub
     Public Sub btnInstallDriver_Click(sender As Object, e As EventArgs)
-        StartToInstallDriver(Me.m_CurrentDevice)
+        StartToInstallDriver(Me.mDevice)
 
     End Sub
 
@@ -448,13 +444,6 @@ Partial Public Class frmVNC
 
 #End Region
 
-    Public Sub ShowQuality(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub Rotate()
-
-    End Sub
 #Region "bluetooth"
     Private Sub tmrBluetoothDisconnect_Tick(sender As Object, e As EventArgs)
         ShowBluetoothDisconnected()
@@ -488,8 +477,6 @@ Partial Public Class frmVNC
     Private Sub OnDoDriverDownloadInstall(sender As Object, e As UsbDriverEventArgs)
     End Sub
 
-    Public Sub OnDoDriverDownloadInstall(e As UsbDriverEventArgs)
-    End Sub
 #End Region
 
 End Class

@@ -54,34 +54,6 @@ Public Partial Class frmVNC
     Public Property IsInline As Boolean = True
 
     ''' <summary>
-    ''' 正常大小
-    ''' </summary>
-    ''' <value></value>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public Property NormalSize As Size
-
-    ''' <summary>
-    ''' 获取窗体的自定义标题栏目高度
-    ''' </summary>
-    ''' <value></value>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public ReadOnly Property TopHeight As Integer
-        Get
-            Return 0
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' 所属的TabControl
-    ''' </summary>
-    ''' <value></value>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public Property TabControl As frmAirTabControl
-
-    ''' <summary>
     ''' 是否可以显示授权窗口
     ''' </summary>
     ''' <value></value>
@@ -126,38 +98,6 @@ Public Partial Class frmVNC
 
     End Sub
 
-    ''' <summary>
-    ''' 获取窗体的工具栏目高度
-    ''' </summary>
-    ''' <value></value>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public ReadOnly Property ToolHeight As Integer
-        Get
-            Return 0
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' 已连接的数量
-    ''' </summary>
-    ''' <value></value>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public Shared ReadOnly Property ConnectedCount As Integer
-        Get
-            Return 0
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' 获取窗体对应的设备
-    ''' </summary>
-    ''' <value></value>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public Property Device As AirDevice
-
     Public Property CloseParent As Boolean = True
 
 #Region " 事件 "
@@ -170,42 +110,7 @@ Public Partial Class frmVNC
 
 #End Region
 
-    ''' <summary>
-    ''' InitializeComponent must run before any control declared in the designer file is used,
-    ''' because until then those fields are Nothing.
-    ''' </summary>
-    Public Sub New(app As IApplication, sck As quameVik.Android.AirSocket, sosParent As Form)
-
-        InitializeComponent()
-
-    End Sub
-
-    ''' <summary>
-    ''' The base OnLoad runs first, so frmPngBase setup and the Load event handlers finish before
-    ''' anything this class does on load.
-    ''' </summary>
-    Protected Overrides Sub OnLoad(e As EventArgs)
-        MyBase.OnLoad(e)
-
-    End Sub
-
     Private Sub TestVNC(sender As Object, e As KeyEventArgs)
-
-    End Sub
-
-    Protected Overrides Sub InitControls()
-
-    End Sub
-
-    Protected Overrides Sub BeforeFormShow()
-
-    End Sub
-
-    Protected Overrides Sub SetInterface()
-
-    End Sub
-
-    Public Shared Sub ShowVNC(sck As quameVik.Android.AirSocket, app As IApplication, sosParent As Form)
 
     End Sub
 
@@ -220,45 +125,6 @@ Public Partial Class frmVNC
     ''' </summary>
     Shared mDicFrmVncAll As List(Of frmVNC)
 
-    ''' <summary>
-    ''' 是否右包含
-    ''' </summary>
-    ''' <param name="dev"></param>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Public Shared Function IsContains(dev As AirDevice) As Boolean
-        Return True
-
-    End Function
-
-    ''' <summary>
-    ''' Can return Nothing, so callers must check the result before using the form.
-    ''' </summary>
-    Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice, blnIsInline As Boolean, app As IApplication, sosParent As Form) As frmVNC
-
-        Return Nothing
-
-    End Function
-
-    Public Shared Function ShowVNC(sck As quameVik.Android.AirSocket, dev As AirDevice) As Boolean
-
-        Return True
-    End Function
-
-    Public Shared Sub BringVNCToFront(dev As AirDevice)
-
-    End Sub
-
-    Public Sub ShowInitPhone()
-    End Sub
-
-    Public Sub HideInitPhone()
-    End Sub
-
-    Public Sub StopSendImage()
-
-    End Sub
-
     Private Sub AddDicFrmVncSelectDevice()
     End Sub
 
@@ -266,15 +132,7 @@ Public Partial Class frmVNC
 
     End Sub
 
-    Public Shared Sub ClearForm()
-
-    End Sub
-
     Private Sub timrEndVnc_Tick(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
 
     End Sub
 
@@ -293,23 +151,9 @@ Public Partial Class frmVNC
     Private Sub ShowTop()
     End Sub
 
-    Public Sub CloseVNC(type As CloseVNCType)
-
-    End Sub
-
     Public Function CloseVNC() As Boolean
         Return True
     End Function
-
-    ''' <summary>
-    ''' 断开连接
-    ''' </summary>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
-    ''' <remarks></remarks>
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
-
-    End Sub
 
     Private Sub StartCloseTimer()
 
@@ -365,9 +209,6 @@ Public Partial Class frmVNC
     ''' <remarks></remarks>
     Private Sub btnInMain_Click(sender As Object, e As EventArgs)
 
-    End Sub
-
-    Public Sub GotoEmbedded(Optional blnCanSwithToNormal As Boolean = True)
     End Sub
 
     Private Sub RefreshTopTitle()
@@ -498,21 +339,6 @@ Public Partial Class frmVNC
 
 #End Region
 
-    Public Sub StartConnectDevice()
-
-    End Sub
-
-    Public Sub StartConnectUSBiOSDevice()
-    End Sub
-
-    Public Sub StartConnectUSBAndroidDevice()
-
-    End Sub
-
-    Public Sub StartInstallUSBAndroidDeviceDriver()
-
-    End Sub
-
     Private Function LinDeviceVnc(dev As AirDevice) As Boolean
 
         Return True
@@ -521,32 +347,6 @@ Public Partial Class frmVNC
     Private Function StartVNCServer(dev As AirDevice) As Boolean
         Return True
     End Function
-
-    Public Shared Function CanConnectVnc(dev As AirDevice) As Boolean
-
-        Return True
-    End Function
-
-    Public ReadOnly Property IsVirtualDisplay As Boolean
-        Get
-
-            Return True
-        End Get
-    End Property
-
-    Public ReadOnly Property IsCamera As Boolean
-        Get
-
-            Return True
-        End Get
-    End Property
-
-    Public ReadOnly Property IsAirMirror As Boolean
-        Get
-
-            Return True
-        End Get
-    End Property
 
     Private Sub StartConnectVnc()
 

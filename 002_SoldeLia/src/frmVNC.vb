@@ -12,7 +12,7 @@ Imports quameVik.CoreModule.PrivilegeUtil
 ''' Window that mirrors and controls one device; the shared members track which window is playing
 ''' each device ID.
 ''' </summary>
-Public Class frmVNC
+Partial Public Class frmVNC
     Inherits frmPngBase
 
 
@@ -37,8 +37,9 @@ Public Class frmVNC
     Public Event TipSent As EventHandler(Of AirEventArgs(Of TipInfo))
     Public Event ConnectErrorType As EventHandler(Of ConnectVncErrorType)
     Private m_IsInitVariable As Boolean = False
+    Private m_Socket As AirSocket
 
-    Public Sub New(app As IApplication, sck As AirSocket, sosParent As Form)
+    Public Sub New(app As quameVik.Components.IApplication, sck As AirSocket, sosParent As Form)
 
         ' 此调用是设计器所必需的。
         Me.SuspendLayout()
@@ -49,6 +50,7 @@ Public Class frmVNC
         ' minimized and closed with it. sosParent must not be Nothing; if it has no parent form,
         ' the window has no owner.
         Me.Owner = sosParent.ParentForm
+        m_Socket = sck
 
 
 
@@ -129,8 +131,6 @@ Public Class frmVNC
 
     Public Event OnRemotePermissionDenied As EventHandler
 
-    Public Property IsInline As Boolean
-
     Public Property NormalSize As Size
 
     Public ReadOnly Property TopHeight As Integer
@@ -143,8 +143,6 @@ Public Class frmVNC
     Public WithEvents ParentHostForm As IAirMirrorHost
 
     Private Property IsLoaded As Boolean
-
-    Public Property ConnectSucced As Boolean
 
     ''' <summary>
     ''' Hides the Home, Back and Recent buttons when the screenshot helper finishes, but only if its
@@ -225,7 +223,6 @@ Public Class frmVNC
             End If
         End Set
     End Property
-    Public Property CloseParent As Boolean
 
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
@@ -263,7 +260,7 @@ Public Class frmVNC
         MyBase.SetInterface()
     End Sub
 
-    Public Shared Sub ShowVNC(sck As AirSocket, app As IApplication, sosParent As Form)
+    Public Shared Sub ShowVNC(sck As AirSocket, app As quameVik.Components.IApplication, sosParent As Form)
 
     End Sub
 
@@ -273,7 +270,7 @@ Public Class frmVNC
 
     End Function
 
-    Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice, blnIsInline As Boolean, app As IApplication, sosParent As Form) As frmVNC
+    Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice, blnIsInline As Boolean, app As quameVik.Components.IApplication, sosParent As Form) As frmVNC
 
         Return Nothing
 
@@ -323,10 +320,6 @@ Public Class frmVNC
     End Sub
 
 
-    Public Shared Function IsFullAirMirro() As Boolean
-
-    End Function
-
 
     Private Sub ReleaseResources()
         Try
@@ -340,10 +333,6 @@ Public Class frmVNC
 
     End Sub
 
-
-    Public Function CloseVNC() As Boolean
-
-    End Function
 
     Public Sub btnCancel_Click(sender As Object, e As EventArgs)
 
@@ -392,7 +381,6 @@ Public Class frmVNC
     End Sub
 
 
-    Public Property IsConnecting As Boolean
     Private Sub SetTitle(strTitle As String)
         Select Case True
             Case Not Device.IsIOS
@@ -1207,62 +1195,16 @@ Public Class frmVNC
 
     End Sub
 
-    Public Sub DisableListening(sender As Object, e As EventArgs)
-
-    End Sub
-
     Private Sub OnListeningStateChanged(sender As Object, e As AirEventArgs(Of Integer))
 
     End Sub
 
 
-    Public Sub OnListeningClick(sender As Object, e As EventArgs)
-    End Sub
-
     Private Sub ListeningThread(state As Object)
 
     End Sub
 
-    Public Sub OnMicrophoneClick(sender As Object, e As EventArgs)
-
-    End Sub
     Private Sub MicrophoneThread(state As Object)
-
-    End Sub
-
-    Public Sub HomeClick(sender As Object, e As EventArgs)
-    End Sub
-
-    Public Sub SwichIME(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub BackClick(sender As Object, e As EventArgs)
-    End Sub
-
-    Public Sub TaskListClick(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub ControlCenterClick(sender As Object, e As EventArgs)
-    End Sub
-
-    Public Sub NotificationClick(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub ScreenOnAndOffClick(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub UpClick(sender As Object, e As EventArgs)
-    End Sub
-
-    Public Sub DownClick(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub ShortcutKeyClick(sender As Object, e As AirShortcutKeyArgs)
 
     End Sub
 
@@ -1270,10 +1212,6 @@ Public Class frmVNC
 
     End Sub
     Private Sub ShowChildForm(frm As Form)
-    End Sub
-
-    Public Sub StartRemoteControl(sender As Object, e As EventArgs)
-
     End Sub
 
 
@@ -1356,28 +1294,13 @@ Public Class frmVNC
 
 
 #Region "failed button click"
-    Public Sub btnRetry_Click(sender As Object, e As EventArgs)
 
-
-    End Sub
-
-    Public Sub btnRestart_Click(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Public Sub btnRestartComputer_Click(sender As Object, e As EventArgs)
-
-
-    End Sub
 #End Region
 
 
     Private Sub OnHelpClick(sender As Object, e As EventArgs)
     End Sub
     Private Sub OnHelpLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
-    End Sub
-    Public Sub btnInstallDriver_Click(sender As Object, e As EventArgs)
-
     End Sub
     Private Sub OnDriverTimerTick(sender As Object, e As EventArgs)
     End Sub
@@ -1391,8 +1314,6 @@ Public Class frmVNC
 
 
     Private Sub OnSettingsLoaded(sender As Object, e As AirEventArgs)
-    End Sub
-    Private Sub OnSettingsChanged(sender As Object, e As SettingsChangedEventArgs)
     End Sub
 
     Private Sub ApplySettings()

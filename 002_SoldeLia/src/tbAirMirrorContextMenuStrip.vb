@@ -35,7 +35,7 @@ Public Class tbAirMirrorContextMenuStrip
     ''' The left icon.
     ''' </summary>
     ''' <remarks></remarks>
-    Dim imgLeftPadding As Image = ResourceSharp240.ic_mirror_selection_mirror
+    Dim imgLeftPadding As Image = My.Resources.ResourceSharp240.ic_mirror_selection_mirror
     ''' <summary>
     ''' The right padding.
     ''' </summary>
@@ -48,7 +48,7 @@ Public Class tbAirMirrorContextMenuStrip
     Dim Font As Font = New Font("Segoe UI", 11 * 96 \ 240)
     Dim colTextColor As Color = Color.White
     Dim clHilited As Color = ColorTranslator.FromHtml("#505050")
-    Dim imgRightSide As Image = ResourceSharp240.bg_rows_mirror_choice_20x13
+    Dim imgRightSide As Image = My.Resources.ResourceSharp240.bg_rows_mirror_choice_20x13
 
     ''' <summary>
     ''' The left padding.
@@ -126,7 +126,7 @@ Public Class tbAirMirrorContextMenuStrip
             g.DrawImage(imgRightSide, Me.Width - intRightPadding, intY + 11 * 96 \ 240)
 
             'Draw Line
-            Dim imgBorderColorBack As Image = ResourceSharp240.bg_rows_mirror_choice_divide_45x1
+            Dim imgBorderColorBack As Image = My.Resources.ResourceSharp240.bg_rows_mirror_choice_divide_45x1
             g.DrawImage(imgBorderColorBack, New Point(intY * 96 \ 240, 0))
 
             intY += intItemHeight

@@ -25,11 +25,11 @@ Public Class tbDeviceSelectContextMenuStrip
     ''' The item background images.
     ''' </summary>
     ''' <remarks></remarks>
-    Dim img1 As Image = ResourceSharp240.bg_selected_offline_a8x1_dark
-    Dim img2 As Image = ResourceSharp240.bg_selected_online_a8x1_dark
-    Dim img3 As Image = ResourceSharp240.bg_outofmemory_online_a8x1_dark
-    Dim img4 As Image = ResourceSharp240.bg_outofmemory_online_dark_a8x1_dark
-    Dim img5 As Image = ResourceSharp240.bg_online_padding_watchdog_dark_43x96_dark
+    Dim img1 As Image = My.Resources.ResourceSharp240.bg_selected_offline_a8x1_dark
+    Dim img2 As Image = My.Resources.ResourceSharp240.bg_selected_online_a8x1_dark
+    Dim img3 As Image = My.Resources.ResourceSharp240.bg_outofmemory_online_a8x1_dark
+    Dim img4 As Image = My.Resources.ResourceSharp240.bg_outofmemory_online_dark_a8x1_dark
+    Dim img5 As Image = My.Resources.ResourceSharp240.bg_online_padding_watchdog_dark_43x96_dark
 
     ''' <summary>
     ''' The item's padding for vertical edge.
@@ -87,17 +87,17 @@ Public Class tbDeviceSelectContextMenuStrip
             ' Module types not listed keep the previous background image.
             Select Case value
                 Case ModuleType.Mirror
-                    imgColorBack = ResourceSharp240.bg_selected_blue_a8x1
+                    imgColorBack = My.Resources.ResourceSharp240.bg_selected_blue_a8x1
                 Case ModuleType.File
-                    imgColorBack = ResourceSharp240.bg_selected_orange_a8x1
+                    imgColorBack = My.Resources.ResourceSharp240.bg_selected_orange_a8x1
                 Case ModuleType.Alerts
-                    imgColorBack = ResourceSharp240.bg_selected_orange_a8x1
+                    imgColorBack = My.Resources.ResourceSharp240.bg_selected_orange_a8x1
                 Case ModuleType.Screencast
-                    imgColorBack = ResourceSharp240.bg_selected_mauve_5x1
+                    imgColorBack = My.Resources.ResourceSharp240.bg_selected_mauve_5x1
                 Case ModuleType.Message
-                    imgColorBack = ResourceSharp240.bg_selected_green_a8x1
+                    imgColorBack = My.Resources.ResourceSharp240.bg_selected_green_a8x1
                 Case ModuleType.TV
-                    imgColorBack = ResourceSharp240.bg_selected_purple
+                    imgColorBack = My.Resources.ResourceSharp240.bg_selected_purple
             End Select
         End Set
         Get
@@ -182,10 +182,10 @@ Public Class tbDeviceSelectContextMenuStrip
                     ' Both branches scale the same way and differ only in the icon. For example,
                     ' an image 30 pixels wide gives 30 * 96 \ 150 = 19.
                     mnu.ImageScalingSize = New Size(CType(img2.Width, Single) * 96 \ 150, CType(img2.Height, Single) * 96 \ 150)
-                    mnu.Image = ResourceSharp240.ic_history_online_14x14_white_bg_dark
+                    mnu.Image = My.Resources.ResourceSharp240.ic_history_online_14x14_white_bg_dark
                 Else
                     mnu.ImageScalingSize = New Size(CType(img2.Width, Single) * 96 \ 150, CType(img2.Height, Single) * 96 \ 150)
-                    mnu.Image = ResourceSharp240.ic_history_offline_14x14_white_bg_dark
+                    mnu.Image = My.Resources.ResourceSharp240.ic_history_offline_14x14_white_bg_dark
                 End If
 
                 'Draw ImgBg
@@ -225,7 +225,7 @@ Public Class tbDeviceSelectContextMenuStrip
                                       TextFormatFlags.NoPadding Or TextFormatFlags.Top Or TextFormatFlags.NoClipping Or TextFormatFlags.SingleLine)
 
                 'Draw Line
-                Dim imgBorderColorBack As Image = ResourceSharp240.bg_rows_device_choice_divide_43x1_dark
+                Dim imgBorderColorBack As Image = My.Resources.ResourceSharp240.bg_rows_device_choice_divide_43x1_dark
                 g.DrawImage(imgBorderColorBack, New Point(intY * 96 \ 240, 0))
 
             End If

@@ -9,5 +9,9 @@ namespace quameVik.Android
     Free = 2,
     Unlock = 3,
     AirDroidTeam = 4,
+    None = 0,
+    Basic = 5,
+    PlanPremium = 6,
+    PlanPremiumNew = 7
   }
 }

@@ -8,6 +8,9 @@ namespace quameVik.Android
     None,
     Processing,
     Success,
-    Failed
+    Failed,
+    Sending,
+    Sended,
+    DevSended
   }
 }

@@ -8,6 +8,12 @@ namespace quameVik.Android
     Default,
     LAN,
     WAN,
-    OFFLINE
+    OFFLINE,
+    UnKnown,
+    Connecting,
+    Connected,
+    DeviceErrorStopped,
+    DeviceOffline,
+    STATUS_ONLINE
   }
 }

@@ -251,7 +251,7 @@ namespace quameVik.Android
                     var extensions = new List<string>() { "permessage-deflate; client_max_window_bits=15" };
 
                     //2018-3-22 有的设备需要使用Draft10协议，如果使用Rfc6455时出现异常，重试时切换到Draft10
-                    this.webSocket = new WebSocket(strWebSocketURL, "quameVikWebsocketServer", this.useDraft10 ? WebSocketVersion.Draft10 : WebSocketVersion.Rfc6455, null, null, extensions);
+                    this.webSocket = new WebSocket(strWebSocketURL, "quameVikWebsocketServer", this.useDraft10 ? WebSocketVersion.DraftHybi10 : WebSocketVersion.Rfc6455);
                     // hasOpened is set only after the WebSocket object is built, so a constructor
                     // exception leaves it false, which the catch uses to choose the protocol for
                     // the retry. It also drops "&reconnect=true" from every later URL.

@@ -168,6 +168,26 @@ namespace quameVik.Android
     IOSControlDisconnected = 63330020,
     CastPCFreeRegister = -63300001,
     CastPCRefusedScreen = -63300002,
-    CastPCNetworkAnomaly = -63300003
+    CastPCNetworkAnomaly = -63300003,
+    ConnectImgWSFailed = -1900001,
+    ConnectImgWSRobFailed = -1900002,
+    ConnectWebRTCFailed = -1900003,
+    ConnectWebRTCFailedICE = -1900004,
+    ConnectWebRTCFailedRob = -1900005,
+    ConnectWebRTCTimeout = -1900006,
+    ConnectWebSocketFailed = -1900007,
+    LoginDifferentDeviceId = -1900008,
+    VNC_CONFIRM_CHECK_LOGIN_ERROR = -1900009,
+    VNC_MANUAL_AUTH_CHECK_REFUSED = -1900010,
+    VncCDASException = -1900011,
+    VncLaunchApp = -1900012,
+    VncLaunchTimeout = -1900013,
+    VncLinkDeviceCancel = -1900014,
+    VncMirrorException = -1900015,
+    VncNeedReboot = -1900016,
+    VncProjectionExceptionSkip = -1900017,
+    VncProjectionRequest = -1900018,
+    VncScreenCaptureFail = -1900019,
+    VncScreenCaptureRestart = -1900020
   }
 }

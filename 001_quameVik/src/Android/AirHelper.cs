@@ -2876,8 +2876,23 @@ namespace quameVik.Android
         /**
          *检查是否重复安装appPath
          * */
+        private static FileStream _instanceLock;
+
+        // The first copy of a program holds a lock on a file named after its path for as long as it runs.
         public static bool CheckExistOtherInstance(string appPath)
         {
+            string lockFile = Path.Combine(Path.GetTempPath(), Path.GetFileNameWithoutExtension(appPath) + "_" + ((uint)appPath.ToLowerInvariant().GetHashCode()).ToString("x") + ".lock");
+            FileStream fs = new FileStream(lockFile, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite);
+            try
+            {
+                fs.Lock(0, 1);
+            }
+            catch (IOException)
+            {
+                fs.Dispose();
+                return true;
+            }
+            _instanceLock = fs;
             return false;
         }
 

@@ -18,6 +18,7 @@ namespace quameVik.Android
     Cope = 10,
     Cut = 11,
     ShiftDown = 12,
-    ShiftUp = 13
+    ShiftUp = 13,
+    Text = 14
   }
 }

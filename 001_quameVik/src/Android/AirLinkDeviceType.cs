@@ -15,6 +15,7 @@ namespace quameVik.Android
         PSZero = 7,
         InterfaceRetry = 8,
         FileTransfer = 9,
-        DataUrlChanged = 10
+        DataUrlChanged = 10,
+        OPENSSL = 11
     }
 }

@@ -7,6 +7,10 @@ namespace quameVik.Android
     {
         FATAL = 0,
         ERROR = 1,
-        DEBUG = 2
+        DEBUG = 2,
+        Error = ERROR,
+        Info = 3,
+        VERBOSE = 4,
+        CAUTION = 5
     }
 }

@@ -13,6 +13,14 @@ namespace quameVik.Android
         /// <summary>
         /// This is the concurrent-connection limit being exceeded.
         /// </summary>
-        MaxConcurrent = 5//并发超限
+        MaxConcurrent = 5, //并发超限
+        Reject = 6,
+        RejectAccount = 7,
+        RejectCast = 8,
+        RejectOverLimit = 9,
+        UseManage = 10,
+        UserOffline = 11,
+        UserOverLimit = 12,
+        DeviceOffline = 13
     }
 }

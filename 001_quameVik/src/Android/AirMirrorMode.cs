@@ -9,6 +9,7 @@ namespace quameVik.Android
         RemoteControl = 24,
         VirtualDisplay = 26,
         Camera = 25,
-        File = 29
+        File = 29,
+        ScreenCast = 27
     }
 }

@@ -7,6 +7,7 @@ namespace quameVik.Android
     {
         FullImage = 1,
         PortionImage = 2,
-        Heartbeat = 99
+        Heartbeat = 99,
+        Event = 3
     }
 }

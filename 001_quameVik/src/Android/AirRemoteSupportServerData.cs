@@ -29,6 +29,7 @@ namespace quameVik.Android
         public AirRemoteSupportServerData(AirSocket socket)
         {
             _AirSocket = socket;
+            _webHelper = new WebHelperImpl(socket != null && socket.User != null ? socket.User.Jwt.RsJwtInfo : new JwtInfo());
         }
 
         #region 获取android 密码

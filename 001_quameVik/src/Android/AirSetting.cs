@@ -2092,7 +2092,7 @@ namespace quameVik.Android
         {
             get
             {
-                return GetShareBaseUrl(App.GetFacebookShareHost()) + @"/upload/";
+                return GetShareBaseUrl(GetFacebookShareHost()) + @"/upload/";
             }
         }
         #endregion
@@ -2751,11 +2751,11 @@ namespace quameVik.Android
                 if (GetServerSetting(string.Empty, @"disable_start_airdroid") == @"1")
                     return false;
 
-                return WScript.IsAutoRun(LocalSettingKey);
+                return WScript.IsAutoRun(nameof(StartAirdroid));
             }
             set
             {
-                WScript.SetAutoRun(AutoRunRegistryPath, value, LocalSettingKey);
+                WScript.SetAutoRun(AutoRunRegistryPath, value, nameof(StartAirdroid));
             }
         }
 
@@ -2867,13 +2867,13 @@ namespace quameVik.Android
         {
             get
             {
-                return ParseValue(LoadValue(LocalSettingKey), false);
+                return ParseValue(LoadValue(nameof(IsSilentMode)), false);
             }
             set
             {
                 try
                 {
-                    SaveValue(LocalSettingKey, value.ToString());
+                    SaveValue(nameof(IsSilentMode), value.ToString());
                 }
                 catch (Exception ex)
                 {
@@ -2885,13 +2885,13 @@ namespace quameVik.Android
         {
             get
             {
-                return ParseValue(LoadValue(LocalSettingKey), false);
+                return ParseValue(LoadValue(nameof(IsFullScreenSilentMode)), false);
             }
             set
             {
                 try
                 {
-                    SaveValue(LocalSettingKey, value.ToString());
+                    SaveValue(nameof(IsFullScreenSilentMode), value.ToString());
                 }
                 catch (Exception ex)
                 {
@@ -2903,11 +2903,11 @@ namespace quameVik.Android
         {
             get
             {
-                return ParseValue(LoadValue(LocalSettingKey), true);
+                return ParseValue(LoadValue(nameof(IsAirPlayAutoRun)), true);
             }
             set
             {
-                SaveValue(LocalSettingKey, value.ToString());
+                SaveValue(nameof(IsAirPlayAutoRun), value.ToString());
             }
         }
 
@@ -2921,11 +2921,11 @@ namespace quameVik.Android
         {
             get
             {
-                return ParseValue(LoadValue(LocalSettingKey), true);
+                return ParseValue(LoadValue(nameof(ClickNotifyOpenVNC)), true);
             }
             set
             {
-                SaveValue(LocalSettingKey, value.ToString());
+                SaveValue(nameof(ClickNotifyOpenVNC), value.ToString());
             }
         }
 
@@ -2933,11 +2933,11 @@ namespace quameVik.Android
         {
             get
             {
-                return ParseValue(LoadValue(LocalSettingKey), true);
+                return ParseValue(LoadValue(nameof(NoShowSMSContent)), true);
             }
             set
             {
-                SaveValue(LocalSettingKey, value.ToString());
+                SaveValue(nameof(NoShowSMSContent), value.ToString());
             }
         }
 
@@ -3015,11 +3015,11 @@ namespace quameVik.Android
         {
             get
             {
-                return (SurnameNameOrderType)ParseValue(LoadValue(LocalSettingKey, Convert.ToInt32(SurnameNameOrderType.None).ToString()), SurnameNameOrderType.None);
+                return (SurnameNameOrderType)ParseValue(LoadValue(nameof(SurnameNameSortOrder), Convert.ToInt32(SurnameNameOrderType.None).ToString()), SurnameNameOrderType.None);
             }
             set
             {
-                SaveValue(LocalSettingKey, Convert.ToInt32(value).ToString());
+                SaveValue(nameof(SurnameNameSortOrder), Convert.ToInt32(value).ToString());
             }
         }
 
@@ -3027,11 +3027,11 @@ namespace quameVik.Android
         {
             get
             {
-                return (SurnameNameOrderType)ParseValue(LoadValue(LocalSettingKey, Convert.ToInt32(SurnameNameOrderType.None).ToString()), SurnameNameOrderType.None);
+                return (SurnameNameOrderType)ParseValue(LoadValue(nameof(SurnameNameShowOrder), Convert.ToInt32(SurnameNameOrderType.None).ToString()), SurnameNameOrderType.None);
             }
             set
             {
-                SaveValue(LocalSettingKey, Convert.ToInt32(value).ToString());
+                SaveValue(nameof(SurnameNameShowOrder), Convert.ToInt32(value).ToString());
             }
         }
 

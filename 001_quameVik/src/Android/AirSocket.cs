@@ -504,11 +504,12 @@ namespace quameVik.Android
             [MethodImpl(MethodImplOptions.NoInlining)]
             get
             {
-                return null;
+                return mUser;
             }
             [MethodImpl(MethodImplOptions.NoInlining)]
             set
             {
+                mUser = value;
             }
         }
 
@@ -517,11 +518,12 @@ namespace quameVik.Android
             [MethodImpl(MethodImplOptions.NoInlining)]
             get
             {
-                return null;
+                return mDeviceID;
             }
             [MethodImpl(MethodImplOptions.NoInlining)]
             set
             {
+                mDeviceID = value;
             }
         }
 
@@ -568,9 +570,9 @@ namespace quameVik.Android
             [MethodImpl(MethodImplOptions.NoInlining)]
             get
             {
-                // The accessor returns null, so every caller of Instance must guard against a null
-                // reference before use.
-                return null;
+                if (mInstance == null)
+                    Interlocked.CompareExchange(ref mInstance, new AirSocket(), null);
+                return mInstance;
             }
         }
 

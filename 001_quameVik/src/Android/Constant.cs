@@ -37,6 +37,9 @@ namespace quameVik.Android
         public const string JREFRESHTOKEN = "urefresh_token";
         public const string JREFRESH_TOKEN_EXPIRED = "urefresh_token_expired";
         #endregion
+        /// <summary>The request header that carries the token, and its value.</summary>
+        public string HeaderKey { get { return @"Authorization"; } }
+        public string ContentStr { get { return string.IsNullOrEmpty(JwtToken) ? string.Empty : @"Bearer " + JwtToken; } }
         public string ModType;
         public string DeviceType;
         public string DeviceID;

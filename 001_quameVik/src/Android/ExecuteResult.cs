@@ -3,8 +3,7 @@ using quameVik.CoreFoundation;
 namespace quameVik.Android
 {
     /// <summary>
-    /// Command result; every property ignores its setter and returns a fixed value, so assigned
-    /// values are lost.
+    /// Command result: success, code, message and the value or data returned.
     /// </summary>
     public class ExecuteResult
     {
@@ -16,32 +15,30 @@ namespace quameVik.Android
         private bool blnhasReturn;
         public int Code
         {
-            get { return 0; }
-            set { }
+            get { return _nCode; }
+            set { _nCode = value; }
         }
         public string Message
         {
-            get { return null; }
-            set { }
+            get { return strMessage; }
+            set { strMessage = value; }
         }
         public object Value
         {
-            get { return null; }
-            set { }
+            get { return objValue; }
+            set { objValue = value; }
         }
 
         public IJsonType Data
         {
-            get { return null; }
-            set { }
+            get { return data; }
+            set { data = value; }
         }
 
         public bool Result
         {
-            // Result reads true even after it is set to false, so a failure cannot be reported
-            // through it.
-            get { return true; }
-            set { }
+            get { return blnResult; }
+            set { blnResult = value; }
         }
 
         public ExecuteResult()
@@ -61,8 +58,18 @@ namespace quameVik.Android
         /// </summary>
         public new string ToString()
         {
-            return null;
+            return strMessage;
         }
+        public static ExecuteResult Success
+        {
+            get { return new ExecuteResult { Result = true, HasReturn = true }; }
+        }
+
+        public static ExecuteResult Fail
+        {
+            get { return new ExecuteResult { Result = false, HasReturn = true }; }
+        }
+
         public static ExecuteResult Parse(string strResult)
         {
             return null;
@@ -70,8 +77,8 @@ namespace quameVik.Android
 
         public bool HasReturn
         {
-            get { return true; }
-            set { }
+            get { return blnhasReturn; }
+            set { blnhasReturn = value; }
         }
     }
 }

@@ -1,5 +1,5 @@
 using quameVik.CoreFoundation;
-using quameVik.MyCode;
+using quameVik.CoreModule;
 using Microsoft.Win32;
 using System;
 using System.Linq;

@@ -271,6 +271,10 @@ namespace quameVik.Android
         public JwtInfo DefaultJwtToken;
         public JwtInfo BizJwtInfo; 
         public JwtInfo RsJwtInfo;
+        /// <summary>The keys that sign the parameters of a request.</summary>
+        public static string[] sSecretKeys = { AES.SKey };
+        /// <summary>The token of the first cloud: the default one once signed in.</summary>
+        public JwtInfo JwtInfoOfCloud0 { get { return DefaultJwtToken ?? RsJwtInfo; } }
 
         public JwtSet()
         {

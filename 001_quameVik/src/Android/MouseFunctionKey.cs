@@ -74,6 +74,13 @@ namespace quameVik.Android
         /// <summary>
         /// 锁屏
         /// </summary>
-        Lock
+        Lock,
+        VolumeUp = VoiceVolumnUp,
+        VolumeDown = VoiceVolumnDown,
+        VolumeMute = Lock + 1,
+        Full,
+        ScreenOn,
+        ScreenOff,
+        Unlock
     }
 }

@@ -74,5 +74,7 @@ namespace quameVik.Android
         /// 重设画质(用于重新握手，或者在代码内部断开后客服端告知服务端需要重新开始握手)
         /// </summary>
         webrtc_reset = 17,
+        webrtc_apply,
+        register_addClientRespond
     }
 }

@@ -6,9 +6,10 @@ namespace quameVik.Android
 	public class MyLiving
 	{
 		public static event EventHandler<LivingArgs> LivingCallback;
-		public static string LivingUrlHost = "http://203.0.113.10:8888",
-		LivingUrlWss = "ws://203.0.113.10:9090",
-		LivintUrlOrigin = "http://203.0.113.10:9090";
+		// The live-broadcast server's addresses come from the settings file (url_living, url_living_host, url_living_origin).
+		public static string LivingUrlHost = AirSetting.GetServerSetting("http://127.0.0.1:8888", "url_living_host"),
+		LivingUrlWss = AirSetting.UrlLiving,
+		LivintUrlOrigin = AirSetting.GetServerSetting("http://127.0.0.1:9090", "url_living_origin");
 		private static string _UniqueID = string.Empty;
 		public static string DefaultLivingID
 		{

@@ -64,6 +64,11 @@ namespace quameVik.Android
         /// 直播、音视频的操作
         /// </summary>
         LiveOperate_END,
+        Live_Pausing = Live_Pause,
+        AudioState_Starting = Audio_Starting,
+        AudioState_Pausing = Audio_Pause,
+        All_Starting = LiveOperate_END + 1,
+        All_Pausing
     }
 
 }

@@ -33,6 +33,9 @@ namespace quameVik.Android
         /// 企业版-支持
         /// </summary>
         BizRS = 6,
-        FlashGetCast=31
+        FlashGetCast=31,
+        Business = Biz,
+        BusinessSOS = BizRS,
+        PersonalSOS = PersonalRS
     }
 }

@@ -41,6 +41,12 @@ namespace quameVik.Android
         /// End is 8, one past WebCast at 7; every member is implicit, so inserting one shifts End
         /// and each later value.
         /// </summary>
-        End
+        End,
+        MobilePhone = End + 1,
+        MobilePhoneCamera,
+        MobilePad,
+        MobilePadCamera,
+        MobileTablet,
+        MobileTabletCamera
     }
 }

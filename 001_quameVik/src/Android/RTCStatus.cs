@@ -8,6 +8,8 @@ namespace quameVik.Android
         None = 0,
         FirstConnected = 1,
         UserClose = 2,
-        Error = 3
+        Error = 3,
+        Success = 4,
+        ConnectionClosed = 5
     }
 }

@@ -31,6 +31,10 @@ namespace quameVik.Android
         SetFrame = 22,
         RtcStats = 23,
         DataChannelStats = 24,
-        CandidateStats = 25
+        CandidateStats = 25,
+        SetLocalSdp = 26,
+        SetLocalIce = 27,
+        SetLocalAnswer = 28,
+        PeerConnectionState = 29
     }
 }

@@ -7,6 +7,7 @@ namespace quameVik.Android
     {
         SurnameName, 
         NameSurname,
-        Auto
+        Auto,
+        None
     }
 }

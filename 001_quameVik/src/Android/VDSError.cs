@@ -35,6 +35,9 @@ namespace quameVik.Android
         Exception = 4,
         ServiceStateNotCorrect = 5,
         VdsInUsed = 6,
-        CameraPermissionDenied = 8
+        CameraPermissionDenied = 8,
+        VDS_OK = None,
+        VDS_FAIL = Unknow,
+        VDS_WEBRTC_CPURATE_E_NOT_HAVE_INIT = 9
     }
 }

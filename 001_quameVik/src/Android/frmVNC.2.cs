@@ -43,103 +43,103 @@ namespace quameVik.Android
 				}
 				else
 				{
-					// The statistics reset runs before InfoDevice is replaced on the next line, so
+					// The statistics reset runs before _Device is replaced on the next line, so
 					// it is keyed on the device this form held before the call.
-					this.form_send_statistic_mgr = RTCStatistics.ResetStatistics(this.InfoDevice, this.InfoDevice.share_code, true, (MqttFeatureType)this.RealAirMirrorMode, false);
-					this.InfoDevice = device;
-					bool isRS = this.InfoDevice.IsRS;
+					this._Statistics = RTCStatistics.ResetStatistics(this._Device, this._Device.share_code, true, (MqttFeatureType)this.RealAirMirrorMode, false);
+					this._Device = device;
+					bool isRS = this._Device.IsRS;
 					if (isRS)
 					{
 						this.IsWebRTC = true;
 					}
-					this.InfoDevice.EnterFuction();
-					this.InfoDevice.AirMirror.IsConnecting = true;
-					this.InfoDevice.AirMirror.DisconnectType = 1;
-					this.InfoDevice.AirMirror.HasWebSocketConnected = false;
-					this.InfoDevice.AirMirror.HaveFullImage = false;
-					this.InfoDevice.AirMirror.IsVDSStopped = false;
-					this.InfoDevice.AirMirror.WebRTCAESKey = null;
-					this.InfoDevice.AirMirror.BytesRecv = 0;
-					this.InfoDevice.AirMirror.AllFrames = 0L;
-					this.InfoDevice.AirMirror.MaxSpeed = 0f;
+					this._Device.EnterFuction();
+					this._Device.AirMirror.IsConnecting = true;
+					this._Device.AirMirror.DisconnectType = 1;
+					this._Device.AirMirror.HasWebSocketConnected = false;
+					this._Device.AirMirror.HaveFullImage = false;
+					this._Device.AirMirror.IsVDSStopped = false;
+					this._Device.AirMirror.WebRTCAESKey = null;
+					this._Device.AirMirror.BytesRecv = 0;
+					this._Device.AirMirror.AllFrames = 0L;
+					this._Device.AirMirror.MaxSpeed = 0f;
 					// This overrides the null set a few lines earlier, so after the reset the key
 					// is always an empty array, never null.
-					this.InfoDevice.AirMirror.WebRTCAESKey = new byte[0];
-					this.InfoDevice.AirMirror.ListeningState = AirListeningState.Disable;
-					this.InfoDevice.AirMirror.HasUsedVoice = false;
-					this.InfoDevice.AirMirror.HasUsedControl = false;
-					this.InfoDevice.AirMirror.StartTime = TimestampHelper.GetNowTimestampSeconds();
-					this.InfoDevice.AirMirror.ConnectDuration = 0.0;
-					this.InfoDevice.AirMirror.TurnServer2Duration = 0.0;
-					this.InfoDevice.AirMirror.ApiDuration = 0.0;
-					this.InfoDevice.AirMirror.HasSendConnectFailed = false;
-					this.InfoDevice.AirMirror.AccessibilityEnable = false;
-					this.InfoDevice.AirMirror.GestureRequest = 1;
-					this.InfoDevice.AirMirror.GestureMode = 0;
-					this.InfoDevice.AirMirror.IsWebRTC = this.IsWebRTC;
-					this.InfoDevice.AirMirror.HasImage = false;
+					this._Device.AirMirror.WebRTCAESKey = new byte[0];
+					this._Device.AirMirror.ListeningState = AirListeningState.Disable;
+					this._Device.AirMirror.HasUsedVoice = false;
+					this._Device.AirMirror.HasUsedControl = false;
+					this._Device.AirMirror.StartTime = TimestampHelper.GetNowTimestampSeconds();
+					this._Device.AirMirror.ConnectDuration = 0.0;
+					this._Device.AirMirror.TurnServer2Duration = 0.0;
+					this._Device.AirMirror.ApiDuration = 0.0;
+					this._Device.AirMirror.HasSendConnectFailed = false;
+					this._Device.AirMirror.AccessibilityEnable = false;
+					this._Device.AirMirror.GestureRequest = 1;
+					this._Device.AirMirror.GestureMode = 0;
+					this._Device.AirMirror.IsWebRTC = this.IsWebRTC;
+					this._Device.AirMirror.HasImage = false;
 					bool flag2 = !Folder.IsAirDroidCast;
 					if (flag2)
 					{
 						// A new session id is made only outside the Cast build. Later it is passed
 						// on as the RTC streaming key, so the Cast build keeps whatever id the
 						// device already carries.
-						this.InfoDevice.AirMirror.SessionID = Guid.NewGuid().ToString("N");
+						this._Device.AirMirror.SessionID = Guid.NewGuid().ToString("N");
 					}
 					// This snapshots the combined id and mirror type at session start, before any
 					// later change to the mirror mode.
-					this.InfoDevice.DeviceIDAndMirrorTypeOrigin = this.InfoDevice.DeviceIDAndMirrorType;
+					this._Device.DeviceIDAndMirrorTypeOrigin = this._Device.DeviceIDAndMirrorType;
 					bool isWebRTC = this.IsWebRTC;
 					if (isWebRTC)
 					{
 						// The client and its event handlers are created once and reused on later
 						// calls. Handlers are attached only here, so they are not added twice on
 						// restart.
-						if (this.RTC == null)
+						if (this._Client == null)
 						{
-							this.RTC = MyRTC.GetClient(MqttDeviceType.Cast_Win, (MqttFeatureType)device.AirMirror.MirrorRootMod, RTCMode.ScreenViewer, device.device_id, this.airSocket.DeviceID);
-							this.RTC.StateChanged += this.RTC_StateChanged;
-							this.RTC.VideoCallback += this.RTC_VideoCallback;
-							this.RTC.ErrorCallback += this.RTC_ErrorCallback;
-							this.RTC.SignalCallback += this.RTC_SignalCallback;
-							this.RTC.DataCallback += this.RTC_DataCallback;
-							this.RTC.PrintLog += this.RTC_PrintLog;
+							this._Client = MyRTC.GetClient(MqttDeviceType.Cast_Win, (MqttFeatureType)device.AirMirror.MirrorRootMod, RTCMode.ScreenViewer, device.device_id, this._AirSocket.DeviceID);
+							this._Client.StateChanged += this.RTC_StateChanged;
+							this._Client.VideoCallback += this.RTC_VideoCallback;
+							this._Client.ErrorCallback += this.RTC_ErrorCallback;
+							this._Client.SignalCallback += this.RTC_SignalCallback;
+							this._Client.DataCallback += this.RTC_DataCallback;
+							this._Client.PrintLog += this.RTC_PrintLog;
 						}
-						this.InfoDevice.Client = this.RTC;
+						this._Device.Client = this._Client;
 					}
 					else
 					{
 						// In the non-WebRTC path, the mirror mode comes from this form rather than
 						// from the device.
-						this.InfoDevice.AirMirror.MirrorRootMod = this.RealAirMirrorMode;
+						this._Device.AirMirror.MirrorRootMod = this.RealAirMirrorMode;
 					}
 					bool isAirDroidBusiness = Folder.IsAirDroidBusiness;
 					if (isAirDroidBusiness)
 					{
 						// In the Business build, both a logged-in user and an accepted link
 						// request are needed before any signalling starts.
-						bool flag3 = this.airSocket.User == null;
+						bool flag3 = this._AirSocket.User == null;
 						if (flag3)
 						{
 							this.OnPrintLog("Error: User Not Login.", Color.Red);
 							return;
 						}
-						bool flag4 = !this.airSocket.LinkVnc(device);
+						bool flag4 = !this._AirSocket.LinkVnc(device);
 						if (flag4)
 						{
 							this.OnPrintLog("Error: Cast Link Vnc Request Rejected.", Color.Red);
 
 							// On a rejected link, the device websocket is closed before the reason
 							// is logged. HasRejectManualAuth then chooses the message.
-							AirDeviceWebSocket.GetAirDeviceWebSocket(this.InfoDevice).CloseWebSocket();
+							AirDeviceWebSocket.GetAirDeviceWebSocket(this._Device).CloseWebSocket();
 
-							switch (this.InfoDevice.HasRejectManualAuth)
+							switch (this._Device.HasRejectManualAuth)
 							{
 								case AirManualAuthState.Reject:
 									this.OnPrintLog("Error: Request Rejected. Your permission to cast the screen may have been denied.", Color.Red);
 									break;
 								case AirManualAuthState.Timeout:
-									if(InfoDevice.IsSOS)
+									if(_Device.IsSOS)
 										this.OnPrintLog("Error: Request Timed Out. The help seeker declined the request to cast the screen.", Color.Red);
 									else
 										this.OnPrintLog("Error: Request Timed Out. The helper declined the request to cast the screen.", Color.Red);
@@ -173,20 +173,20 @@ namespace quameVik.Android
 						}
 					}
 
-					bool isSOS = this.InfoDevice.IsSOS;
+					bool isSOS = this._Device.IsSOS;
 					if (isSOS)
 					{
-						this.form_send_statistic_mgr.LogAddByKey("Start Request SOS");
+						this._Statistics.LogAddByKey("Start Request SOS");
 					}
 					else
 					{
-						this.form_send_statistic_mgr.LogAddByKey("Start Request WebRTC");
+						this._Statistics.LogAddByKey("Start Request WebRTC");
 					}
 
 					// The plain websocket path is used only when the session is not WebRTC, not
 					// the Cast build and not SOS. Every other case goes through MQTT and the RTC
 					// client.
-					bool flag5 = !this.IsWebRTC && !Folder.IsAirDroidCast && !this.InfoDevice.IsSOS;
+					bool flag5 = !this.IsWebRTC && !Folder.IsAirDroidCast && !this._Device.IsSOS;
 					if (flag5)
 					{
 						bool flag8 = this.StartWebSocketVNC() != 0;
@@ -200,7 +200,7 @@ namespace quameVik.Android
 					{
 						// Cast and SOS sessions reconnect the default MQTT server. Other WebRTC
 						// sessions restart their own MQTT link.
-						bool flag6 = Folder.IsAirDroidCast || this.InfoDevice.IsSOS;
+						bool flag6 = Folder.IsAirDroidCast || this._Device.IsSOS;
 						if (flag6)
 						{
 							if (!this.FReconnectMqtt())
@@ -219,40 +219,40 @@ namespace quameVik.Android
 							}
 						}
 
-						this.RTC.ConnStartTime = DateTimeOffset.Now;
-						this.RTC.DeviceType = (MqttDeviceType)device.device_type;
-						this.RTC.FeatureType = (MqttFeatureType)device.AirMirror.MirrorRootMod;
-						this.RTC.DeviceKey = RTCStatistics.GetKey(device, "", false);
-						this.RTC.TargetDevice = device;
+						this._Client.ConnStartTime = DateTimeOffset.Now;
+						this._Client.DeviceType = (MqttDeviceType)device.device_type;
+						this._Client.FeatureType = (MqttFeatureType)device.AirMirror.MirrorRootMod;
+						this._Client.DeviceKey = RTCStatistics.GetKey(device, "", false);
+						this._Client.TargetDevice = device;
 						// PC targets are addressed by unique_id, and other devices by TargetID.
-						this.RTC.TargetID = (device.IsPC ? device.unique_id : device.TargetID);
-						this.RTC.ClientID = AirHelper.GetUniqueIDHexMd5();
+						this._Client.TargetID = (device.IsPC ? device.unique_id : device.TargetID);
+						this._Client.ClientID = AirHelper.GetUniqueIDHexMd5();
 						// Automatic key creation is turned off so that the streaming key stays
 						// equal to the session id set above.
-						this.RTC.AutoCreateStreamingKey = false;
-						this.RTC.StreamingKey = device.AirMirror.SessionID;
+						this._Client.AutoCreateStreamingKey = false;
+						this._Client.StreamingKey = device.AirMirror.SessionID;
 						if (device.IsUseWssSignalType)
 						{
-							this.RTC.SignalType = RTCSignalType.wss;
-							this.RTC.WebSocketSignalSend += this.OnRTC_WebSocketSignal_Send;
+							this._Client.SignalType = RTCSignalType.wss;
+							this._Client.WebSocketSignalSend += this.OnRTC_WebSocketSignal_Send;
 						}
 						
-						this.RTC.MqttClientID = device.AirMirror.MQTTClientID;
-						this.RTC.MqttUrl = device.AirMirror.MQTTAddress;
-						this.RTC.MqttUserName = device.AirMirror.MQTTUserName;
-						this.RTC.MqttPassword = device.AirMirror.MQTTPassword;
+						this._Client.MqttClientID = device.AirMirror.MQTTClientID;
+						this._Client.MqttUrl = device.AirMirror.MQTTAddress;
+						this._Client.MqttUserName = device.AirMirror.MQTTUserName;
+						this._Client.MqttPassword = device.AirMirror.MQTTPassword;
 						// The TURN list is cleared before the add, so servers from an earlier
 						// session do not pile up.
-						this.RTC.Turn.ListUrls.Clear();
-						this.RTC.Turn.ListUrls.AddRange(device.AirMirror.TurnURIs);
-						this.RTC.Turn.UserName = device.AirMirror.TurnUserName;
-						this.RTC.Turn.Password = device.AirMirror.TurnPassword;
+						this._Client.Turn.ListUrls.Clear();
+						this._Client.Turn.ListUrls.AddRange(device.AirMirror.TurnURIs);
+						this._Client.Turn.UserName = device.AirMirror.TurnUserName;
+						this._Client.Turn.Password = device.AirMirror.TurnPassword;
 						// With encryption mode off, the key is the empty string. The IV is always
 						// empty here.
-						this.RTC.Key = (AirSetting.IsEncryptionMode ? device.AirMirror.WebRTCAESKeyString : "");
-						this.RTC.IV = string.Empty;
+						this._Client.Key = (AirSetting.IsEncryptionMode ? device.AirMirror.WebRTCAESKeyString : "");
+						this._Client.IV = string.Empty;
 						this.OnPrintLog("Start WebRTC Viewer...", Color.Blue);
-						this.RTC.StartView(true);
+						this._Client.StartView(true);
 					}
 					// This is reached only when every branch above succeeded, including the MQTT
 					// reconnects and StartView.
@@ -267,9 +267,9 @@ namespace quameVik.Android
 			{
 				// The null check covers a failure before the statistics manager was first
 				// assigned. One example is a null device on the first call.
-				if (!flag && this.form_send_statistic_mgr != null)
+				if (!flag && this._Statistics != null)
 				{
-					this.form_send_statistic_mgr.ReportFpsCollection(0L);
+					this._Statistics.ReportFpsCollection(0L);
 				}
 			}
 		}
@@ -284,7 +284,7 @@ namespace quameVik.Android
 		{
 			// Only events for the current device and mirror type are handled, and only while the
 			// RTC client is the source. Everything else is dropped before any thread switch.
-			bool flag2 = args.Device == null || this.InfoDevice == null || args.Device.DeviceIDAndMirrorType != this.InfoDevice.DeviceIDAndMirrorType || !this.RTC.IsSource;
+			bool flag2 = args.Device == null || this._Device == null || args.Device.DeviceIDAndMirrorType != this._Device.DeviceIDAndMirrorType || !this._Client.IsSource;
 			if (!flag2)
 			{
 				bool invokeRequired = base.InvokeRequired;
@@ -326,13 +326,13 @@ namespace quameVik.Android
 							// Without a ping, a user who may not use remote control or AirPlay on
 							// this device gets the remote support session disconnected. The error
 							// is logged in either case.
-							bool hasPing = this.InfoDevice.HasPing;
+							bool hasPing = this._Device.HasPing;
 							if (!hasPing)
 							{
-								bool flag3 = !this.airSocket.User.CheckFunctionCanUse(CastFunction.RemoteAndAirPlay, this.InfoDevice);
+								bool flag3 = !this._AirSocket.User.CheckFunctionCanUse(CastFunction.RemoteAndAirPlay, this._Device);
 								if (flag3)
 								{
-									this.InfoDevice.MobileData.SendRemoteSupportDisConnect(0, false);
+									this._Device.MobileData.SendRemoteSupportDisConnect(0, false);
 								}
 							}
 
@@ -346,20 +346,20 @@ namespace quameVik.Android
 						{
 							// When the share code has no saved name, the device name is used. The
 							// model, when present, takes priority because it is checked last.
-							string shareCode = this.shareid;
+							string shareCode = this._ShareCode;
 							string text = AirSetting.GetPCCastShareCodeName(shareCode);
-							bool flag4 = string.IsNullOrEmpty(text) && this.InfoDevice != null;
+							bool flag4 = string.IsNullOrEmpty(text) && this._Device != null;
 							if (flag4)
 							{
-								bool flag5 = !string.IsNullOrEmpty(this.InfoDevice.device_name);
+								bool flag5 = !string.IsNullOrEmpty(this._Device.device_name);
 								if (flag5)
 								{
-									text = this.InfoDevice.device_name;
+									text = this._Device.device_name;
 								}
-								bool flag6 = !string.IsNullOrEmpty(this.InfoDevice.model);
+								bool flag6 = !string.IsNullOrEmpty(this._Device.model);
 								if (flag6)
 								{
-									text = this.InfoDevice.model;
+									text = this._Device.model;
 								}
 							}
 							// The code is saved without dashes so that the history entry does not
@@ -397,15 +397,15 @@ namespace quameVik.Android
 							break;
 						case AirMsgType.MicrophoneEnableNotify:
 						{
-							bool defaultCloseMicrophoneSound2 = this.InfoDevice.DefaultCloseMicrophoneSound;
+							bool defaultCloseMicrophoneSound2 = this._Device.DefaultCloseMicrophoneSound;
 							// When the microphone is closed by default, the notification is not
 							// shown.
 							if (defaultCloseMicrophoneSound2)
 							{
-								this.InfoDevice.DefaultCloseMicrophoneSound = true;
+								this._Device.DefaultCloseMicrophoneSound = true;
 								break;
 							}
-							this.OnPrintLog(this.InfoDevice.AirMirror.MicrophoneEnableMessage, Color.Red);
+							this.OnPrintLog(this._Device.AirMirror.MicrophoneEnableMessage, Color.Red);
 							break;
 						}
 						case AirMsgType.ObserveMicroEnable:
@@ -415,14 +415,14 @@ namespace quameVik.Android
 						{
 							// The dialog is modal on the UI thread. The accept work is moved to a
 							// background thread so that it does not block the form.
-							bool flag7 = MessageBox.Show(string.Format("{0} has sent an add-on request. Do you want to accept it?", this.InfoDevice.DisplayName), "", MessageBoxButtons.YesNo) != DialogResult.Yes;
+							bool flag7 = MessageBox.Show(string.Format("{0} has sent an add-on request. Do you want to accept it?", this._Device.DisplayName), "", MessageBoxButtons.YesNo) != DialogResult.Yes;
 							if (flag7)
 							{
 								break;
 							}
 							// The accept is skipped if the device or its mobile data went away
 							// while the dialog was open.
-							bool flag8 = this.InfoDevice == null || this.InfoDevice.MobileData == null;
+							bool flag8 = this._Device == null || this._Device.MobileData == null;
 							if (flag8)
 							{
 								break;
@@ -442,16 +442,16 @@ namespace quameVik.Android
 		private void RestartVNC(bool force_restart = false)
 		{
 			// No restart is started once the form is closing.
-			bool isclosing = this.isclosing;
-			if (!isclosing)
+			bool _IsClosed = this._IsClosed;
+			if (!_IsClosed)
 			{
 				// Without force, a restart is skipped while the previous restart thread is still
 				// alive. With force, the old thread is aborted and replaced.
-				bool flag = !force_restart && ThreadMgr.CheckThreadIsAlive(this.t1c1);
+				bool flag = !force_restart && ThreadMgr.CheckThreadIsAlive(this._ThreadConnect);
 				if (!flag)
 				{
-					ThreadMgr.Abort(this.t1c1);
-					this.t1c1 = ThreadMgr.StartWithPara(new ParameterizedThreadStart(this.RestartVNCThread), force_restart, "", true, ApartmentState.Unknown, -1);
+					ThreadMgr.Abort(this._ThreadConnect);
+					this._ThreadConnect = ThreadMgr.StartWithPara(new ParameterizedThreadStart(this.RestartVNCThread), force_restart, "", true, ApartmentState.Unknown, -1);
 				}
 			}
 		}

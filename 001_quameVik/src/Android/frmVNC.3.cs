@@ -27,7 +27,7 @@ namespace quameVik.Android
             try
             {
                 var device = AirDevice.LocalDevice;
-                SvJg7y8G3S = RTCStatistics.ResetStatistics(device, device.share_code, true, MqttFeatureType.None, true);
+                _Statistics = RTCStatistics.ResetStatistics(device, device.share_code, true, MqttFeatureType.None, true);
 
                 if (MyVirtualDesktop.UseVirtualScreen)
                 {
@@ -37,11 +37,11 @@ namespace quameVik.Android
 
                 // Hyphens are removed so that a code like 123-456 is looked up as 123456. The
                 // formatted form is rebuilt for the history entry further down.
-                var sharecode = this.cdmggaHPig.Replace("-", "");
+                var sharecode = this._ShareCode.Replace("-", "");
 
                 this.OnPrintLog($"启动桌面投屏({sharecode})...", Color.Black);
 
-                var result = this.RIxghS0LO3.GetDeviceBySharecode(sharecode);
+                var result = this._AirSocket.GetDeviceBySharecode(sharecode);
 
                 if (!result.Result)
                 {
@@ -53,8 +53,8 @@ namespace quameVik.Android
                 this.OnPrintLog($"投屏设备信息({result.Code} - {result.Message})...", Color.Blue);
 
                 var _device = (AirDevice)result.Value;
-                SvJg7y8G3S.Device = _device;
-                this.Jldgt1khRb = _device;
+                _Statistics.Device = _device;
+                this._Device = _device;
                 // The share code saved on the device is the hyphen-free form built above, not the
                 // code as the user entered it.
                 _device.share_code = sharecode;
@@ -64,14 +64,14 @@ namespace quameVik.Android
                 _device.AirMirror.IsVDSStopped = false;
                 _device.ConnectMsgID = string.Empty;
 
-                if(!AirHelper.CheckVNCMinAndroidVersion(this.Jldgt1khRb))
+                if(!AirHelper.CheckVNCMinAndroidVersion(this._Device))
                 {
                     // Android版本过低
                     this.OnPrintLog($"设备版本不符合要求，请先升级android到7.0以上版本.", Color.Red);
                     return;
                 }
 
-                if(AirHelper.CheckUpdateAirDroidVersion(this.Jldgt1khRb))
+                if(AirHelper.CheckUpdateAirDroidVersion(this._Device))
                 {
                     // 需要升级
                     this.OnPrintLog($"设备版本不符合要求，请先升级AirDroid到6.9以上版本.", Color.Red);
@@ -90,40 +90,40 @@ namespace quameVik.Android
 
                 // The client and its event handlers are created once per form. Later calls reuse
                 // it and only overwrite the properties set below.
-                if (this.oUUgxHVT2Q == null)
+                if (this._Client == null)
                 {
-                    this.oUUgxHVT2Q = MyRTC.GetClient(MqttDeviceType.Cast_Win, (MqttFeatureType)_device.AirMirror.MirrorRootMod, RTCMode.ScreenShare, this.RIxghS0LO3.DeviceID, _device.device_id);
-                    this.oUUgxHVT2Q.StateChanged += OnClientState;
-                    this.oUUgxHVT2Q.VideoCallback += OnClientVideoData;
-                    this.oUUgxHVT2Q.ErrorCallback += OnClientError;
-                    this.oUUgxHVT2Q.SignalCallback += OnClientSignal;
-                    this.oUUgxHVT2Q.DataCallback += OnClientData;
-                    this.oUUgxHVT2Q.PrintLog += OnLog;
+                    this._Client = MyRTC.GetClient(MqttDeviceType.Cast_Win, (MqttFeatureType)_device.AirMirror.MirrorRootMod, RTCMode.ScreenShare, this._AirSocket.DeviceID, _device.device_id);
+                    this._Client.StateChanged += OnClientState;
+                    this._Client.VideoCallback += OnClientVideoData;
+                    this._Client.ErrorCallback += OnClientError;
+                    this._Client.SignalCallback += OnClientSignal;
+                    this._Client.DataCallback += OnClientData;
+                    this._Client.PrintLog += OnLog;
                 }
 
-                this.Jldgt1khRb.Client = this.oUUgxHVT2Q;
-                this.oUUgxHVT2Q.DeviceType = MqttDeviceType.Cast_Win;
-                this.oUUgxHVT2Q.FeatureType = MqttFeatureType.VirtualDisplay;
-                this.oUUgxHVT2Q.DeviceKey = RTCStatistics.GetKey(_device, "");
+                this._Device.Client = this._Client;
+                this._Client.DeviceType = MqttDeviceType.Cast_Win;
+                this._Client.FeatureType = MqttFeatureType.VirtualDisplay;
+                this._Client.DeviceKey = RTCStatistics.GetKey(_device, "");
                 // ShareCode and TargetID come from the local device, not the one returned by the
                 // share-code lookup. TargetID is unique_id when the local device is a PC,
                 // otherwise its TargetID.
-                this.oUUgxHVT2Q.ShareCode = device.share_code;
-                this.oUUgxHVT2Q.TargetDevice = _device;
-                this.oUUgxHVT2Q.TargetID = device.IsPC ? device.unique_id : device.TargetID;
-                this.oUUgxHVT2Q.ClientID = _device.device_id;
-                this.oUUgxHVT2Q.TargetDevice.AirMirror.IsWebRTC = true;
-                this.oUUgxHVT2Q.AutoCreateStreamingKey = false;
-                this.oUUgxHVT2Q.StreamingKey = _device.SessionID;
+                this._Client.ShareCode = device.share_code;
+                this._Client.TargetDevice = _device;
+                this._Client.TargetID = device.IsPC ? device.unique_id : device.TargetID;
+                this._Client.ClientID = _device.device_id;
+                this._Client.TargetDevice.AirMirror.IsWebRTC = true;
+                this._Client.AutoCreateStreamingKey = false;
+                this._Client.StreamingKey = _device.SessionID;
                 // The session ID returned for the remote device is used as the streaming key and
                 // is also copied onto the local device's mirror settings.
                 device.AirMirror.SessionID = _device.SessionID;
 
-                if (!this.RIxghS0LO3.LinkVnc(_device))
+                if (!this._AirSocket.LinkVnc(_device))
                 {
                     // A refused manual authorisation is reported separately from any other LinkVnc
                     // failure. That decision rests only on HasRejectManualAuth being InUsed.
-                    AirErrorCode ret = this.Jldgt1khRb.HasRejectManualAuth == AirManualAuthState.InUsed ? AirErrorCode.VNC_MANUAL_AUTH_CHECK_REFUSED : AirErrorCode.VNC_CONFIRM_CHECK_LOGIN_ERROR;
+                    AirErrorCode ret = this._Device.HasRejectManualAuth == AirManualAuthState.InUsed ? AirErrorCode.VNC_MANUAL_AUTH_CHECK_REFUSED : AirErrorCode.VNC_CONFIRM_CHECK_LOGIN_ERROR;
                     this.UpdateState(ret);
                     return;
                 }
@@ -142,10 +142,10 @@ namespace quameVik.Android
                 AirSetting.AddPCCastShareCode(new AirRemoteSupportHistory(FormatShareCode(sharecode), title, ""));
 
 
-                if (this.Jldgt1khRb.AirMirror.HasSupportAddon)
+                if (this._Device.AirMirror.HasSupportAddon)
                 {
                     // 需要安装webrtc插件
-                    AirCmdResult installResult = this.RIxghS0LO3.HasInstallPlugin(this.Jldgt1khRb);
+                    AirCmdResult installResult = this._AirSocket.HasInstallPlugin(this._Device);
 
                     // The Upgrade result stops the start only when the device reports addon
                     // support. Devices without it skip this check entirely.
@@ -156,14 +156,14 @@ namespace quameVik.Android
                     }
                 }
 
-                if (AirHelper.CheckVNCMaxAndroidVersion(this.Jldgt1khRb))
+                if (AirHelper.CheckVNCMaxAndroidVersion(this._Device))
                 {
                     // 版本过高
                     this.OnPrintLog($"设备版本不符合要求，请升级android到12以下版本.", Color.Red);
                     return;
                 }
 
-                this.RIxghS0LO3.User.SOSDevices[_device.device_id] = _device;
+                this._AirSocket.User.SOSDevices[_device.device_id] = _device;
 
                 // The wait is counted in seconds by adding interval/1000 per pass. With 50 ms
                 // steps and a 15 s limit, x reaches 15.0 after 300 sleeps. The test is x > 15, so
@@ -193,39 +193,39 @@ namespace quameVik.Android
                 if (_device.IsUseWssSignalType)
                 {
                     // wss交换信令
-                    this.oUUgxHVT2Q.SignalType = RTCSignalType.wss;
-                    this.oUUgxHVT2Q.WebSocketSignalSend += OnRTC_WebSocketSignal_Send;
+                    this._Client.SignalType = RTCSignalType.wss;
+                    this._Client.WebSocketSignalSend += OnRTC_WebSocketSignal_Send;
                 }
 
                 // The MQTT settings are copied only after the wait loop, because before it they
                 // are empty strings.
-                this.oUUgxHVT2Q.MqttClientID = _device.AirMirror.MQTTSourceClientID;
-                this.oUUgxHVT2Q.MqttUrl = _device.AirMirror.MQTTAddress;
-                this.oUUgxHVT2Q.MqttUserName = _device.AirMirror.MQTTSourceUserName;
-                this.oUUgxHVT2Q.MqttPassword = _device.AirMirror.MQTTSourcePassword;
+                this._Client.MqttClientID = _device.AirMirror.MQTTSourceClientID;
+                this._Client.MqttUrl = _device.AirMirror.MQTTAddress;
+                this._Client.MqttUserName = _device.AirMirror.MQTTSourceUserName;
+                this._Client.MqttPassword = _device.AirMirror.MQTTSourcePassword;
 
                 // webrtc连接
-                this.oUUgxHVT2Q.Turn.ListUrls.Clear();
-                this.oUUgxHVT2Q.Turn.ListUrls.AddRange(_device.AirMirror.TurnURIs);
-                this.oUUgxHVT2Q.Turn.UserName = _device.AirMirror.TurnUserName;
-                this.oUUgxHVT2Q.Turn.Password = _device.AirMirror.TurnPassword;
-                this.oUUgxHVT2Q.Key = _device.AirMirror.WebRTCAESKeyString;
-                this.oUUgxHVT2Q.IV = string.Empty;
+                this._Client.Turn.ListUrls.Clear();
+                this._Client.Turn.ListUrls.AddRange(_device.AirMirror.TurnURIs);
+                this._Client.Turn.UserName = _device.AirMirror.TurnUserName;
+                this._Client.Turn.Password = _device.AirMirror.TurnPassword;
+                this._Client.Key = _device.AirMirror.WebRTCAESKeyString;
+                this._Client.IV = string.Empty;
 
-                this.oUUgxHVT2Q.IsOpenLocalLocalVideo = IsShowLocalVideo;
+                this._Client.IsOpenLocalLocalVideo = IsShowLocalVideo;
 
                 // 虚拟显示器
                 if (MyVirtualDesktop.UseVirtualScreen && MyVirtualDesktop.DisplayID > 0)
                 {
-                    this.oUUgxHVT2Q.ScreenID = MyVirtualDesktop.DisplayID;
+                    this._Client.ScreenID = MyVirtualDesktop.DisplayID;
                 }
                 else
                 {
-                    this.oUUgxHVT2Q.ScreenIndex = AirSetting.FirstScreen;
+                    this._Client.ScreenIndex = AirSetting.FirstScreen;
                 }
 
                 this.OnPrintLog($"发送webrtc连接参数给安卓端...", Color.Black);
-                this.oUUgxHVT2Q.StartShare(true, RTCMode.ScreenShare);
+                this._Client.StartShare(true, RTCMode.ScreenShare);
 
                 MyReset.Set(_device.unique_id, "已成功发送投屏请求");
                 flag = true;
@@ -237,11 +237,11 @@ namespace quameVik.Android
             finally
             {
                 // This runs for validation failures, the auth refusal, the MQTT timeout and
-                // exceptions alike. SvJg7y8G3S is set at the top of the try, so an exception
+                // exceptions alike. _Statistics is set at the top of the try, so an exception
                 // thrown before that assignment reaches here with whatever value it held before.
                 if (!flag)
                 {
-                    this.SvJg7y8G3S.ReportFpsCollection(0L);
+                    this._Statistics.ReportFpsCollection(0L);
                 }
             }
         }
@@ -253,7 +253,7 @@ namespace quameVik.Android
         public void SetQuality(int qulity)
         {
             // Quality and frame-rate calls before a client exists are silently ignored.
-            if (this.oUUgxHVT2Q == null)
+            if (this._Client == null)
             {
                 return;
             }
@@ -263,11 +263,11 @@ namespace quameVik.Android
             // arguments.
             if (Folder.IsAirDroidBusiness)
             {
-                this.oUUgxHVT2Q.SetFrame(AirSetting.StreamingFPS, (RTCQuality)qulity, 0, 0, RTCQualityType.Default);
+                this._Client.SetFrame(AirSetting.StreamingFPS, (RTCQuality)qulity, 0, 0, RTCQualityType.Default);
             }
             else
             {
-                this.oUUgxHVT2Q.SetOptions(0, 0, 0, 0, qulity, true, RTCQualityType.Default, RTCScreenState.None);
+                this._Client.SetOptions(0, 0, 0, 0, qulity, true, RTCQualityType.Default, RTCScreenState.None);
             }
         }
 
@@ -277,20 +277,20 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void SetFps(int fps)
         {
-            if (this.oUUgxHVT2Q == null)
+            if (this._Client == null)
             {
                 return;
             }
 
             // A source sends FPS through SetOptions. A viewer sends it through SetFrame together
             // with the stored quality setting.
-            if (this.oUUgxHVT2Q.IsSource)
+            if (this._Client.IsSource)
             {
-                this.oUUgxHVT2Q.SetOptions(fps, 0, 0, 0, 0, true, RTCQualityType.Default, RTCScreenState.None);
+                this._Client.SetOptions(fps, 0, 0, 0, 0, true, RTCQualityType.Default, RTCScreenState.None);
             }
             else
             {
-                this.oUUgxHVT2Q.SetFrame(fps, (RTCQuality)AirSetting.StreamingQuality, 0, 0, RTCQualityType.Default);
+                this._Client.SetFrame(fps, (RTCQuality)AirSetting.StreamingQuality, 0, 0, RTCQualityType.Default);
             }
         }
 
@@ -377,65 +377,65 @@ namespace quameVik.Android
 
             // Each state flag is false when there is no client, so before connecting the pause
             // buttons show their "pause" captions.
-            bool isSource = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsSource;
-            bool isPause = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPause;
-            bool isPauseVideo = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPauseVideo;
-            bool isPauseAudio = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPauseAudio;
-            bool isPauseMicrophone = this.oUUgxHVT2Q != null && this.oUUgxHVT2Q.IsPauseMicrophone;
-            bool isPC = this.oUUgxHVT2Q != null && this.Jldgt1khRb.device_type.IsPC();
+            bool isSource = this._Client != null && this._Client.IsSource;
+            bool isPause = this._Client != null && this._Client.IsPause;
+            bool isPauseVideo = this._Client != null && this._Client.IsPauseVideo;
+            bool isPauseAudio = this._Client != null && this._Client.IsPauseAudio;
+            bool isPauseMicrophone = this._Client != null && this._Client.IsPauseMicrophone;
+            bool isPC = this._Client != null && this._Device.device_type.IsPC();
 
             // A source enables three extra controls with the running state. A viewer gets only
-            // FqKtDvvS5O, and only when the remote device is a PC.
+            // button6, and only when the remote device is a PC.
             if (isSource)
             {
                 // 发送端
-                this.tjitYNJmtP.Enabled = isRun;
-                this.FqKtDvvS5O.Enabled = isRun;
-                this.ilOtyMysK2.Enabled = isRun;
+                this.button2.Enabled = isRun;
+                this.button6.Enabled = isRun;
+                this.button9.Enabled = isRun;
             }
             else
             {
                 // 连接端
-                this.FqKtDvvS5O.Enabled = isPC && isRun;
+                this.button6.Enabled = isPC && isRun;
             }
 
-            this.fwmtbPEJYO.Enabled = isSource;
-            this.KbEtV1mjQw.Enabled = !isSource;
+            this.button3.Enabled = isSource;
+            this.button5.Enabled = !isSource;
 
-            this.CkYtfXdypZ.Enabled = isRun;
-            this.b0It52Buvj.Enabled = isRun;
+            this.button7.Enabled = isRun;
+            this.button4.Enabled = isRun;
 
-            this.fwmtbPEJYO.Text = !isPause ? "暂停" : "继续";
-            this.KbEtV1mjQw.Text = !isPauseVideo ? "暂停视频" : "继续视频";
-            this.CkYtfXdypZ.Text = !isPauseAudio ? "暂停音频" : "继续音频";
-            this.b0It52Buvj.Text = !isPauseMicrophone ? "暂停麦克风" : "继续麦克风";
+            this.button3.Text = !isPause ? "暂停" : "继续";
+            this.button5.Text = !isPauseVideo ? "暂停视频" : "继续视频";
+            this.button7.Text = !isPauseAudio ? "暂停音频" : "继续音频";
+            this.button4.Text = !isPauseMicrophone ? "暂停麦克风" : "继续麦克风";
 
-            this.A0gt3Mf0Q8.Enabled = isRun;
-            this.zD2t0tJOLH.Enabled = isRun;
-            this.ErytKe2tyZ.Enabled = isRun;
-            this.fKNtUsG2A5.Enabled = isRun;
-            this.YQxtcjeL1i.Enabled = isRun;
-            this.gIEtgjuLMZ.Enabled = isRun;
+            this.button16.Enabled = isRun;
+            this.button8.Enabled = isRun;
+            this.button15.Enabled = isRun;
+            this.button10.Enabled = isRun;
+            this.button12.Enabled = isRun;
+            this.comboBox1.Enabled = isRun;
 
-            this.OOntxf2uA8.Enabled = isPC && isRun;
-            this.MJHt2yy9VZ.Enabled = isPC && isRun;
-            this.I5Wt9udGNG.Enabled = isPC && isRun;
+            this.button13.Enabled = isPC && isRun;
+            this.button14.Enabled = isPC && isRun;
+            this.checkBox1.Enabled = isPC && isRun;
 
             if (Folder.IsAirDroidBusiness)
             {
                 string _unit = string.Empty;
-                if (this.Jldgt1khRb != null)
+                if (this._Device != null)
                 {
-                    _unit = this.Jldgt1khRb.device_type.ToString();
+                    _unit = this._Device.device_type.ToString();
                 }
                 // In the business build this control follows the device type string rather than
                 // the running state. With no device, _unit is empty and it stays disabled.
-                this.wW0tZkIlLW.Enabled = _unit.Contains(AirUnitConstant.Studio) || _unit.Contains(AirUnitConstant.Class) || _unit.Contains(AirUnitConstant.StudioAll);
+                this.button1.Enabled = _unit.Contains(AirUnitConstant.Studio) || _unit.Contains(AirUnitConstant.Class) || _unit.Contains(AirUnitConstant.StudioAll);
 
                 this.SetFileTransferEnabled(isRun);
-                // For SOS devices tjitYNJmtP keeps the value set above, and the hint is shown only
+                // For SOS devices button2 keeps the value set above, and the hint is shown only
                 // on start and only for units other than StudioAll.
-                if (this.Jldgt1khRb != null && this.Jldgt1khRb.IsSOS)
+                if (this._Device != null && this._Device.IsSOS)
                 {
                     if (isRun)
                     {
@@ -448,15 +448,15 @@ namespace quameVik.Android
                 }
                 else
                 {
-                    this.tjitYNJmtP.Enabled = isRun;
+                    this.button2.Enabled = isRun;
                 }
             }
             else
             {
-                this.wW0tZkIlLW.Enabled = isRun;
+                this.button1.Enabled = isRun;
             }
 
-            this.bVLtXcJjVE.Enabled = isRun;
+            this.button11.Enabled = isRun;
         }
         #endregion Operation
 
@@ -466,16 +466,16 @@ namespace quameVik.Android
         {
             // This is a one-shot guard. The flag is cleared before any work, so a second call
             // returns at once even if the first one fails or returns early.
-            if (!this.xYftw2tfeT)
+            if (!this._CanStartConnect)
             {
                 return;
             }
 
-            this.xYftw2tfeT = false;
+            this._CanStartConnect = false;
             CheckFilter_Click(null, EventArgs.Empty);
 
             // WebView方式
-            if (this.Jldgt1khRb != null && !string.IsNullOrEmpty(this.Jldgt1khRb.share_code) && IsWebView)
+            if (this._Device != null && !string.IsNullOrEmpty(this._Device.share_code) && IsWebView)
             {
                 AirUser _user = AirSocket.Instance.User;
                 string surl = AirMirrorConfig.RS_PCCast_UrlMissed;
@@ -485,7 +485,7 @@ namespace quameVik.Android
                 urlParam.Add("account", _user.ID);
                 // Both single hyphens and the "——" sequence are removed from the share code before
                 // it goes into the URL.
-                urlParam.Add("share_code", this.Jldgt1khRb.share_code.Replace("-", "").Replace("——", ""));
+                urlParam.Add("share_code", this._Device.share_code.Replace("-", "").Replace("——", ""));
                 urlParam.Add("device_type", AirSetting.RS_PC_DEVICE_TYPE);
                 urlParam.Add("device_name", Common.GetComputerName());
                 urlParam.Add("unique_id", MyApp.Current.unique_id);
@@ -499,7 +499,7 @@ namespace quameVik.Android
                 urlParam.Add("device_ip", Common.GetIPAddress());
                 urlParam.Add("file_server_port", AirFileServer.FileServerPort);
                 urlParam.Add("support_private_chat_helper", 0);
-                urlParam.Add("support_ar", ClassExtend.ToIntString(this.Jldgt1khRb.SupportAR == ARSupportState.Support));
+                urlParam.Add("support_ar", ClassExtend.ToIntString(this._Device.SupportAR == ARSupportState.Support));
 
                 urlParam.Add("scene", ""); // 发起投屏的场景
                 urlParam.Add("nickname", _user.NickName); // 当前用户的昵称
@@ -512,7 +512,7 @@ namespace quameVik.Android
                 // logged. Any use of urlParam after this point sees the masked value.
                 urlParam["from_account"] = "***";
                 MyLog.Log(ServerTool.CreateUrl(surl, urlParam), "", true);
-                this.k3xtWMh7Z8.Visible = false;
+                this.picScreen.Visible = false;
                 return;
             }
         }
@@ -523,11 +523,11 @@ namespace quameVik.Android
             base.OnShown(e);
 
             // In WebView mode nothing starts automatically here. Otherwise the window either
-            // resizes, when rWugHW81CS is set, or starts the session at once.
+            // resizes, when _IsLogMode is set, or starts the session at once.
             if (!IsWebView)
             {
                 // 非WebView方式投屏
-                if (this.rWugHW81CS)
+                if (this._IsLogMode)
                 {
                     ResizeLayout();
                 }
@@ -546,16 +546,16 @@ namespace quameVik.Android
             base.OnClosing(e);
             try
             {
-                this.ouXguSDJvq.Stop();
-                this.ouXguSDJvq.Elapsed -= FlushMainTimer_Elapsed;
+                this._TimerLog.Stop();
+                this._TimerLog.Elapsed -= OnTimedEvent;
                 MyLog.LogCallback -= OnLogCallback;
 
-                if (this.RIxghS0LO3 != null)
+                if (this._AirSocket != null)
                 {
-                    this.RIxghS0LO3.CallBack -= OnControllerCallback;
+                    this._AirSocket.CallBack -= OnControllerCallback;
                 }
 
-                this.RemoveVNC(this.Jldgt1khRb, this.cdmggaHPig);
+                this.RemoveVNC(this._Device, this._ShareCode);
                 this.StopRTC(true);
 
                 // The clipboard listener is removed last, after the RTC session has been stopped.
@@ -574,7 +574,7 @@ namespace quameVik.Android
             if (m.Msg == 0x031D && IsClipboardSyncEnabled())
             {
                 // 通知剪贴板有新内容
-                RsClient.SendClipboardData(this.oUUgxHVT2Q, this);
+                RsClient.SendClipboardData(this._Client, this);
             }
         }
 
@@ -593,9 +593,9 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         void ResizeLayout()
         {
-            // Layout is skipped while the form is hidden or before rsZtl9EFQc exists. Minimised
+            // Layout is skipped while the form is hidden or before debugBox exists. Minimised
             // windows match neither branch below and are left unchanged.
-            if (!this.Visible || rsZtl9EFQc == null)
+            if (!this.Visible || debugBox == null)
             {
                 return;
             }
@@ -604,20 +604,20 @@ namespace quameVik.Android
             {
                 if (!IsWebView)
                 {
-                    if (this.rWugHW81CS)
+                    if (this._IsLogMode)
                     {
-                        // When rWugHW81CS is set, the log panel stretches over the space of
-                        // k3xtWMh7Z8, which is then hidden.
-                        this.rsZtl9EFQc.Size = new Size(k3xtWMh7Z8.Right - rsZtl9EFQc.Left, rsZtl9EFQc.Height);
-                        this.rsZtl9EFQc.BringToFront();
+                        // When _IsLogMode is set, the log panel stretches over the space of
+                        // picScreen, which is then hidden.
+                        this.debugBox.Size = new Size(picScreen.Right - debugBox.Left, debugBox.Height);
+                        this.debugBox.BringToFront();
 
-                        this.k3xtWMh7Z8.Visible = false;
+                        this.picScreen.Visible = false;
                     }
-                    else if (this.tE9gIwH6Ep)
+                    else if (this._IsLogShow)
                     {
-                        this.k3xtWMh7Z8.Size = new Size(k3xtWMh7Z8.Right - rsZtl9EFQc.Left, k3xtWMh7Z8.Height);
-                        this.k3xtWMh7Z8.Location = new Point(rsZtl9EFQc.Left, k3xtWMh7Z8.Top);
-                        this.k3xtWMh7Z8.BringToFront();
+                        this.picScreen.Size = new Size(picScreen.Right - debugBox.Left, picScreen.Height);
+                        this.picScreen.Location = new Point(debugBox.Left, picScreen.Top);
+                        this.picScreen.BringToFront();
                     }
                 }
 
@@ -627,21 +627,21 @@ namespace quameVik.Android
             {
                 if (!IsWebView)
                 {
-                    if (this.rWugHW81CS)
+                    if (this._IsLogMode)
                     {
-                        this.rsZtl9EFQc.Size = new Size(this.k3xtWMh7Z8.Right - this.rsZtl9EFQc.Left, this.rsZtl9EFQc.Height);
-                        this.rsZtl9EFQc.BringToFront();
+                        this.debugBox.Size = new Size(this.picScreen.Right - this.debugBox.Left, this.debugBox.Height);
+                        this.debugBox.BringToFront();
 
-                        this.k3xtWMh7Z8.Visible = false;
+                        this.picScreen.Visible = false;
                     }
-                    else if (this.tE9gIwH6Ep)
+                    else if (this._IsLogShow)
                     {
                         // In the normal state a 5-pixel gap is kept between the two panels. For
-                        // example, with rsZtl9EFQc.Right at 400 and k3xtWMh7Z8.Right at 1000, the
+                        // example, with debugBox.Right at 400 and picScreen.Right at 1000, the
                         // panel moves to x=405 and becomes 595 wide.
-                        this.k3xtWMh7Z8.Size = new Size(this.k3xtWMh7Z8.Right -this. rsZtl9EFQc.Right - 5, this.k3xtWMh7Z8.Height);
-                        this.k3xtWMh7Z8.Location = new Point(rsZtl9EFQc.Right + 5, k3xtWMh7Z8.Top);
-                        this.k3xtWMh7Z8.BringToFront();
+                        this.picScreen.Size = new Size(this.picScreen.Right -this. debugBox.Right - 5, this.picScreen.Height);
+                        this.picScreen.Location = new Point(debugBox.Right + 5, picScreen.Top);
+                        this.picScreen.BringToFront();
                     }
                 }
 
@@ -655,19 +655,19 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         void ClearLog_Click(object a, EventArgs b)
         {
-            this.rsZtl9EFQc.Clear();
+            this.debugBox.Clear();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         void Start_Click(object a, EventArgs b)
         {
-            if (joAgvoFyEY == RTCMode.ScreenShare)
+            if (_Mode == RTCMode.ScreenShare)
             {
                 StartScreenShare(true);
             }
             else
             {
-                ConnectDevice(this.Jldgt1khRb);
+                ConnectDevice(this._Device);
             }
         }
 

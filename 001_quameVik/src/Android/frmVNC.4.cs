@@ -60,7 +60,7 @@ namespace quameVik.Android
 
         void btnControl_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null)
+            if (_Device == null)
             {
                 return;
             }
@@ -68,16 +68,16 @@ namespace quameVik.Android
             // Enabling only sends the request to the device; ControlEnable, the label and the
             // control state are not changed on this path. Disabling sends the request and then
             // resets all three locally, without waiting for a reply.
-            if (!Jldgt1khRb.ControlEnable)
+            if (!_Device.ControlEnable)
             {
-                Jldgt1khRb.MobileData.SetRemoteControlEnable(true);
+                _Device.MobileData.SetRemoteControlEnable(true);
             }
             else
             {
-                Jldgt1khRb.MobileData.SetRemoteControlEnable(false);
-                Jldgt1khRb.ControlEnable = false;
+                _Device.MobileData.SetRemoteControlEnable(false);
+                _Device.ControlEnable = false;
 
-                wW0tZkIlLW.Text = CommonLanguageKey.Android_VNC_frmVNC_3.LG();
+                button1.Text = CommonLanguageKey.Android_VNC_frmVNC_3.LG();
                 SetControlState(false);
             }
         }
@@ -103,7 +103,7 @@ namespace quameVik.Android
         /// <param name="key"></param>
         private void OnSendAccessibilityFunctionKeyClick(MouseFunctionKey key)
         {
-            if (Jldgt1khRb == null) return;
+            if (_Device == null) return;
 
             // On this path the key is not sent. A worker thread only checks that the channel is
             // ready and logs whether accessibility is initialised. The other path sends the key
@@ -114,19 +114,19 @@ namespace quameVik.Android
                 // channel.
                 ThreadMgr.Start(delegate
                 {
-                    if (!Jldgt1khRb.IsMobileChannelReady)
+                    if (!_Device.IsMobileChannelReady)
                     {
                         OnPrintLog(CommonLanguageKey.Android_VNC_frmVNC_WarnChannelNotReady.LG());
                         return;
                     }
-                    if (Jldgt1khRb.IsAccessibleInit)
+                    if (_Device.IsAccessibleInit)
                     {
                         OnPrintLog("init Accessibility Success");
                     }
                 });
             }
             else {
-                Jldgt1khRb.MobileData.SendFunctionKey(Jldgt1khRb, GetGestureFromFunctionKey(key));
+                _Device.MobileData.SendFunctionKey(_Device, GetGestureFromFunctionKey(key));
             }
         }
 
@@ -184,7 +184,7 @@ namespace quameVik.Android
             {
                 // Only PC devices get the display menu; for any other device type the button does
                 // nothing here.
-                if (AirDeviceTypeExtend.IsPC(Jldgt1khRb.device_type))
+                if (AirDeviceTypeExtend.IsPC(_Device.device_type))
                 {
                     ShowDisplayScreenMenu();
                 }
@@ -193,15 +193,15 @@ namespace quameVik.Android
             {
                 // Cycles through the local monitors and wraps to the first. With 3 screens, index
                 // 2 becomes 3, which is not below 3, so it goes back to 0.
-                var index = oUUgxHVT2Q.ScreenIndex;
+                var index = _Client.ScreenIndex;
 
                 index++;
                 // This flag flips on every press, whatever index is chosen.
-                SAHtSOliOo = !SAHtSOliOo;
+                _IsScreenSwitched = !_IsScreenSwitched;
                 if (index >= Screen.AllScreens.Length)
                     index = 0;
 
-                oUUgxHVT2Q.SetScreenIndex(index, 0, 0, true, RTCQualityType.Default);
+                _Client.SetScreenIndex(index, 0, 0, true, RTCQualityType.Default);
             }
         }
         
@@ -212,7 +212,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void cbMirrorState_CheckedChanged(object sender, EventArgs e)
         {
-            tE9gIwH6Ep = pnltOI3Ndr.Checked;
+            _IsLogShow = checkBox2.Checked;
         }
 
         /// <summary>
@@ -222,7 +222,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btnCapture_Click(object sender, EventArgs e)
         {
-            oUUgxHVT2Q.GetScreenInfo();
+            _Client.GetScreenInfo();
             Folder.CheckFolder(MyRTC.ScreenshotFolder);
             Common.OpenExplorer(MyRTC.ScreenshotFolder);
         }
@@ -236,26 +236,26 @@ namespace quameVik.Android
         {
             // Fallback order is the local RTC object, then the device's WebRTC, then the stored
             // log for this device and mirror type.
-            if (oUUgxHVT2Q != null)
+            if (_Client != null)
             {
-                oUUgxHVT2Q.PrintFpsLog();
-                oUUgxHVT2Q.PrintRtcState();
+                _Client.PrintFpsLog();
+                _Client.PrintRtcState();
             }
             else
             {
-                if (Jldgt1khRb.WebRTC != null)
+                if (_Device.WebRTC != null)
                 {
-                    Jldgt1khRb.WebRTC.PrintFpsLog();
+                    _Device.WebRTC.PrintFpsLog();
                 }
                 else
                 {
-                    var log = MyLog.LogGetByKey(Jldgt1khRb.DeviceIDAndMirrorType);
+                    var log = MyLog.LogGetByKey(_Device.DeviceIDAndMirrorType);
                     OnPrintLog(log, Color.Red);
                 }
             }
 
             // Timestamps are printed on every branch, after the state output above.
-            OnPrintLog(RTCStatistics.Instance(Jldgt1khRb).Timestamps.ToString(), Color.Blue);
+            OnPrintLog(RTCStatistics.Instance(_Device).Timestamps.ToString(), Color.Blue);
         }
 
         /// <summary>
@@ -267,18 +267,18 @@ namespace quameVik.Android
         {
             // The button text changes only when the local pause or resume reports success. The
             // device-side intent is sent on a worker thread either way.
-            if (oUUgxHVT2Q.IsPause)
+            if (_Client.IsPause)
             {
-                if (oUUgxHVT2Q.ResumeRTC())
+                if (_Client.ResumeRTC())
                 {
-                    fwmtbPEJYO.Text = CommonLanguageKey.Android_VNC_frmVNC_Pause.LG();
+                    button3.Text = CommonLanguageKey.Android_VNC_frmVNC_Pause.LG();
                 }
 
                 ThreadMgr.Start(delegate
                 {
-                    if (Jldgt1khRb != null && Jldgt1khRb.AirMirror != null)
+                    if (_Device != null && _Device.AirMirror != null)
                     {
-                        if (!Jldgt1khRb.AirMirror.MirrorIntentResume())
+                        if (!_Device.AirMirror.MirrorIntentResume())
                         {
                             OnPrintLog("Resume Mirror failed,restart service.");
                         }
@@ -287,16 +287,16 @@ namespace quameVik.Android
             }
             else
             {
-                if (oUUgxHVT2Q.PauseRTC())
+                if (_Client.PauseRTC())
                 {
-                    fwmtbPEJYO.Text = CommonLanguageKey.Android_VNC_frmVNC_Resume.LG();
+                    button3.Text = CommonLanguageKey.Android_VNC_frmVNC_Resume.LG();
                 }
 
                 ThreadMgr.Start(delegate
                 {
-                    if (Jldgt1khRb != null && Jldgt1khRb.AirMirror != null)
+                    if (_Device != null && _Device.AirMirror != null)
                     {
-                        if (!Jldgt1khRb.AirMirror.MirrorIntentPause())
+                        if (!_Device.AirMirror.MirrorIntentPause())
                         {
                             OnPrintLog("Resume Mirror failed,restart service.");
                         }
@@ -312,34 +312,34 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btnMute_Click(object sender, EventArgs e)
         {
-            if (oUUgxHVT2Q.IsPauseAudio)
+            if (_Client.IsPauseAudio)
             {
-                if (oUUgxHVT2Q.ResumeAudio())
+                if (_Client.ResumeAudio())
                 {
-                    CkYtfXdypZ.Text = CommonLanguageKey.Android_VNC_frmVNC_Mute.LG();
+                    button7.Text = CommonLanguageKey.Android_VNC_frmVNC_Mute.LG();
                 }
             }
             else
             {
-                if (oUUgxHVT2Q.PauseAudio())
+                if (_Client.PauseAudio())
                 {
-                    CkYtfXdypZ.Text = CommonLanguageKey.Android_VNC_frmVNC_UnMute.LG();
+                    button7.Text = CommonLanguageKey.Android_VNC_frmVNC_UnMute.LG();
                 }
             }
 
-            if (Jldgt1khRb != null && Jldgt1khRb.MobileData != null)
+            if (_Device != null && _Device.MobileData != null)
             {
                 ThreadMgr.Start(delegate 
                 {
                     // The requested state is "audio on" when audio is not paused. IsPauseAudio is
                     // read when the thread runs, not when the button was clicked. A failed send is
                     // retried once after one second, and the retry's result is ignored.
-                    if (Jldgt1khRb.AirMirror.MirrorIntentAudio(!oUUgxHVT2Q.IsPauseAudio))
+                    if (_Device.AirMirror.MirrorIntentAudio(!_Client.IsPauseAudio))
                     {
                         return;
                     }
                     Thread.Sleep(1000);
-                    Jldgt1khRb.AirMirror.MirrorIntentAudio(!oUUgxHVT2Q.IsPauseAudio);
+                    _Device.AirMirror.MirrorIntentAudio(!_Client.IsPauseAudio);
                 });
             }
         }
@@ -351,18 +351,18 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btnStopVideo_Click(object sender, EventArgs e)
         {
-            if (oUUgxHVT2Q.IsPauseVideo)
+            if (_Client.IsPauseVideo)
             {
-                if (oUUgxHVT2Q.ResumeVideo())
+                if (_Client.ResumeVideo())
                 {
-                    KbEtV1mjQw.Text = CommonLanguageKey.Android_VNC_frmVNC_CloseVideo.LG();
+                    button5.Text = CommonLanguageKey.Android_VNC_frmVNC_CloseVideo.LG();
                 }
             }
             else
             {
-                if (oUUgxHVT2Q.PauseVideo())
+                if (_Client.PauseVideo())
                 {
-                    KbEtV1mjQw.Text = CommonLanguageKey.Android_VNC_frmVNC_OpenVideo.LG();
+                    button5.Text = CommonLanguageKey.Android_VNC_frmVNC_OpenVideo.LG();
                 }
             }
         }
@@ -374,44 +374,44 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btnMuteMicrophone_Click(object sender, EventArgs e)
         {
-            if (oUUgxHVT2Q.IsPauseMicrophone)
+            if (_Client.IsPauseMicrophone)
             {
-                if (oUUgxHVT2Q.ResumeMicrophone())
+                if (_Client.ResumeMicrophone())
                 {
-                    b0It52Buvj.Text = CommonLanguageKey.Android_VNC_frmVNC_MutePhone.LG();
+                    button4.Text = CommonLanguageKey.Android_VNC_frmVNC_MutePhone.LG();
 
                     // The first successful microphone resume also enables the device speaker. The
                     // flag is set only if that call succeeds, so a failure is retried on the next
                     // resume. .Result blocks the UI thread until the call returns.
-                    if (!Jldgt1khRb.AirMirror.HasFirstSyncMicrophone)
+                    if (!_Device.AirMirror.HasFirstSyncMicrophone)
                     {
-                        if (Jldgt1khRb.MobileData.EnableSpeaker(true).Result)
+                        if (_Device.MobileData.EnableSpeaker(true).Result)
                         {
-                            Jldgt1khRb.AirMirror.HasFirstSyncMicrophone = true;
+                            _Device.AirMirror.HasFirstSyncMicrophone = true;
                         }
                     }
                 }
             }
             else
             {
-                if (oUUgxHVT2Q.PauseMicrophone())
+                if (_Client.PauseMicrophone())
                 {
-                    b0It52Buvj.Text = CommonLanguageKey.Android_VNC_frmVNC_UnMutePhone.LG();
+                    button4.Text = CommonLanguageKey.Android_VNC_frmVNC_UnMutePhone.LG();
                 }
             }
 
-            if (Jldgt1khRb != null && Jldgt1khRb.MobileData != null)
+            if (_Device != null && _Device.MobileData != null)
             {
                 ThreadMgr.Start(delegate
                 {
                     // The same single retry after one second as for audio, with the state read
                     // when the thread runs.
-                    if (Jldgt1khRb.AirMirror.MirrorIntentMicrophone(!oUUgxHVT2Q.IsPauseMicrophone))
+                    if (_Device.AirMirror.MirrorIntentMicrophone(!_Client.IsPauseMicrophone))
                     {
                         return;
                     }
                     Thread.Sleep(1000);
-                    Jldgt1khRb.AirMirror.MirrorIntentMicrophone(!oUUgxHVT2Q.IsPauseMicrophone);
+                    _Device.AirMirror.MirrorIntentMicrophone(!_Client.IsPauseMicrophone);
                 });
             }
         }
@@ -425,15 +425,15 @@ namespace quameVik.Android
         {
             // The menu is rebuilt on every open so that it lists the current log files. The "all"
             // entry always comes first, followed by a separator.
-            RwEtQNJDDx.Items.Clear();
-            RwEtQNJDDx.Items.Add(MyLog.FileNameAll, null, CircleMenuFiles_ItemClicked);
-            RwEtQNJDDx.Items.Add(new ToolStripSeparator());
+            contextMenuStrip1.Items.Clear();
+            contextMenuStrip1.Items.Add(MyLog.FileNameAll, null, CircleMenuFiles_ItemClicked);
+            contextMenuStrip1.Items.Add(new ToolStripSeparator());
 
             foreach (string fileName in MyLog.ListFileName)
             {
-                RwEtQNJDDx.Items.Add(fileName, null, CircleMenuFiles_ItemClicked);
+                contextMenuStrip1.Items.Add(fileName, null, CircleMenuFiles_ItemClicked);
             }
-            RwEtQNJDDx.Show(Bh2tGi9k25, new Point(0, Bh2tGi9k25.Height));
+            contextMenuStrip1.Show(button17, new Point(0, button17.Height));
         }
 
         /// <summary>
@@ -444,26 +444,26 @@ namespace quameVik.Android
         void CircleMenuFiles_ItemClicked(object sender, System.EventArgs e)
         {
             var menu = (ToolStripMenuItem)sender;
-            F8Ng84H0HB = menu.Text;
+            _LogFileName = menu.Text;
 
             // Picking the "all" entry clears the view and resets the button text; no file is
             // loaded.
-            if (F8Ng84H0HB == MyLog.FileNameAll)
+            if (_LogFileName == MyLog.FileNameAll)
             {
-                rsZtl9EFQc.Clear();
-                Bh2tGi9k25.Text = CommonLanguageKey.Android_VNC_frmVNC_More.LG();
+                debugBox.Clear();
+                button17.Text = CommonLanguageKey.Android_VNC_frmVNC_More.LG();
                 return;
             }
 
             PrintLog("", Color.Black, true);
 
 
-            rsZtl9EFQc.Clear();
-            Bh2tGi9k25.Text = string.Format(CommonLanguageKey.Android_VNC_frmVNC_5.LG(), menu.Text);
+            debugBox.Clear();
+            button17.Text = string.Format(CommonLanguageKey.Android_VNC_frmVNC_5.LG(), menu.Text);
 
             // The file is loaded by its menu text, so item text must stay equal to the file name.
-            rsZtl9EFQc.AppendText(MyLog.LoadFile(menu.Text));
-            rsZtl9EFQc.ScrollToCaret();
+            debugBox.AppendText(MyLog.LoadFile(menu.Text));
+            debugBox.ScrollToCaret();
         }
 
         /// <summary>
@@ -473,7 +473,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btnQuality_Click(object sender, EventArgs e)
         {
-            LD0tBZ2q63.Items.Clear();
+            contextMenuStrip4.Items.Clear();
 
             List<string> streams = new List<string>();
 
@@ -484,13 +484,13 @@ namespace quameVik.Android
 
             for (int i = 0; i < streams.Count; i++)
             {
-                var menu = LD0tBZ2q63.Items.Add(streams[i], null, CircleMenuQuality_ItemClicked) as System.Windows.Forms.ToolStripMenuItem;
+                var menu = contextMenuStrip4.Items.Add(streams[i], null, CircleMenuQuality_ItemClicked) as System.Windows.Forms.ToolStripMenuItem;
                 // The stored quality is treated as a 1-based menu position: a value of 2 checks
                 // the second item. The enum values saved at 478 must keep matching this order.
                 menu.Checked = i == AirSetting.StreamingQuality - 1;
             }
 
-            LD0tBZ2q63.Show(tjitYNJmtP, new Point(0, tjitYNJmtP.Height));
+            contextMenuStrip4.Show(button2, new Point(0, button2.Height));
         }
 
         /// <summary>
@@ -531,7 +531,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btnFPS_Click(object sender, EventArgs e)
         {
-            WwStJ25ISX.Items.Clear();
+            contextMenuStrip2.Items.Clear();
 
             List<int> streams = new List<int>();
 
@@ -547,13 +547,13 @@ namespace quameVik.Android
 
             foreach (var video_stream_size in streams)
             {
-                var menu = WwStJ25ISX.Items.Add(video_stream_size.ToString(), null, CircleMenuFPS_ItemClicked) as System.Windows.Forms.ToolStripMenuItem;
+                var menu = contextMenuStrip2.Items.Add(video_stream_size.ToString(), null, CircleMenuFPS_ItemClicked) as System.Windows.Forms.ToolStripMenuItem;
                 // An item is checked only on an exact match, so a stored rate outside this list
                 // leaves nothing checked.
                 menu.Checked = video_stream_size == AirSetting.StreamingFPS;
             }
 
-            WwStJ25ISX.Show(bVLtXcJjVE, new Point(0, bVLtXcJjVE.Height));
+            contextMenuStrip2.Show(button11, new Point(0, button11.Height));
         }
 
         /// <summary>
@@ -597,7 +597,7 @@ namespace quameVik.Android
         {
             // The guard runs on the UI thread before the worker starts, so the worker is never
             // started without MobileData.
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -612,7 +612,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btn_pauseDynamicStream_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -627,7 +627,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btn_resumeDynamicStream_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -642,7 +642,7 @@ namespace quameVik.Android
         /// <param name="e"></param>
         void btn_StopDynamicStream_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -652,7 +652,7 @@ namespace quameVik.Android
 
         void btn_DynamicStreamExtra1_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -662,7 +662,7 @@ namespace quameVik.Android
 
         void btn_DynamicStreamExtra2_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -696,7 +696,7 @@ namespace quameVik.Android
         /// <param name="showWallpaper"></param>
         void SetWallpaper(bool showWallpaper)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
@@ -704,61 +704,61 @@ namespace quameVik.Android
             ThreadMgr.Start(delegate 
             {
                 // The result is not used; the call only runs off the UI thread.
-                var isSet = Jldgt1khRb.MobileData.SetWallPaper(showWallpaper);
+                var isSet = _Device.MobileData.SetWallPaper(showWallpaper);
             });
         }
 
         //SetQuality
         void btnSetQuality_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.display_screen_count <= 0) return;
+            if (_Device == null || _Device.display_screen_count <= 0) return;
             // SelectedIndex is cast straight to the enum, so the combo items must be in enum
             // order. With nothing selected the index is -1.
-            Jldgt1khRb.display_quality = (RTCQualityType)gIEtgjuLMZ.SelectedIndex;
-            oUUgxHVT2Q.SetFrame(Jldgt1khRb.display_fps, RTCQuality.Default, 0, 0, Jldgt1khRb.display_quality);
+            _Device.display_quality = (RTCQualityType)comboBox1.SelectedIndex;
+            _Client.SetFrame(_Device.display_fps, RTCQuality.Default, 0, 0, _Device.display_quality);
         }
 
         //SetDisplayShowMouse
         void btnSetMouse_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.display_screen_count <= 0) return;
+            if (_Device == null || _Device.display_screen_count <= 0) return;
             // The device expects 1 to show the mouse and 0 to hide it.
-            Jldgt1khRb.display_show_mouse = I5Wt9udGNG.Checked ? 1 : 0;
+            _Device.display_show_mouse = checkBox1.Checked ? 1 : 0;
             SetDisplayShowMouse();
         }
 
         //SetDisplayShowMouse
         void SetDisplayShowMouse()
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
             ThreadMgr.Start(delegate
             {
-                var isSet = Jldgt1khRb.MobileData.DisplaySetShowMouse(Jldgt1khRb.display_show_mouse);
+                var isSet = _Device.MobileData.DisplaySetShowMouse(_Device.display_show_mouse);
             });
         }
 
         //ShowDisplayScreenMenu
         void ShowDisplayScreenMenu()
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.display_screen_count <= 0) return;
-            PMFtejYYDo.Items.Clear();
+            if (_Device == null || _Device.display_screen_count <= 0) return;
+            contextMenuStrip3.Items.Clear();
             // One item per reported screen. Name holds the index as text, and
             // cmbDisplayScreen_Click parses it back at 710.
-            for (int i = 0; i < Jldgt1khRb.display_screen_count; i++)
+            for (int i = 0; i < _Device.display_screen_count; i++)
             {
                 ToolStripMenuItem tmi = new ToolStripMenuItem();
-                tmi.Checked = i == Jldgt1khRb.display_screen_index;
+                tmi.Checked = i == _Device.display_screen_index;
                 tmi.Text = string.Format("此屏幕 [ {0} ]", i);
                 tmi.Name = i.ToString();
                 tmi.Click += new EventHandler(cmbDisplayScreen_Click);
 
-                PMFtejYYDo.Items.Add(tmi);
+                contextMenuStrip3.Items.Add(tmi);
             }
             // The menu opens 3 pixels below the button's bottom edge.
-            PMFtejYYDo.Show(FqKtDvvS5O, new Point(0, FqKtDvvS5O.Height + 3));
+            contextMenuStrip3.Show(button6, new Point(0, button6.Height + 3));
         }
 
         void cmbDisplayScreen_Click(object sender, System.EventArgs e)
@@ -770,30 +770,30 @@ namespace quameVik.Android
 
             // The index is stored on the device object before SetDisplayShowMouse starts its
             // worker.
-            Jldgt1khRb.display_screen_index = index;
+            _Device.display_screen_index = index;
             SetDisplayShowMouse();
         }
         
         //SwitchDevice
         void btnSwitchDevice_Click(object sender, EventArgs e)
         {
-            if (Jldgt1khRb == null || Jldgt1khRb.MobileData == null)
+            if (_Device == null || _Device.MobileData == null)
             {
                 return;
             }
             // The code is read on the UI thread before the worker starts, because Windows Forms
             // controls may only be read from the thread that created them.
-            var code = yrdt1kdT5B.Text.Trim();
+            var code = txtText.Text.Trim();
             ThreadMgr.Start(delegate
             {
-                var isSet = Jldgt1khRb.MobileData.SwitchDevice(code);
+                var isSet = _Device.MobileData.SwitchDevice(code);
             });
         }
 
         //SetScreenSize
         void btnSetScreenSize_Click(object sender, EventArgs e)
         {
-            var ckeck = SF1thrYVlk.Checked;
+            var ckeck = checkBox3.Checked;
             if (ckeck)
             {
                 SourceSize();
@@ -809,9 +809,9 @@ namespace quameVik.Android
         {
             // Only managed resources are released, and only when called from Dispose, not from the
             // finalizer.
-            if (disposing && (ylQtagFXYT != null))
+            if (disposing && (components != null))
             {
-                ylQtagFXYT.Dispose();
+                components.Dispose();
             }
             base.Dispose(disposing);
         }

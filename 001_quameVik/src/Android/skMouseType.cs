@@ -10,5 +10,9 @@ namespace quameVik.Android
         MouseMove = 2,
         MouseUp = 3,
         MouseWheel = 4,
+        SK_MOUSE_DOWN = MouseDown,
+        SK_MOUSE_MOVE = MouseMove,
+        SK_MOUSE_UP = MouseUp,
+        SK_MOUSE_WHELL = MouseWheel
     }
 }

@@ -34,5 +34,13 @@ namespace quameVik.Android
         PC_MOUSE_X, /* PC 鼠标事件X坐标 */
         PC_MOUSE_Y,  /* PC 鼠标事件Y坐标 */
         PC_MOUSE_KEEP_CS, /* PC 鼠标事件坐标保持转换 增加转换优化*/
+        skTouchInternationalText = 128,
+        skTouchAirImg,
+        skTouchSvr2DevUdpPort,
+        skTouchSvr2DevPingTcpPort,
+        skTouchLockTaskPressed,
+        skTouchLockTaskUnpressed,
+        skTouchMhlSize,
+        skTouchMhlServicePort
     }
 }

@@ -45,6 +45,37 @@ namespace quameVik.Components
         }
 
         void ResetLayout(){ return;}
+
+        /// <summary>
+        /// 菜单底色：同时交给自绘的渲染器。
+        /// </summary>
+        public Color BGColor
+        {
+            get { return this.BackColor; }
+            set
+            {
+                this.BackColor = value;
+                tbContextMenuStripRenderer renderer = this.Renderer as tbContextMenuStripRenderer;
+                if (renderer != null)
+                {
+                    renderer.BackColor = value;
+                }
+            }
+        }
+
+        public Image Image { get; set; }
+        public ContentAlignment ImageAlign { get; set; }
+        public ContentAlignment TextAlign { get; set; }
+        public bool ShowFocus { get; set; }
+
+        /// <summary>
+        /// Scales the item font and the item image size by the given factor (1 is 96 DPI).
+        /// </summary>
+        public void SetDPIScale(float scale)
+        {
+            this.ImageScalingSize = new Size((int)(16 * scale), (int)(16 * scale));
+            this.Font = new Font(Control.DefaultFont.FontFamily, Control.DefaultFont.Size * scale);
+        }
     }
 
 #region tbContextMenuStripRenderer

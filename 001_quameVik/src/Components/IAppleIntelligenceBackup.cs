@@ -10,6 +10,7 @@ namespace quameVik.Components
         /// </summary>
         void CheckSoft2Backup();
 
+        delegate void UpdateStatusEventHandler(object sender, IntelligenceBackupEventArgs e);
         event UpdateStatusEventHandler UpdateStatusEvent;
 
         /// <summary>

@@ -68,5 +68,7 @@ namespace quameVik.Components
         /// Raised when navigation to a site is requested.
         /// </summary>
         event GoToSiteEventEventHandler GoToSiteEvent;
+
+        delegate void GoToSiteEventEventHandler(object sender, string url);
     }
 }

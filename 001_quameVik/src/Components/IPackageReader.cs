@@ -44,6 +44,12 @@ namespace quameVik.Components
         /// </summary>
         Dictionary<string, List<PackageInfo>> DictPackages { get; }
 
+        delegate void PackageRemovedEventHandler(object sender, List<PackageInfo> lstPackages);
+        delegate void PackageAddEventHandler(object sender, List<PackageInfo> lstPackages);
+        delegate void LoadProgressEventHandler(object sender, int progress);
+        delegate void PackageReloadCompletedEventHandler(object sender, System.EventArgs e);
+        delegate void PackageLoadScheduleEventHandler(object sender, ApplePackageReaderSchedule schedule);
+
         event PackageRemovedEventHandler PackageRemoved;
 
         event PackageAddEventHandler PackageAdd;

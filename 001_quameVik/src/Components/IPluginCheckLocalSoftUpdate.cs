@@ -13,6 +13,8 @@ namespace quameVik.Components
         /// </summary>
         void CheckLocalSoftUpdate();
 
+        delegate void HasUpdateLocalSoftUpdateEventHandler(object sender, Dictionary<FileSharingPackageInfo, List<SoftUpdatePara>> dictUpdateSoft);
+        delegate void UpdateLoalSoftUpdateCountEventHandler(object sender, int count);
         event HasUpdateLocalSoftUpdateEventHandler HasUpdateLocalSoftUpdate;
 
         event UpdateLoalSoftUpdateCountEventHandler UpdateLoalSoftUpdateCount;

@@ -12,6 +12,7 @@ namespace quameVik.Components
 
         List<MusicInfo> CurrentMp3InfoList { set; get; }
 
+        delegate void GotoAllMusicHandler(object sender, string strPath);
         event GotoAllMusicHandler GotoAllMusicEvevt;
 
         void GoToAllMusicByPath(string strPath);

@@ -12,6 +12,10 @@ namespace quameVik.Components
         /// <summary>
         /// 垂直
         /// </summary>
-        Vertical
+        Vertical,
+        /// <summary>
+        /// 九宫格拉伸（默认）
+        /// </summary>
+        Default
     }
 }

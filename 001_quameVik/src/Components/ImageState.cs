@@ -37,6 +37,18 @@ namespace quameVik.Components
         /// <summary>
         /// 八状态
         /// </summary>
-        EightState = 8
+        EightState = 8,
+        /// <summary>
+        /// 短名称：单状态图片（禁用时置灰）
+        /// </summary>
+        Normal = OneState,
+        ImageNormal = OneState,
+        Disable = OneState,
+        Two = TwoState,
+        Three = ThreeState,
+        /// <summary>
+        /// 鼠标状态图片：正常、悬停、按下、禁用
+        /// </summary>
+        MouseState = FourState
     }
 }

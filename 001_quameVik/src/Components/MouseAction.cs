@@ -8,6 +8,8 @@ namespace quameVik.Components
         FormMove, 
         FormResize, 
         FormFocus, 
-        None 
+        None,
+        MouseLeave,
+        MouseEnter
     }
 }

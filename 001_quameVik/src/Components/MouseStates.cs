@@ -11,6 +11,12 @@ namespace quameVik.Components
         MouseMove,
         MouseEnter,
         MouseUp,
-        Disabled
+        Disabled,
+        // Short names used by the drawing helpers and the program's forms.
+        Normal,
+        Hover,
+        Down,
+        Up,
+        None
     }
 }

@@ -2,7 +2,7 @@ using System;
 
 namespace quameVik.Components
 {
-    public class PNGControlForm : PNGControlBase
+    public class PNGControlForm : PNGControlFormEx
     {
         /// <summary>
         /// Sizes and places the image window, location included, before the base load.

@@ -16,6 +16,8 @@ namespace quameVik.Components
         protected bool mMouseDown;
         protected bool mFormMoving;
         protected bool mInitLocation;
+        protected bool mHidden;
+        protected bool isMouseDown;
         [System.ComponentModel.Description("窗体在无边框的样式时，是否可以通过鼠标移动")]
         public override bool CanbeMove { set; get; }
         public bool InitLocation { get; set; }
@@ -82,6 +84,22 @@ namespace quameVik.Components
             _isNeedDispose = false;
             Marshal.RealaseObjecHandle(this);
             base.Dispose(disposing);
+        }
+
+        /// <summary>
+        /// Releases the window region, the native handle this form holds besides its window.
+        /// </summary>
+        private static class Marshal
+        {
+            internal static void RealaseObjecHandle(Control ctrl)
+            {
+                System.Drawing.Region region = ctrl.Region;
+                if (region != null)
+                {
+                    ctrl.Region = null;
+                    region.Dispose();
+                }
+            }
         }
 
         protected override void OnResize(EventArgs e)
@@ -173,7 +191,7 @@ namespace quameVik.Components
                     if (this.mPNGForm.Width >= 5 && this.mPNGForm.Height >= 5)
                     {
                         // 255 draws the background image at full opacity.
-                        this.mPNGForm.SetBits(base.GetBackgroundImage(), (byte)255);
+                        this.mPNGForm.SetPngBackground(base.GetBackgroundImage(), (byte)255);
                         // Kept inactive and not topmost so the image window stays behind this
                         // form.
                         this.mPNGForm.Active = false;

@@ -297,7 +297,7 @@ namespace quameVik.Components
         /// </summary>
         public string[] Urls
         {
-            get { return LinqExtends.ToArray(sessionHistory); }
+            get { return sessionHistory.ToArray(); }
         }
 
         public int Count

@@ -68,6 +68,8 @@ namespace quameVik.Components {
         /// <summary>
         /// 网络 本地播放时设备上网络播放
         /// </summary>
-        Google = 2
+        Google = 2,
+        All = 3,
+        Shuffer = 4
     }
 }

@@ -171,11 +171,12 @@ namespace quameVik.Components {
         public Object ObjectMedia {
             [MethodImpl(MethodImplOptions.NoInlining)]
             get {
-                return null;
+                return media;
             }
         }
         [MethodImpl(MethodImplOptions.NoInlining)]
         private WMPMedia(Object objMedia) {
+            media = objMedia;
         }
         /// <summary>
         /// The string properties here return an empty string, never null, unlike the wrappers
@@ -272,7 +273,7 @@ namespace quameVik.Components {
         }
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static WMPMedia FromObject(Object objMedia) {
-            return null;
+            return objMedia == null ? null : new WMPMedia(objMedia);
         }
     }
     public class WMPMediaCollection {

@@ -67,7 +67,7 @@ namespace quameVik.Components
         /// </summary>
         public WMPMedia get_Item(int Index)
         {
-			return new WMPMedia(((IWMPPlaylist)objPlaylist).get_Item(Index));
+			return WMPMedia.FromObject(((IWMPPlaylist)objPlaylist).get_Item(Index));
         }
 
         public string name
@@ -93,7 +93,7 @@ namespace quameVik.Components
         /// </summary>
         public void appendItem(WMPMedia media)
         {
-            ((IWMPPlaylist)objPlaylist).appendItem((IWMPMedia2)media.objMedia);
+            ((IWMPPlaylist)objPlaylist).appendItem((IWMPMedia2)media.ObjectMedia);
             if (this.PlaylistChange != null)
             {
                 this.PlaylistChange(null, EventArgs.Empty);
@@ -111,7 +111,7 @@ namespace quameVik.Components
         /// </summary>
         public void insertItem(int Index, WMPMedia media)
         {
-            ((IWMPPlaylist)objPlaylist).insertItem(Index, (IWMPMedia2)media.objMedia);
+            ((IWMPPlaylist)objPlaylist).insertItem(Index, (IWMPMedia2)media.ObjectMedia);
         }
 
         public void moveItem(int IndexOld, int IndexNew)
@@ -121,7 +121,7 @@ namespace quameVik.Components
 
         public void removeItem(WMPMedia media)
         {
-            ((IWMPPlaylist)objPlaylist).removeItem((IWMPMedia2)media.objMedia);
+            ((IWMPPlaylist)objPlaylist).removeItem((IWMPMedia2)media.ObjectMedia);
         }
 
         public void setItemInfo(string bstrName, string bstrValue)

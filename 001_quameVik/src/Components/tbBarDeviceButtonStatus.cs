@@ -16,6 +16,10 @@ namespace quameVik.Components
         /// <summary>
         /// Android
         /// </summary>
-        Android
+        Android,
+        Connected,
+        UnConnected,
+        Visible,
+        InVisible
     }
 }

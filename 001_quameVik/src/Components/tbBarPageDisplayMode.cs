@@ -6,6 +6,7 @@ namespace quameVik.Components
     public enum tbBarPageDisplayMode
     {
         Page = 1,
-        Line = 2
+        Line = 2,
+        SearchMode = 3
     }
 }

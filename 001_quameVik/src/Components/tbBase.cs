@@ -34,44 +34,52 @@ namespace quameVik.Components
         protected bool mCanRaiseResize;
         private EventHandler mManualResizeHandler;
 
+        /// <summary>
+        /// Width of the edge band, in pixels, in which a borderless form can be resized.
+        /// </summary>
+        private const int ResizeBorder = 5;
+
         public tbBase()
         {
+            m_CanBeMove = true;
+            m_CanResize = true;
+            mAction = MouseAction.None;
+            mLocation = MouseLoaction.None;
         }
 
         /// <summary>
-        /// The accessors keep nothing, so a handler added here is dropped and never invoked;
-        /// removing one that was never added is also a no-op.
+        /// Raised when the user finishes resizing the form with the mouse.
         /// </summary>
         public event EventHandler UserResizeFormEvent
         {
             add
             {
+                mUserResizeFormHandler += value;
             }
             remove
             {
+                mUserResizeFormHandler -= value;
             }
         }
 
         [Description("窗体在无边框的样式时，是否可以通过鼠标移动")]
         public virtual bool CanbeMove
         {
-            // The getter always reports true whatever was assigned, because the setter stores
-            // nothing and m_CanBeMove is never read.
-            get { return true; }
+            get { return m_CanBeMove; }
 
             set
             {
+                m_CanBeMove = value;
             }
         }
 
         public virtual bool CanResize
         {
-            // The getter always reports true; the setter ignores the value and m_CanResize is not
-            // touched.
-            get { return true; }
+            get { return m_CanResize; }
 
             set
             {
+                m_CanResize = value;
             }
         }
 
@@ -80,45 +88,157 @@ namespace quameVik.Components
         }
 
         /// <summary>
-        /// Base.OnMouseDown is not called, so MouseDown subscribers on this form are never raised
-        /// from here.
+        /// With the left button on a borderless form: on an edge (when CanResize) starts a resize,
+        /// elsewhere (when CanbeMove) starts moving the form.
         /// </summary>
         protected override void OnMouseDown(MouseEventArgs e)
         {
+            if (e.Button == MouseButtons.Left && this.FormBorderStyle == FormBorderStyle.None)
+            {
+                mIsPress = true;
+                m_MouseDown = true;
+                mLocalPt = Control.MousePosition;
+                mOriginalRegion = this.Bounds;
+                mPrevSize = this.Size;
+                mLocation = m_CanResize && this.WindowState == FormWindowState.Normal ? GetMouseLocation(e.Location) : MouseLoaction.None;
+                if (mLocation != MouseLoaction.None)
+                    mAction = MouseAction.FormResize;
+                else if (m_CanBeMove && this.WindowState == FormWindowState.Normal)
+                    mAction = MouseAction.FormMove;
+                else
+                    mAction = MouseAction.FormFocus;
+            }
+            base.OnMouseDown(e);
         }
 
         /// <summary>
-        /// As with UserResizeFormEvent, added handlers are discarded and ManualResize never fires.
+        /// Raised after each size change made by dragging an edge.
         /// </summary>
         public event EventHandler ManualResize
         {
             add
             {
+                mManualResizeHandler += value;
             }
             remove
             {
+                mManualResizeHandler -= value;
+            }
+        }
+
+        protected override void OnMouseMove(MouseEventArgs e)
+        {
+            if (mIsPress)
+            {
+                Point now = Control.MousePosition;
+                mDiffW = now.X - mLocalPt.X;
+                mDiffH = now.Y - mLocalPt.Y;
+                if (mAction == MouseAction.FormMove)
+                {
+                    this.Location = new Point(mOriginalRegion.X + mDiffW, mOriginalRegion.Y + mDiffH);
+                }
+                else if (mAction == MouseAction.FormResize)
+                {
+                    this.Bounds = ResizeBounds(mOriginalRegion, mLocation, mDiffW, mDiffH);
+                    mNextSize = this.Size;
+                    mCanRaiseResize = true;
+                    RaiseManualResize();
+                }
+            }
+            else if (m_CanResize && this.FormBorderStyle == FormBorderStyle.None && this.WindowState == FormWindowState.Normal)
+            {
+                this.Cursor = GetCursor(GetMouseLocation(e.Location));
+            }
+            base.OnMouseMove(e);
+        }
+
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            if (mIsPress)
+            {
+                mIsPress = false;
+                m_MouseDown = false;
+                if (mAction == MouseAction.FormResize && mCanRaiseResize && mUserResizeFormHandler != null)
+                    mUserResizeFormHandler(this, EventArgs.Empty);
+                mCanRaiseResize = false;
+                mAction = MouseAction.None;
+                mLocation = MouseLoaction.None;
+            }
+            base.OnMouseUp(e);
+        }
+
+        protected override void OnMouseLeave(EventArgs e)
+        {
+            if (!mIsPress)
+                this.Cursor = Cursors.Default;
+            base.OnMouseLeave(e);
+        }
+
+        /// <summary>
+        /// Which edge or corner of the client area the point is on (within ResizeBorder pixels).
+        /// </summary>
+        private MouseLoaction GetMouseLocation(Point pt)
+        {
+            bool left = pt.X <= ResizeBorder;
+            bool right = pt.X >= this.ClientSize.Width - ResizeBorder;
+            bool top = pt.Y <= ResizeBorder;
+            bool bottom = pt.Y >= this.ClientSize.Height - ResizeBorder;
+            if (top && left) return MouseLoaction.LeftTop;
+            if (top && right) return MouseLoaction.RightTop;
+            if (bottom && left) return MouseLoaction.LeftBottom;
+            if (bottom && right) return MouseLoaction.RightBottom;
+            if (left) return MouseLoaction.Left;
+            if (right) return MouseLoaction.Right;
+            if (top) return MouseLoaction.Top;
+            if (bottom) return MouseLoaction.Bottom;
+            return MouseLoaction.None;
+        }
+
+        private static Cursor GetCursor(MouseLoaction location)
+        {
+            switch (location)
+            {
+                case MouseLoaction.Left:
+                case MouseLoaction.Right:
+                    return Cursors.SizeWE;
+                case MouseLoaction.Top:
+                case MouseLoaction.Bottom:
+                    return Cursors.SizeNS;
+                case MouseLoaction.LeftTop:
+                case MouseLoaction.RightBottom:
+                    return Cursors.SizeNWSE;
+                case MouseLoaction.RightTop:
+                case MouseLoaction.LeftBottom:
+                    return Cursors.SizeNESW;
+                default:
+                    return Cursors.Default;
             }
         }
 
         /// <summary>
-        /// Base.OnMouseMove is not called; MouseMove subscribers are never raised from here.
+        /// The original bounds moved by (dx, dy) on the dragged edges, kept within MinimumSize.
         /// </summary>
-        protected override void OnMouseMove(MouseEventArgs e)
+        private Rectangle ResizeBounds(Rectangle r, MouseLoaction location, int dx, int dy)
         {
+            int left = r.Left, top = r.Top, right = r.Right, bottom = r.Bottom;
+            if (location == MouseLoaction.Left || location == MouseLoaction.LeftTop || location == MouseLoaction.LeftBottom)
+                left = Math.Min(left + dx, right - Math.Max(1, this.MinimumSize.Width));
+            if (location == MouseLoaction.Right || location == MouseLoaction.RightTop || location == MouseLoaction.RightBottom)
+                right = Math.Max(right + dx, left + Math.Max(1, this.MinimumSize.Width));
+            if (location == MouseLoaction.Top || location == MouseLoaction.LeftTop || location == MouseLoaction.RightTop)
+                top = Math.Min(top + dy, bottom - Math.Max(1, this.MinimumSize.Height));
+            if (location == MouseLoaction.Bottom || location == MouseLoaction.LeftBottom || location == MouseLoaction.RightBottom)
+                bottom = Math.Max(bottom + dy, top + Math.Max(1, this.MinimumSize.Height));
+            return Rectangle.FromLTRB(left, top, right, bottom);
         }
 
         /// <summary>
-        /// Base.OnMouseUp is not called; MouseUp subscribers are never raised from here.
+        /// Text format flags for drawing text with the given alignment; with blnEndEllipsis the
+        /// text that does not fit ends in an ellipsis.
         /// </summary>
-        protected override void OnMouseUp(MouseEventArgs e)
+        public static TextFormatFlags ContentAlignmentToTextFormatFlags(ContentAlignment align, bool blnEndEllipsis)
         {
-        }
-
-        /// <summary>
-        /// Base.OnMouseLeave is not called; MouseLeave subscribers are never raised from here.
-        /// </summary>
-        protected override void OnMouseLeave(EventArgs e)
-        {
+            return GuiHelper.CreateTextFormatFlags(align, blnEndEllipsis);
         }
 
         /// <summary>
@@ -145,13 +265,9 @@ namespace quameVik.Components
         {
         }
 
-        /// <summary>
-        /// Base.WndProc is not called, so no window message reaches the default Form handling from
-        /// this override; any derived form relying on base message processing gets none through
-        /// here.
-        /// </summary>
         protected override void WndProc(ref Message m)
         {
+            base.WndProc(ref m);
         }
 
         private void OnSizeChanging(ref Message a)
@@ -168,6 +284,8 @@ namespace quameVik.Components
 
         private void RaiseManualResize()
         {
+            if (mManualResizeHandler != null)
+                mManualResizeHandler(this, EventArgs.Empty);
         }
 
         private void OnFormEvent(object a, EventArgs b)

@@ -178,6 +178,26 @@ namespace quameVik.Components
 		{
 		}
 
+		// The language object's events carry the sender and the new culture; these overloads
+		// pass them on to the two hooks above.
+		private void DisplayLanguageChanging(object sender, System.Globalization.CultureInfo displayLanguage, CancelEventArgs e)
+		{
+			this.DisplayLanguageChanging(e);
+		}
+
+		private void DisplayLanguageChanged(object sender, System.Globalization.CultureInfo displayLanguage)
+		{
+			this.DisplayLanguageChanged();
+		}
+
+		/// <summary>
+		/// Runs once the window is really closing: releases what the form holds.
+		/// </summary>
+		protected virtual void WndClose()
+		{
+			this.DisposeResources();
+		}
+
 		public virtual void DisposeResources()
 		{
 		}

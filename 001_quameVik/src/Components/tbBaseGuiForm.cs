@@ -182,5 +182,25 @@ namespace quameVik.Components
 			get;
 			set;
 		}
+
+		/// <summary>
+		/// The form's background as a bitmap of the form's size: tbGuiBackground (or else
+		/// BackgroundImage) stretched over the whole form. Null when neither is set or the form
+		/// has no area.
+		/// </summary>
+		protected Bitmap GetBackgroundImage()
+		{
+			Image source = this.tbGuiBackground ?? this.BackgroundImage;
+			if (source == null || this.Width <= 0 || this.Height <= 0)
+			{
+				return null;
+			}
+			Bitmap bitmap = new Bitmap(this.Width, this.Height);
+			using (Graphics g = Graphics.FromImage(bitmap))
+			{
+				g.DrawImage(source, new Rectangle(0, 0, this.Width, this.Height));
+			}
+			return bitmap;
+		}
 	}
 }

@@ -8,6 +8,7 @@ namespace quameVik.Components
         None = 0,
         FixedSingle = 1,
         Fixed3D = 2,
-        FixedLine = 3
+        FixedLine = 3,
+        Status2 = 4
     }
 }

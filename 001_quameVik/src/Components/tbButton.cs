@@ -169,7 +169,7 @@ namespace quameVik.Components
                     graph = Graphics.FromImage(DestBitmap);
                     graph.Clear(Color.Transparent);
                     graph.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias;
-                    graph.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQuality;
+                    graph.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic;
                     // With all four slice values zero, the result is a plain crop of the top-left
                     // size.Width by size.Height area of the source.
                     if (split.Left == 0 && split.Top == 0 && split.Width == 0 && split.Height == 0)
@@ -387,8 +387,14 @@ namespace quameVik.Components
         }
 
 
+        /// <summary>
+        /// Shows the bitmap as the window's background at the given opacity (255 is opaque).
+        /// </summary>
         public void SetPngBackground(Bitmap bitmap, byte opacity)
         {
+            ImagBK = bitmap;
+            base.BackgroundImage = bitmap;
+            this.Opacity = opacity / 255.0;
         }
         protected override CreateParams CreateParams
         {
@@ -551,7 +557,7 @@ namespace quameVik.Components
                     graph = Graphics.FromImage(DestBitmap);
                     graph.Clear(Color.Transparent);
                     graph.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias;
-                    graph.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQuality;
+                    graph.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic;
                     // All four slice values zero gives a plain top-left crop of the requested
                     // size.
                     if (split.Left == 0 && split.Top == 0 && split.Width == 0 && split.Height == 0)
@@ -734,9 +740,25 @@ namespace quameVik.Components
 
 
 
+        /// <summary>
+        /// Shows the bitmap as the window's background at the given opacity (255 is opaque).
+        /// </summary>
         public void SetPngBackground(Bitmap bitmap, byte opacity)
         {
+            ImagBK = bitmap;
+            base.BackgroundImage = bitmap;
+            this.Opacity = opacity / 255.0;
+        }
 
+        /// <summary>
+        /// Whether showing the window activates it; an inactive image window stays behind the
+        /// form it belongs to.
+        /// </summary>
+        public bool Active { get; set; }
+
+        protected override bool ShowWithoutActivation
+        {
+            get { return !Active; }
         }
         protected override CreateParams CreateParams
         {

@@ -93,6 +93,22 @@ namespace quameVik.Components
 
         #endregion
         #region methodes
+        /// <summary>
+        /// Fills the cell with the style's back colour (the selection colour when selected).
+        /// </summary>
+        protected virtual void PaintBackground(Graphics graphics, Rectangle cellBounds, DataGridViewCellStyle cellStyle)
+        {
+            bool selected = (base.State & DataGridViewElementStates.Selected) != 0;
+            Color back = selected ? cellStyle.SelectionBackColor : cellStyle.BackColor;
+            if (back.A > 0)
+            {
+                using (SolidBrush brush = new SolidBrush(back))
+                {
+                    graphics.FillRectangle(brush, cellBounds);
+                }
+            }
+        }
+
         protected void tbClone(tbDataGridViewCell cell)
         {
         }

@@ -112,6 +112,28 @@ namespace quameVik.Components
 
         public string tbSourceText => mSourceText;
 
+        /// <summary>
+        /// Repaints the cell after its text padding changed.
+        /// </summary>
+        protected virtual void OnTextPaddingChanged()
+        {
+            if (base.DataGridView != null && base.RowIndex >= 0)
+            {
+                base.DataGridView.InvalidateCell(this);
+            }
+        }
+
+        /// <summary>
+        /// Repaints the cell after its text width offset changed.
+        /// </summary>
+        protected virtual void OnTextWidthOffset()
+        {
+            if (base.DataGridView != null && base.RowIndex >= 0)
+            {
+                base.DataGridView.InvalidateCell(this);
+            }
+        }
+
         [DefaultValue(0)]
         public int TextPadding
         {

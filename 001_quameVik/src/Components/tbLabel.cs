@@ -74,7 +74,7 @@ namespace quameVik.Components
             _AnimateImage.FrameChanged += new EventHandler(AnimateImage_FrameChanged);
 
             this.BackColor = System.Drawing.Color.Transparent;
-            this.BackgroundImageLayout = ImageLayout.None;
+            this.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None;
             this.ForeColor = Color.Black;
         }
 
@@ -170,6 +170,71 @@ namespace quameVik.Components
 
         private void MustShadow()
         {
+        }
+
+        /// <summary>文字效果</summary>
+        public enum EffectType
+        {
+            None,
+            Shadow
+        }
+
+        /// <summary>
+        /// 文字效果：Shadow 时画文字阴影（颜色为 EffectColor）。
+        /// </summary>
+        public EffectType Effect
+        {
+            get { return _shadow ? EffectType.Shadow : EffectType.None; }
+            set { _shadow = (value == EffectType.Shadow); Invalidate(); }
+        }
+
+        public Color EffectColor
+        {
+            get { return _shadowColor; }
+            set { _shadowColor = value; Invalidate(); }
+        }
+
+        /// <summary>鼠标悬停、按下时的文字颜色；空色表示用 ForeColor</summary>
+        public Color ForeColor_MouseHover { get; set; }
+        public Color ForeColor_MouseDown { get; set; }
+
+        /// <summary>文字颜色（与 ForeColor 相同）</summary>
+        public Color TextColor
+        {
+            get { return this.ForeColor; }
+            set { this.ForeColor = value; }
+        }
+
+        /// <summary>文字内容（与 Text 相同）</summary>
+        public string TextContent
+        {
+            get { return this.Text; }
+            set { this.Text = value; }
+        }
+
+        public Color Color { get; set; }
+        public Size FontSize { get; set; }
+        public int ImageMargin { get; set; }
+        public bool IsTranslate { get; set; }
+        public string GUID { get; set; }
+        public string ThemeName { get; set; }
+        public string ThemeStyleKey { get; set; }
+
+        /// <summary>
+        /// 当前状态的文字颜色：禁用为灰色，悬停、按下时用对应颜色（已设置时）。
+        /// </summary>
+        private Color getForeColor()
+        {
+            if (!this.Enabled)
+                return SystemColors.GrayText;
+            if (MouseState == MouseStates.Hover)
+            {
+                if (Control.MouseButtons == MouseButtons.Left && !ForeColor_MouseDown.IsEmpty)
+                    return ForeColor_MouseDown;
+                if (!ForeColor_MouseHover.IsEmpty)
+                    return ForeColor_MouseHover;
+            }
+            return this.ForeColor;
         }
 
         /// <summary>

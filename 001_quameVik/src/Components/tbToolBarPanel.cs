@@ -218,6 +218,38 @@ namespace quameVik.Components
             }
         }
 
+        /// <summary>
+        /// Draws a button's sliced background image into its bounds on this panel, greyed when
+        /// disabled, in the given mouse state.
+        /// </summary>
+        protected void PaintSplitButton(Rectangle clientRect, tbSplitStructure split, Image image, bool enabled)
+        {
+            this.PaintSplitButton(clientRect, split, image, enabled, MouseStates.Normal, ImageState.MouseState);
+        }
+
+        protected void PaintSplitButton(Rectangle clientRect, tbSplitStructure split, Image image, bool enabled, MouseStates state, ImageState imageState)
+        {
+            if (image == null || !this.IsHandleCreated)
+            {
+                return;
+            }
+            int count = Math.Max(1, (int)imageState);
+            int index = (!enabled) ? 3 : (state == MouseStates.Down ? 2 : (state == MouseStates.Hover ? 1 : 0));
+            Image frame = count > 1 ? GuiHelper.GetMouseStateImage(image, Math.Min(index, count - 1), count) : image;
+            if (frame == null)
+            {
+                return;
+            }
+            using (Graphics g = this.CreateGraphics())
+            {
+                g.InterpolationMode = InterpolationMode.HighQualityBicubic;
+                if (split.LittleLengthLow > 0 || split.LittleLengthRight > 0)
+                    GuiHelper.DrawImage(g, clientRect, split, frame, enabled, state, count > 1 ? ImageState.MouseState : ImageState.Disable);
+                else
+                    g.DrawImage(enabled || count > 1 ? frame : GuiHelper.GetCachemageDisabled(frame), clientRect);
+            }
+        }
+
         // Fields
         private tbToolBarButton m_DownButton;
         private tbToolBarButton m_HoverButton;

@@ -8,6 +8,8 @@ namespace quameVik.Components
     ///<summary>Extends the default ToolTip component with custom drawing.</summary>
     public partial class tbToolTip : ToolTip
     {
+        private IContainer components;
+
         #region Construction
 
         public tbToolTip()
@@ -23,6 +25,11 @@ namespace quameVik.Components
         {
             container.Add(this);
             InitializeComponent();
+        }
+
+        private void InitializeComponent()
+        {
+            components = new Container();
         }
 
         #endregion

@@ -32,6 +32,8 @@ namespace quameVik.Components
 		private Font labelFont;
 		private Image selectedBackground;
 		private int nodeDiff;
+		public delegate void SelectedIndexChangedEventHandler(object sender, tbTreeView_SelectedIndexChanged_EventArgs e);
+		public delegate void DischargeButtonClickEventHandler(object sender, tbTreeView_DischargeButtonClick_EventArgs e);
 		private SelectedIndexChangedEventHandler selectedIndexChangedHandler;
 		private DischargeButtonClickEventHandler dischargeButtonClickHandler;
 
@@ -148,7 +150,7 @@ namespace quameVik.Components
 
 		public tbTreeNode SelectedNode { get; set; }
 
-		public tbTreeNodeCollection Nodes { get; }
+		public tbTreeNodeCollection Nodes { get; } = new tbTreeNodeCollection(null);
 
 		public int ItemHeight { get; set; }
 

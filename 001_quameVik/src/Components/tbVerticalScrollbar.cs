@@ -314,5 +314,39 @@ namespace quameVik.Components
         {
             return Minimum;
         }
+
+        /// <summary>
+        /// The thumb's rectangle: as wide as the control, as high as the share of LargeChange in
+        /// the whole range (at least 10 pixels), at the current thumb top.
+        /// </summary>
+        private Rectangle ThumbLocation(Rectangle client, int maximum)
+        {
+            int range = Math.Max(1, maximum - Minimum + LargeChange);
+            int height = LargeChange > 0 ? client.Height * LargeChange / range : 0;
+            height = Math.Min(client.Height, Math.Max(10, height));
+            return new Rectangle(client.X, client.Y + mThumbTop, client.Width, height);
+        }
+
+        /// <summary>
+        /// The thumb top clamped to the track: 0 up to the client height minus the thumb height.
+        /// </summary>
+        private int SetThumbTop(int top)
+        {
+            int maxTop = Math.Max(0, ClientRectangle.Height - ScrollingThumbSize);
+            return Math.Max(0, Math.Min(top, maxTop));
+        }
+
+        /// <summary>
+        /// The value for a thumb top: the track position scaled onto Minimum..Maximum.
+        /// </summary>
+        private int GetValueForThumbPosition(int top)
+        {
+            int track = ClientRectangle.Height - ScrollingThumbSize;
+            if (track <= 0)
+            {
+                return Minimum;
+            }
+            return Minimum + (int)((long)top * (Maximum - Minimum) / track);
+        }
     }
 }

@@ -5,10 +5,6 @@ using System.Threading;
 using System.Timers;
 
 using System.Windows.Forms;
-using Android.Common;
-using Android.Common.Helpers;
-using Android.Log;
-using Android.CoreFoundation;
 namespace quameVik.CoreFoundation
 {
     /// <summary>
@@ -389,6 +385,7 @@ namespace quameVik.CoreFoundation
             {
                 return;
             }
+            StartWorker();
             // A task that failed on the network resumes at once through RetrieveMissedDownloadFile
             // and skips the wait queue. Any other state goes back to Waiting.
             if (item.State == TaskState.NetworkError)

@@ -1,4 +1,6 @@
 using System;
+using System.Collections.Generic;
+using System.ComponentModel;
 
 namespace quameVik.CoreFoundation
 {
@@ -6,8 +8,32 @@ namespace quameVik.CoreFoundation
 	/// Event data for a finished multi-part download. Setters store values as given, with no
 	/// checks, so ReceiveSize is not kept equal to or below ResourceSize.
 	/// </summary>
-	public class MultiThreadDownloadCompletedEventArgs : EventArgs
+	public class MultiThreadDownloadCompletedEventArgs : EventArgs, INotifyPropertyChanged
 	{
+		protected List<KeyValuePair<string, string>> requestInfo;
+
+		protected List<KeyValuePair<string, string>> headerInfo;
+
+		public event PropertyChangedEventHandler PropertyChanged;
+
+		/// <summary>The task the event is about.</summary>
+		public MultiThreadDownloadItemInfo DownloadItemInfo { get; set; }
+
+		public MultiThreadDownloadItemInfo ItemInfo { get { return DownloadItemInfo; } }
+
+		/// <summary>The size of the file, when the server told it.</summary>
+		public long Length { get; set; }
+
+		/// <summary>The bytes of the file written so far.</summary>
+		public long ProcessedLength { get; set; }
+
+		protected void OnPropertyChanged(string name)
+		{
+			PropertyChangedEventHandler handler = PropertyChanged;
+			if (handler != null)
+				handler(this, new PropertyChangedEventArgs(name));
+		}
+
 		private string filePath;
 
 		private long resourceSize;

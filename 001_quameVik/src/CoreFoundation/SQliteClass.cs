@@ -12,17 +12,22 @@ namespace quameVik.CoreFoundation
     {
         public static string ReplaceSqlStr(string sql)
         {
-            return "";
+            return sql == null ? "" : sql.Replace("'", "''");
         }
 
         public static bool CheckTableExist(SQLiteConnection conn, string tableName)
         {
-            return false;
+            using (SQLiteCommand cmd = new SQLiteCommand("SELECT count(1) FROM sqlite_master WHERE type = 'table' AND name = @name", conn))
+            {
+                cmd.Parameters.AddWithValue("@name", tableName);
+                return Convert.ToInt32(cmd.ExecuteScalar()) > 0;
+            }
         }
 
         public static bool CheckExistData(string sql, SQLiteConnection conn, ref string errMsg)
         {
-            return false;
+            DataTable dt = ExecuteSQL(sql, conn, ref errMsg);
+            return dt != null && dt.Rows.Count > 0;
         }
 
         public static DataTable ExecuteSQL(string sql, SQLiteConnection conn)
@@ -36,12 +41,27 @@ namespace quameVik.CoreFoundation
 
         public static DataTable ExecuteSQL(string sql, SQLiteConnection conn, ref string errMsg)
         {
-            return null;
+            try
+            {
+                using (SQLiteDataAdapter adapter = new SQLiteDataAdapter(sql, conn))
+                {
+                    DataTable dt = new DataTable();
+                    adapter.Fill(dt);
+                    return dt;
+                }
+            }
+            catch (Exception ex)
+            {
+                errMsg = ex.Message;
+                return null;
+            }
         }
 
         public static SQLiteConnection CreateConnection(string connectionString)
         {
-            return null;
+            SQLiteConnection conn = new SQLiteConnection(connectionString);
+            conn.Open();
+            return conn;
         }
 
         /// <summary>
@@ -51,13 +71,26 @@ namespace quameVik.CoreFoundation
         /// <returns></returns>
         public static SQLiteConnection CreateConnectionFromFile(string dbFile)
         {
-            return null;
+            string dir = System.IO.Path.GetDirectoryName(dbFile);
+            if (!string.IsNullOrEmpty(dir))
+                System.IO.Directory.CreateDirectory(dir);
+            return CreateConnection("Data Source=" + dbFile);
         }
         #region ExecuteReader
 
         public static IDataReader ExecuteReader(string sql, SQLiteConnection conn, ref string errMsg)
         {
-            return null;
+            try
+            {
+                // The command stays undisposed: the reader needs it until the caller closes it.
+                SQLiteCommand cmd = new SQLiteCommand(sql, conn);
+                return cmd.ExecuteReader();
+            }
+            catch (Exception ex)
+            {
+                errMsg = ex.Message;
+                return null;
+            }
         }
 
         #endregion
@@ -78,7 +111,22 @@ namespace quameVik.CoreFoundation
         /// </summary>
         public static int ExecuteNoneQuery(string sql, SQLiteConnection conn, SQLiteParameter[] paras, IDbTransaction transaction, ref string errMsg)
         {
-            return 1;
+            try
+            {
+                using (SQLiteCommand cmd = new SQLiteCommand(sql, conn))
+                {
+                    if (transaction != null)
+                        cmd.Transaction = (SQLiteTransaction)transaction;
+                    if (paras != null)
+                        cmd.Parameters.AddRange(paras);
+                    return cmd.ExecuteNonQuery();
+                }
+            }
+            catch (Exception ex)
+            {
+                errMsg = ex.Message;
+                return -1;
+            }
         }
     }
 }

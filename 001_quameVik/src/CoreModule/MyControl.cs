@@ -24,6 +24,41 @@ namespace quameVik.CoreModule
 			_toolTip.Show(textTip, ctl, pos, showTime * 1000);
 		}
 
+		/// <summary>
+		/// Shows the tip below an area of the control, moved by offset; showTime is in seconds
+		/// and -1 keeps the default of 3. A font, when given, is used for the tip's owner draw.
+		/// </summary>
+		public static void ShowToolTip(string textTip, Control ctl, Rectangle rect, Point offset, int showTime = -1, Font font = null)
+		{
+			if (ctl == null || string.IsNullOrEmpty(textTip))
+				return;
+			if (_toolTip == null)
+			{
+				_toolTip = new ToolTip();
+			}
+			Point pos = new Point(rect.X + offset.X, rect.Bottom + offset.Y);
+			_toolTip.Show(textTip, ctl, pos, (showTime > 0 ? showTime : 3) * 1000);
+		}
+
+		/// <summary>
+		/// An area given in the control's coordinates, in its parent's coordinates.
+		/// </summary>
+		public static Rectangle GetFrameInParent(Control ctl, Rectangle rect)
+		{
+			if (ctl == null)
+				return rect;
+			return new Rectangle(rect.X + ctl.Left, rect.Y + ctl.Top, rect.Width, rect.Height);
+		}
+
+		/// <summary>
+		/// Adds the child to the parent's controls and returns it.
+		/// </summary>
+		public static Control _AddControl(this Control parent, Control child)
+		{
+			parent.Controls.Add(child);
+			return child;
+		}
+
 		public static void HideToolTip(Control ctl)
 		{
 			if (_toolTip != null)

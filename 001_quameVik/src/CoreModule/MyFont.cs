@@ -165,6 +165,43 @@ namespace quameVik.CoreModule
 		}
 
 		/// <summary>
+		/// As above, also italic; when the named family is not installed, fallbackName is tried,
+		/// then the default family.
+		/// </summary>
+		public static Font CreateFont(string fontName, float fontSize, bool isBold, bool isUnderline, bool isItalic, string fallbackName)
+		{
+			FontFamily family = FindFamily(fontName) ?? FindFamily(fallbackName) ?? FindFamily(DefaultFontFamily) ?? FontFamily.GenericSansSerif;
+			Font font = CreateFont(family, fontSize, isBold, isUnderline);
+			if (!isItalic)
+				return font;
+			return new Font(font, font.Style | FontStyle.Italic);
+		}
+
+		/// <summary>
+		/// The same size and style in another family: the named one, or the default family when
+		/// the name is empty or not installed.
+		/// </summary>
+		public static Font ReplaceFont(Font font, string fontName)
+		{
+			if (font == null)
+				return null;
+			FontFamily family = FindFamily(fontName) ?? FindFamily(DefaultFontFamily) ?? FontFamily.GenericSansSerif;
+			return CreateFont(family, font.Size, font.Bold, font.Underline);
+		}
+
+		private static FontFamily FindFamily(string name)
+		{
+			if (string.IsNullOrEmpty(name))
+				return null;
+			foreach (FontFamily family in FontFamily.Families)
+			{
+				if (string.Equals(family.Name, name, StringComparison.OrdinalIgnoreCase))
+					return family;
+			}
+			return null;
+		}
+
+		/// <summary>
 		/// Fonts are cached by family, size, bold and underline, e.g. a regular 8-point font under
 		/// "&lt;family&gt;_8_0_0"; cached instances are shared, so callers must never dispose them.
 		/// </summary>

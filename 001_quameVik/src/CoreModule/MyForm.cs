@@ -72,6 +72,22 @@ namespace quameVik.CoreModule
             return null;
         }
         /// <summary>
+        /// The first open form of that short type name (any form when the name is empty); with
+        /// visibleOnly, hidden forms are skipped.
+        /// </summary>
+        public static Form GetMainForm(string typeName, bool visibleOnly)
+        {
+            foreach (var frm1 in Application.OpenForms)
+            {
+                Form frmMain = (Form)frm1;
+                if ((!visibleOnly || frmMain.Visible) && frmMain.IsDisposed == false && (string.IsNullOrEmpty(typeName) || frmMain.GetType().Name == typeName))
+                {
+                    return frmMain;
+                }
+            }
+            return null;
+        }
+        /// <summary>
         /// The list is created only when a match is found, so the result is null when no form
         /// matches.
         /// </summary>

@@ -25,7 +25,7 @@ namespace quameVik.CoreModule
 	
 	#region pdTreeViewArgs
 	/// <summary>
-	/// Button is never set by a constructor and stays null until assigned through the property.
+	/// Button is never set by a constructor and stays at its default until assigned through the property.
 	/// </summary>
 	public class pdTreeViewArgs : System.ComponentModel.CancelEventArgs
 	{
@@ -33,7 +33,7 @@ namespace quameVik.CoreModule
 		private string        m_NewText = "";
 		private string        m_OldText = "";
 		private pdTreeNode       m_Node = null;
-		private pdTreeButton     m_Btn  = null;
+		private pdTreeButton     m_Btn;
 		#endregion
 
 

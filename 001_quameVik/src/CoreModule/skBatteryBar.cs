@@ -159,7 +159,7 @@ namespace quameVik.CoreModule
 			// negative size.
 			double num = this.mMaxValue - this.mMinValue;
 			skBorderRadius radius = skBorderRadius.Empty;
-			if (this.mDirectory == skDirectory.LeftToRight)
+			if (this.mDirectory == skBarDirection.Horizontal)
 			{
 				if (num > 0.0)
 				{
@@ -202,7 +202,7 @@ namespace quameVik.CoreModule
 				// Thin bars also get an outline in the same colour.
 				if (this.mBarHeight < 5)
 				{
-					skGuiHelper.DrawPath(graphics, path, this.mBarProgressColor, 1f, null, DashStyle.Dash);
+					skGuiHelper.DrawPath(graphics, path, this.mBarProgressColor, 1, null, DashStyle.Dash);
 				}
 				path.Dispose();
 			}

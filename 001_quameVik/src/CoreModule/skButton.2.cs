@@ -208,8 +208,60 @@ namespace quameVik.CoreModule
         /// </summary>
         private string mTextTemp;
 
+        private bool mUseLabel;
+
+        /// <summary>
+        /// True while the "more" icon shows its expanded picture (mIconMoreExpand).
+        /// </summary>
+        protected bool mIconMoreIsExpand;
+        protected Image mIconMoreExpand;
+        protected bool mShowIconClose;
+        protected Image mIconClose;
+        protected Size mIconCloseSize;
+        protected skImageState mIconCloseState = skImageState.OneState;
+        protected Color mBackgroundColorCheck;
+        protected Image mBackgroundImageCheck;
+        protected string mBadgeNumberString;
+
         public skButton()
         {
+            mButtonStyle = skButtonStyle.Normal;
+            mCanCheckedCancel = true;
+            mIconBeforeText = true;
+            mUpToDownWhenCenter = true;
+            mText = string.Empty;
+            mTextTemp = string.Empty;
+            mTextTip = string.Empty;
+            mToolTip = string.Empty;
+            mToolTipCheck = string.Empty;
+            mTextColor = Color.Black;
+            mTextColorHover = Color.Black;
+            mTextColorDown = Color.Black;
+            mTextColorDisable = Color.Gray;
+            mTextColorCheck = Color.Black;
+            mTextColorCheckHover = Color.Black;
+            mTextColorCheckDown = Color.Black;
+            mTextColorCheckDisable = Color.Gray;
+            mTextFont = MyFont.DefaultFont;
+            mToolTipFont = MyFont.DefaultFont;
+            mToolTipColor = Color.Gray;
+            mBadgeFont = MyFont.DefaultFont;
+            mBadgeColor = Color.White;
+            mBadgeBackgroundColor = Color.Red;
+            mTextAlign = ContentAlignment.MiddleCenter;
+            mToolTipAlign = ContentAlignment.MiddleLeft;
+            mIconAlign = skImageAlignment.Left;
+            mIconState = skImageState.OneState;
+            mIconMoreState = skImageState.OneState;
+            mIconMoreAlign = skImageAlignment.Right;
+            mIconPlaceText = 5;
+            mMorePlaceText = 5;
+            mTextPlaceTip = 2;
+            mShowIcon = true;
+            mTimerInterval = 1000;
+            mSplit = skSplit.Empty;
+            mIconShadowSplit = skSplit.Empty;
+            mBadgeSplit = skSplit.Empty;
         }
 
         /// <summary>
@@ -228,10 +280,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mTimerCountdownNumber;
             }
             set
             {
+                mTimerCountdownNumber = value;
             }
         }
 
@@ -240,10 +293,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mTextTemp;
             }
             set
             {
+                mTextTemp = value;
             }
         }
 
@@ -255,10 +309,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skButtonType);
+                return mButtonType;
             }
             set
             {
+                mButtonType = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -270,10 +326,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mUseDefaultIcon;
             }
             set
             {
+                mUseDefaultIcon = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -282,10 +340,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mTheSameWidthOfTextAndIcon;
             }
             set
             {
+                mTheSameWidthOfTextAndIcon = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -294,10 +355,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mGroupName;
             }
             set
             {
+                mGroupName = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -306,10 +369,15 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mChecked;
             }
             set
             {
+                if (mChecked == value)
+                    return;
+                SetCheckStatusNoEvent(value);
+                if (CheckedChanged != null)
+                    CheckedChanged(this, EventArgs.Empty);
             }
         }
 
@@ -318,10 +386,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mCanCheckedCancel;
             }
             set
             {
+                mCanCheckedCancel = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -333,10 +403,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skButtonStyle);
+                return mButtonStyle;
             }
             set
             {
+                mButtonStyle = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -345,10 +418,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mText;
             }
             set
             {
+                mText = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -356,10 +432,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mUseLabel;
             }
             set
             {
+                mUseLabel = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -368,10 +446,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColor;
             }
             set
             {
+                mTextColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -380,10 +460,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorCheck;
             }
             set
             {
+                mTextColorCheck = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -392,10 +474,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorHover;
             }
             set
             {
+                mTextColorHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -404,10 +488,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorDown;
             }
             set
             {
+                mTextColorDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -416,10 +502,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorDisable;
             }
             set
             {
+                mTextColorDisable = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -428,10 +516,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorCheckHover;
             }
             set
             {
+                mTextColorCheckHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -440,10 +530,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorCheckDown;
             }
             set
             {
+                mTextColorCheckDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -452,10 +544,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mTextColorCheckDisable;
             }
             set
             {
+                mTextColorCheckDisable = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -464,10 +558,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mLineColor;
             }
             set
             {
+                mLineColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -476,10 +572,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mLineWidth;
             }
             set
             {
+                mLineWidth = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -488,10 +586,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mLineHeight;
             }
             set
             {
+                mLineHeight = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -500,10 +600,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skBorderRadius);
+                return mLineRadius;
             }
             set
             {
+                mLineRadius = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -512,10 +614,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.ContentAlignment);
+                return mTextAlign;
             }
             set
             {
+                mTextAlign = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -524,10 +629,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mTextFont;
             }
             set
             {
+                mTextFont = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -535,10 +643,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mIsLinkLabel;
             }
             set
             {
+                mIsLinkLabel = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -547,10 +657,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mTextMouseDownPlace;
             }
             set
             {
+                mTextMouseDownPlace = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -559,10 +671,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mTextPlaceTip;
             }
             set
             {
+                mTextPlaceTip = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -571,10 +686,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mEndEllipsis;
             }
             set
             {
+                mEndEllipsis = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -583,10 +700,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShadow;
             }
             set
             {
+                mShadow = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -595,10 +714,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mShadowColor;
             }
             set
             {
+                mShadowColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -607,10 +728,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Point);
+                return mShadowOffset;
             }
             set
             {
+                mShadowOffset = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -619,10 +742,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skImageState);
+                return mBackgroundImageState;
             }
             set
             {
+                mBackgroundImageState = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -631,10 +756,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBackgroundImageLeave;
             }
             set
             {
+                mBackgroundImageLeave = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -643,10 +770,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBackgroundImageHover;
             }
             set
             {
+                mBackgroundImageHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -655,10 +784,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBackgroundImageDown;
             }
             set
             {
+                mBackgroundImageDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -667,10 +798,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBackgroundImageCheckLeave;
             }
             set
             {
+                mBackgroundImageCheckLeave = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -679,10 +812,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBackgroundImageCheckHover;
             }
             set
             {
+                mBackgroundImageCheckHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -691,10 +826,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBackgroundImageCheckDown;
             }
             set
             {
+                mBackgroundImageCheckDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -703,10 +840,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconBorderStrokeColor;
             }
             set
             {
+                mIconBorderStrokeColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -715,10 +854,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconBorderStrokeColorHover;
             }
             set
             {
+                mIconBorderStrokeColorHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -727,10 +868,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconBorderStrokeColorDown;
             }
             set
             {
+                mIconBorderStrokeColorDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -739,10 +882,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconBorderFillColor;
             }
             set
             {
+                mIconBorderFillColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -751,10 +896,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconBorderFillColorHover;
             }
             set
             {
+                mIconBorderFillColorHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -763,10 +910,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconBorderFillColorDown;
             }
             set
             {
+                mIconBorderFillColorDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -775,10 +924,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skBorderRadius);
+                return mIconBorderRadius;
             }
             set
             {
+                mIconBorderRadius = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -787,10 +938,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowIcon;
             }
             set
             {
+                mShowIcon = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -799,10 +953,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIcon;
             }
             set
             {
+                mIcon = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -811,10 +968,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Size);
+                return mIconSize;
             }
             set
             {
+                mIconSize = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -823,10 +983,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconLeave;
             }
             set
             {
+                mIconLeave = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -835,10 +997,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconHover;
             }
             set
             {
+                mIconHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -847,10 +1011,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconDown;
             }
             set
             {
+                mIconDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -859,10 +1025,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconCheck;
             }
             set
             {
+                mIconCheck = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -871,10 +1039,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconCheckLeave;
             }
             set
             {
+                mIconCheckLeave = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -883,10 +1053,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconCheckHover;
             }
             set
             {
+                mIconCheckHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -895,10 +1067,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconCheckDown;
             }
             set
             {
+                mIconCheckDown = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -907,10 +1081,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconReadOnly;
             }
             set
             {
+                mIconReadOnly = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -918,10 +1094,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconReadOnlyShadow;
             }
             set
             {
+                mIconReadOnlyShadow = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -930,10 +1108,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconShadow;
             }
             set
             {
+                mIconShadow = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -942,10 +1122,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconShadowSplit.GetString;
             }
             set
             {
+                mIconShadowSplit = new skSplit(value);
+                NeedsDisplay = true;
             }
         }
 
@@ -954,10 +1136,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Point);
+                return mIconShadowOffset;
             }
             set
             {
+                mIconShadowOffset = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -966,10 +1150,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Size);
+                return mIconShadowSize;
             }
             set
             {
+                mIconShadowSize = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -978,10 +1164,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowIconShadow;
             }
             set
             {
+                mShowIconShadow = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -990,10 +1178,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skImageState);
+                return mIconState;
             }
             set
             {
+                mIconState = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1002,10 +1192,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skImageAlignment);
+                return mIconAlign;
             }
             set
             {
+                mIconAlign = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1014,10 +1207,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Point);
+                return mIconOffset;
             }
             set
             {
+                mIconOffset = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1026,10 +1221,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mIconPlaceText;
             }
             set
             {
+                mIconPlaceText = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1038,10 +1236,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mMorePlaceText;
             }
             set
             {
+                mMorePlaceText = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1050,10 +1251,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowIconMore;
             }
             set
             {
+                mShowIconMore = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1062,10 +1266,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconMore;
             }
             set
             {
+                mIconMore = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1074,10 +1280,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Size);
+                return mIconMoreSize;
             }
             set
             {
+                mIconMoreSize = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1086,10 +1295,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skImageState);
+                return mIconMoreState;
             }
             set
             {
+                mIconMoreState = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1098,10 +1309,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skImageAlignment);
+                return mIconMoreAlign;
             }
             set
             {
+                mIconMoreAlign = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1110,10 +1323,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skLineStyle);
+                return mIconMoreLineStyle;
             }
             set
             {
+                mIconMoreLineStyle = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1122,10 +1337,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconMoreDashLine;
             }
             set
             {
+                mIconMoreDashLine = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1134,10 +1351,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mIconMoreLineWidth;
             }
             set
             {
+                mIconMoreLineWidth = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1146,10 +1365,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconMoreLineColor;
             }
             set
             {
+                mIconMoreLineColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1158,10 +1379,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mIconMoreLineColorHover;
             }
             set
             {
+                mIconMoreLineColorHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1170,10 +1393,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mIconToolTip;
             }
             set
             {
+                mIconToolTip = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1182,10 +1407,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Size);
+                return mIconToolTipSize;
             }
             set
             {
+                mIconToolTipSize = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1194,22 +1421,27 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mIconToolTipPlaceText;
             }
             set
             {
+                mIconToolTipPlaceText = value;
+                NeedsDisplay = true;
             }
         }
 
         /// <summary>提示文字</summary>
-        public string skToolTip
+        public override string skToolTip
         {
             get
             {
-                return null;
+                return mToolTip;
             }
             set
             {
+                mToolTip = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1218,10 +1450,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mToolTipCheck;
             }
             set
             {
+                mToolTipCheck = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1230,10 +1464,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mToolTipColor;
             }
             set
             {
+                mToolTipColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1242,10 +1478,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mToolTipBackgroundColor;
             }
             set
             {
+                mToolTipBackgroundColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1254,10 +1492,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mToolTipFont;
             }
             set
             {
+                mToolTipFont = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1266,10 +1507,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.ContentAlignment);
+                return mToolTipAlign;
             }
             set
             {
+                mToolTipAlign = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1278,10 +1521,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowToolTipOnButton;
             }
             set
             {
+                mShowToolTipOnButton = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1290,10 +1535,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mAdriftIconWhenHover;
             }
             set
             {
+                mAdriftIconWhenHover = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1301,10 +1548,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowNew;
             }
             set
             {
+                mShowNew = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1312,10 +1561,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowRedDot;
             }
             set
             {
+                mShowRedDot = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1323,10 +1574,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mBadgeNumber;
             }
             set
             {
+                mBadgeNumber = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1334,10 +1587,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Point);
+                return mBadgeNumberOffset;
             }
             set
             {
+                mBadgeNumberOffset = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1345,10 +1600,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mBadgeColor;
             }
             set
             {
+                mBadgeColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1356,10 +1613,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(System.Drawing.Color);
+                return mBadgeBackgroundColor;
             }
             set
             {
+                mBadgeBackgroundColor = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1367,10 +1626,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBadgeFont;
             }
             set
             {
+                mBadgeFont = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1378,10 +1639,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mBadgeImage;
             }
             set
             {
+                mBadgeImage = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1389,10 +1652,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return default(skSplit);
+                return mBadgeSplit;
             }
             set
             {
+                mBadgeSplit = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1401,10 +1666,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mReadOnly;
             }
             set
             {
+                mReadOnly = value;
+                NeedsDisplay = true;
             }
         }
 
@@ -1413,10 +1680,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mUpToDownWhenCenter;
             }
             set
             {
+                mUpToDownWhenCenter = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1425,10 +1695,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mIconBeforeText;
             }
             set
             {
+                mIconBeforeText = value;
+                AdjustSize();
+                NeedsDisplay = true;
             }
         }
 
@@ -1437,11 +1710,371 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowLineWhenCheck;
             }
             set
             {
+                mShowLineWhenCheck = value;
+                NeedsDisplay = true;
             }
+        }
+
+        /// <summary>
+        /// Badge text: an explicit string wins; otherwise a positive skBadgeNumber.
+        /// </summary>
+        public string skBadgeNumberString
+        {
+            get
+            {
+                if (!string.IsNullOrEmpty(mBadgeNumberString))
+                    return mBadgeNumberString;
+                return mBadgeNumber > 0 ? mBadgeNumber.ToString() : string.Empty;
+            }
+            set
+            {
+                mBadgeNumberString = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        public Image skIconMoreExpand
+        {
+            get
+            {
+                return mIconMoreExpand;
+            }
+            set
+            {
+                mIconMoreExpand = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        public bool skShowIconClose
+        {
+            get
+            {
+                return mShowIconClose;
+            }
+            set
+            {
+                mShowIconClose = value;
+                AdjustSize();
+                NeedsDisplay = true;
+            }
+        }
+
+        public Image skIconClose
+        {
+            get
+            {
+                return mIconClose;
+            }
+            set
+            {
+                mIconClose = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        public Size skIconCloseSize
+        {
+            get
+            {
+                return mIconCloseSize;
+            }
+            set
+            {
+                mIconCloseSize = value;
+                AdjustSize();
+                NeedsDisplay = true;
+            }
+        }
+
+        public Color skBackgroundColorCheck
+        {
+            get
+            {
+                return mBackgroundColorCheck;
+            }
+            set
+            {
+                mBackgroundColorCheck = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        public Image skBackgroundImageCheck
+        {
+            get
+            {
+                return mBackgroundImageCheck;
+            }
+            set
+            {
+                mBackgroundImageCheck = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        /// <summary>
+        /// The padding the content is laid out in; subclasses add indents.
+        /// </summary>
+        protected virtual Padding GetPadding()
+        {
+            return this.Padding;
+        }
+
+        private ButtonStyle mDesignerButtonStyle;
+        private bool mUseVisualStyleBackColor;
+        private bool mGradientColor;
+        private Point mTextOffset;
+
+        /// <summary>
+        /// The button's picture; the same as skIcon.
+        /// </summary>
+        public Image ButtonImage
+        {
+            get
+            {
+                return mIcon;
+            }
+            set
+            {
+                skIcon = value;
+            }
+        }
+
+        /// <summary>
+        /// Size the picture is drawn at; the same as skIconSize.
+        /// </summary>
+        public Size ImageSize
+        {
+            get
+            {
+                return mIconSize;
+            }
+            set
+            {
+                skIconSize = value;
+            }
+        }
+
+        /// <summary>
+        /// The look the designers chose; SystemCtrl draws a plain framed button.
+        /// </summary>
+        public ButtonStyle ButtonStyle
+        {
+            get
+            {
+                return mDesignerButtonStyle;
+            }
+            set
+            {
+                mDesignerButtonStyle = value;
+                if (value == ButtonStyle.SystemCtrl && mBorderType == skBorderType.None)
+                {
+                    mBorderType = skBorderType.FullBorder;
+                    mBorderWidth = Math.Max(mBorderWidth, 1);
+                }
+                NeedsDisplay = true;
+            }
+        }
+
+        public bool UseVisualStyleBackColor
+        {
+            get
+            {
+                return mUseVisualStyleBackColor;
+            }
+            set
+            {
+                mUseVisualStyleBackColor = value;
+            }
+        }
+
+        /// <summary>
+        /// The button's text; the same as skText.
+        /// </summary>
+        public string Value
+        {
+            get
+            {
+                return mText;
+            }
+            set
+            {
+                skText = value;
+            }
+        }
+
+        /// <summary>
+        /// Fill colour while the mouse is away.
+        /// </summary>
+        public Color Highlight_Off
+        {
+            get
+            {
+                return mBorderFillColor;
+            }
+            set
+            {
+                mBorderFillColor = value;
+                UseFillBorder();
+            }
+        }
+
+        /// <summary>
+        /// Fill colour while the mouse is over the button.
+        /// </summary>
+        public Color Highlight_On
+        {
+            get
+            {
+                return mBorderFillColorHover;
+            }
+            set
+            {
+                mBorderFillColorHover = value;
+                UseFillBorder();
+            }
+        }
+
+        /// <summary>
+        /// Fill colour while the button is pressed.
+        /// </summary>
+        public Color Highlight_Down
+        {
+            get
+            {
+                return mBorderFillColorDown;
+            }
+            set
+            {
+                mBorderFillColorDown = value;
+                UseFillBorder();
+            }
+        }
+
+        /// <summary>
+        /// The highlight colours fill the border's shape, so a button without a border gets one.
+        /// </summary>
+        private void UseFillBorder()
+        {
+            if (mBorderType == skBorderType.None)
+                mBorderType = skBorderType.FullBorder;
+            NeedsDisplay = true;
+        }
+
+        /// <summary>
+        /// When true, the fill runs from the fill colour to a lighter one.
+        /// </summary>
+        public bool GradientColor
+        {
+            get
+            {
+                return mGradientColor;
+            }
+            set
+            {
+                mGradientColor = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        /// <summary>
+        /// Font of the text; the same as skTextFont.
+        /// </summary>
+        public Font TextFont
+        {
+            get
+            {
+                return mTextFont;
+            }
+            set
+            {
+                skTextFont = value;
+            }
+        }
+
+        /// <summary>
+        /// Room around the text; the same as Padding.
+        /// </summary>
+        public Padding TextMargin
+        {
+            get
+            {
+                return this.Padding;
+            }
+            set
+            {
+                this.Padding = value;
+            }
+        }
+
+        /// <summary>
+        /// How far the text is moved from where its alignment puts it.
+        /// </summary>
+        public Point TextOffset
+        {
+            get
+            {
+                return mTextOffset;
+            }
+            set
+            {
+                mTextOffset = value;
+                NeedsDisplay = true;
+            }
+        }
+
+        /// <summary>
+        /// The same as Enabled.
+        /// </summary>
+        public bool Enable
+        {
+            get
+            {
+                return this.Enabled;
+            }
+            set
+            {
+                this.Enabled = value;
+            }
+        }
+
+        /// <summary>
+        /// Alignment of the text; the same as skTextAlign.
+        /// </summary>
+        public ContentAlignment TextAlign
+        {
+            get
+            {
+                return mTextAlign;
+            }
+            set
+            {
+                skTextAlign = value;
+            }
+        }
+
+        /// <summary>
+        /// A one-pixel frame in that colour; Color.Empty removes the frame.
+        /// </summary>
+        public void SetBorderColor(Color color)
+        {
+            mBorderStrokeColor = color;
+            if (color == Color.Empty)
+            {
+                mBorderWidth = 0;
+            }
+            else
+            {
+                mBorderWidth = Math.Max(mBorderWidth, 1);
+                if (mBorderType == skBorderType.None)
+                    mBorderType = skBorderType.FullBorder;
+            }
+            NeedsDisplay = true;
         }
 
         /// <summary>
@@ -1451,6 +2084,16 @@ namespace quameVik.CoreModule
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public void TimerStart()
         {
+            if (mTimer == null)
+            {
+                mTimer = new System.Timers.Timer();
+                // The handler is attached once, when the timer is first made.
+                mTimer.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
+            }
+            if (string.IsNullOrEmpty(mTextTemp))
+                mTextTemp = mText;
+            mTimer.Interval = mTimerInterval > 0 ? mTimerInterval : 1000;
+            mTimer.Start();
         }
 
         /// <summary>
@@ -1459,30 +2102,103 @@ namespace quameVik.CoreModule
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private void OnTimerElapsed(object sender, System.Timers.ElapsedEventArgs e)
         {
+            if (this.IsDisposed)
+            {
+                mTimer.Stop();
+                return;
+            }
+            if (this.InvokeRequired)
+            {
+                // The timer ticks on a pool thread; the count and the repaint run on the UI thread.
+                this.BeginInvoke(new System.Timers.ElapsedEventHandler(OnTimerElapsed), sender, e);
+                return;
+            }
+            if (mTimerCountdownNumber <= 0)
+            {
+                mTimer.Stop();
+                // The countdown is over: the text it wrote over is put back.
+                if (!string.IsNullOrEmpty(mTextTemp))
+                    mText = mTextTemp;
+                mTextTemp = string.Empty;
+            }
+            else
+            {
+                mTimerCountdownNumber--;
+            }
+            Invalidate();
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private void OnInnerButtonClick(object sender, System.EventArgs e)
         {
+            if (CheckEnable())
+                this.OnClick(e);
         }
 
         /// <summary>设置选中状态，但不触发更改事件</summary>
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public void SetCheckStatusNoEvent(bool blnChecked)
         {
+            mChecked = blnChecked;
+            // In a named group only one button stays checked: the others in the same parent are cleared.
+            if (blnChecked && !string.IsNullOrEmpty(mGroupName) && this.Parent != null)
+            {
+                foreach (Control ctl in this.Parent.Controls)
+                {
+                    skButton other = ctl as skButton;
+                    if (other != null && other != this && other.mGroupName == mGroupName && other.mChecked)
+                    {
+                        other.mChecked = false;
+                        other.Invalidate();
+                        if (other.CheckedChanged != null)
+                            other.CheckedChanged(other, EventArgs.Empty);
+                    }
+                }
+            }
+            Invalidate();
         }
 
         /// <summary>当按钮状态发生改变时，比如移动到按钮上，按钮处于选中状态等，调整控件大小，同时调用AdjustPosition，刷新界面</summary>
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void AdjustSizeByBackgroudImage()
         {
+            if (!mCanAction || !mAutoSizeByBackgroudImage)
+                return;
+            Image image = mBackgroundImage ?? mBackgroundImageLeave ?? mBackgroundImageDown ?? mBackgroundImageHover;
+            if (image == null && (mButtonStyle == skButtonStyle.Radio || mButtonStyle == skButtonStyle.Check))
+                image = mBackgroundImageCheckLeave ?? mBackgroundImageCheckDown ?? mBackgroundImageCheckHover;
+            if (image == null)
+                return;
+            // A single background image is a strip of state frames side by side.
+            int frames = image == mBackgroundImage ? Math.Max(1, (int)mBackgroundImageState) : 1;
+            SetFrameSize(new Size(image.Width / frames, image.Height));
         }
 
         /// <summary>取出显示图标的尺寸，如果没有设置过，默认是图标的尺寸</summary>
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected virtual System.Drawing.Size GetIconSize()
         {
-            return default(System.Drawing.Size);
+            if (!mShowIcon)
+                return Size.Empty;
+            if (!mIconSize.IsEmpty)
+                return new Size(Math.Min(mIconSize.Width, Math.Max(this.Width, 0)), Math.Min(mIconSize.Height, Math.Max(this.Height, 0)));
+            Image icon = mIcon ?? mIconLeave ?? mIconCheck;
+            if (icon == null && mButtonStyle == skButtonStyle.Check)
+                icon = mChecked ? mSystemCheck : mSystemUncheck;
+            if (icon == null && mButtonStyle == skButtonStyle.Radio)
+                icon = mChecked ? mRadioCheck : mRadioUncheck;
+            if (icon == null)
+                return Size.Empty;
+            int frames = (icon == mSystemCheck || icon == mSystemUncheck) ? 4 : Math.Max(1, (int)mIconState);
+            return new Size(icon.Width / frames, icon.Height);
+        }
+
+        /// <summary>
+        /// A tip drawn on the button is not shown again as a tooltip.
+        /// </summary>
+        protected override string GetTipText()
+        {
+            return mShowToolTipOnButton ? string.Empty : GetToolTip();
         }
 
         /// <summary>
@@ -1491,27 +2207,106 @@ namespace quameVik.CoreModule
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected string GetToolTip()
         {
-            return null;
+            if (mChecked && !string.IsNullOrEmpty(mToolTipCheck))
+                return mToolTipCheck;
+            return mToolTip ?? string.Empty;
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public override void AdjustSize()
         {
+            if (!mCanAction || !mAutoSize || string.IsNullOrEmpty(mText))
+                return;
+            if (mBackgroundImage != null && mAutoSizeByBackgroudImage)
+                return;
+            if (!this.IsHandleCreated)
+                return;
+            Size sizeText;
+            using (Graphics g = this.CreateGraphics())
+            {
+                sizeText = skGuiHelper.MeasureString(g, mText, mTextFont ?? this.Font);
+            }
+            Size iconSize = GetIconSize();
+            int width = this.Padding.Horizontal + mBorderPadding.Horizontal;
+            int height = this.Padding.Vertical + mBorderPadding.Vertical;
+            if (iconSize.IsEmpty)
+            {
+                width += sizeText.Width;
+                height += sizeText.Height;
+            }
+            else if (mIconAlign == skImageAlignment.Top || mIconAlign == skImageAlignment.Bottom)
+            {
+                width += Math.Max(iconSize.Width, sizeText.Width);
+                height += iconSize.Height + mIconPlaceText + sizeText.Height;
+            }
+            else
+            {
+                width += iconSize.Width + mIconPlaceText + sizeText.Width;
+                height += Math.Max(iconSize.Height, sizeText.Height);
+            }
+            if (mShowIconMore)
+                width += mMorePlaceText + mIconMoreSize.Width;
+            if (this.MinimumSize.Width > 0)
+                width = Math.Max(width, this.MinimumSize.Width);
+            if (this.MinimumSize.Height > 0)
+                height = Math.Max(height, this.MinimumSize.Height);
+            if (this.MaximumSize.Width > 0)
+                width = Math.Min(width, this.MaximumSize.Width);
+            if (this.MaximumSize.Height > 0)
+                height = Math.Min(height, this.MaximumSize.Height);
+            if (this.Size != new Size(width, height))
+                SetFrameSize(new Size(width, height));
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void OnMouseEnter(System.EventArgs e)
         {
+            base.OnMouseEnter(e);
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void OnMouseLeave(System.EventArgs e)
         {
+            base.OnMouseLeave(e);
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void OnMouseUp(System.Windows.Forms.MouseEventArgs e)
         {
+            bool wasDown = mIsMouseDown;
+            base.OnMouseUp(e);
+            if (!wasDown || !CheckEnable() || e.Button != MouseButtons.Left)
+                return;
+            if (CloseClick != null && mCloseRect.Contains(e.Location))
+            {
+                CloseClick(this, EventArgs.Empty);
+                return;
+            }
+            if (mShowIconMore && MoreClick != null && mIconMoreRect.Contains(e.Location))
+            {
+                MoreClick(this, EventArgs.Empty);
+                return;
+            }
+            if (!this.ClientRectangle.Contains(e.Location))
+                return;
+            switch (mButtonStyle)
+            {
+                case skButtonStyle.Radio:
+                    // A radio button only turns itself on.
+                    if (!mChecked)
+                    {
+                        SetCheckStatusNoEvent(true);
+                        CheckStatus();
+                    }
+                    break;
+                case skButtonStyle.Check:
+                    if (!mChecked || mCanCheckedCancel)
+                    {
+                        SetCheckStatusNoEvent(!mChecked);
+                        CheckStatus();
+                    }
+                    break;
+            }
         }
 
         /// <summary>
@@ -1521,22 +2316,95 @@ namespace quameVik.CoreModule
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected void CheckStatus(bool raiseClickEvent = false)
         {
+            if (CheckedChanged != null)
+            {
+                CheckedChanged(this, EventArgs.Empty);
+            }
+            else if (raiseClickEvent)
+            {
+                this.OnClick(EventArgs.Empty);
+            }
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void DrawBackground(System.Drawing.Graphics g, System.Drawing.Rectangle rectSrc)
         {
+            Rectangle rectBg = new Rectangle(rectSrc.X + mBorderPadding.Left, rectSrc.Y + mBorderPadding.Top, rectSrc.Width - mBorderPadding.Horizontal, rectSrc.Height - mBorderPadding.Vertical);
+            skMouseState state = mReadOnly ? skMouseState.MouseLeave : mMouseState;
+            Image bgImage = null;
+            skImageState imgState = skImageState.OneState;
+            if (mBackgroundImage != null)
+            {
+                bgImage = mBackgroundImage;
+                imgState = mBackgroundImageState;
+            }
+            else if (mChecked && (mButtonStyle == skButtonStyle.Radio || mButtonStyle == skButtonStyle.Check))
+            {
+                if (state == skMouseState.MouseHover && mBackgroundImageCheckHover != null)
+                    bgImage = mBackgroundImageCheckHover;
+                else if (state == skMouseState.MouseDown && mBackgroundImageCheckDown != null)
+                    bgImage = mBackgroundImageCheckDown;
+                else
+                    bgImage = mBackgroundImageCheckLeave ?? mBackgroundImageCheck;
+            }
+            if (bgImage == null && !mChecked)
+            {
+                if (state == skMouseState.MouseHover && mBackgroundImageHover != null)
+                    bgImage = mBackgroundImageHover;
+                else if (state == skMouseState.MouseDown && mBackgroundImageDown != null)
+                    bgImage = mBackgroundImageDown;
+                else
+                    bgImage = mBackgroundImageLeave;
+            }
+            Color fill = GetBorderFillColor();
+            if (mChecked && mBackgroundColorCheck != Color.Empty)
+            {
+                skGuiHelper.FillRect(g, rectBg, mBackgroundColorCheck);
+            }
+            else if (mBackgroundColor != Color.Empty)
+            {
+                skGuiHelper.FillRect(g, rectBg, mBackgroundColor);
+            }
+            if (mBorderType > skBorderType.None && fill != Color.Empty)
+            {
+                // The border's fill gives the button its shape; the image goes over it.
+                Rectangle rectFill = GetBorderRect();
+                if (mGradientColor && rectFill.Height > 0)
+                {
+                    using (System.Drawing.Drawing2D.GraphicsPath path = skGuiHelper.CreateRoundPath(rectFill, mBorderRadius))
+                    {
+                        skGuiHelper.DrawLinearGradient(g, path, ControlPaint.Light(fill), fill, new Point(rectFill.X, rectFill.Top), new Point(rectFill.X, rectFill.Bottom));
+                    }
+                }
+                else
+                {
+                    skGuiHelper.FillRoundRect(g, rectFill, mBorderType, mBorderRadius, 0, Color.Empty, fill, mBorderDashLine, mBorderDashStyle, mTrianglePosition, mTriangleWidth, mTriangleHeight, mTrianglePlacecCorner);
+                }
+            }
+            if (bgImage != null)
+            {
+                if (mSplit.IsEmpty && imgState == skImageState.OneState)
+                    skGuiHelper.DrawBackgroudImage(g, rectBg, bgImage, mBackgroundImageAlign, mBackgroundImageStretch);
+                else
+                    skGuiHelper.DrawImage(g, rectBg, mSplit, bgImage, this.Enabled, state, imgState, skImageLayout.Horizontal);
+            }
+            if (mBackgroundColorShadow != Color.Empty)
+                skGuiHelper.FillRect(g, rectBg, mBackgroundColorShadow);
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override bool CheckEnable()
         {
-            return true;
+            // A label counts as enabled only when it is a link.
+            return this.Enabled && !mReadOnly && (mButtonStyle != skButtonStyle.Label || mIsLinkLabel);
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void OnCopyValue()
         {
+            base.OnCopyValue();
+            if (!string.IsNullOrEmpty(mText))
+                Clipboard.SetText(mText);
         }
 
         /// <summary>
@@ -1546,12 +2414,171 @@ namespace quameVik.CoreModule
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected System.Drawing.Color GetTextColor()
         {
-            return default(System.Drawing.Color);
+            Color color;
+            if (mChecked && (mButtonStyle == skButtonStyle.Radio || mButtonStyle == skButtonStyle.Check))
+            {
+                color = mTextColorCheck;
+                if (mMouseState == skMouseState.MouseHover && mTextColorCheckHover != Color.Empty)
+                    color = mTextColorCheckHover;
+                else if (mMouseState == skMouseState.MouseDown && mTextColorCheckDown != Color.Empty)
+                    color = mTextColorCheckDown;
+                if (!CheckEnable() && mTextColorCheckDisable != Color.Empty)
+                    color = mTextColorCheckDisable;
+            }
+            else
+            {
+                color = mTextColor;
+                if (mMouseState == skMouseState.MouseHover && mTextColorHover != Color.Empty)
+                    color = mTextColorHover;
+                else if (mMouseState == skMouseState.MouseDown && mTextColorDown != Color.Empty)
+                    color = mTextColorDown;
+                // A plain label keeps its colour; CheckEnable is always false for it.
+                if (!CheckEnable() && mButtonStyle != skButtonStyle.Label && mTextColorDisable != Color.Empty)
+                    color = mTextColorDisable;
+            }
+            return color == Color.Empty ? this.ForeColor : color;
+        }
+
+        /// <summary>
+        /// The icon for the style, checked state and mouse state; check and radio buttons fall
+        /// back to their system glyphs.
+        /// </summary>
+        protected Image GetStateIcon(ref skImageState imgState)
+        {
+            Image icon = null;
+            imgState = skImageState.OneState;
+            if (mReadOnly && mIconReadOnly != null)
+                return mIconReadOnly;
+            if (mChecked && (mButtonStyle == skButtonStyle.Check || mButtonStyle == skButtonStyle.Radio))
+            {
+                if (mMouseState == skMouseState.MouseHover && mIconCheckHover != null)
+                    icon = mIconCheckHover;
+                else if (mMouseState == skMouseState.MouseDown && mIconCheckDown != null)
+                    icon = mIconCheckDown;
+                else if (mIconCheckLeave != null)
+                    icon = mIconCheckLeave;
+                else if (mIconCheck != null)
+                {
+                    icon = mIconCheck;
+                    imgState = mIconState;
+                }
+            }
+            else
+            {
+                if (mMouseState == skMouseState.MouseHover && mIconHover != null)
+                    icon = mIconHover;
+                else if (mMouseState == skMouseState.MouseDown && mIconDown != null)
+                    icon = mIconDown;
+                else if (mIconLeave != null)
+                    icon = mIconLeave;
+                else if (mIcon != null)
+                {
+                    icon = mIcon;
+                    imgState = mIconState;
+                }
+            }
+            if (icon == null && mButtonStyle == skButtonStyle.Check)
+            {
+                icon = mChecked ? mSystemCheck : mSystemUncheck;
+                imgState = skImageState.FourState;
+            }
+            if (icon == null && mButtonStyle == skButtonStyle.Radio)
+            {
+                icon = mChecked ? mRadioCheck : (mMouseState == skMouseState.MouseHover && mRadioUncheckHover != null ? mRadioUncheckHover : mRadioUncheck);
+            }
+            return icon;
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         protected override void OnPaint(System.Windows.Forms.PaintEventArgs e)
         {
+            Graphics g = e.Graphics;
+            g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic;
+            g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality;
+            Rectangle buttonRect = this.ClientRectangle;
+            // Background by state (image, colour, shadow), then icon, text, badge and border.
+            DrawBackground(g, buttonRect);
+            Font font = mTextFont ?? this.Font;
+            string text = mText + (mTimerCountdownNumber > 0 && mTimer != null && mTimer.Enabled ? string.Format("[{0}]", mTimerCountdownNumber) : string.Empty);
+            Size iconSize = GetIconSize();
+            Size sizeText = string.IsNullOrEmpty(text) ? Size.Empty : skGuiHelper.MeasureString(g, text, font);
+            Padding basePadding = GetPadding();
+            Padding padding = new Padding(basePadding.Left + mBorderPadding.Left, basePadding.Top + mBorderPadding.Top, basePadding.Right + mBorderPadding.Right, basePadding.Bottom + mBorderPadding.Bottom);
+            Rectangle textRect = skGuiHelper.CalcTextRect(buttonRect, iconSize, mIconAlign, padding, sizeText, mIconPlaceText, mUpToDownWhenCenter, mIconBeforeText);
+            if (mButtonStyle == skButtonStyle.Label || iconSize.IsEmpty)
+                textRect = new Rectangle(padding.Left, padding.Top, buttonRect.Width - padding.Horizontal, buttonRect.Height - padding.Vertical);
+            if (mMouseState == skMouseState.MouseDown && this.Enabled)
+                textRect.Y -= mTextMouseDownPlace;
+            textRect.Offset(mTextOffset);
+            if (mShowIconMore)
+                textRect.Width -= mMorePlaceText + mIconMoreSize.Width;
+            mTextRect = textRect;
+            if (!iconSize.IsEmpty)
+            {
+                Point origin = skGuiHelper.CalcImageOrigin(buttonRect, iconSize, mIconAlign, padding, sizeText, mIconPlaceText, mUpToDownWhenCenter, mIconBeforeText);
+                if (mMouseState == skMouseState.MouseHover && mAdriftIconWhenHover && this.Enabled)
+                    origin.Offset(1, 1);
+                mIconRect = new Rectangle(new Point(origin.X + mIconOffset.X, origin.Y + mIconOffset.Y), iconSize);
+                skImageState iconState = skImageState.OneState;
+                Image icon = GetStateIcon(ref iconState);
+                if (icon != null)
+                    skGuiHelper.DrawImage(g, mIconRect, skSplit.Empty, icon, CheckEnable() || mButtonStyle == skButtonStyle.Label, mMouseState, iconState, skImageLayout.Horizontal);
+            }
+            if (!string.IsNullOrEmpty(text))
+            {
+                if (mShadow && CheckEnable())
+                {
+                    Rectangle rectShadow = new Rectangle(textRect.Left + mShadowOffset.X, textRect.Top - mShadowOffset.Y, textRect.Width, textRect.Height);
+                    skGuiHelper.DrawString(g, text, mShadowColor, font, rectShadow, mTextAlign);
+                }
+                skGuiHelper.DrawString(g, text, GetTextColor(), font, textRect, mTextAlign);
+                mTextTip = textRect.Width < sizeText.Width ? mText : string.Empty;
+                if (mIsLinkLabel && mMouseState == skMouseState.MouseHover)
+                {
+                    int y = Math.Min(textRect.Bottom - 1, textRect.Top + (textRect.Height + sizeText.Height) / 2);
+                    skGuiHelper.DrawLine(g, new Point(textRect.Left, y), new Point(textRect.Left + Math.Min(sizeText.Width, textRect.Width), y), GetTextColor());
+                }
+            }
+            Image iconMore = mIconMoreIsExpand && mIconMoreExpand != null ? mIconMoreExpand : mIconMore;
+            if (mShowIconMore && iconMore != null)
+            {
+                Size moreSize = mIconMoreSize.IsEmpty ? new Size(iconMore.Width / Math.Max(1, (int)mIconMoreState), iconMore.Height) : mIconMoreSize;
+                int x = mIconMoreAlign == skImageAlignment.Left ? padding.Left : buttonRect.Width - padding.Right - moreSize.Width;
+                mIconMoreRect = new Rectangle(x, (buttonRect.Height - moreSize.Height) / 2, moreSize.Width, moreSize.Height);
+                skGuiHelper.DrawImage(g, mIconMoreRect, skSplit.Empty, iconMore, CheckEnable(), mMouseState, mIconMoreState, skImageLayout.Horizontal);
+            }
+            if (mShowIconClose && mIconClose != null && !mIconCloseSize.IsEmpty)
+            {
+                mCloseRect = new Rectangle(buttonRect.Width - padding.Right - mIconCloseSize.Width, (buttonRect.Height - mIconCloseSize.Height) / 2, mIconCloseSize.Width, mIconCloseSize.Height);
+                skGuiHelper.DrawImage(g, mCloseRect, skSplit.Empty, mIconClose, CheckEnable(), mMouseState, mIconCloseState, skImageLayout.Horizontal);
+            }
+            if (mShowLineWhenCheck && mChecked && mLineHeight > 0)
+            {
+                int lineWidth = mLineWidth > 0 ? mLineWidth : textRect.Width;
+                Rectangle rectLine = new Rectangle((buttonRect.Width - lineWidth) / 2, buttonRect.Height - mLineHeight, lineWidth, mLineHeight);
+                skGuiHelper.FillRoundRect(g, rectLine, skBorderType.Round, mLineRadius, 0, mLineColor, mLineColor);
+            }
+            string number = !string.IsNullOrEmpty(mBadgeNumberString) ? mBadgeNumberString : (mBadgeNumber > 99 ? "99+" : (mBadgeNumber > 0 ? mBadgeNumber.ToString() : string.Empty));
+            if (number.Length > 0)
+            {
+                Size size = skGuiHelper.MeasureString(g, number, mBadgeFont ?? font);
+                Size badge = new Size(Math.Max(size.Width + 6, size.Height), size.Height);
+                Rectangle rectBadge = new Rectangle(buttonRect.Width - badge.Width - mBorderPadding.Right + mBadgeNumberOffset.X, mBorderPadding.Top + mBadgeNumberOffset.Y, badge.Width, badge.Height);
+                if (mBadgeImage != null)
+                    skGuiHelper.DrawImage(g, rectBadge, mBadgeSplit, mBadgeImage);
+                else
+                    skGuiHelper.FillRoundRect(g, rectBadge, skBorderType.Round, new skBorderRadius(badge.Height / 2), 0, mBadgeBackgroundColor, mBadgeBackgroundColor);
+                skGuiHelper.DrawString(g, number, mBadgeColor, mBadgeFont ?? font, rectBadge, ContentAlignment.MiddleCenter);
+            }
+            else if (mShowRedDot && mRedDot != null)
+            {
+                skGuiHelper.DrawImage(g, mRedDot, new Rectangle(buttonRect.Width - mRedDot.Width - mBorderPadding.Right, mBorderPadding.Top, mRedDot.Width, mRedDot.Height));
+            }
+            if (mShowNew && mImageNew != null)
+            {
+                skGuiHelper.DrawImage(g, mImageNew, new Rectangle(buttonRect.Width - mImageNew.Width, 0, mImageNew.Width, mImageNew.Height));
+            }
+            DrawBorder(g, GetBorderStrokeColor());
         }
     }
 }

@@ -173,7 +173,7 @@ namespace quameVik.CoreModule
 			mBarRectValue = mBarRect;
 			double _s = mMaxValue - mMinValue;
 			skBorderRadius _sr = skBorderRadius.Empty;
-			if (mDirectory == skProgressBarDirectory.Horizontal)
+			if (mDirectory == skBarDirection.Horizontal)
 			{
 				// A zero or negative range would divide by zero or invert the bar, so the fill
 				// collapses to nothing instead.

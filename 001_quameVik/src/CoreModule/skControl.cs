@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
-using quameVik.FixDrawColor;
 
 namespace quameVik.CoreModule
 {
@@ -35,6 +34,11 @@ namespace quameVik.CoreModule
 		/// it.
 		/// </summary>
 		protected Point mMouseDownLocation;
+
+		/// <summary>
+		/// Where the mouse was last seen over the control, in client coordinates.
+		/// </summary>
+		protected Point mMousePosition;
 
 		protected bool mShowCaret;
 
@@ -109,10 +113,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(skLineBreakMode);
+				return mLineBreakMode;
 			}
 			set
 			{
+				mLineBreakMode = value;
+				AdjustSize();
+				NeedsDisplay = true;
 			}
 		}
 
@@ -124,10 +131,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mSuspendLayout;
 			}
 			set
 			{
+				mSuspendLayout = value;
+				if (!value)
+					SetNeedsDisplay();
 			}
 		}
 
@@ -136,10 +146,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mSuperviewReceiveMessage;
 			}
 			set
 			{
+				mSuperviewReceiveMessage = value;
 			}
 		}
 
@@ -148,10 +159,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mTag;
 			}
 			set
 			{
+				mTag = value;
 			}
 		}
 
@@ -160,10 +172,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mDescription;
 			}
 			set
 			{
+				mDescription = value;
 			}
 		}
 
@@ -172,10 +185,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mTagEx;
 			}
 			set
 			{
+				mTagEx = value;
 			}
 		}
 
@@ -184,10 +198,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mViewTypes;
 			}
 			set
 			{
+				mViewTypes = value;
 			}
 		}
 
@@ -196,10 +211,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mViewParas;
 			}
 			set
 			{
+				mViewParas = value;
 			}
 		}
 
@@ -211,6 +227,8 @@ namespace quameVik.CoreModule
 		{
 			set
 			{
+				if (value)
+					SetNeedsDisplay();
 			}
 		}
 
@@ -219,10 +237,16 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mCanAction;
 			}
 			set
 			{
+				mCanAction = value;
+				if (value)
+				{
+					AdjustSize();
+					AdjustSizeByBackgroudImage();
+				}
 			}
 		}
 
@@ -231,10 +255,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mShowCaret;
 			}
 			set
 			{
+				mShowCaret = value;
 			}
 		}
 
@@ -243,10 +268,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(Size);
+				return mCaretSize;
 			}
 			set
 			{
+				mCaretSize = value;
 			}
 		}
 
@@ -255,10 +281,11 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(Point);
+				return mCaretLocation;
 			}
 			set
 			{
+				mCaretLocation = value;
 			}
 		}
 
@@ -266,10 +293,15 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(Color);
+				return mBackgroundColor;
 			}
 			set
 			{
+				if (mBackgroundColor != value)
+				{
+					mBackgroundColor = value;
+					NeedsDisplay = true;
+				}
 			}
 		}
 
@@ -277,10 +309,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mAutoSizeByBackgroudImage;
 			}
 			set
 			{
+				mAutoSizeByBackgroudImage = value;
+				AdjustSizeByBackgroudImage();
+				NeedsDisplay = true;
 			}
 		}
 
@@ -288,10 +323,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mAutoSize;
 			}
 			set
 			{
+				mAutoSize = value;
+				AdjustSize();
+				NeedsDisplay = true;
 			}
 		}
 
@@ -299,10 +337,12 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mSplit.GetString;
 			}
 			set
 			{
+				mSplit = new skSplit(value);
+				NeedsDisplay = true;
 			}
 		}
 
@@ -311,10 +351,12 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(skSplit);
+				return mSplit;
 			}
 			set
 			{
+				mSplit = value;
+				NeedsDisplay = true;
 			}
 		}
 
@@ -322,10 +364,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return null;
+				return mBackgroundImage;
 			}
 			set
 			{
+				mBackgroundImage = value;
+				AdjustSizeByBackgroudImage();
+				NeedsDisplay = true;
 			}
 		}
 
@@ -333,10 +378,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(skImageAlignment);
+				return mBackgroundImageAlign;
 			}
 			set
 			{
+				mBackgroundImageAlign = value;
+				AdjustSizeByBackgroudImage();
+				NeedsDisplay = true;
 			}
 		}
 
@@ -344,10 +392,13 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return true;
+				return mBackgroundImageStretch;
 			}
 			set
 			{
+				mBackgroundImageStretch = value;
+				AdjustSizeByBackgroudImage();
+				NeedsDisplay = true;
 			}
 		}
 
@@ -355,10 +406,12 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(Color);
+				return mBackgroundColorShadow;
 			}
 			set
 			{
+				mBackgroundColorShadow = value;
+				NeedsDisplay = true;
 			}
 		}
 
@@ -369,10 +422,12 @@ namespace quameVik.CoreModule
 		{
 			get
 			{
-				return default(Rectangle);
+				return new Rectangle(this.Location, this.Size);
 			}
 			set
 			{
+				if (this.Bounds != value)
+					this.Bounds = value;
 			}
 		}
 
@@ -380,9 +435,11 @@ namespace quameVik.CoreModule
 		{
 			add
 			{
+				mItemDragHandler = (EventHandler)Delegate.Combine(mItemDragHandler, value);
 			}
 			remove
 			{
+				mItemDragHandler = (EventHandler)Delegate.Remove(mItemDragHandler, value);
 			}
 		}
 
@@ -390,14 +447,156 @@ namespace quameVik.CoreModule
 		{
 			add
 			{
+				mItemClickHandler = (EventHandler)Delegate.Combine(mItemClickHandler, value);
 			}
 			remove
 			{
+				mItemClickHandler = (EventHandler)Delegate.Remove(mItemClickHandler, value);
+			}
+		}
+
+		/// <summary>
+		/// Images with several state frames: how many frames the background image holds.
+		/// </summary>
+		public virtual skImageState skBackgroundImageState
+		{
+			get
+			{
+				return mBackgroundImageState;
+			}
+			set
+			{
+				mBackgroundImageState = value;
+				AdjustSizeByBackgroudImage();
+				NeedsDisplay = true;
+			}
+		}
+
+		/// <summary>
+		/// A mouse state the owner imposes, for example to show a row as hovered while the mouse
+		/// is elsewhere; setting it shows that state at once.
+		/// </summary>
+		[Browsable(false)]
+		public skMouseState skMouseStateCustom
+		{
+			get
+			{
+				return mMouseStateCustom;
+			}
+			set
+			{
+				mMouseStateCustom = value;
+				if (mMouseState != value)
+				{
+					mMouseState = value;
+					NeedsDisplay = true;
+				}
+			}
+		}
+
+		protected skMouseState mMouseStateCustom;
+
+		protected string mToolTipText;
+
+		protected bool mShowToolTip = true;
+
+		protected bool mReplaceToolTip;
+
+		protected quameVik.CoreModule.skToolTip mToolTipStyle;
+
+		protected bool mHasShowTip;
+
+		/// <summary>
+		/// Text shown as a tooltip while the mouse is over the control.
+		/// </summary>
+		public virtual string skToolTip
+		{
+			get
+			{
+				return mToolTipText;
+			}
+			set
+			{
+				mToolTipText = value ?? string.Empty;
+			}
+		}
+
+		public bool skShowToolTip
+		{
+			get
+			{
+				return mShowToolTip;
+			}
+			set
+			{
+				mShowToolTip = value;
+			}
+		}
+
+		/// <summary>
+		/// When true, a new tip replaces one already shown for this control instead of waiting
+		/// for the mouse to leave.
+		/// </summary>
+		public bool skReplaceToolTip
+		{
+			get
+			{
+				return mReplaceToolTip;
+			}
+			set
+			{
+				mReplaceToolTip = value;
+			}
+		}
+
+		/// <summary>
+		/// The tooltip component whose look shows the tip; null uses the shared default one.
+		/// </summary>
+		[Browsable(false)]
+		public quameVik.CoreModule.skToolTip skToolTipStyle
+		{
+			get
+			{
+				return mToolTipStyle;
+			}
+			set
+			{
+				mToolTipStyle = value;
+			}
+		}
+
+		/// <summary>
+		/// The tip to show now; subclasses give state-dependent tips.
+		/// </summary>
+		protected virtual string GetTipText()
+		{
+			return mToolTipText;
+		}
+
+		[Browsable(false)]
+		public skMouseState skMouseState
+		{
+			get
+			{
+				return mMouseState;
+			}
+			set
+			{
+				if (mMouseState != value)
+				{
+					mMouseState = value;
+					NeedsDisplay = true;
+				}
 			}
 		}
 
 		public skControl()
 		{
+			mBackgroundImageState = skImageState.OneState;
+			mBackgroundImageAlign = skImageAlignment.Center;
+			mCanAction = true;
+			mSplit = skSplit.Empty;
+			this.SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.SupportsTransparentBackColor | ControlStyles.UserPaint, true);
 		}
 
 		/// <summary>
@@ -405,22 +604,47 @@ namespace quameVik.CoreModule
 		/// </summary>
 		public virtual void SetFrameSize(Size size)
 		{
+			Frame = new Rectangle(this.Location, size);
 		}
 
 		public virtual void SetFrameOrigin(Point point)
 		{
+			Frame = new Rectangle(point, this.Size);
 		}
 
 		public virtual void SetNeedsDisplay()
 		{
+			// While layout is suspended, display requests are dropped; resuming repaints once.
+			if (!mSuspendLayout && AutoRefresh)
+			{
+				Invalidate();
+			}
 		}
 
 		public virtual void SetNeedsDisplayInRect(Rectangle rect)
 		{
+			if (!mSuspendLayout && AutoRefresh)
+			{
+				Invalidate(rect);
+			}
 		}
 
+		/// <summary>
+		/// Gives child controls that have no colour of their own this control's background colour.
+		/// </summary>
 		public virtual void UpdateSubviewsBackgroundColor()
 		{
+			foreach (Control ctl in this.Controls)
+			{
+				if (ctl is skControl)
+				{
+					((skControl)ctl).skBackgroundColor = mBackgroundColor;
+				}
+				else
+				{
+					ctl.BackColor = mBackgroundColor;
+				}
+			}
 		}
 
 		/// <summary>
@@ -428,15 +652,27 @@ namespace quameVik.CoreModule
 		/// </summary>
 		protected virtual bool CheckEnable()
 		{
-			return true;
+			return this.Enabled;
 		}
 
 		protected override void OnResize(EventArgs e)
 		{
+			base.OnResize(e);
+			mCanAction = true;
+			if (mLastSize != this.Size)
+			{
+				mLastSize = this.Size;
+				AdjustSizeByBackgroudImage();
+				AdjustSize();
+			}
+			SetNeedsDisplay();
 		}
 
 		protected override void Dispose(bool disposing)
 		{
+			mItemDragHandler = null;
+			mItemClickHandler = null;
+			base.Dispose(disposing);
 		}
 
 		/// <summary>
@@ -444,6 +680,12 @@ namespace quameVik.CoreModule
 		/// </summary>
 		protected virtual void AdjustSizeByBackgroudImage()
 		{
+			if (!mAutoSizeByBackgroudImage || mBackgroundImage == null)
+				return;
+			int frames = Math.Max(1, (int)mBackgroundImageState);
+			Size size = new Size(mBackgroundImage.Width / frames, mBackgroundImage.Height);
+			if (this.Size != size)
+				this.Size = size;
 		}
 
 		public virtual void AdjustSize()
@@ -452,54 +694,146 @@ namespace quameVik.CoreModule
 
 		protected override void OnMarginChanged(EventArgs e)
 		{
+			base.OnMarginChanged(e);
+			AdjustSize();
+			SetNeedsDisplay();
 		}
 
 		protected override void OnPaddingChanged(EventArgs e)
 		{
+			base.OnPaddingChanged(e);
+			AdjustSize();
+			SetNeedsDisplay();
 		}
 
 		protected override void OnTextChanged(EventArgs e)
 		{
+			base.OnTextChanged(e);
+			AdjustSize();
+			SetNeedsDisplay();
 		}
 
 		protected override void OnFontChanged(EventArgs e)
 		{
+			base.OnFontChanged(e);
+			AdjustSize();
+			SetNeedsDisplay();
 		}
 
 		protected override void OnClick(EventArgs e)
 		{
+			base.OnClick(e);
+			if (mItemClickHandler != null)
+			{
+				mItemClickHandler(this, e);
+			}
 		}
 
 		protected virtual void ShowCaret()
 		{
+			if (!mShowCaret || !this.Focused)
+				return;
+			Size size = mCaretSize.IsEmpty ? new Size(1, this.Height - 2) : mCaretSize;
+			Point location = mCaretLocation.IsEmpty ? new Point((this.Width - size.Width) / 2, (this.Height - size.Height) / 2) : mCaretLocation;
+			using (Graphics g = this.CreateGraphics())
+			{
+				g.FillRectangle(Brushes.Black, new Rectangle(location, size));
+			}
 		}
 
 		protected override void OnGotFocus(EventArgs e)
 		{
+			base.OnGotFocus(e);
+			ShowCaret();
+			SetNeedsDisplay();
 		}
 
 		protected override void OnLostFocus(EventArgs e)
 		{
+			base.OnLostFocus(e);
+			SetNeedsDisplay();
 		}
 
 		protected override void OnMouseMove(MouseEventArgs e)
 		{
+			base.OnMouseMove(e);
+			mMousePosition = e.Location;
+			if (mIsMouseDown && mItemDragHandler != null && mMouseDownLocation != e.Location)
+			{
+				mItemDragHandler(this, e);
+			}
+			if (!mIsMouseDown && mMouseState != skMouseState.MouseHover)
+			{
+				mMouseState = skMouseState.MouseHover;
+				SetNeedsDisplay();
+			}
 		}
 
 		protected override void OnMouseDown(MouseEventArgs e)
 		{
+			base.OnMouseDown(e);
+			mIsMouseDown = true;
+			mMouseDownLocation = e.Location;
+			mMousePosition = e.Location;
+			if (mMouseState != skMouseState.MouseDown)
+			{
+				mMouseState = skMouseState.MouseDown;
+				SetNeedsDisplay();
+			}
 		}
 
 		protected override void OnMouseUp(MouseEventArgs e)
 		{
+			base.OnMouseUp(e);
+			mIsMouseDown = false;
+			skMouseState state = this.ClientRectangle.Contains(e.Location) ? skMouseState.MouseHover : skMouseState.MouseLeave;
+			if (mMouseState != state)
+			{
+				mMouseState = state;
+				SetNeedsDisplay();
+			}
 		}
 
 		protected override void OnMouseEnter(EventArgs e)
 		{
+			base.OnMouseEnter(e);
+			if (mUseHandCursor)
+			{
+				this.Cursor = Cursors.Hand;
+			}
+			if (mMouseState != skMouseState.MouseHover)
+			{
+				mMouseState = skMouseState.MouseHover;
+				SetNeedsDisplay();
+			}
+			string tip = GetTipText();
+			if (mShowToolTip && !string.IsNullOrEmpty(tip) && (!mHasShowTip || mReplaceToolTip))
+			{
+				mHasShowTip = true;
+				if (mToolTipStyle != null)
+					mToolTipStyle.Show(tip, this, new Point(0, this.Height + 2), 3000);
+				else
+					MyControl.ShowToolTip(tip, this, new Point(0, this.Height / 2 + 2));
+			}
 		}
 
 		protected override void OnMouseLeave(EventArgs e)
 		{
+			base.OnMouseLeave(e);
+			mIsMouseDown = false;
+			if (mMouseState != skMouseState.MouseLeave)
+			{
+				mMouseState = skMouseState.MouseLeave;
+				SetNeedsDisplay();
+			}
+			if (mHasShowTip)
+			{
+				if (mToolTipStyle != null)
+					mToolTipStyle.Hide(this);
+				else
+					MyControl.HideToolTip(this);
+				mHasShowTip = false;
+			}
 		}
 
 		/// <summary>
@@ -508,6 +842,13 @@ namespace quameVik.CoreModule
 		/// </summary>
 		protected virtual void CheckMouseLeave()
 		{
+			if (mMouseState == skMouseState.MouseLeave || this.IsDisposed)
+				return;
+			Point point = this.PointToClient(Control.MousePosition);
+			if (!this.ClientRectangle.Contains(point))
+			{
+				OnMouseLeave(EventArgs.Empty);
+			}
 		}
 
 		/// <summary>
@@ -527,6 +868,22 @@ namespace quameVik.CoreModule
 
 		protected override void OnKeyDown(KeyEventArgs e)
 		{
+			base.OnKeyDown(e);
+			// Only Ctrl combinations are handled: Ctrl+C, Ctrl+V and Ctrl+A go to the hooks.
+			if (!e.Control)
+				return;
+			if (e.KeyCode == Keys.C)
+			{
+				OnCopyValue();
+			}
+			else if (e.KeyCode == Keys.V)
+			{
+				OnPasteValue();
+			}
+			else if (e.KeyCode == Keys.A)
+			{
+				OnSelectAll();
+			}
 		}
 
 		/// <summary>
@@ -534,14 +891,42 @@ namespace quameVik.CoreModule
 		/// </summary>
 		protected virtual void DrawBackground(Graphics g, Rectangle rect)
 		{
+			if (mBackgroundColor != Color.Empty && mBackgroundColor != Color.Transparent)
+			{
+				skGuiHelper.FillRect(g, rect, mBackgroundColor);
+			}
+			DrawBackgroundImage(g, rect);
 		}
 
 		protected virtual void DrawBackgroundImage(Graphics g, Rectangle rect)
 		{
+			if (mBackgroundImage != null)
+			{
+				// A single-state image with no split is drawn aligned or stretched; otherwise the
+				// frame for the current mouse state is cut from the strip.
+				if (mSplit.IsEmpty && mBackgroundImageState == skImageState.OneState)
+				{
+					skGuiHelper.DrawBackgroudImage(g, rect, mBackgroundImage, mBackgroundImageAlign, mBackgroundImageStretch);
+				}
+				else
+				{
+					skGuiHelper.DrawImage(g, rect, mSplit, mBackgroundImage, this.Enabled, mMouseState, mBackgroundImageState, skImageLayout.Horizontal, false);
+				}
+			}
+			// The shadow tints both the image and the background colour.
+			if (mBackgroundColorShadow != Color.Empty)
+			{
+				skGuiHelper.FillRect(g, rect, mBackgroundColorShadow);
+			}
 		}
 
 		protected override void OnPaint(PaintEventArgs e)
 		{
+			Graphics g = e.Graphics;
+			g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic;
+			g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality;
+			DrawBackground(g, this.ClientRectangle);
+			base.OnPaint(e);
 		}
 	}
 }

@@ -1,3 +1,4 @@
+using System;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Runtime.CompilerServices;
@@ -46,6 +47,8 @@ namespace quameVik.CoreModule
 
         protected Color mBackgroundShadowColor;
 
+        protected Color mBorderStrokeColorDown;
+
         [MethodImpl(MethodImplOptions.NoInlining)]
         public skControlBorder()
         {
@@ -56,13 +59,84 @@ namespace quameVik.CoreModule
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected override void OnPaint(PaintEventArgs e)
-        { }
+        {
+            Graphics g = e.Graphics;
+            g.InterpolationMode = InterpolationMode.HighQualityBicubic;
+            g.SmoothingMode = SmoothingMode.HighQuality;
+            Rectangle rect = this.ClientRectangle;
+            if (mBackgroundShadowColor != Color.Empty)
+            {
+                skGuiHelper.FillRect(g, rect, mBackgroundShadowColor);
+            }
+            DrawBackground(g, rect);
+            DrawBorder(g, GetBorderStrokeColor());
+        }
+
+        /// <summary>
+        /// Stroke colour for the current mouse state; an unset hover or down colour falls back to
+        /// the normal one.
+        /// </summary>
+        protected Color GetBorderStrokeColor()
+        {
+            if (mMouseState == skMouseState.MouseDown && mBorderStrokeColorDown != Color.Empty)
+                return mBorderStrokeColorDown;
+            if (mMouseState == skMouseState.MouseHover && mBorderStrokeColorHover != Color.Empty)
+                return mBorderStrokeColorHover;
+            return mBorderStrokeColor;
+        }
+
+        /// <summary>
+        /// Fill colour for the current mouse state; corner types fill with the corner colour.
+        /// </summary>
+        protected Color GetBorderFillColor()
+        {
+            if (mBorderType.ToString().StartsWith(skBorderType.Corner.ToString(), StringComparison.OrdinalIgnoreCase))
+                return mBorderCornerColor;
+            if (mMouseState == skMouseState.MouseDown && mBorderFillColorDown != Color.Empty)
+                return mBorderFillColorDown;
+            if (mMouseState == skMouseState.MouseHover && mBorderFillColorHover != Color.Empty)
+                return mBorderFillColorHover;
+            return mBorderFillColor;
+        }
+
+        /// <summary>
+        /// The rectangle the border is drawn on: the client area less the border padding, with
+        /// room for the stroke.
+        /// </summary>
+        protected Rectangle GetBorderRect()
+        {
+            Rectangle rect = this.ClientRectangle;
+            int stroke = Math.Max(mBorderWidth, 1);
+            return new Rectangle(rect.X + mBorderPadding.Left, rect.Y + mBorderPadding.Top,
+                rect.Width - mBorderPadding.Horizontal - stroke, rect.Height - mBorderPadding.Vertical - stroke);
+        }
         /// <summary>
         /// 用于增加修饰，该方法要放在最后面
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual void DrawBorder(Graphics g, Color colorStroke)
-        { }
+        {
+            if (mBorderType <= skBorderType.None || mBorderWidth <= 0 || colorStroke == Color.Empty)
+                return;
+            Rectangle rect = GetBorderRect();
+            if (rect.Width <= 0 || rect.Height <= 0)
+                return;
+            // Plain side flags draw straight edges; the other types go through the round path.
+            skBorderType sides = mBorderType & skBorderType.Full;
+            if (sides != skBorderType.None && (mBorderType & ~skBorderType.Full) == skBorderType.None)
+            {
+                if ((sides & skBorderType.Left) == skBorderType.Left)
+                    skGuiHelper.DrawLine(g, new Point(rect.Left, rect.Top), new Point(rect.Left, rect.Bottom), colorStroke, mBorderWidth);
+                if ((sides & skBorderType.Top) == skBorderType.Top)
+                    skGuiHelper.DrawLine(g, new Point(rect.Left, rect.Top), new Point(rect.Right, rect.Top), colorStroke, mBorderWidth);
+                if ((sides & skBorderType.Right) == skBorderType.Right)
+                    skGuiHelper.DrawLine(g, new Point(rect.Right, rect.Top), new Point(rect.Right, rect.Bottom), colorStroke, mBorderWidth);
+                if ((sides & skBorderType.Bottom) == skBorderType.Bottom)
+                    skGuiHelper.DrawLine(g, new Point(rect.Left, rect.Bottom), new Point(rect.Right, rect.Bottom), colorStroke, mBorderWidth);
+                return;
+            }
+            skGuiHelper.FillRoundRect(g, rect, mBorderType, mBorderRadius, mBorderWidth, colorStroke, Color.Empty, mBorderDashLine, mBorderDashStyle, mTrianglePosition, mTriangleWidth, mTriangleHeight, mTrianglePlacecCorner);
+        }
 
 
         /// <summary>
@@ -81,7 +155,7 @@ namespace quameVik.CoreModule
         /// Padding is a struct, so the getter returns a copy. Changing a member of the returned
         /// value, such as Left, does not reach mBorderPadding; assign a whole new Padding instead.
         /// </summary>
-        public Padding skBorderPadding
+        public virtual Padding skBorderPadding
         {
             [MethodImpl(MethodImplOptions.NoInlining)]
             get
@@ -336,6 +410,53 @@ namespace quameVik.CoreModule
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected override void DrawBackground(Graphics g, Rectangle rect)
-        { }
+        {
+            Color fill = GetBorderFillColor();
+            if (mBorderType > skBorderType.None && fill != Color.Empty && (!mBorderRadius.IsEmpty || mTrianglePosition != skTrianglePosition.None))
+            {
+                // A rounded or pointed border fills its own shape; the plain background colour
+                // would show at the corners, so only the image goes over it.
+                Rectangle border = GetBorderRect();
+                skGuiHelper.FillRoundRect(g, border, mBorderType, mBorderRadius, 0, Color.Empty, fill, mBorderDashLine, mBorderDashStyle, mTrianglePosition, mTriangleWidth, mTriangleHeight, mTrianglePlacecCorner);
+                DrawBackgroundImage(g, rect);
+                return;
+            }
+            base.DrawBackground(g, rect);
+            if (fill != Color.Empty && mBorderType > skBorderType.None)
+            {
+                skGuiHelper.FillRect(g, GetBorderRect(), fill);
+            }
+        }
+
+        public Color skBorderStrokeColorDown
+        {
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            get
+            {
+                return mBorderStrokeColorDown;
+            }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            set
+            {
+                mBorderStrokeColorDown = value;
+                Invalidate();
+            }
+        }
+
+        /// <summary>
+        /// The triangle's distance from its corner; the same value as skTrianglePlacecCorner.
+        /// </summary>
+        public int skTrianglePlaceCorner
+        {
+            get
+            {
+                return mTrianglePlacecCorner;
+            }
+            set
+            {
+                mTrianglePlacecCorner = value;
+                Invalidate();
+            }
+        }
     }
 }

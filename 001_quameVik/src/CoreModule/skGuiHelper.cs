@@ -787,8 +787,14 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static void DrawImage(Graphics g, Rectangle rect, skSplit split, Image srcImage, bool enable = true,
 			skMouseState currentState = skMouseState.MouseLeave, skImageState totalState = skImageState.OneState,
-			skImageLayout imgLayout = skImageLayout.Horizontal, bool isStretchImage = false)
+			skImageLayout imgLayout = skImageLayout.Horizontal, bool isStretchImage = false, bool flipImage = false)
 		{
+			if (flipImage && srcImage != null)
+			{
+				// A flipped image is drawn from a mirrored copy; the frames are mirrored with it.
+				srcImage = (Image)srcImage.Clone();
+				srcImage.RotateFlip(RotateFlipType.RotateNoneFlipX);
+			}
 			if (totalState != skImageState.OneState)
 			{
 				int intIndex = 0;
@@ -1496,6 +1502,259 @@ namespace quameVik.CoreModule
 			int destX = (rect.Width / 2) - (destWidth / 2);
 			int destY = (rect.Height / 2) - (destHeight / 2);
 			return new Rectangle(destX, destY, destWidth, destHeight);
+		}
+
+		#endregion
+		#region Overloads the callers use
+
+		/// <summary>
+		/// The smallest whole number not below the value.
+		/// </summary>
+		private static int CeilingToInt(float value)
+		{
+			return (int)Math.Ceiling(value);
+		}
+
+		private static float mDPIScale = -1f;
+
+		/// <summary>
+		/// Ratio of the screen's DPI to 96.
+		/// </summary>
+		public static float DPIScale
+		{
+			get
+			{
+				if (mDPIScale <= 0f)
+				{
+					try
+					{
+						using (Bitmap bmp = new Bitmap(1, 1))
+						using (Graphics g = Graphics.FromImage(bmp))
+						{
+							mDPIScale = g.DpiX / 96f;
+						}
+					}
+					catch (Exception)
+					{
+						mDPIScale = 1f;
+					}
+					if (mDPIScale <= 0f)
+						mDPIScale = 1f;
+				}
+				return mDPIScale;
+			}
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Pen GetPen(Color color, float lineWidth)
+		{
+			return GetPen(color, (int)Math.Round(lineWidth));
+		}
+
+		/// <summary>
+		/// A pen of its own (not the shared cached one) with a dash style and line caps.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Pen GetPen(Color color, int lineWidth, DashStyle dashStyle, LineCap lineCap)
+		{
+			Pen pen = new Pen(color, lineWidth);
+			pen.DashStyle = dashStyle;
+			pen.StartCap = lineCap == LineCap.Custom ? LineCap.Round : lineCap;
+			pen.EndCap = pen.StartCap;
+			return pen;
+		}
+
+		/// <summary>
+		/// A pen of its own; with roundCaps its ends are round.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Pen GetPen(Color color, int lineWidth, bool roundCaps)
+		{
+			Pen pen = new Pen(color, lineWidth);
+			if (roundCaps)
+			{
+				pen.StartCap = LineCap.Round;
+				pen.EndCap = LineCap.Round;
+			}
+			return pen;
+		}
+
+		/// <summary>
+		/// Fills the rectangle; with endcaps the edges are drawn anti-aliased, otherwise pixel-exact.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static void FillRect(Graphics g, Rectangle rect, Color color, bool endcaps)
+		{
+			if (g == null || color == Color.Empty)
+				return;
+			g.SmoothingMode = endcaps ? SmoothingMode.HighQuality : SmoothingMode.None;
+			g.FillRectangle(GetBrush(color), rect);
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static void DrawString(Graphics g, string strText, Color textColor, Font textFont, Rectangle textRect, StringFormat format)
+		{
+			if (g == null || string.IsNullOrEmpty(strText) || textFont == null)
+				return;
+			g.TextRenderingHint = TextRenderingHint.AntiAlias;
+			g.DrawString(strText, textFont, GetBrush(textColor), textRect, format);
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static void DrawString(Graphics g, string strText, Color textColor, Font textFont, Point location)
+		{
+			if (g == null || string.IsNullOrEmpty(strText) || textFont == null)
+				return;
+			g.TextRenderingHint = TextRenderingHint.AntiAlias;
+			g.DrawString(strText, textFont, GetBrush(textColor), location);
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Rectangle DrawString(Graphics g, string strText, Color textColor, Font textFont, Rectangle textRect)
+		{
+			return DrawString(g, strText, textColor, textFont, textRect, ContentAlignment.MiddleLeft);
+		}
+
+		/// <summary>
+		/// As the ten-argument form; with endEllipsis a text too long for one line ends in "...".
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Rectangle DrawString(Graphics g, string strText, Color textColor, Font textFont, Rectangle textRect, ContentAlignment textAlign, Padding textPadding, Color textBackColor, bool noWarp, int radius, bool endEllipsis)
+		{
+			if (endEllipsis && !string.IsNullOrEmpty(strText) && textFont != null)
+			{
+				int width = textRect.Width - textPadding.Horizontal;
+				if (width > 0 && g.MeasureString(strText, textFont).Width > width)
+				{
+					string text = strText;
+					while (text.Length > 0 && g.MeasureString(text + "...", textFont).Width > width)
+						text = text.Substring(0, text.Length - 1);
+					strText = text + "...";
+				}
+			}
+			return DrawString(g, strText, textColor, textFont, textRect, textAlign, textPadding, textBackColor, noWarp, radius);
+		}
+
+		/// <summary>
+		/// Measures the text on one line within maxWidth: charFitted is how many characters fit and
+		/// linesFilled is more than 1 when the text would wrap.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Size MeasureStringAsSingleLine(Graphics g, string strText, Font textFont, int maxWidth, ContentAlignment textAlign, out int charFitted, out int linesFilled)
+		{
+			charFitted = 0;
+			linesFilled = 0;
+			if (g == null || string.IsNullOrEmpty(strText) || textFont == null)
+				return Size.Empty;
+			StringFormat format = CreateStringFormat(textAlign, true);
+			SizeF layout = new SizeF(Math.Max(1, maxWidth), textFont.GetHeight(g) * 1.5f);
+			SizeF size = g.MeasureString(strText, textFont, layout, format, out charFitted, out linesFilled);
+			SizeF full = g.MeasureString(strText, textFont);
+			if (full.Width > maxWidth)
+				linesFilled = Math.Max(linesFilled, 2);
+			return new Size((int)Math.Ceiling(size.Width), (int)Math.Ceiling(size.Height));
+		}
+
+		/// <summary>
+		/// Size of one state frame of an image strip.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static Size GetImageSize(Image srcImage, skImageState imageState, skImageLayout imageLayout)
+		{
+			if (srcImage == null)
+				return Size.Empty;
+			int frames = Math.Max(1, (int)imageState);
+			if (imageLayout == skImageLayout.Horizontal)
+				return new Size(srcImage.Width / frames, srcImage.Height);
+			return new Size(srcImage.Width, srcImage.Height / frames);
+		}
+
+		/// <summary>
+		/// Lays the content out as the eight-argument form does and returns [0] the height used,
+		/// [1] the number of lines and [2] the widest line's width. maxLines limits the lines when
+		/// it is positive.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public static List<object> DrawLabel(Graphics g, string strContent, Rectangle rectContent, Color colorContent, Font fontContent, ContentAlignment alignContent, Padding paddingContent, int lineDiff, bool byWordWrapping, Dictionary<string, skItemInfo> dictSpecial, int maxLines)
+		{
+			List<object> result = new List<object>();
+			strContent = strContent ?? string.Empty;
+			int width = Math.Max(1, rectContent.Width - paddingContent.Horizontal);
+			Size sizeFont = GetCharSize(g, fontContent);
+			List<string> lines = new List<string>();
+			foreach (string paragraph in strContent.Replace("\r\n", "\n").Split('\n'))
+			{
+				if (!byWordWrapping)
+				{
+					lines.Add(paragraph);
+					continue;
+				}
+				string rest = paragraph;
+				if (rest.Length == 0)
+					lines.Add(rest);
+				while (rest.Length > 0)
+				{
+					int fit = rest.Length;
+					while (fit > 1 && MeasureString(g, rest.Substring(0, fit), fontContent).Width > width)
+						fit--;
+					lines.Add(rest.Substring(0, fit));
+					rest = rest.Substring(fit);
+				}
+			}
+			if (maxLines > 0 && lines.Count > maxLines)
+				lines.RemoveRange(maxLines, lines.Count - maxLines);
+			int top = rectContent.Y + paddingContent.Top;
+			int widest = 0;
+			foreach (string line in lines)
+			{
+				Size size = string.IsNullOrEmpty(line) ? new Size(0, sizeFont.Height) : MeasureString(g, line, fontContent);
+				widest = Math.Max(widest, size.Width);
+				int left = rectContent.X + paddingContent.Left;
+				if (alignContent == ContentAlignment.TopCenter || alignContent == ContentAlignment.MiddleCenter || alignContent == ContentAlignment.BottomCenter)
+					left += (width - size.Width) / 2;
+				else if (alignContent == ContentAlignment.TopRight || alignContent == ContentAlignment.MiddleRight || alignContent == ContentAlignment.BottomRight)
+					left += width - size.Width;
+				DrawString(g, line, colorContent, fontContent, new Point(left, top));
+				top += sizeFont.Height + lineDiff;
+			}
+			result.Add(top - lineDiff - rectContent.Y + paddingContent.Bottom);
+			result.Add(lines.Count);
+			result.Add(widest + paddingContent.Horizontal);
+			return result;
+		}
+
+		/// <summary>
+		/// Draws one CJK character (or one that joins the next letter) at intLeft, moving to the
+		/// next line first when it would pass the right edge. Returns the x after it.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		private static int DebugLabelCJK(Graphics g, Rectangle rectContent, Color colorContent, Font fontContent, int lineDiff, Size sizeFont, Padding paddingContent, string strChar, int intLeft, ref int intTop)
+		{
+			Size size = MeasureString(g, strChar, fontContent);
+			if (intLeft + size.Width > rectContent.Right - paddingContent.Right)
+			{
+				intLeft = rectContent.X + paddingContent.Left;
+				intTop += sizeFont.Height + lineDiff;
+			}
+			DrawString(g, strChar, colorContent, fontContent, new Point(intLeft, intTop));
+			return intLeft + size.Width;
+		}
+
+		/// <summary>
+		/// Draws one other character at intLeft; a line break character starts a new line, and a
+		/// character that would pass the right edge goes to the next line. Returns the x after it.
+		/// </summary>
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		private static int DebugCLabel(Graphics g, Rectangle rectContent, Color colorContent, Font fontContent, int lineDiff, Size sizeFont, Padding paddingContent, string strChar, int intLeft, ref int intTop)
+		{
+			if (strChar == "\n")
+			{
+				intTop += sizeFont.Height + lineDiff;
+				return rectContent.X + paddingContent.Left;
+			}
+			if (strChar == "\r")
+				return intLeft;
+			return DebugLabelCJK(g, rectContent, colorContent, fontContent, lineDiff, sizeFont, paddingContent, strChar, intLeft, ref intTop);
 		}
 
 		#endregion

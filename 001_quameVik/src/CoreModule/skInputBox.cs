@@ -1,4 +1,3 @@
-using MiniDev.UITool;
 using System.Windows.Forms;
 
 namespace quameVik.CoreModule

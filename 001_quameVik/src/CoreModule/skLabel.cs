@@ -457,6 +457,143 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
+        /// How the label lays out its content; None draws the text as it is.
+        /// </summary>
+        public enum LabelDrawType
+        {
+            None
+        }
+
+        /// <summary>
+        /// Scroll bar of the label's item list.
+        /// </summary>
+        public class skScrollInfo
+        {
+            /// <summary>Opacity of the bar, 0 (hidden) to 255.</summary>
+            public int Opacity = 255;
+        }
+
+        /// <summary>
+        /// The label's item list as the designers reach it: its vertical scroll bar.
+        /// </summary>
+        public class skInvokeListBox
+        {
+            public readonly skScrollInfo VScroll = new skScrollInfo();
+        }
+
+        private LabelDrawType mDrawType;
+        private bool mAllowMultiLanguageSupport;
+        private bool mDrawLayoutAtDesignTime;
+        private skTextAlign mItemsHAlign;
+        private bool mReadOnly;
+        private bool mRemoveBlankLine;
+        private readonly skInvokeListBox mInvokeListBox = new skInvokeListBox();
+
+        public LabelDrawType DrawType
+        {
+            get { return mDrawType; }
+            set { mDrawType = value; Invalidate(); }
+        }
+
+        public bool AllowMultiLanguageSupport
+        {
+            get { return mAllowMultiLanguageSupport; }
+            set { mAllowMultiLanguageSupport = value; }
+        }
+
+        public bool DrawLayoutAtDesignTime
+        {
+            get { return mDrawLayoutAtDesignTime; }
+            set { mDrawLayoutAtDesignTime = value; }
+        }
+
+        public skTextAlign ItemsHAlign
+        {
+            get { return mItemsHAlign; }
+            set { mItemsHAlign = value; Invalidate(); }
+        }
+
+        /// <summary>
+        /// Extra space between lines, in pixels; the same as the row spacing.
+        /// </summary>
+        public float LineSpacing
+        {
+            get { return mLineSpace; }
+            set { mLineSpace = (int)Math.Round(value); AutoLayout(); Invalidate(); }
+        }
+
+        /// <summary>
+        /// When true, the label's phrases do not react to clicks.
+        /// </summary>
+        public bool ReadOnly
+        {
+            get { return mReadOnly; }
+            set { mReadOnly = value; }
+        }
+
+        /// <summary>
+        /// Whether empty lines should be dropped; kept for the designers that set it.
+        /// </summary>
+        public bool RemoveBlankLine
+        {
+            get { return mRemoveBlankLine; }
+            set { mRemoveBlankLine = value; Invalidate(); }
+        }
+
+        [System.ComponentModel.Browsable(false)]
+        public skInvokeListBox UI_InvokeListBox
+        {
+            get { return mInvokeListBox; }
+        }
+
+        private bool mDropDownButtonVisble;
+
+        /// <summary>
+        /// True while the label's drop-down is shown; the label then takes its check colour.
+        /// </summary>
+        public bool DropDownButtonVisble
+        {
+            get { return mDropDownButtonVisble; }
+            set
+            {
+                mDropDownButtonVisble = value;
+                Invalidate();
+            }
+        }
+
+        /// <summary>
+        /// True while the mouse is over the label.
+        /// </summary>
+        protected bool IsHover
+        {
+            get { return mMouseState == skMouseState.MouseHover; }
+        }
+
+        /// <summary>
+        /// The size of the label's client area; setting it resizes the label.
+        /// </summary>
+        protected Size skSize
+        {
+            get { return this.ClientSize; }
+            set
+            {
+                if (this.ClientSize != value)
+                    this.ClientSize = value;
+            }
+        }
+
+        /// <summary>
+        /// Height the text needs when wrapped to the width, with the padding and row spacing.
+        /// </summary>
+        protected int CalcH(Graphics g, string text, int width)
+        {
+            if (string.IsNullOrEmpty(text) || width <= 0)
+                return this.Padding.Vertical + mTextFont.Height;
+            Size size = skGuiHelper.MeasureString(g, text, mTextFont, width, mRowDiff);
+            return size.Height + this.Padding.Vertical;
+        }
+
+        /// <summary>
         /// Returns the first matching phrase in table order. Icon bounds count only for phrases
         /// without a link, while SelBounds counts for every phrase.
         /// </summary>
@@ -502,7 +639,7 @@ namespace quameVik.CoreModule
             // A click fires only when the button is pressed and released over the same phrase
             // while the control is enabled. Releasing over empty space gives null and fires
             // nothing.
-            if (mMouseDownItem == upItem && this.enable && upItem!=null)
+            if (mMouseDownItem == upItem && this.Enabled && !mReadOnly && upItem!=null)
             {
                 if (this.ItemClick != null)
                     this.ItemClick(this, upItem);

@@ -45,6 +45,86 @@ namespace quameVik.CoreModule
             }
         }
 
+        /// <summary>
+        ///     The area the picture may use: the client area less the padding.
+        /// </summary>
+        protected Rectangle VisibleClientRectangle
+        {
+            get
+            {
+                Rectangle rect = ClientRectangle;
+                return new Rectangle(rect.X + Padding.Left, rect.Y + Padding.Top, rect.Width - Padding.Horizontal, rect.Height - Padding.Vertical);
+            }
+        }
+
+        /// <summary>
+        ///     True when the control has no background of its own and shows its parent through.
+        /// </summary>
+        protected bool IsTransparent
+        {
+            get { return BackColor == Color.Transparent || BackColor.A < 255; }
+        }
+
+        /// <summary>
+        ///     The colour drawn behind the picture.
+        /// </summary>
+        protected Color BackGndColor
+        {
+            get { return mBackgroundColor != Color.Empty ? mBackgroundColor : BackColor; }
+        }
+
+        /// <summary>
+        ///     When true, the picture is drawn half transparent while the mouse is over it.
+        /// </summary>
+        public bool TransParentWhenMouseOver
+        {
+            get { return mTransParentWhenMouseOver; }
+            set { mTransParentWhenMouseOver = value; Invalidate(); }
+        }
+
+        /// <summary>
+        ///     When true, the picture takes no mouse input: clicks and hovering pass it by.
+        /// </summary>
+        public bool ForbidHandle
+        {
+            get { return mForbidHandle; }
+            set { mForbidHandle = value; }
+        }
+
+        /// <summary>
+        ///     Prefix of the names of the pictures this box shows.
+        /// </summary>
+        public string Prefix
+        {
+            get { return mPrefix; }
+            set { mPrefix = value; }
+        }
+
+        private bool mTransParentWhenMouseOver;
+        private bool mForbidHandle;
+        private string mPrefix;
+
+        protected override void OnMouseEnter(System.EventArgs e)
+        {
+            if (mForbidHandle)
+                return;
+            base.OnMouseEnter(e);
+        }
+
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            if (mForbidHandle)
+                return;
+            base.OnMouseDown(e);
+        }
+
+        protected override void OnClick(System.EventArgs e)
+        {
+            if (mForbidHandle)
+                return;
+            base.OnClick(e);
+        }
+
         #endregion
 
         #region ===== 内部变量 ======
@@ -118,10 +198,29 @@ namespace quameVik.CoreModule
                 mSizeMode = mode;
 
                 //如果不透明,必需要在这里绘制 背景 图片
-                if (!IsTransparent)
+                if (!IsTransparent && !(mTransParentWhenMouseOver && mMouseState == skMouseState.MouseHover))
                 {
-                    // The transparent case draws nothing here.
                     skWindow.DrawingImageBackGround(e.Graphics, image, BackGndColor, SizeMode);
+                }
+                else
+                {
+                    // A transparent box draws only the picture, over what the parent painted;
+                    // while hovered with TransParentWhenMouseOver it is drawn half transparent.
+                    Rectangle rect = CalcRect(SizeMode);
+                    if (mTransParentWhenMouseOver && mMouseState == skMouseState.MouseHover)
+                    {
+                        using (System.Drawing.Imaging.ImageAttributes attributes = new System.Drawing.Imaging.ImageAttributes())
+                        {
+                            System.Drawing.Imaging.ColorMatrix matrix = new System.Drawing.Imaging.ColorMatrix();
+                            matrix.Matrix33 = 0.5f;
+                            attributes.SetColorMatrix(matrix);
+                            e.Graphics.DrawImage(image, rect, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel, attributes);
+                        }
+                    }
+                    else
+                    {
+                        e.Graphics.DrawImage(image, rect);
+                    }
                 }
             }
         }

@@ -31,6 +31,11 @@ namespace quameVik.CoreModule
             add => mItemClick += value;
             remove => mItemClick -= value;
         }
+
+        /// <summary>
+        /// Called on a click of the picture with the address it stands for (skTag as text).
+        /// </summary>
+        public Action<object, string> OnClickUrl { get; set; }
         public bool skShowIconClose
         {
             get => mShowIconClose;
@@ -117,7 +122,10 @@ namespace quameVik.CoreModule
             // Point.Empty means no left press was recorded; any pointer movement between press and
             // release cancels ItemClick.
             if (mMouseDownPosition != Point.Empty && mMouseDownPosition == Control.MousePosition)
+            {
                 mItemClick?.Invoke(this, EventArgs.Empty);
+                OnClickUrl?.Invoke(this, skTag as string);
+            }
         }
 
         protected override void OnPaint(PaintEventArgs e)

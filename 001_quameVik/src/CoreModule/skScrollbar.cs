@@ -314,7 +314,7 @@ public class skScrollbar : skProgressBar
 		}
 		if (mDirectory == skBarDirection.Horizontal)
 		{
-			int num2 = pos.X - mMouseDownPosition.X;
+			int num2 = pos.X - mMouseDownLocation.X;
 			if (num2 == 0)
 			{
 				return;
@@ -339,7 +339,7 @@ public class skScrollbar : skProgressBar
 		}
 		else
 		{
-			int num5 = pos.Y - mMouseDownPosition.Y;
+			int num5 = pos.Y - mMouseDownLocation.Y;
 			if (num5 == 0)
 			{
 				return;

@@ -803,11 +803,11 @@ namespace quameVik.CoreModule
         /// holds a hover or down state at a time.
         /// </summary>
         private void SetMouseOn(skMouseState mouseState, Point loc, bool bDoubleClick = false) {//对象状态
-            if (TableView.CurrentCell != null && TableView.CurrentCell != this) {
-                MouseState(TableView.CurrentCell, skMouseState.MouseLeave);
+            if (TableView.mCurrentCell != null && TableView.mCurrentCell != this) {
+                MouseState(TableView.mCurrentCell, skMouseState.MouseLeave);
             }
-            TableView.CurrentCell = this;
-            MouseState(TableView.CurrentCell, mouseState, loc, CalculateCellDisplayRectangle(), bDoubleClick);
+            TableView.mCurrentCell = this;
+            MouseState(TableView.mCurrentCell, mouseState, loc, CalculateCellDisplayRectangle(), bDoubleClick);
         }
 
         protected override void OnMouseEnter(int rowIndex) {
@@ -820,8 +820,8 @@ namespace quameVik.CoreModule
         /// </summary>
         protected override void OnMouseLeave(int rowIndex) {
             base.OnMouseLeave(rowIndex);
-            MouseState(TableView.CurrentCell, skMouseState.MouseLeave);
-            TableView.CurrentCell = null;
+            MouseState(TableView.mCurrentCell, skMouseState.MouseLeave);
+            TableView.mCurrentCell = null;
         }
         protected override void OnMouseMove(DataGridViewCellMouseEventArgs e) {
             base.OnMouseMove(e);

@@ -175,7 +175,7 @@ namespace quameVik.CoreModule
                 // The cancel button goes to the right of the bar, skProgressPlaceCancel pixels
                 // away, centred on the bar.
                 Rectangle rtButton = new Rectangle(rectProgress.Right + cellData.skProgressPlaceCancel, rectProgress.Top + (rectProgress.Height - sz.Height) / 2, sz.Width, sz.Height);
-                cellData.CaculateButtonForeColor(skTableCellStyle.Progress, btn, clipRect, rtButton);
+                cellData.AssignButtonBounds(skTableCellStyle.Progress, btn, clipRect, rtButton);
                 skCellButton.DrawButton(g, btn, rtButton);
             }
         }
@@ -187,13 +187,13 @@ namespace quameVik.CoreModule
         {
             // Only the buttons stored for this style are drawn; a style with no entry or an empty
             // list draws nothing.
-            if (!cellData.dicButtons.ContainsKey(buttonStyle)) 
+            if (!cellData.ButtonStyle.ContainsKey(buttonStyle)) 
             {
                 return;
             }
             List<skCellButton> btnList = new List<skCellButton>();
             int totalWidth = 0;
-            foreach (skCellButton btn in cellData.dicButtons[buttonStyle])
+            foreach (skCellButton btn in cellData.ButtonStyle[buttonStyle])
             {
                 btn.AdjustSize();
                 btnList.Add(btn);
@@ -233,7 +233,7 @@ namespace quameVik.CoreModule
                 {
                     btn.skToolTip = btn.skText;
                 }
-                cellData.CaculateButtonForeColor(buttonStyle, btn, clipRect, rt);
+                cellData.AssignButtonBounds(buttonStyle, btn, clipRect, rt);
                 skCellButton.DrawButton(g, btn, rt);
                 left = rt.Right + cellData.skButtonPlaceButton;
             }

@@ -2433,6 +2433,16 @@ namespace quameVik.CoreModule
 
         internal skCellButton mMouseDownCellButton;
 
+        /// <summary>
+        /// The cell button whose tooltip shows now, so moving within it does not show it again.
+        /// </summary>
+        internal skCellButton CurrentCellButton;
+
+        /// <summary>
+        /// The cell whose tooltip shows now.
+        /// </summary>
+        internal skTableCell CurrentToolTipCell;
+
         #endregion
     }
 }

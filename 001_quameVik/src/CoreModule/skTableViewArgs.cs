@@ -91,6 +91,11 @@ namespace quameVik.CoreModule
             CellFrameInWindow = cellFrameInWindow;
         }
 
+        /// <summary>For a cell whose frame in the window is not known.</summary>
+        public skTableViewArgs( skTableCell cellData ) : this( cellData, Rectangle.Empty )
+        {
+        }
+
         public skTableViewArgs( int[] selectedRowIndexs )
         {
             SelectedRowIndexs = selectedRowIndexs;

@@ -30,9 +30,11 @@ namespace quameVik.CoreModule
         {
             add
             {
+                mGotFocusHandler = (EventHandler)Delegate.Combine(mGotFocusHandler, value);
             }
             remove
             {
+                mGotFocusHandler = (EventHandler)Delegate.Remove(mGotFocusHandler, value);
             }
         }
 
@@ -40,9 +42,11 @@ namespace quameVik.CoreModule
         {
             add
             {
+                mLostFocusHandler = (EventHandler)Delegate.Combine(mLostFocusHandler, value);
             }
             remove
             {
+                mLostFocusHandler = (EventHandler)Delegate.Remove(mLostFocusHandler, value);
             }
         }
 
@@ -50,9 +54,11 @@ namespace quameVik.CoreModule
         {
             add
             {
+                mKeyPressHandler = (EventHandler<KeyPressEventArgs>)Delegate.Combine(mKeyPressHandler, value);
             }
             remove
             {
+                mKeyPressHandler = (EventHandler<KeyPressEventArgs>)Delegate.Remove(mKeyPressHandler, value);
             }
         }
 
@@ -60,9 +66,11 @@ namespace quameVik.CoreModule
         {
             add
             {
+                mKeyDownHandler = (EventHandler<KeyEventArgs>)Delegate.Combine(mKeyDownHandler, value);
             }
             remove
             {
+                mKeyDownHandler = (EventHandler<KeyEventArgs>)Delegate.Remove(mKeyDownHandler, value);
             }
         }
 
@@ -70,9 +78,11 @@ namespace quameVik.CoreModule
         {
             add
             {
+                mKeyUpHandler = (EventHandler<KeyEventArgs>)Delegate.Combine(mKeyUpHandler, value);
             }
             remove
             {
+                mKeyUpHandler = (EventHandler<KeyEventArgs>)Delegate.Remove(mKeyUpHandler, value);
             }
         }
 
@@ -80,54 +90,66 @@ namespace quameVik.CoreModule
         {
             add
             {
+                mMouseDownHandler = (EventHandler<MouseEventArgs>)Delegate.Combine(mMouseDownHandler, value);
             }
             remove
             {
+                mMouseDownHandler = (EventHandler<MouseEventArgs>)Delegate.Remove(mMouseDownHandler, value);
             }
         }
         public event EventHandler<CancelEventArgs> Validating
         {
             add
             {
+                mValidatingHandler = (EventHandler<CancelEventArgs>)Delegate.Combine(mValidatingHandler, value);
             }
             remove
             {
+                mValidatingHandler = (EventHandler<CancelEventArgs>)Delegate.Remove(mValidatingHandler, value);
             }
         }
         public event EventHandler TextChanged
         {
             add
             {
+                mTextChangedHandler = (EventHandler)Delegate.Combine(mTextChangedHandler, value);
             }
             remove
             {
+                mTextChangedHandler = (EventHandler)Delegate.Remove(mTextChangedHandler, value);
             }
         }
         public event EventHandler Validated
         {
             add
             {
+                mValidatedHandler = (EventHandler)Delegate.Combine(mValidatedHandler, value);
             }
             remove
             {
+                mValidatedHandler = (EventHandler)Delegate.Remove(mValidatedHandler, value);
             }
         }
         public event EventHandler VisibleChanged
         {
             add
             {
+                mVisibleChangedHandler = (EventHandler)Delegate.Combine(mVisibleChangedHandler, value);
             }
             remove
             {
+                mVisibleChangedHandler = (EventHandler)Delegate.Remove(mVisibleChangedHandler, value);
             }
         }
         public event EventHandler DoubleClick
         {
             add
             {
+                mDoubleClickHandler = (EventHandler)Delegate.Combine(mDoubleClickHandler, value);
             }
             remove
             {
+                mDoubleClickHandler = (EventHandler)Delegate.Remove(mDoubleClickHandler, value);
             }
         }
         /// <summary>
@@ -147,10 +169,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mShowCaret;
             }
             set
             {
+                mShowCaret = value;
+                mCaretTimer.Enabled = value && Focused;
             }
         }
         /// <summary>
@@ -158,7 +182,14 @@ namespace quameVik.CoreModule
         /// </summary>
         private void mCaretTimer_Elapsed(object sender, ElapsedEventArgs e)
         {
-
+            // Runs on a pool thread: the caret blink is handed to the UI thread.
+            if (IsDisposed || !IsHandleCreated)
+                return;
+            BeginInvoke(new MethodInvoker(delegate
+            {
+                if (!IsDisposed)
+                    Invalidate();
+            }));
         }
 
         private skTextFormat mTextFormat = null;
@@ -174,28 +205,40 @@ namespace quameVik.CoreModule
             }
             set
             {
+                mTextFormat = value;
             }
         }
 
         /// <summary>
         /// Padding(2) puts 2 pixels on each of the four sides.
         /// </summary>
-        private Padding mTextPadding = new Padding(2);
+        protected Padding mTextPadding = new Padding(2);
+
+        protected string mPlaceHolder = string.Empty;
+
+        private bool mNumberOnly;
+
+        private bool mShowingPlaceHolder;
+
+        private Color mForeColor = SystemColors.WindowText;
 
         public ImeMode TextImeMode
         {
             get
             {
-                return ImeMode.NoControl;
+                return mTextBox.ImeMode;
             }
             set
             {
+                mTextBox.ImeMode = value;
             }
         }
 
         void mTextBox_MouseDown(object sender, MouseEventArgs e)
         {
-
+            if (mMouseDownHandler != null)
+                mMouseDownHandler(this, e);
+            OnMouseDown(e);
         }
 
         /// <summary>
@@ -204,12 +247,12 @@ namespace quameVik.CoreModule
         /// </summary>
         [Category("Behavior")]
         [DefaultValue(true)]
-        public bool AutoSize { get { return true; } set { } }
+        public new bool AutoSize { get { return mAutoSize; } set { mAutoSize = value; AdjustSize(); } }
         public override bool Focused
         {
             get
             {
-                return true;
+                return mTextBox.Focused || base.Focused;
             }
         }
 
@@ -217,7 +260,7 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mTextBox;
             }
         }
 
@@ -225,7 +268,7 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mTextBox.Lines;
             }
         }
 
@@ -236,10 +279,12 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mTextBox.Multiline;
             }
             set
             {
+                mTextBox.Multiline = value;
+                LayoutTextBox();
             }
         }
         [Category("Behavior")]
@@ -248,10 +293,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return '\0';
+                return mTextBox.PasswordChar;
             }
             set
             {
+                mTextBox.PasswordChar = value;
             }
         }
         [Category("Behavior")]
@@ -260,10 +306,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mTextBox.ReadOnly;
             }
             set
             {
+                mTextBox.ReadOnly = value;
             }
         }
         [Category("Appearance")]
@@ -272,10 +319,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return ScrollBars.None;
+                return mTextBox.ScrollBars;
             }
             set
             {
+                mTextBox.ScrollBars = value;
             }
         }
         /// <summary>
@@ -288,10 +336,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mTextBox.SelectedText;
             }
             set
             {
+                mTextBox.SelectedText = value;
             }
         }
         /// <summary>
@@ -304,10 +353,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mTextBox.SelectionLength;
             }
             set
             {
+                mTextBox.SelectionLength = value;
             }
         }
         /// <summary>
@@ -320,10 +370,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mTextBox.SelectionStart;
             }
             set
             {
+                mTextBox.SelectionStart = value;
             }
         }
 
@@ -339,10 +390,16 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mShowingPlaceHolder ? string.Empty : mTextBox.Text;
             }
             set
             {
+                mText = value ?? string.Empty;
+                mShowingPlaceHolder = false;
+                mTextBox.ForeColor = mForeColor;
+                mTextBox.Text = mText;
+                if (mText.Length == 0 && !mTextBox.Focused)
+                    ShowPlaceHolder();
             }
         }
         [Category("Appearance")]
@@ -352,10 +409,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return HorizontalAlignment.Left;
+                return mTextBox.TextAlign;
             }
             set
             {
+                mTextBox.TextAlign = value;
             }
         }
         [Browsable(false)]
@@ -363,7 +421,7 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mShowingPlaceHolder ? 0 : mTextBox.TextLength;
             }
         }
         [Browsable(false)]
@@ -371,10 +429,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return 0;
+                return mTextBox.MaxLength;
             }
             set
             {
+                mTextBox.MaxLength = value;
             }
         }
         [Category("Behavior")]
@@ -384,10 +443,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mTextBox.WordWrap;
             }
             set
             {
+                mTextBox.WordWrap = value;
             }
         }
         /// <summary>
@@ -401,10 +461,11 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return true;
+                return mNumberOnly;
             }
             set
             {
+                mNumberOnly = value;
             }
         }
 
@@ -414,10 +475,13 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return null;
+                return mPlaceHolder;
             }
             set
             {
+                mPlaceHolder = value ?? string.Empty;
+                if (!mTextBox.Focused && (mShowingPlaceHolder || mTextBox.TextLength == 0))
+                    ShowPlaceHolder();
             }
         }
         /// <summary>
@@ -431,106 +495,329 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return Color.Empty;
+                return mForeColor;
             }
             set
             {
+                mForeColor = value;
+                if (!mShowingPlaceHolder)
+                    mTextBox.ForeColor = value;
+            }
+        }
+
+        /// <summary>
+        /// Where the link of the box is drawn and in what colour.
+        /// </summary>
+        public enum LinkTypes
+        {
+            None,
+            LeftFloating_Green
+        }
+
+        private float mCharacterSpacing;
+        private string mDefaultText;
+        private string mErrorMessage;
+        private bool mErrorMessageVisible = true;
+        private LinkTypes mLinkType;
+        private ThemeStyle mThemeStyle;
+
+        public CharacterCasing CharacterCasing
+        {
+            get { return mTextBox.CharacterCasing; }
+            set { mTextBox.CharacterCasing = value; }
+        }
+
+        /// <summary>
+        /// Extra space between characters, in points.
+        /// </summary>
+        public float CharacterSpacing
+        {
+            get { return mCharacterSpacing; }
+            set { mCharacterSpacing = value; }
+        }
+
+        /// <summary>
+        /// Text put in the box when it is created; also shown as the place-holder.
+        /// </summary>
+        public string DefaultText
+        {
+            get { return mDefaultText; }
+            set
+            {
+                mDefaultText = value;
+                if (!string.IsNullOrEmpty(value) && string.IsNullOrEmpty(mPlaceHolder))
+                    PlaceHolder = value;
+            }
+        }
+
+        /// <summary>
+        /// Message drawn under the box while ErrorMessageVisible is true.
+        /// </summary>
+        public string ErrorMessage
+        {
+            get { return mErrorMessage; }
+            set { mErrorMessage = value; Invalidate(); }
+        }
+
+        public bool ErrorMessageVisible
+        {
+            get { return mErrorMessageVisible; }
+            set { mErrorMessageVisible = value; Invalidate(); }
+        }
+
+        /// <summary>
+        /// Colour of the text; the same as ForeColor.
+        /// </summary>
+        public Color FontColor
+        {
+            get { return ForeColor; }
+            set { ForeColor = value; }
+        }
+
+        public LinkTypes LinkType
+        {
+            get { return mLinkType; }
+            set { mLinkType = value; Invalidate(); }
+        }
+
+        /// <summary>
+        /// Light or dark look; Light is a white box with dark text.
+        /// </summary>
+        public ThemeStyle ThemeStyle
+        {
+            get { return mThemeStyle; }
+            set
+            {
+                mThemeStyle = value;
+                if (value == ThemeStyle.Light)
+                {
+                    skBackgroundColor = Color.White;
+                    ForeColor = Color.Black;
+                }
+            }
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            // The error message sits in the lower part of the box, right of the text.
+            if (mErrorMessageVisible && !string.IsNullOrEmpty(mErrorMessage))
+            {
+                Rectangle rect = new Rectangle(0, 0, this.Width - mTextPadding.Right, this.Height);
+                skGuiHelper.DrawString(e.Graphics, mErrorMessage, Color.Red, this.Font, rect, ContentAlignment.MiddleRight);
             }
         }
 
         public skTextBox()
         {
+            mTextBox = new TextBox();
+            mTextBox.BorderStyle = BorderStyle.None;
+            mTextBox.Multiline = false;
+            mTextBox.BackColor = Color.White;
+            mTextBox.ForeColor = mForeColor;
+            mBackgroundColor = Color.White;
+            mBorderWidth = 1;
+            mBorderType = skBorderType.FullBorder;
+            mBorderStrokeColor = Color.FromArgb(204, 204, 204);
+            mTextBox.GotFocus += mTextBox_GotFocus;
+            mTextBox.LostFocus += mTextBox_LostFocus;
+            mTextBox.KeyUp += mTextBox_KeyUp;
+            mTextBox.KeyDown += mTextBox_KeyDown;
+            mTextBox.KeyPress += mTextBox_KeyPress;
+            mTextBox.VisibleChanged += mTextBox_VisibleChanged;
+            mTextBox.DoubleClick += mTextBox_DoubleClick;
+            mTextBox.Validating += mTextBox_Validating;
+            mTextBox.TextChanged += mTextBox_TextChanged;
+            mTextBox.Validated += mTextBox_Validated;
+            mTextBox.MouseDown += mTextBox_MouseDown;
+            this.EnabledChanged += skTextBox_EnabledChanged;
+            this.MouseDown += skTextBox_MouseDown;
+            mCaretTimer.Interval = 500;
+            mCaretTimer.Elapsed += mCaretTimer_Elapsed;
+            this.Controls.Add(mTextBox);
+            this.Size = new Size(120, 24);
+            LayoutTextBox();
         }
         private void skTextBox_EnabledChanged(object sender, EventArgs e)
         {
-
+            mTextBox.Enabled = this.Enabled;
+            Invalidate();
         }
         private void skTextBox_MouseDown(object sender, MouseEventArgs e)
         {
-
+            // A click on the frame puts the caret in the text.
+            if (!mTextBox.Focused)
+                mTextBox.Focus();
         }
         void mTextBox_GotFocus(object sender, EventArgs e)
         {
-
+            if (mShowingPlaceHolder)
+            {
+                mShowingPlaceHolder = false;
+                mTextBox.Text = string.Empty;
+                mTextBox.ForeColor = mForeColor;
+            }
+            mMouseState = skMouseState.MouseFocus;
+            if (mGotFocusHandler != null)
+                mGotFocusHandler(this, e);
+            Invalidate();
         }
 
         void mTextBox_LostFocus(object sender, EventArgs e)
         {
-
+            mCaretTimer.Enabled = false;
+            mMouseState = skMouseState.MouseLeave;
+            if (mTextBox.TextLength == 0)
+                ShowPlaceHolder();
+            if (mLostFocusHandler != null)
+                mLostFocusHandler(this, e);
+            Invalidate();
         }
 
         void mTextBox_KeyUp(object sender, KeyEventArgs e)
         {
-
+            if (mKeyUpHandler != null)
+                mKeyUpHandler(this, e);
         }
 
         void mTextBox_KeyDown(object sender, KeyEventArgs e)
         {
-
+            mLastKeyTime = DateTime.Now;
+            // Ctrl+A selects everything, which a single-line text box does not do by itself.
+            if (e.Control && e.KeyCode == Keys.A)
+            {
+                mTextBox.SelectAll();
+                e.SuppressKeyPress = true;
+            }
+            if (mKeyDownHandler != null)
+                mKeyDownHandler(this, e);
         }
 
         void mTextBox_KeyPress(object sender, KeyPressEventArgs e)
         {
-
+            // Only digits and control keys get through when NumberOnly is set.
+            if (mNumberOnly && !char.IsDigit(e.KeyChar) && !char.IsControl(e.KeyChar))
+                e.Handled = true;
+            if (mKeyPressHandler != null)
+                mKeyPressHandler(this, e);
         }
 
         void mTextBox_VisibleChanged(object sender, EventArgs e)
         {
-
+            if (mVisibleChangedHandler != null)
+                mVisibleChangedHandler(this, e);
         }
 
         void mTextBox_DoubleClick(object sender, EventArgs e)
         {
-
+            if (mDoubleClickHandler != null)
+                mDoubleClickHandler(this, e);
         }
 
         void mTextBox_Validating(object sender, CancelEventArgs e)
         {
-
+            if (mValidatingHandler != null)
+                mValidatingHandler(this, e);
         }
 
         void mTextBox_TextChanged(object sender, EventArgs e)
         {
-
+            if (mShowingPlaceHolder)
+                return;
+            mText = mTextBox.Text;
+            if (mTextChangedHandler != null)
+                mTextChangedHandler(this, e);
         }
 
         void mTextBox_Validated(object sender, EventArgs e)
         {
-
+            if (mValidatedHandler != null)
+                mValidatedHandler(this, e);
         }
         private void skImeModeChanged(bool a)
         {
-
+            // true opens the input method, false closes it.
+            mTextBox.ImeMode = a ? ImeMode.On : ImeMode.Off;
         }
+        /// <summary>
+        /// Shows the place-holder text in grey while the box is empty and not focused.
+        /// </summary>
+        private void ShowPlaceHolder()
+        {
+            if (string.IsNullOrEmpty(mPlaceHolder) || mTextBox.Focused || mTextBox.TextLength > 0 && !mShowingPlaceHolder)
+                return;
+            mShowingPlaceHolder = true;
+            mTextBox.ForeColor = SystemColors.GrayText;
+            mTextBox.Text = mPlaceHolder;
+        }
+
+        /// <summary>
+        /// Places the inner text box inside the border and the text padding; a single line is
+        /// centred vertically.
+        /// </summary>
+        protected virtual void LayoutTextBox()
+        {
+            if (mTextBox == null)
+                return;
+            int border = mBorderType > skBorderType.None ? Math.Max(mBorderWidth, 1) : 0;
+            int left = border + mTextPadding.Left + mBorderPadding.Left;
+            int right = border + mTextPadding.Right + mBorderPadding.Right;
+            int top = border + mTextPadding.Top + mBorderPadding.Top;
+            int bottom = border + mTextPadding.Bottom + mBorderPadding.Bottom;
+            int width = Math.Max(1, this.Width - left - right);
+            if (mTextBox.Multiline)
+            {
+                mTextBox.Bounds = new Rectangle(left, top, width, Math.Max(1, this.Height - top - bottom));
+            }
+            else
+            {
+                int height = mTextBox.PreferredHeight;
+                mTextBox.Bounds = new Rectangle(left, Math.Max(top, (this.Height - height) / 2), width, height);
+            }
+        }
+
         public void Clear()
         {
+            mTextBox.Clear();
+            mText = string.Empty;
         }
 
 
         public void ClearUndo()
         {
+            mTextBox.ClearUndo();
         }
         public void ScrollToCaret()
         {
+            mTextBox.ScrollToCaret();
         }
         public void SelectAll()
         {
+            mTextBox.SelectAll();
         }
         public void Undo()
         {
+            mTextBox.Undo();
         }
         [SecurityPermission(SecurityAction.LinkDemand, Flags = SecurityPermissionFlag.UnmanagedCode)]
         protected override void Dispose(bool disposing)
         {
+            if (disposing)
+            {
+                mCaretTimer.Stop();
+                mCaretTimer.Dispose();
+            }
+            base.Dispose(disposing);
         }
         public override ContextMenu ContextMenu
         {
             get
             {
-                return null;
+                return mTextBox.ContextMenu;
             }
             set
             {
+                mTextBox.ContextMenu = value;
             }
         }
         /// <summary>
@@ -539,7 +826,9 @@ namespace quameVik.CoreModule
         /// </summary>
         protected override void OnBackColorChanged(EventArgs e)
         {
-
+            base.OnBackColorChanged(e);
+            if (this.BackColor != Color.Transparent)
+                mTextBox.BackColor = this.BackColor;
         }
 
 
@@ -547,10 +836,14 @@ namespace quameVik.CoreModule
         {
             get
             {
-                return Color.Empty;
+                return mBackgroundColor;
             }
             set
             {
+                mBackgroundColor = value;
+                if (value != Color.Empty && value.A == 255)
+                    mTextBox.BackColor = value;
+                Invalidate();
             }
         }
 
@@ -560,7 +853,8 @@ namespace quameVik.CoreModule
         /// </summary>
         protected override void OnEnabledChanged(EventArgs e)
         {
-
+            base.OnEnabledChanged(e);
+            mTextBox.Enabled = this.Enabled;
         }
         /// <summary>
         /// Overriding OnForeColorChanged without calling base.OnForeColorChanged means
@@ -568,7 +862,8 @@ namespace quameVik.CoreModule
         /// </summary>
         protected override void OnForeColorChanged(EventArgs e)
         {
-
+            base.OnForeColorChanged(e);
+            ForeColor = base.ForeColor;
         }
         /// <summary>
         /// Overriding OnSizeChanged without calling base.OnSizeChanged means SizeChanged
@@ -576,11 +871,14 @@ namespace quameVik.CoreModule
         /// </summary>
         protected override void OnSizeChanged(EventArgs e)
         {
-
+            base.OnSizeChanged(e);
+            LayoutTextBox();
         }
         protected override void CheckMouseLeave()
         {
-
+            if (mTextBox.Focused)
+                return;
+            base.CheckMouseLeave();
         }
     }
 }

@@ -45,6 +45,11 @@ namespace quameVik.CoreModule
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
+		public skTransparentForm() : this(null, skSplit.Empty)
+		{
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
 		public skTransparentForm(Image backImage, skSplit imageSplit)
 		{
 			this.TransparentImage = backImage;

@@ -647,6 +647,16 @@ namespace quameVik.CoreModule
 		#region "构造函数"
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
+		public skTreeNode() : this("", "", Color.Black, false, false)
+		{
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
+		public skTreeNode(string key, string text) : this(key, text, Color.Black, false, false)
+		{
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal skTreeNode(skTreeView treeView) : this()
 		{
 			mTreeView = treeView;
@@ -906,7 +916,7 @@ namespace quameVik.CoreModule
 				node.RemoveNode(ref containsSelected);
 			}
 			// This step uses Parent, so the node being removed must have a parent.
-			this.Parent.ChildNodes.WyYwEiB5Tuk(this);
+			this.Parent.ChildNodes._RemoveSilent(this);
 			this.TreeView.Controls.Remove(this);
 		}
 
@@ -1461,6 +1471,52 @@ namespace quameVik.CoreModule
 			get { return mDragLeaveHandler; }
 			[MethodImpl(MethodImplOptions.NoInlining)]
 			set { mDragLeaveHandler = value; }
+		}
+
+		/// <summary>
+		/// The node whose drag-and-drop settings this node follows (DragNode).
+		/// </summary>
+		internal skTreeNode GetDragRootNode()
+		{
+			return mDragNode;
+		}
+
+		internal void SetDragRootNode(skTreeNode node)
+		{
+			mDragNode = node;
+		}
+
+		/// <summary>
+		/// The handler for a drag entering the node's group (NodeDragOver).
+		/// </summary>
+		internal DragEventHandler GetDragEnterHandler()
+		{
+			return mDragOverHandler;
+		}
+
+		internal void SetDragEnterHandler(DragEventHandler handler)
+		{
+			mDragOverHandler = handler;
+		}
+
+		internal DragEventHandler GetDragDropHandler()
+		{
+			return mDragDropHandler;
+		}
+
+		internal void SetDragDropHandler(DragEventHandler handler)
+		{
+			mDragDropHandler = handler;
+		}
+
+		internal EventHandler GetDragLeaveHandler()
+		{
+			return mDragLeaveHandler;
+		}
+
+		internal void SetDragLeaveHandler(EventHandler handler)
+		{
+			mDragLeaveHandler = handler;
 		}
 
 		#endregion

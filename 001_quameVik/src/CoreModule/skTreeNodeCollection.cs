@@ -230,10 +230,10 @@ namespace quameVik.CoreModule
 
             //attempting to fix issue where the treenode hasnt been added to the collection,
             //but a call to say which treeview or owner is done, resulting in a null reference exception.
-            node._mParentNode = _mOwner;
+            node.mParent = _mOwner;
             // Parent and tree view are set before Size, Visible and Controls.Add. Anything those
             // trigger that reads the node's owner or tree view then finds them set.
-            node._mTreeView = _mOwner.TreeView;
+            node.mTreeView = _mOwner.TreeView;
 
             // Setup node
             node.Size = new global::System.Drawing.Size(

@@ -13,7 +13,7 @@ Module Program
     <MTAThread()> _
     Sub Main(ByVal args As String())
 
-        Dim dpiAwarenessSet As Boolean = CoreModule.MyRegistry.SetDpiAwareness(CoreModule.DpiAwareness.System_Aware)
+        CoreModule.MyRegistry.SetDpiAwareness(CoreModule.DpiAwareness.System_Aware)
         Dim executing As String = System.Windows.Forms.Application.ExecutablePath
         ' A second copy posts its notice and exits before loading settings or opening windows.
         If AirHelper.CheckExistOtherInstance(executing) Then
@@ -31,6 +31,7 @@ Module Program
         End If
 #End If
         CoreModule.DpiAwareScreen.Instance.SetPerMonitorDPIAware()
+        SoldeLia.frmLogin.BroadcastWindowName = "Window_LongTitle"
         Application.Run(New SoldeLia.frmLogin)
 
     End Sub

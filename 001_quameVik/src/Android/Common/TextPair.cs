@@ -1,4 +1,4 @@
-namespace quameVik.Android.Common
+namespace quameVik.Android
 {
     /// <summary>
     /// Holds two strings that both start empty, never null, so callers can read either one without

@@ -18,7 +18,7 @@ namespace App.Resources
 	/// probe in its accessor.
 	/// </summary>
 	[DebuggerNonUserCode, StandardModule, HideModuleName, GeneratedCode("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0")]
-	internal sealed class ImageResources
+	internal sealed partial class ImageResources
 	{
 		/// <summary>
 		/// Created on the first use of Manager and not replaced afterwards.

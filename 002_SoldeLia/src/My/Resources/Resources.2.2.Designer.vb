@@ -7,7 +7,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property open_noty_guidance_v4_step3() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("open_noty_guidance_v4_step3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -16,7 +17,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_emoji_food_h() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_emoji_food_h", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -25,7 +27,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_sendemail_success() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_sendemail_success", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -34,7 +37,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_4_clear() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_4_clear", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -43,7 +47,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property dgv_4_play() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("dgv_4_play", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -52,7 +57,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property decline_win_icon() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("decline_win_icon", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -61,7 +67,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_4_white() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_4_white", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -70,7 +77,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_ime_usb_arrow() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_ime_usb_arrow", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -79,7 +87,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_file_apk() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_file_apk", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -88,7 +97,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property welcome_connect_helper_step3() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("welcome_connect_helper_step3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -97,7 +107,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_emoji_nature_h() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_emoji_nature_h", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -106,7 +117,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_open_keyboard() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_open_keyboard", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -115,7 +127,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property file_alter_nickname_textbox() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("file_alter_nickname_textbox", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -124,7 +137,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_h5_game_icon_test() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_h5_game_icon_test", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -133,7 +147,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_warning1() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_warning1", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -142,7 +157,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property open_noty_guidance_next() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("open_noty_guidance_next", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -151,7 +167,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property floating_check_notify() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("floating_check_notify", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -160,7 +177,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_device_2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_device_2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -169,7 +187,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property bg_airmirror_action() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("bg_airmirror_action", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -178,7 +197,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_attachement_watting() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_attachement_watting", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -187,7 +207,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property msgcenter_transfer_uncheck() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("msgcenter_transfer_uncheck", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -196,7 +217,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_setting() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_setting", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -205,7 +227,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property no_select_iphone() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("no_select_iphone", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -214,7 +237,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property About_logo() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("About_logo", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -223,7 +247,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_4_adddevicetofriend() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_4_adddevicetofriend", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -232,7 +257,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property download_apk_china_bg() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("download_apk_china_bg", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -241,7 +267,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_twitter() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_twitter", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -250,7 +277,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_emoji_people() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_emoji_people", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -259,7 +287,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property closedeye() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("closedeye", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -268,7 +297,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property msgcenter_site_uncheck() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("msgcenter_site_uncheck", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -277,7 +307,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_airime_refresh_2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_airime_refresh_2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -286,7 +317,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property bg_pnl_upload() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("bg_pnl_upload", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -295,7 +327,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property open_noty_guidance_setp() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("open_noty_guidance_setp", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -304,7 +337,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_no_device_floating() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_no_device_floating", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -313,7 +347,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_4_face() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_4_face", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -322,7 +357,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_menu_3() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_menu_3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -331,7 +367,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_airime_line() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_airime_line", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -340,7 +377,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_close_circle() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_close_circle", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -349,7 +387,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property VNC_win_lianjie() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("VNC_win_lianjie", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -358,7 +397,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_dot() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_dot", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -367,7 +407,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_emoji() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_emoji", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -376,7 +417,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_menu_1() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_menu_1", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -385,7 +427,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_floating_cancel() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_floating_cancel", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -394,7 +437,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property Introduce_2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("Introduce_2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -403,7 +447,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_cam_3() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_cam_3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -412,7 +457,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property no_device_file() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("no_device_file", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -430,7 +476,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_screenshot_more() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_screenshot_more", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -439,7 +486,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property frm_bg_blank() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("frm_bg_blank", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -448,7 +496,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_addfile() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_addfile", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -457,7 +506,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_warning() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_warning", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -466,7 +516,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_keyboard_open_1() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_keyboard_open_1", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -475,7 +526,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_airime_select() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_airime_select", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -484,7 +536,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property app_progress_value() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("app_progress_value", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -493,7 +546,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_bonjour() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_bonjour", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -502,7 +556,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_phone_update_new() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_phone_update_new", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -511,7 +566,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property cloud() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("cloud", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -520,7 +576,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property gif_aircloud_downloading() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("gif_aircloud_downloading", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -529,7 +586,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property floating_un_check_ball() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("floating_un_check_ball", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -538,7 +596,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_device_connected() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_device_connected", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -547,7 +606,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property avator_default_top_select_80() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("avator_default_top_select_80", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -556,7 +616,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property msgcenter_user_check() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("msgcenter_user_check", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -565,7 +626,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_4_white_with_bound() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_4_white_with_bound", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -574,7 +636,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_top_logo() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_top_logo", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -583,7 +646,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_keyboard_close_2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_keyboard_close_2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -592,7 +656,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_2_web() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_2_web", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -601,7 +666,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_avatar_blue() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_avatar_blue", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -610,7 +676,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_full_close() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_full_close", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -628,7 +695,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property open_noty_guidance_warning() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("open_noty_guidance_warning", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -637,7 +705,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_tab_close_hover() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_tab_close_hover", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -646,7 +715,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_friend_vip() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_friend_vip", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -655,7 +725,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property phone_google_beta_code() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("phone_google_beta_code", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -664,7 +735,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_nearby_mobile_in_list() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_nearby_mobile_in_list", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -673,7 +745,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property notify_disturb_close() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("notify_disturb_close", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -682,7 +755,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_face() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_face", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -691,7 +765,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property bg_floating_transfer_guide() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("bg_floating_transfer_guide", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -700,7 +775,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_select_device_no_selected() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_select_device_no_selected", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -709,7 +785,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_file_photo() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_file_photo", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -718,7 +795,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_bg_white() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_bg_white", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -727,7 +805,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_phone_update_old() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_phone_update_old", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -745,7 +824,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property step2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("step2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -754,7 +834,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_video_ing() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_video_ing", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -763,7 +844,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_video_1() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_video_1", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -772,7 +854,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property gif_device_loading() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("gif_device_loading", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -781,7 +864,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property avator_default_top_select_36() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("avator_default_top_select_36", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -790,7 +874,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property setting_bg() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("setting_bg", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -799,7 +884,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property file_fileempty_smile() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("file_fileempty_smile", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -808,7 +894,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property device_bg_black() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("device_bg_black", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -817,7 +904,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_select_device_selected_no_top() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_select_device_selected_no_top", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -826,7 +914,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_contextmenustrip_bg() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_contextmenustrip_bg", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -835,7 +924,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_friends() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_friends", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -844,7 +934,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_keyboard_close_3() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_keyboard_close_3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -853,7 +944,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property file_bg_filepath() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("file_bg_filepath", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -862,7 +954,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property no_select_icon_top_floating() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("no_select_icon_top_floating", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -871,7 +964,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property gif_loading_16_250() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("gif_loading_16_250", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -880,7 +974,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_import_4() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_import_4", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -889,7 +984,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_back() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_back", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -898,7 +994,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_minimize_gray() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_minimize_gray", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -907,7 +1004,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property notify_nocontent() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("notify_nocontent", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -916,7 +1014,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property app_btn_4_ignore() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("app_btn_4_ignore", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -925,7 +1024,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property bg_pnl_delete() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("bg_pnl_delete", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -934,7 +1034,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property avator_default_top_select_40() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("avator_default_top_select_40", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -943,7 +1044,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_aircloud_complete() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_aircloud_complete", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -952,7 +1054,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property floating_un_check_notify() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("floating_un_check_notify", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -961,7 +1064,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_emoji_objects() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_emoji_objects", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -970,7 +1074,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property update_device_step2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("update_device_step2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -979,7 +1084,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property msgcenter_game_check() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("msgcenter_game_check", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -988,7 +1094,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_usb_connect_device_line() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_usb_connect_device_line", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -997,7 +1104,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property row_group_background() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("row_group_background", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1006,7 +1114,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_conneting_device_failure() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_conneting_device_failure", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1015,7 +1124,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property app_btn_4_open() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("app_btn_4_open", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1024,7 +1134,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_2_white() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_2_white", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1033,7 +1144,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_friend_device() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_friend_device", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1042,7 +1154,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property arrow_r1() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("arrow_r1", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1051,7 +1164,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property app_icon_white() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("app_icon_white", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1060,7 +1174,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_4_darkgray() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_4_darkgray", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1078,7 +1193,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_airmirror_in() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_airmirror_in", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1087,7 +1203,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_friend_avatar_mask_selected() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_friend_avatar_mask_selected", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1096,7 +1213,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_recv_file() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_recv_file", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1105,7 +1223,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_garrovik() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_garrovik", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1114,7 +1233,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property transparency_60() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("transparency_60", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1123,7 +1243,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property phone_download_beta_code() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("phone_download_beta_code", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1132,7 +1253,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property download_apk_2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("download_apk_2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1141,7 +1263,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property avator_default_36() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("avator_default_36", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1150,7 +1273,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_task_3() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_task_3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1159,7 +1283,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_3_remove() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_3_remove", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1168,7 +1293,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property btn_2_feedback() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("btn_2_feedback", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1177,7 +1303,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property vnc_no_update() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("vnc_no_update", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1186,7 +1313,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property bg_floating_drag_and_drop() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("bg_floating_drag_and_drop", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1195,7 +1323,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property cms_item_2_select() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("cms_item_2_select", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1204,7 +1333,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property dgv_33_loading() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("dgv_33_loading", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1213,7 +1343,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property ic_emoji_group_objectssymbols() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("ic_emoji_group_objectssymbols", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1222,7 +1353,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property open_noty_guidance_step2() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("open_noty_guidance_step2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1231,7 +1363,8 @@ Namespace My.Resources
         '''</summary>
         Friend ReadOnly Property icon_nearby_tip() As System.Drawing.Bitmap
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("icon_nearby_tip", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
     End Module

@@ -573,11 +573,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_app_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_app_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_bg_applistbottom() As System.Drawing.Bitmap
             Get
@@ -609,23 +604,8 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_documents_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_documents_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_documents_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_documents_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_excel_16() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_excel_16", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_excel_24() As System.Drawing.Bitmap
             Get
@@ -633,11 +613,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_excel_75() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_excel_75", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_filesearch_24() As System.Drawing.Bitmap
             Get
@@ -651,59 +626,14 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_filesearch_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_filesearch_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_filesearch_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_filesearch_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_fileshortcut_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_fileshortcut_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_fileshortcut_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_fileshortcut_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_filesystem_16() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_filesystem_16", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_file_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_file_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_file_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_file_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_foldershortcut_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_foldershortcut_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_foldershortcut_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_foldershortcut_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_folder_24() As System.Drawing.Bitmap
             Get
@@ -711,17 +641,7 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_folder_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_folder_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_folder_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_folder_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_icon_ipad() As System.Drawing.Bitmap
             Get
@@ -729,11 +649,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_icon_iphone() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_icon_iphone", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_icon_searchnext() As System.Drawing.Bitmap
             Get
@@ -753,29 +668,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_ipa_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_ipa_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_myfavorite_largel() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_myfavorite_largel", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_myfavorite_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_myfavorite_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_pdf_16() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_pdf_16", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_pdf_24() As System.Drawing.Bitmap
             Get
@@ -783,41 +678,11 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_pdf_75() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_pdf_75", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_pic_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_pic_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_pic_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_pic_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_plist_large() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_plist_large", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_plist_small() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_plist_small", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        Friend ReadOnly Property file_ppt_16() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_ppt_16", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         Friend ReadOnly Property file_ppt_24() As System.Drawing.Bitmap
             Get
@@ -825,10 +690,5 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property file_ppt_75() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("file_ppt_75", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
     End Module
 End Namespace

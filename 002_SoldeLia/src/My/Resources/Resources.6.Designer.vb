@@ -22,65 +22,11 @@ Namespace My.Resources
             End Get
         End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_txt_75() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_txt_75", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_unfindfile_large() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_unfindfile_large", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_unfindfile_small() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_unfindfile_small", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_unfind_large() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_unfind_large", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_unfind_small() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_unfind_small", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_video_16() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_video_16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
@@ -92,25 +38,7 @@ Namespace My.Resources
             End Get
         End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_video_75() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_video_75", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_word_16() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_word_16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
@@ -122,15 +50,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property file_word_75() As System.Drawing.Bitmap
-            Get
-                Dim obj As Object = ResourceManager.GetObject("file_word_75", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
-            End Get
-        End Property
 
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.

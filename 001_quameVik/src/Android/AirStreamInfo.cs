@@ -1,0 +1,7 @@
+namespace quameVik.Android
+{
+    /// <summary>Streaming statistics (AirDataCollector.SendStreamingStat).</summary>
+    public class AirStreamInfo
+    {
+    }
+}

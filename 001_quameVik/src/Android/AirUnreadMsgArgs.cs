@@ -1,0 +1,10 @@
+using System;
+
+namespace quameVik.Android
+{
+    /// <summary>Unread message count change of the signed-in user.</summary>
+    public class AirUnreadMsgArgs : EventArgs
+    {
+        public int Count { get; set; }
+    }
+}

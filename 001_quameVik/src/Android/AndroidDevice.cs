@@ -1,0 +1,124 @@
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+
+namespace quameVik.Android
+{
+    /// <summary>
+    /// A phone on USB, reached through adb by its serial number. Shell runs a command on the
+    /// phone; properties the phone reports are read through it.
+    /// </summary>
+    public class AndroidDevice
+    {
+        private static readonly Dictionary<string, AndroidDevice> s_Devices = new Dictionary<string, AndroidDevice>();
+
+        private string m_Serial;
+        private string m_OSVersion;
+        private readonly UsbDevice m_Usb;
+
+        /// <summary>The app in the phone's foreground and the folder of its sample data.</summary>
+        public class HostInfo
+        {
+            public string FrontendApp { get; set; }
+            public string SampleDirectory { get; set; }
+        }
+
+        public AndroidDevice()
+        {
+            Host = new HostInfo();
+        }
+
+        public AndroidDevice(string strSerial) : this()
+        {
+            m_Serial = strSerial;
+        }
+
+        /// <summary>The phone behind a USB device.</summary>
+        public AndroidDevice(UsbDevice usb) : this()
+        {
+            m_Usb = usb;
+        }
+
+        /// <summary>The device of this serial number; one object per serial.</summary>
+        public static AndroidDevice FromSerial(string strSerial)
+        {
+            lock (s_Devices)
+            {
+                AndroidDevice dev;
+                if (!s_Devices.TryGetValue(strSerial ?? string.Empty, out dev))
+                {
+                    dev = new AndroidDevice(strSerial);
+                    s_Devices[strSerial ?? string.Empty] = dev;
+                }
+                return dev;
+            }
+        }
+
+        public UsbDevice Usb
+        {
+            get { return m_Usb; }
+        }
+
+        public string SerialNumber
+        {
+            get { return m_Serial; }
+            set { m_Serial = value; }
+        }
+
+        public string Serial
+        {
+            get { return m_Serial; }
+            set { m_Serial = value; }
+        }
+
+        public AndroidDeviceState State { get; set; }
+
+        public HostInfo Host { get; set; }
+
+        /// <summary>Version number of the phone's app.</summary>
+        public int Version { get; set; }
+
+        public AndroidDeviceSummary Summary { get; set; }
+
+        /// <summary>The Android release, e.g. "9"; asked of the phone once.</summary>
+        public string OSVersion
+        {
+            get
+            {
+                if (string.IsNullOrEmpty(m_OSVersion))
+                    m_OSVersion = Shell("getprop ro.build.version.release").Trim();
+                return m_OSVersion;
+            }
+            set { m_OSVersion = value; }
+        }
+
+        public string AndroidVersion
+        {
+            get { return OSVersion; }
+            set { OSVersion = value; }
+        }
+
+        /// <summary>Runs a shell command on the phone (adb -s serial shell) and returns what it printed; empty when adb cannot be run.</summary>
+        public string Shell(string strCommand)
+        {
+            try
+            {
+                ProcessStartInfo info = new ProcessStartInfo("adb", (string.IsNullOrEmpty(m_Serial) ? "" : "-s " + m_Serial + " ") + "shell " + strCommand);
+                info.UseShellExecute = false;
+                info.RedirectStandardOutput = true;
+                info.RedirectStandardError = true;
+                info.CreateNoWindow = true;
+                using (Process p = Process.Start(info))
+                {
+                    string strOutput = p.StandardOutput.ReadToEnd();
+                    p.WaitForExit();
+                    return strOutput;
+                }
+            }
+            catch (Exception)
+            {
+                return string.Empty;
+            }
+        }
+    }
+}

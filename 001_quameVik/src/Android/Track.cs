@@ -1,0 +1,7 @@
+namespace quameVik.Android
+{
+    /// <summary>A music track of the phone.</summary>
+    public class Track
+    {
+    }
+}

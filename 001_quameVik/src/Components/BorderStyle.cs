@@ -1,0 +1,11 @@
+namespace quameVik.Components
+{
+    /// <summary>
+    /// 边框样式
+    /// </summary>
+    public enum BorderStyle
+    {
+        None,
+        FixedSingle
+    }
+}

@@ -1,0 +1,81 @@
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace quameVik.Components
+{
+    /// <summary>
+    /// 控件绘制用的扩展方法：按对齐方式定位、按文字对齐切分区域、颜色转换。
+    /// </summary>
+    public static class tbExtensions
+    {
+        /// <summary>
+        /// 按对齐方式把 size 大小的内容放进 rect（扣除 padding），左、右对齐时再离边 space 像素。
+        /// 例：MiddleCenter 把 20x10 放进 (0,0,100,40) 得 (40,15)。
+        /// </summary>
+        public static PointF Location(this ContentAlignment align, Rectangle rect, SizeF size, Padding padding, int space)
+        {
+            float left = rect.X + padding.Left;
+            float top = rect.Y + padding.Top;
+            float width = rect.Width - padding.Horizontal;
+            float height = rect.Height - padding.Vertical;
+            float x, y;
+            switch (align)
+            {
+                case ContentAlignment.TopLeft:
+                case ContentAlignment.MiddleLeft:
+                case ContentAlignment.BottomLeft:
+                    x = left + space;
+                    break;
+                case ContentAlignment.TopRight:
+                case ContentAlignment.MiddleRight:
+                case ContentAlignment.BottomRight:
+                    x = left + width - size.Width - space;
+                    break;
+                default:
+                    x = left + (width - size.Width) / 2;
+                    break;
+            }
+            switch (align)
+            {
+                case ContentAlignment.TopLeft:
+                case ContentAlignment.TopCenter:
+                case ContentAlignment.TopRight:
+                    y = top;
+                    break;
+                case ContentAlignment.BottomLeft:
+                case ContentAlignment.BottomCenter:
+                case ContentAlignment.BottomRight:
+                    y = top + height - size.Height;
+                    break;
+                default:
+                    y = top + (height - size.Height) / 2;
+                    break;
+            }
+            return new PointF(x, y);
+        }
+
+        /// <summary>
+        /// 按文字对齐方式把 rect 分成文字区和其余部分：ButtonRect 为文字区，
+        /// Left/Top/Width/Height 为文字区四周剩下的宽度。
+        /// </summary>
+        public static tbSplitStructure SplitRectangleByTextAlign(this Rectangle rect, ContentAlignment align, string text, Rectangle textRect)
+        {
+            tbSplitStructure split = new tbSplitStructure();
+            Rectangle inner = Rectangle.Intersect(rect, textRect);
+            split.ButtonRect = inner;
+            split.Left = inner.Left - rect.Left;
+            split.Top = inner.Top - rect.Top;
+            split.Width = rect.Right - inner.Right;
+            split.Height = rect.Bottom - inner.Bottom;
+            return split;
+        }
+
+        /// <summary>
+        /// 去掉颜色的名称（系统色、已知色），只保留 ARGB 值。
+        /// </summary>
+        public static Color ToStdColor(this Color color)
+        {
+            return Color.FromArgb(color.ToArgb());
+        }
+    }
+}

@@ -1,0 +1,8 @@
+namespace quameVik.CoreModule
+{
+    /// <summary>The kind of a remote-control key event.</summary>
+    public enum EventKeyboard
+    {
+        KeyDownAndUp,
+    }
+}

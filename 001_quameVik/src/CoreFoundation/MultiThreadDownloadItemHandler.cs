@@ -1,0 +1,4 @@
+namespace quameVik.CoreFoundation
+{
+    public delegate void MultiThreadDownloadItemHandler(MultiThreadDownloadItem item);
+}

@@ -1,0 +1,9 @@
+namespace quameVik.CoreModule
+{
+	/// <summary>
+	/// Kind of an on-screen key of a touch mapping.
+	/// </summary>
+	public enum skKeyType
+	{
+	}
+}

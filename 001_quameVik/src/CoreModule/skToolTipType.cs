@@ -1,0 +1,9 @@
+namespace quameVik.CoreModule
+{
+	/// <summary>
+	/// Kind of tooltip a message shows.
+	/// </summary>
+	public enum skToolTipType
+	{
+	}
+}

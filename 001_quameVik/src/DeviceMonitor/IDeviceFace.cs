@@ -1,0 +1,7 @@
+namespace AndroidIntf
+{
+    /// <summary>The device interface named by a USB arrival message (DeviceMonitorForm).</summary>
+    public interface IDeviceFace
+    {
+    }
+}

@@ -1,0 +1,215 @@
+Imports System.Threading
+
+''' <summary>
+''' The program's first window: user name, password and a sign-in button. Signing in hands on to
+''' the account socket of the library (AirSocket.Login); on success the main window opens and
+''' this window hides until the main window closes.
+''' </summary>
+Public Class frmLogin
+    Inherits frmPngBase
+
+    ''' <summary>
+    ''' Set by the -runapp switch before the window is constructed: the program was started with
+    ''' the system, so the window opens minimized.
+    ''' </summary>
+    Public Shared Property IsAutoRun As Boolean = False
+
+    ''' <summary>
+    ''' The sign-in window of this process, for code that must bring it back.
+    ''' </summary>
+    Public Shared ReadOnly Property Instance As frmLogin
+        Get
+            Return mInstance
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The title of the hidden window that a second launch of the program signals
+    ''' (Common.DoSendMessage); set before the window is constructed.
+    ''' </summary>
+    Public Shared Property BroadcastWindowName As String = "actionReciveBroadcast"
+
+    Private Shared mInstance As frmLogin
+    Private mMouseDownPoint As Point
+    Private mIsMouseDown As Boolean
+    Private mReceiver As BroadcastReceiver
+
+    Public Sub New()
+        Me.InitializeComponent()
+        mInstance = Me
+        mReceiver = New BroadcastReceiver(Me, BroadcastWindowName)
+
+        Me.Text = GetMultiLanguage("login_caption", "Sign in")
+        Me.lblTitle.Text = Me.Text
+        Me.lblUserName.Text = GetMultiLanguage("login_user_name", "Account")
+        Me.lblPassword.Text = GetMultiLanguage("login_password", "Password")
+        Me.btnLogin.Text = GetMultiLanguage("login_button", "Sign in")
+        Me.txtUserName.Text = AirSetting.Account
+
+        If IsAutoRun Then
+            Me.WindowState = FormWindowState.Minimized
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Brings the sign-in window back to the front with the sign-in panel shown.
+    ''' </summary>
+    Public Sub ShowLoginWithoutSound()
+        Me.pnl3.Visible = True
+        Me.lblErrInfo.Text = ""
+        Me.SetLoginEnable(True)
+        Me.Show()
+        If Me.WindowState = FormWindowState.Minimized Then
+            Me.WindowState = FormWindowState.Normal
+        End If
+        Me.Activate()
+        If Me.txtUserName.Text.Length = 0 Then
+            Me.txtUserName.Focus()
+        Else
+            Me.txtPassword.Focus()
+        End If
+    End Sub
+
+    Private Sub btnLogin_Click(sender As Object, e As EventArgs) Handles btnLogin.Click
+        Dim acct As String = Me.txtUserName.Text.Trim()
+        Dim pwd As String = Me.txtPassword.Text
+        If acct.Length = 0 OrElse pwd.Length = 0 Then
+            Me.lblErrInfo.Text = GetMultiLanguage("login_err_empty", "Enter the account and the password.")
+            Return
+        End If
+
+        ' The buttons stay disabled until the answer comes back, so a second click starts nothing.
+        Me.SetLoginEnable(False)
+        Me.lblErrInfo.Text = ""
+        Dim th As New Thread(Sub() Me.ThreadLogin(acct, pwd))
+        th.IsBackground = True
+        th.Start()
+    End Sub
+
+    Private Sub ThreadLogin(acct As String, pwd As String)
+        Dim socket As AirSocket = Nothing
+        Dim user As AirUser = Nothing
+        Dim err As String = Nothing
+        Try
+            socket = AirSocket.Instance
+            socket.Login(acct, pwd)
+            user = socket.User
+        Catch ex As Exception
+            err = ex.Message
+        End Try
+
+        If Me.IsDisposed Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.EndLogin(acct, socket, user, err)))
+    End Sub
+
+    Private Sub EndLogin(acct As String, socket As AirSocket, user As AirUser, err As String)
+        Me.SetLoginEnable(True)
+        If user Is Nothing Then
+            Dim msg As String = GetMultiLanguage("login_err_failed", "Sign-in failed. Check the account and the password.")
+            If Not String.IsNullOrEmpty(err) Then msg = msg & vbCrLf & err
+            Me.lblErrInfo.Text = msg
+            Return
+        End If
+
+        AirSetting.Account = acct
+        Master.Socket = socket
+        Master.User = user
+        Me.txtPassword.Text = ""
+
+        Dim main As MainForm = MainForm.Instance
+        If main Is Nothing OrElse main.IsDisposed Then
+            main = New MainForm()
+            ' Closing the main window ends the program, whose message loop runs on this window.
+            AddHandler main.FormClosed, Sub(s, ev) Me.Close()
+        End If
+        main.ShowForm(GetType(frmMain))
+        main.Show()
+        main.Activate()
+        Me.Hide()
+    End Sub
+
+    Private Sub SetLoginEnable(enable As Boolean)
+        Me.btnLogin.Enabled = enable
+        Me.txtUserName.Enabled = enable
+        Me.txtPassword.Enabled = enable
+    End Sub
+
+    Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnmini_Click(sender As Object, e As EventArgs) Handles btnmini.Click
+        Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    ''' <summary>
+    ''' A second launch asked for the program: the main window comes forward once signed in,
+    ''' otherwise this window.
+    ''' </summary>
+    Private Sub ShowToUser()
+        Dim main As MainForm = MainForm.Instance
+        If main IsNot Nothing AndAlso Not main.IsDisposed Then
+            If main.WindowState = FormWindowState.Minimized Then main.WindowState = FormWindowState.Normal
+            main.Show()
+            main.Activate()
+        Else
+            Me.ShowLoginWithoutSound()
+        End If
+    End Sub
+
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        If mInstance Is Me Then mInstance = Nothing
+        mReceiver.DestroyHandle()
+        MyBase.OnFormClosed(e)
+    End Sub
+
+    ''' <summary>
+    ''' The hidden window, titled BroadcastWindowName, that receives the text a second launch sends
+    ''' (WM_COPYDATA) and brings the program forward.
+    ''' </summary>
+    Private Class BroadcastReceiver
+        Inherits NativeWindow
+
+        Private Const WM_COPYDATA As Integer = &H4A
+        Private ReadOnly mOwner As frmLogin
+
+        Public Sub New(owner As frmLogin, caption As String)
+            mOwner = owner
+            Me.CreateHandle(New CreateParams() With {.Caption = caption})
+        End Sub
+
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg = WM_COPYDATA Then
+                mOwner.BeginInvoke(New MethodInvoker(AddressOf mOwner.ShowToUser))
+                m.Result = New IntPtr(1)
+                Return
+            End If
+            MyBase.WndProc(m)
+        End Sub
+
+    End Class
+
+#Region "Move the borderless window"
+
+    Private Sub frmLogin_MouseDown(sender As Object, e As MouseEventArgs) Handles MyBase.MouseDown, pnl3.MouseDown, lblTitle.MouseDown
+        If e.Button = MouseButtons.Left Then
+            mIsMouseDown = True
+            mMouseDownPoint = Control.MousePosition
+        End If
+    End Sub
+
+    Private Sub frmLogin_MouseMove(sender As Object, e As MouseEventArgs) Handles MyBase.MouseMove, pnl3.MouseMove, lblTitle.MouseMove
+        If mIsMouseDown Then
+            Dim pt As Point = Control.MousePosition
+            Me.Location = New Point(Me.Left + pt.X - mMouseDownPoint.X, Me.Top + pt.Y - mMouseDownPoint.Y)
+            mMouseDownPoint = pt
+        End If
+    End Sub
+
+    Private Sub frmLogin_MouseUp(sender As Object, e As MouseEventArgs) Handles MyBase.MouseUp, pnl3.MouseUp, lblTitle.MouseUp
+        mIsMouseDown = False
+    End Sub
+
+#End Region
+
+End Class
