@@ -11,14 +11,20 @@ internal class UIntNumericUpDown : NumericUpDown
 	{
 		get
 		{
-			return default(uint);
+			return (uint)base.Value;
 		}
 		set
 		{
+			base.Value = value;
 		}
 	}
 
+	/// <summary>
+	/// The range is that of uint: 0 to 4294967295.
+	/// </summary>
 	public UIntNumericUpDown()
 	{
+		base.Minimum = 0;
+		base.Maximum = uint.MaxValue;
 	}
 }

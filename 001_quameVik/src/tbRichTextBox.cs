@@ -53,6 +53,32 @@ namespace quameVik
                 public short wBorders;
             }
 
+            private int mUpdateCount;
+
+            /// <summary>
+            /// Starts a batch of changes: layout and painting wait until the matching EndUpdate.
+            /// Calls may nest.
+            /// </summary>
+            public void BeginUpdate()
+            {
+                if (mUpdateCount++ == 0)
+                {
+                    this.SuspendLayout();
+                }
+            }
+
+            /// <summary>
+            /// Ends a batch begun by BeginUpdate; the last one lays out and repaints the box.
+            /// </summary>
+            public void EndUpdate()
+            {
+                if (mUpdateCount > 0 && --mUpdateCount == 0)
+                {
+                    this.ResumeLayout();
+                    this.Invalidate();
+                }
+            }
+
             /// <summary>
             /// Applies dyLineSpacing to the current selection or paragraph; the value is in twips
             /// and is read according to bLineSpacingRule.

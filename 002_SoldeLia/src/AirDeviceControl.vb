@@ -42,6 +42,19 @@ Public Class AirDeviceControl
 
     Public Event OnCancelTransfer As EventHandler(Of EventArgs)
 
+    Public Event GoToUnlockDevice As EventHandler
+    Public Event OnQuitCurrentFrm As EventHandler
+
+    Private mSocket As AirSocket
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Public Sub setAirSocket(sck As AirSocket)
+        mSocket = sck
+    End Sub
+
     Private m_bIsDragEnter As Boolean
 
     ''' <summary>

@@ -35,7 +35,7 @@ Public NotInheritable Class AirServer
         ''' happens before sign-in.
         ''' </summary>
         Public Shared Sub ShowSetting()
-            Dim app As Object = frmMain.MsgCenter
+            Dim app As quameVik.Components.IApplication = frmMain.MsgCenter
             If app Is Nothing Then Return
             frmSettings.ShowSettings(app, MainForm.Instance)
         End Sub

@@ -123,8 +123,12 @@ Public NotInheritable Class LanguageManager
         End Select
     End Function
 
+    ''' <summary>
+    ''' The system's UI face (Segoe UI, or the nearest the system has) at the given size; GDI+ has
+    ''' no medium weight, so Medium is drawn regular.
+    ''' </summary>
     Public Shared Function GetFont(font As VistaFont, size As Single) As Font
-        Return New Font(SystemFonts.DefaultFont.FontFamily, size, FontStyle.Regular)
+        Return New Font("Segoe UI", size, FontStyle.Regular)
     End Function
 
     Public ReadOnly Property ADB_RESTART_Computer As String
@@ -132,96 +136,115 @@ Public NotInheritable Class LanguageManager
             Return LanguageTextHelper.GetText("ADB_RESTART_Computer")
         End Get
     End Property
+
     Public ReadOnly Property Button_Subscribe_Now As String
         Get
             Return LanguageTextHelper.GetText("Button_Subscribe_Now")
         End Get
     End Property
+
     Public ReadOnly Property Preferences_Updating As String
         Get
             Return LanguageTextHelper.GetText("Preferences_Updating")
         End Get
     End Property
+
     Public ReadOnly Property Remote_AirMirror_Tips As String
         Get
             Return LanguageTextHelper.GetText("Remote_AirMirror_Tips")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Camera_In_Use As String
         Get
             Return LanguageTextHelper.GetText("Remote_Camera_In_Use")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Camera_Permission_Deny As String
         Get
             Return LanguageTextHelper.GetText("Remote_Camera_Permission_Deny")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Camera_failure As String
         Get
             Return LanguageTextHelper.GetText("Remote_Camera_failure")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Enable_Tip As String
         Get
             Return LanguageTextHelper.GetText("Remote_Enable_Tip")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Enable_Tip_Name As String
         Get
             Return LanguageTextHelper.GetText("Remote_Enable_Tip_Name")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Enable_Tip_Send_Name As String
         Get
             Return LanguageTextHelper.GetText("Remote_Enable_Tip_Send_Name")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Enable_Tip_Subscribe_Premium As String
         Get
             Return LanguageTextHelper.GetText("Remote_Enable_Tip_Subscribe_Premium")
         End Get
     End Property
+
     Public ReadOnly Property Remote_Screenshot_Policy_Deny_Tip As String
         Get
             Return LanguageTextHelper.GetText("Remote_Screenshot_Policy_Deny_Tip")
         End Get
     End Property
+
     Public ReadOnly Property USB_Debug_Mode_Enable_Success As String
         Get
             Return LanguageTextHelper.GetText("USB_Debug_Mode_Enable_Success")
         End Get
     End Property
+
     Public ReadOnly Property USB_Debug_Mode_Loading_Tip As String
         Get
             Return LanguageTextHelper.GetText("USB_Debug_Mode_Loading_Tip")
         End Get
     End Property
+
     Public ReadOnly Property USB_Debug_Mode_Retry_Button As String
         Get
             Return LanguageTextHelper.GetText("USB_Debug_Mode_Retry_Button")
         End Get
     End Property
+
     Public ReadOnly Property USB_Debug_Mode_Success_Refresh As String
         Get
             Return LanguageTextHelper.GetText("USB_Debug_Mode_Success_Refresh")
         End Get
     End Property
+
     Public ReadOnly Property t4a_usb_debugging_failed_action_retry As String
         Get
             Return LanguageTextHelper.GetText("t4a_usb_debugging_failed_action_retry")
         End Get
     End Property
+
     Public ReadOnly Property t4a_usb_debugging_failed_action_ss As String
         Get
             Return LanguageTextHelper.GetText("t4a_usb_debugging_failed_action_ss")
         End Get
     End Property
+
     Public ReadOnly Property t4a_usb_debugging_failed_tip As String
         Get
             Return LanguageTextHelper.GetText("t4a_usb_debugging_failed_tip")
         End Get
     End Property
+
 End Class
 
 Public NotInheritable Class Localization
@@ -234,71 +257,85 @@ Public NotInheritable Class Localization
             Return LanguageTextHelper.GetText("Binding_Device")
         End Get
     End Property
+
     Public Shared ReadOnly Property Close_AirMirror_Hint_Title As String
         Get
             Return LanguageTextHelper.GetText("Close_AirMirror_Hint_Title")
         End Get
     End Property
+
     Public Shared ReadOnly Property Device_Already_Exist_Binding_hint As String
         Get
             Return LanguageTextHelper.GetText("Device_Already_Exist_Binding_hint")
         End Get
     End Property
+
     Public Shared ReadOnly Property Hint_No_More_Show As String
         Get
             Return LanguageTextHelper.GetText("Hint_No_More_Show")
         End Get
     End Property
+
     Public Shared ReadOnly Property Main_Page_Close_AirMirror_Msg As String
         Get
             Return LanguageTextHelper.GetText("Main_Page_Close_AirMirror_Msg")
         End Get
     End Property
+
     Public Shared ReadOnly Property Main_Page_Close_AirPlay As String
         Get
             Return LanguageTextHelper.GetText("Main_Page_Close_AirPlay")
         End Get
     End Property
+
     Public Shared ReadOnly Property Main_Page_Keep_AirMirror_Background As String
         Get
             Return LanguageTextHelper.GetText("Main_Page_Keep_AirMirror_Background")
         End Get
     End Property
+
     Public Shared ReadOnly Property Not_Now As String
         Get
             Return LanguageTextHelper.GetText("Not_Now")
         End Get
     End Property
+
     Public Shared ReadOnly Property hd_warning As String
         Get
             Return LanguageTextHelper.GetText("hd_warning")
         End Get
     End Property
+
     Public Shared ReadOnly Property kCloseAirMirror As String
         Get
             Return LanguageTextHelper.GetText("kCloseAirMirror")
         End Get
     End Property
+
     Public Shared ReadOnly Property kClose_AirCast As String
         Get
             Return LanguageTextHelper.GetText("kClose_AirCast")
         End Get
     End Property
+
     Public Shared ReadOnly Property kClose_AirCast_Msg As String
         Get
             Return LanguageTextHelper.GetText("kClose_AirCast_Msg")
         End Get
     End Property
+
     Public Shared ReadOnly Property kClose_AirPlay_Msg As String
         Get
             Return LanguageTextHelper.GetText("kClose_AirPlay_Msg")
         End Get
     End Property
+
     Public Shared ReadOnly Property kHide As String
         Get
             Return LanguageTextHelper.GetText("kHide")
         End Get
     End Property
+
     Public NotInheritable Class Words
 
         Private Sub New()
@@ -309,26 +346,31 @@ Public NotInheritable Class Localization
                 Return LanguageTextHelper.GetText("btnInvite")
             End Get
         End Property
+
         Public Shared ReadOnly Property hintInputEmail As String
             Get
                 Return LanguageTextHelper.GetText("hintInputEmail")
             End Get
         End Property
+
         Public Shared ReadOnly Property sAdd As String
             Get
                 Return LanguageTextHelper.GetText("sAdd")
             End Get
         End Property
+
         Public Shared ReadOnly Property sInviteFailed As String
             Get
                 Return LanguageTextHelper.GetText("sInviteFailed")
             End Get
         End Property
+
         Public Shared ReadOnly Property titleInviteFriends As String
             Get
                 Return LanguageTextHelper.GetText("titleInviteFriends")
             End Get
         End Property
+
     End Class
 
 End Class
@@ -343,71 +385,85 @@ Public NotInheritable Class TranslateResource
             Return LanguageTextHelper.GetText("Alert_APP_NM")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_DeviceEx2_dontNotify As String
         Get
             Return LanguageTextHelper.GetText("Alert_DeviceEx2_dontNotify")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_MirroringFix As String
         Get
             Return LanguageTextHelper.GetText("Alert_MirroringFix")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_Ok As String
         Get
             Return LanguageTextHelper.GetText("Alert_Ok")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_ReasonFix As String
         Get
             Return LanguageTextHelper.GetText("Alert_ReasonFix")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_update_version3 As String
         Get
             Return LanguageTextHelper.GetText("Alert_update_version3")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_ver As String
         Get
             Return LanguageTextHelper.GetText("Alert_ver")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_verNot As String
         Get
             Return LanguageTextHelper.GetText("Alert_verNot")
         End Get
     End Property
+
     Public Shared ReadOnly Property Alert_verNot2 As String
         Get
             Return LanguageTextHelper.GetText("Alert_verNot2")
         End Get
     End Property
+
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin As String
         Get
             Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin")
         End Get
     End Property
+
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin2 As String
         Get
             Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin2")
         End Get
     End Property
+
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin3 As String
         Get
             Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin3")
         End Get
     End Property
+
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin4 As String
         Get
             Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin4")
         End Get
     End Property
+
     Public Shared ReadOnly Property DeviceBind_Unbind As String
         Get
             Return LanguageTextHelper.GetText("DeviceBind_Unbind")
         End Get
     End Property
+
 End Class
 
 Public NotInheritable Class ApplicationLang
@@ -420,36 +476,43 @@ Public NotInheritable Class ApplicationLang
             Return LanguageTextHelper.GetText("Message_AirMoreNewVerion")
         End Get
     End Property
+
     Public Shared ReadOnly Property Message_ClickUpdate As String
         Get
             Return LanguageTextHelper.GetText("Message_ClickUpdate")
         End Get
     End Property
+
     Public Shared ReadOnly Property Message_PlayDownload As String
         Get
             Return LanguageTextHelper.GetText("Message_PlayDownload")
         End Get
     End Property
+
     Public Shared ReadOnly Property Message_PullAirMoreTo As String
         Get
             Return LanguageTextHelper.GetText("Message_PullAirMoreTo")
         End Get
     End Property
+
     Public Shared ReadOnly Property Message_PullToGooglePlay As String
         Get
             Return LanguageTextHelper.GetText("Message_PullToGooglePlay")
         End Get
     End Property
+
     Public Shared ReadOnly Property Message_UpdateAirMore As String
         Get
             Return LanguageTextHelper.GetText("Message_UpdateAirMore")
         End Get
     End Property
+
     Public Shared ReadOnly Property Message_UpdateSugges As String
         Get
             Return LanguageTextHelper.GetText("Message_UpdateSugges")
         End Get
     End Property
+
 End Class
 
 Public Enum LangKey

@@ -50,7 +50,7 @@ Partial Public Class frmConnectingDevice
 
         Me.pnlMain.BackgroundStyle.SetResourceImage(ResID.frmSelectApp_Main)
 
-        Me.Icon = Resources.App_ICO
+        Me.Icon = My.Resources.App_ICO
 
         SetManagedControls(pnlMain)
         SetManagedControls(btnMini)

@@ -115,7 +115,7 @@ Public Class frmDeviceSelectButton : Inherits tbBaseGuiForm
         ' Pic is set on top of Image only in DragDropButton mode.
         If Settings.GUIMode = EnumGUIMode.DragDropButton Then
             Me.btnShowDeviceSelectCMS.Pic = My.Resources.ResourceSharp240.ic_device_select_phone_amlogic_30x30_base_white
-            Me.btnShowAllDevice.Pic = ResourceSharp230.Menu_BottomArrow
+            Me.btnShowAllDevice.Pic = My.Resources.ResourceSharp230.Menu_BottomArrow
             Me.btnRemove.Pic = My.Resources.ResourceSharp240.ic_device_select__remove_a26x26_base_white
         End If
 

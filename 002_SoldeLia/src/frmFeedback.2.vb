@@ -119,7 +119,7 @@ Public Class frmFeedback
 #End If
 
         Catch ex As Exception
-            Log("Feedback failed." & ex.Message)
+            quameVik.CoreFoundation.Common.Log("Feedback failed." & ex.Message)
 #If Not Disable_CefSharp Then
             browser.LoadUrl(strUrl)
 #End If

@@ -211,9 +211,9 @@ Public Class frmFloatingButton
         Me.mFBInDockSize = New Size(56, 56)
 
         '初始化图片
-        Me.mBmpShowWindow = New Bitmap(UIResources.FLBG_bg)
+        Me.mBmpShowWindow = New Bitmap(My.Resources.UIResources.FLBG_bg)
         ' New Bitmap copies the resource image, so drawing through mGraphicsShowWindow changes
-        ' only the copy and leaves UIResources.FLBG_bg untouched.
+        ' only the copy and leaves My.Resources.UIResources.FLBG_bg untouched.
         Me.mGraphicsShowWindow = Graphics.FromImage(Me.mBmpShowWindow)
 
         '设置大小

@@ -22,6 +22,7 @@ Public Class frmFloatingNearbyDevice
 #Region "Feilds"
 
     Private deviceNearby As AirDeviceControl
+    Private Socket As AirSocket
     Private multiDownload As quameVik.CoreFoundation.MultiThreadDownload
     Private dictMultiDownloadItem As Dictionary(Of String, MultiThreadDownloadItemInfo)
     Private downloadFolderPath As Dictionary(Of String, String)
@@ -36,7 +37,7 @@ Public Class frmFloatingNearbyDevice
         ' 此调用是设计器所必需的。
 
         InitializeComponent()
-
+        Me.Socket = socket
     End Sub
 
 #End Region
@@ -53,8 +54,8 @@ Public Class frmFloatingNearbyDevice
         ' in this class detaches them.
         AddHandler Me.deviceNearby.GoToUnlockDevice, AddressOf DeviceNearby_GoToUnlock
         AddHandler Me.deviceNearby.OnQuitCurrentFrm, AddressOf DeviceNearby_Quit
-        AddHandler deviceNearby.DragDevice, AddressOf DeviceNearby_DragDevice
-        AddHandler deviceNearby.DragEnterDevice, AddressOf DeviceNearby_DragEnterDevice
+        AddHandler deviceNearby.OnDeviceDragDrop, AddressOf DeviceNearby_DragDevice
+        AddHandler deviceNearby.OnDeviceDragEnter, AddressOf DeviceNearby_DragEnterDevice
 
         Me.Controls.Add(Me.deviceNearby)
     End Sub

@@ -28,6 +28,8 @@ Partial Class frmKeyboardInput
         Me.txtInputBox = New System.Windows.Forms.TextBox()
         Me.RadioButton1 = New System.Windows.Forms.RadioButton()
         Me.RadioButton2 = New System.Windows.Forms.RadioButton()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.lblHint = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
         'pnlContainer
@@ -109,6 +111,7 @@ Partial Class frmKeyboardInput
         Me.Controls.Add(Me.btnmini)
         Me.Controls.Add(Me.btnclose)
         Me.Controls.Add(Me.pnlContainer)
+        Me.Controls.Add(Me.lblHint)
         Me.Name = "frmKeyboardInput"
         Me.Text = "全屏窗体"
         Me.ResumeLayout(False)
@@ -121,4 +124,6 @@ Partial Class frmKeyboardInput
     Friend WithEvents txtInputBox As System.Windows.Forms.TextBox
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lblHint As System.Windows.Forms.Label
 End Class

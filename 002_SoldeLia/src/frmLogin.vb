@@ -159,7 +159,7 @@ Public Class frmLogin
 
     Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
         If mInstance Is Me Then mInstance = Nothing
-        mReceiver.DestroyHandle()
+        mReceiver.Dispose()
         MyBase.OnFormClosed(e)
     End Sub
 
@@ -168,14 +168,17 @@ Public Class frmLogin
     ''' (WM_COPYDATA) and brings the program forward.
     ''' </summary>
     Private Class BroadcastReceiver
-        Inherits NativeWindow
+        Inherits Form
 
         Private Const WM_COPYDATA As Integer = &H4A
         Private ReadOnly mOwner As frmLogin
 
         Public Sub New(owner As frmLogin, caption As String)
             mOwner = owner
-            Me.CreateHandle(New CreateParams() With {.Caption = caption})
+            Me.Text = caption
+            Me.ShowInTaskbar = False
+            Me.FormBorderStyle = FormBorderStyle.None
+            Me.CreateHandle()
         End Sub
 
         Protected Overrides Sub WndProc(ByRef m As Message)

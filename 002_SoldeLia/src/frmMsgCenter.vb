@@ -9,7 +9,7 @@ Imports AirDroid_CefSharp
 
 Public Class frmMsgCenter
     Inherits SoldeLia.frmPngBase
-    Implements SoldeLia.IApplication
+    Implements SoldeLia.IApplication, quameVik.Components.IApplication
 #Region "IApplication"
     ''' <summary>
     ''' Always Nothing here, so callers of FILE_TRANSFER need a null check.
@@ -58,7 +58,7 @@ Public Class frmMsgCenter
     ''' <summary>
     ''' Always Nothing here, so text lookups through Language need a null check.
     ''' </summary>
-    Public ReadOnly Property Language As LanguageInterface Implements IApplication.Language
+    Public ReadOnly Property Language As LanguageInterface Implements IApplication.Language, quameVik.Components.IApplication.Language
         Get
             Return Nothing
         End Get
@@ -106,7 +106,7 @@ Public Class frmMsgCenter
     ''' <summary>
     ''' Always Nothing. Code that reads the clicked item must handle the absent case.
     ''' </summary>
-    Function GetClickedItem() As tbRadioButton Implements IApplication.GetClickedItem
+    Function GetClickedItem() As tbRadioButton Implements IApplication.GetClickedItem, quameVik.Components.IApplication.GetClickedItem
         Return Nothing
     End Function
 
@@ -129,7 +129,31 @@ Public Class frmMsgCenter
 #End Region
 
 #Region "IApplication"
+    Public Property Action As ActionFuncType Implements quameVik.Components.IApplication.Action
+    Public Event MainFormClosing As FormClosingEventHandler Implements quameVik.Components.IApplication.MainFormClosing
+    Public Event GoToSiteEvent As quameVik.Components.IApplication.GoToSiteEventEventHandler Implements quameVik.Components.IApplication.GoToSiteEvent
 
+    Sub SetLabelText(func As FunctionKey, strText As String) Implements quameVik.Components.IApplication.SetLabelText
+
+    End Sub
+    Sub SetItemNumber(func As FunctionKey, number As Integer, deviceId As String, Optional devType As DeviceType = DeviceType.iOS) Implements quameVik.Components.IApplication.SetItemNumber
+
+    End Sub
+    Sub GotoWelcome(frmTag As Object) Implements quameVik.Components.IApplication.GotoWelcome
+
+    End Sub
+    Sub GotoItem(actType As ActionFuncType) Implements quameVik.Components.IApplication.GotoItem
+        Me.Action = actType
+    End Sub
+    Sub GotoItemLocal(actType As ActionFuncType) Implements quameVik.Components.IApplication.GotoItemLocal
+        Me.Action = actType
+    End Sub
+    Sub GotoSite(strSiteName As String, Optional strUrl As String = "") Implements quameVik.Components.IApplication.GotoSite
+        RaiseEvent GoToSiteEvent(Me, strUrl)
+    End Sub
+    Sub GotoSite(type As ActionFuncType, strSiteName As String, strDeviceID As String, Optional strUrl As String = "") Implements quameVik.Components.IApplication.GotoSite
+        RaiseEvent GoToSiteEvent(Me, strUrl)
+    End Sub
 #End Region
 
 #Region "IApp"

@@ -326,7 +326,7 @@ Partial Public Class frmSOS
     Protected Overrides Sub SetInterface()
         ' The base styling runs first so the colors set below are the ones that remain.
         MyBase.SetInterface()
-        Me.tltShowDeviceInfo.SetToolTip(Me.btnShowDeviceInfo, Resources.ShowDeviceInfo)
+        Me.tltShowDeviceInfo.SetToolTip(Me.btnShowDeviceInfo, My.Resources.ShowDeviceInfo)
         Me.btnRotate.BackColor = Color.FromArgb(225, 225, 225)
         Me.btnRotate.SetBorderColor(Color.FromArgb(200, 200, 200))
         Me.btnUp.BackColor = Color.FromArgb(225, 225, 225)

@@ -246,5 +246,23 @@ Public Class tbMiddleCenterIconButton
 
     Private m_ToolTip As ToolTip
 
+    ' Appearance the designers of frmActionMenu and ucAirMirrorControl set on this button.
+    Public Property Image As Image
+    Public Property OverImage As Image
+    Public Property DownImage As Image
+    Public Property PressImage As Image
+    Public Property PushedImage As Image
+    Public Property OverColor As Color
+    Public Property PushedColor As Color
+    Public Property ImageFixColor As Color
+    Public Property OverImageColor As Color
+    Public Property DrawBackColor As Color
+    Public Property ImageGrayScale As Boolean
+    Public Property SizeToImage As Boolean
+    Public Property UseVisualStyleBackColor As Boolean
+    Public Property BorderSize As Integer
+    Public Property RoundStart As quameVik.Components.RoundStyle
+    Public Property RoundEnd As quameVik.Components.RoundStyle
+    Public Property HasShowInInterface As Boolean
 
 End Class

@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using quameVik.Utilities;
 using quameVik.CoreFoundation;
 namespace quameVik.Android
 {

@@ -9,6 +9,8 @@ namespace quameVik.Android
     public class AirCloudItem
     {
         public string FilePath { [MethodImpl(MethodImplOptions.NoInlining)] get; [MethodImpl(MethodImplOptions.NoInlining)] set; }
+        /// <summary>The file name of FilePath.</summary>
+        public string name { get { return System.IO.Path.GetFileName(FilePath ?? string.Empty); } }
 
         public string OriginPath { [MethodImpl(MethodImplOptions.NoInlining)] get; [MethodImpl(MethodImplOptions.NoInlining)] set; }
 

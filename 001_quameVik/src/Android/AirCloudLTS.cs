@@ -3,7 +3,7 @@ namespace quameVik.Android
     /// <summary>
     /// This holds one long per media type, with photos and videos kept separately.
     /// </summary>
-    public struct AirCloudLTS
+    public class AirCloudLTS
     {
       public long PhotoLTS;
       public long VideoLTS;

@@ -83,7 +83,7 @@ namespace quameVik.Android
             }
             // The returned value always comes from the "lts" object, whether it was read directly
             // or taken from the separate file.
-            return lts.Convert();
+            return lts.Load<AirCloudLTS>();
         }
 
         public AirCloudBackupFileInfo GetLastFileInfo(string settingsFile)

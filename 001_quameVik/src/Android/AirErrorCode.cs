@@ -188,6 +188,8 @@ namespace quameVik.Android
     VncProjectionExceptionSkip = -1900017,
     VncProjectionRequest = -1900018,
     VncScreenCaptureFail = -1900019,
-    VncScreenCaptureRestart = -1900020
+    VncScreenCaptureRestart = -1900020,
+    NoError = None,
+    Failed = -1900021
   }
 }

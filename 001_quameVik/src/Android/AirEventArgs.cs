@@ -113,6 +113,13 @@ namespace quameVik.Android
             type = t;
         }
 
+        /// <summary>An event about a device, such as a device that joins the list.</summary>
+        public AirEventArgs(AirDevice dev)
+        {
+            type = AirMsgType.None;
+            device = dev;
+        }
+
         public AirEventArgs(AirMsgType t, object msg)
         {
             type = t;

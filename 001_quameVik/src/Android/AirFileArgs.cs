@@ -11,7 +11,7 @@ namespace quameVik.Android
     /// errors. Handlers can write back into it, for example through Cancel, so one instance should
     /// not be reused across transfers.
     /// </summary>
-    public class AirFileArgs: EventArgs
+    public partial class AirFileArgs: EventArgs
     {
         private string id;
         private long batchID;

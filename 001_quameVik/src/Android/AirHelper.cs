@@ -2216,6 +2216,18 @@ namespace quameVik.Android
             }
         }
 
+        /// <summary>The lower-case MD5 hex of this PC's unique id.</summary>
+        public static string GetUniqueIDHexMd5()
+        {
+            using (System.Security.Cryptography.MD5 md5 = System.Security.Cryptography.MD5.Create())
+            {
+                StringBuilder builder = new StringBuilder();
+                foreach (byte b in md5.ComputeHash(Encoding.UTF8.GetBytes(GetUniqueID() ?? string.Empty)))
+                    builder.Append(b.ToString("x2"));
+                return builder.ToString();
+            }
+        }
+
         /// <summary>
         /// 获取Unique ID
         /// </summary>
@@ -2302,7 +2314,7 @@ namespace quameVik.Android
         /// <returns>是否</returns>
         public static bool IsSilentMode(AirNotify notify)
         {
-            return AirNotify.NotifyType.Msg == notify.Type;
+            return AirNotifyType.Msg == notify.Type;
         }
 
         /// <summary>

@@ -7,6 +7,8 @@ namespace quameVik.Android
   {
     Enable,
     Processing,
-    Disable
+    Disable,
+    Connected,
+    Disconnected
   }
 }

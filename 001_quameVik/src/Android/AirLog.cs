@@ -147,6 +147,11 @@ namespace quameVik.Android
         /// <param name="key"></param>
         /// <param name="level"></param>
         /// <param name="text"></param>
+        public static void L(AirModelKey key, AirLogLevel level, string text)
+        {
+            Log(key, level, text);
+        }
+
         public static void Log(AirModelKey key, AirLogLevel level, string text)
         {
             

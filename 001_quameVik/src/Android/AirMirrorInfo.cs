@@ -997,4 +997,39 @@ public class AirMirrorInfo
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		set;
 	}
+	/// <summary>Whether the phone's accessibility service (for gestures) is on, and the gesture request and mode sent to it.</summary>
+	public bool AccessibilityEnable { get; set; }
+	public int GestureRequest { get; set; }
+	public int GestureMode { get; set; }
+
+	/// <summary>Pauses the phone's screen stream.</summary>
+	public bool MirrorIntentPause()
+	{
+		return SendIntent(AirSocket.URL_PAUSE_WEB_AIRMIRROR);
+	}
+
+	/// <summary>Resumes the phone's screen stream.</summary>
+	public bool MirrorIntentResume()
+	{
+		return SendIntent(AirSocket.URL_RESUME_WEB_AIRMIRROR);
+	}
+
+	/// <summary>Turns the phone's sound in the stream on or off.</summary>
+	public bool MirrorIntentAudio(bool blnEnable)
+	{
+		ListeningEnable = blnEnable;
+		return SendIntent("/sdctl/airmirror/audio/?enable=" + (blnEnable ? 1 : 0));
+	}
+
+	/// <summary>Turns this PC's microphone to the phone on or off.</summary>
+	public bool MirrorIntentMicrophone(bool blnEnable)
+	{
+		MicrophoneEnable = blnEnable;
+		return SendIntent("/sdctl/airmirror/microphone/?enable=" + (blnEnable ? 1 : 0));
+	}
+
+	private bool SendIntent(string strUrl)
+	{
+		return !string.IsNullOrEmpty(strUrl) && AirSocket.Instance != null && !string.IsNullOrEmpty(AirSocket.Instance.GetDataFromPhone(this.device, strUrl));
+	}
 }

@@ -10,6 +10,8 @@ namespace quameVik.Android
         VirtualDisplay = 26,
         Camera = 25,
         File = 29,
-        ScreenCast = 27
+        ScreenCast = 27,
+        Cast = 1,
+        Mirror = 30
     }
 }

@@ -63,6 +63,16 @@ namespace quameVik.Android
         /// </summary>
         protected AirSocket mSocket;
 
+        /// <summary>The device this data belongs to.</summary>
+        protected AirDevice CurrentDevice
+        {
+            get { return mDevice; }
+        }
+
+        public string DeviceID { get { return mDevice == null ? null : mDevice.DeviceID; } }
+
+        public string DeviceName { get { return mDevice == null ? null : mDevice.DeviceName; } }
+
         /// <summary>
         /// 按父目录缓存的文件列表
         /// </summary>
@@ -370,7 +380,7 @@ namespace quameVik.Android
         /// <returns></returns>
         private static AirDirUploadState ParseDirUploadState(string strResult)
         {
-            return null;
+            return default(AirDirUploadState);
         }
 
         /// <summary>
@@ -585,55 +595,55 @@ namespace quameVik.Android
 
         private bool IsValidCreateDir(AndroidFileEntry dir)
         {
-            // A folder may be created only for a non-file entry with a non-blank Path. cnPath and
+            // A folder may be created only for a non-file entry with a non-blank Path. FullPath and
             // Name must be non-null, or the calls below throw.
-            if (string.IsNullOrWhiteSpace(dir.Path) || dir.filesType == (int)AndroidFileTypes.AIR_TYPE_FILE)
+            if (string.IsNullOrWhiteSpace(dir.Path) || dir.FileType == AndroidFileTypes.AIR_TYPE_FILE)
                 return false;
 
-            if (dir.cnPath.ToLower().Contains("/tencent/"))
+            if (dir.FullPath.ToLower().Contains("/tencent/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/umeng/"))
+            if (dir.FullPath.ToLower().Contains("/umeng/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/alipaysdk/"))
+            if (dir.FullPath.ToLower().Contains("/alipaysdk/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/backups/"))
+            if (dir.FullPath.ToLower().Contains("/backups/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/update_pattern/"))
+            if (dir.FullPath.ToLower().Contains("/update_pattern/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/update/"))
+            if (dir.FullPath.ToLower().Contains("/update/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/debug/"))
+            if (dir.FullPath.ToLower().Contains("/debug/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/fileserver/"))
+            if (dir.FullPath.ToLower().Contains("/fileserver/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/tmp/"))
+            if (dir.FullPath.ToLower().Contains("/tmp/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/cache/"))
+            if (dir.FullPath.ToLower().Contains("/cache/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/data/"))
+            if (dir.FullPath.ToLower().Contains("/data/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/duokan/"))
+            if (dir.FullPath.ToLower().Contains("/duokan/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/miui/"))
+            if (dir.FullPath.ToLower().Contains("/miui/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/logs/"))
+            if (dir.FullPath.ToLower().Contains("/logs/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/baidu/"))
+            if (dir.FullPath.ToLower().Contains("/baidu/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/eoe/"))
+            if (dir.FullPath.ToLower().Contains("/eoe/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/sina/"))
+            if (dir.FullPath.ToLower().Contains("/sina/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/bug/"))
+            if (dir.FullPath.ToLower().Contains("/bug/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/log/"))
+            if (dir.FullPath.ToLower().Contains("/log/"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/.airmedia"))
+            if (dir.FullPath.ToLower().Contains("/.airmedia"))
                 return false;
-            if (dir.cnPath.ToLower().Contains("/android/"))
+            if (dir.FullPath.ToLower().Contains("/android/"))
                 return false;
             // Refuses the root "/" and "/f" exactly. The comparison is case-sensitive.
-            if (dir.cnPath == "/" || dir.cnPath == "/f")
+            if (dir.FullPath == "/" || dir.FullPath == "/f")
                 return false;
 
             // Any name containing "system", ignoring case, is refused.
@@ -643,12 +653,12 @@ namespace quameVik.Android
             // single "." passes.
             if (dir.Name.Length > 1 && dir.Name[0] == '.')
                 return false;
-            // Unlike the cnPath checks, these Path checks are case-sensitive.
+            // Unlike the FullPath checks, these Path checks are case-sensitive.
             if (dir.Path.EndsWith("/.reading_notes.data"))
                 return false;
             if (dir.Path.EndsWith("reading_notes.data"))
                 return false;
-            if (dir.cnPath.ToLower().EndsWith("/android"))
+            if (dir.FullPath.ToLower().EndsWith("/android"))
                 return false;
             return true;
         }
@@ -726,10 +736,10 @@ namespace quameVik.Android
                     // shrunk.
                     this.fileEntriesDictionaries[strParentPath].Remove(oldEntry);
 
-                    // The entry's cnPath key is removed too, in case the cache stored it under a
+                    // The entry's FullPath key is removed too, in case the cache stored it under a
                     // different spelling than the path passed in.
-                    if (this.fileEntryCache.ContainsKey(oldEntry.cnPath))
-                        this.fileEntryCache.Remove(oldEntry.cnPath);
+                    if (this.fileEntryCache.ContainsKey(oldEntry.FullPath))
+                        this.fileEntryCache.Remove(oldEntry.FullPath);
 
                     break;
                 }
@@ -793,9 +803,9 @@ namespace quameVik.Android
             if (!blnIsExists || listEntries == null)
                 return info;
 
-            // listEntries is narrowed to entries whose cnPath matches the queried path, ignoring
+            // listEntries is narrowed to entries whose FullPath matches the queried path, ignoring
             // case. Child entries normally have other paths, so this often leaves an empty list.
-            listEntries = listEntries.FindAll(m => m != null && string.Equals(m.cnPath, infoPath, StringComparison.CurrentCultureIgnoreCase));
+            listEntries = listEntries.FindAll(m => m != null && string.Equals(m.FullPath, infoPath, StringComparison.CurrentCultureIgnoreCase));
             return info;
         }
 
@@ -869,7 +879,7 @@ namespace quameVik.Android
             bool blnIsDirectory = true;
 
             if (listEntries != null && listEntries.Count > 0)
-                blnIsDirectory = listEntries[0].IsDir;
+                blnIsDirectory = listEntries[0].IsDirectory;
 
             info = this.GetFileInfo(infoPath, refreshFlag, blnIsDirectory);
 
@@ -1558,9 +1568,9 @@ namespace quameVik.Android
 
         public AndroidPhotoLibrary GetGalleryFromPath(string strPath)
         {
-            // Returns the first album with an exact, case-sensitive cnPath match, or null. Each
+            // Returns the first album with an exact, case-sensitive FullPath match, or null. Each
             // call builds a fresh list from the album cache.
-            return this.PhotoGalleries.FirstOrDefault(m => m.cnPath == strPath);
+            return this.PhotoGalleries.FirstOrDefault(m => m.FullPath == strPath);
         }
 
         public List<AndroidPhotoLibrary> PhotoGalleries
@@ -1688,14 +1698,48 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>Ends remote support; isRemote tells whether the other side asked for it.</summary>
+        public virtual bool SendRemoteSupportDisConnect(int alert, bool isRemote)
+        {
+            return SendRemoteSupportDisConnect(alert);
+        }
+
         public virtual bool SendRemoteSupportGesture(Point startLocation, int intGesture)
         {
             return true;
         }
 
+        public virtual ExecuteResult SendRemoteSupportGesture(Point startLocation, Point endLocation, int intGesture, long lngDuration, bool isaddon)
+        {
+            return null;
+        }
+
         public virtual void SetRemoteControlEnable(bool blnEnabled)
         {
             
+        }
+
+        /// <summary>Asks the phone to show or hide its wallpaper while its screen is shared.</summary>
+        public virtual bool SetWallPaper(bool blnShow)
+        {
+            return SendMirrorCommand("/sdctl/airmirror/wallpaper/?show=" + (blnShow ? 1 : 0));
+        }
+
+        /// <summary>Asks the shared screen to draw the mouse pointer (1) or not (0).</summary>
+        public virtual bool DisplaySetShowMouse(int intShowMouse)
+        {
+            return SendMirrorCommand("/sdctl/airmirror/show_mouse/?show=" + intShowMouse);
+        }
+
+        /// <summary>Moves the screen session to the device with the given code.</summary>
+        public virtual bool SwitchDevice(string strCode)
+        {
+            return SendMirrorCommand("/sdctl/airmirror/switch_device/?code=" + Uri.EscapeDataString(strCode ?? string.Empty));
+        }
+
+        private bool SendMirrorCommand(string strUrl)
+        {
+            return this.mSocket != null && !string.IsNullOrEmpty(this.mSocket.GetDataFromPhone(this.mDevice, strUrl));
         }
 
         public virtual bool SendBroadcastStatus(BroadcastEnum args)
@@ -1900,10 +1944,10 @@ namespace quameVik.Android
                 string path = strPath;
 
                 ExecuteResult getDirInfo = null;
-                AirDirUploadState uploadState = null;
+                AirDirUploadState uploadState = default(AirDirUploadState);
                 
                 //Assertion
-                Assert.AreEqual(getDirInfo != null ? getDirInfo.returnContent : null, uploadState);
+                Assert.AreEqual(getDirInfo != null ? getDirInfo.Value : null, uploadState);
             }
 
             private static object[] UploadStateInfo

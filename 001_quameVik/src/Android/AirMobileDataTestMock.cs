@@ -22,6 +22,10 @@ namespace quameVik.Android
         public string mAskList;
         public bool CanPingSuccess;
 
+        public string DeviceID { get { return default(string); } }
+
+        public string DeviceName { get { return default(string); } }
+
         /// <summary>
         /// NoInlining keeps each stub a real call, so the method still shows up as its own frame
         /// even though its body is empty.
@@ -648,6 +652,12 @@ namespace quameVik.Android
         public bool SendRemoteSupportGesture(Point startLocation, int intGesture)
         {
             return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public ExecuteResult SendRemoteSupportGesture(Point startLocation, Point endLocation, int intGesture, long lngDuration, bool isaddon)
+        {
+            return default(ExecuteResult);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -928,6 +928,20 @@ namespace quameVik.Android
         ShowAndroidUSBDetailGuide = 63100141,
         #endregion 投屏工具
 
+        #region 日志分类
+        // Log categories and device kinds that the log calls and the device link name; they sit
+        // below SpecialLog so that they never meet a statistics code.
+        Normal = -10000,
+        ERROR = -10001,
+        Android = -10002,
+        Transfer = -10003,
+        IdeviceAir = -10004,
+        Extend = -10005,
+        CordovaExtend = -10006,
+        Test = -10007,
+        SuperQuality = -10008,
+        #endregion 日志分类
+
     }
 
 }

@@ -17,6 +17,10 @@ namespace quameVik.Android
 	/// </summary>
 	public class AirPCData : IAirMobileDeviceData
 	{
+		public string DeviceID { get { return null; } }
+
+		public string DeviceName { get { return null; } }
+
 		public void LinkLANVnc(AirDevice dev) { }
 
 		public void LinkDevice(AirDevice dev) { }

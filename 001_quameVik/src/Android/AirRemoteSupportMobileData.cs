@@ -31,16 +31,16 @@ namespace quameVik.Android
 
         public override VDSError InitVDSWebRTC()
         {
-            return null;
+            return default(VDSError);
         }
 
         private VDSError CreateVDSWebRTC(AirDevice dev, string strValue)
         {
-            return null;
+            return default(VDSError);
         }
         public override VDSError SetWebRTCConfig()
         {
-            return null;
+            return default(VDSError);
         }
 
         public override bool SendText(string strText)

@@ -61,8 +61,6 @@ namespace quameVik.Android
 
                     string strUrl = UrlSharecodeVerifypwd;
                     string strData = NLogRef.LogMsg.PasswordkEncode64StrData;
-                    // _webHelper is never assigned in this class, so the call throws
-                    // NullReferenceException. The catch below reports it as a service error.
                     System.IO.MemoryStream strReturn = this._webHelper.GetData(strUrl, 10, Encoding.UTF8.GetBytes(strData));
                     // GetData always returns a stream, even an empty one on failure, so this null
                     // test always passes and the result is Success.

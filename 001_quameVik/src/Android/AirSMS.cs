@@ -1,6 +1,5 @@
 using System;
 using System.Drawing;
-using quameVik.Utilities;
 using quameVik.CoreFoundation;
 using System.Web;
 namespace quameVik.Android

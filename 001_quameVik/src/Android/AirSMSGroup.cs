@@ -86,9 +86,9 @@ namespace quameVik.Android
 		public static AirSMSGroup ParseSMSGroup(JsonObject joGroup)
 		{
 			AirSMSGroup result = new AirSMSGroup();
-			result.GroupId = Convert.ToInt32(joGroup.Get("id"));
-			result.MessageCount = Convert.ToInt32(joGroup.Get("size"));
-			result.UnReadMessageCount = Convert.ToInt32(joGroup.Get("unreadCount"));
+			result.GroupId = Convert.ToInt32(joGroup.get("id"));
+			result.MessageCount = Convert.ToInt32(joGroup.get("size"));
+			result.UnReadMessageCount = Convert.ToInt32(joGroup.get("unreadCount"));
 			result.ContactName = joGroup.Get("address");
 			result.ContactPhoneNumber = joGroup.Get("phoneNumber");
 			result.Summary = joGroup.Get("body");
@@ -97,8 +97,8 @@ namespace quameVik.Android
 			// keys, "date" and "lastTimestamp".
 			result.LastSMSType = JsonObject.Convert<SMSType>(joGroup.Get("type"));
 
-			result.MaxDate = Convert.ToDateTime(joGroup.Get("date"));
-			result.MaxTimestamp = Convert.ToInt64(joGroup.Get("lastTimestamp"));
+			result.MaxDate = Convert.ToDateTime(joGroup.get("date"));
+			result.MaxTimestamp = Convert.ToInt64(joGroup.get("lastTimestamp"));
 			// hasPhoto must be the text "true" or "false" in any letter case; a missing value
 			// throws in bool.Parse.
 			result.ContactHasPhoto = Convert.ToBoolean(bool.Parse(joGroup.Get("hasPhoto")));

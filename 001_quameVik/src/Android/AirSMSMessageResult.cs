@@ -26,13 +26,13 @@ namespace quameVik.Android
 
 			JsonObject joResult = JsonObject.Parse(strJson);
 
-			result.GroupId = Convert.ToInt32(joResult.Get("id"));
-			result.Order = Convert.ToInt32(joResult.Get("order"));
-			result.Total = Convert.ToInt32(joResult.Get("size"));
-			result.Count = Convert.ToInt32(joResult.Get("count"));
-			result.MinTimestamp = Convert.ToInt64(joResult.Get("min"));
-			result.SelectTimestamp = Convert.ToInt64(joResult.Get("selectedTimestamp"));
-			result.SelectMessageId = Convert.ToInt32(joResult.Get("selectId"));
+			result.GroupId = Convert.ToInt32(joResult.get("id"));
+			result.Order = Convert.ToInt32(joResult.get("order"));
+			result.Total = Convert.ToInt32(joResult.get("size"));
+			result.Count = Convert.ToInt32(joResult.get("count"));
+			result.MinTimestamp = Convert.ToInt64(joResult.get("min"));
+			result.SelectTimestamp = Convert.ToInt64(joResult.get("selectedTimestamp"));
+			result.SelectMessageId = Convert.ToInt32(joResult.get("selectId"));
 
 			// When "smss" is absent or is not an array, ListSMSMessage stays null rather than
 			// empty.

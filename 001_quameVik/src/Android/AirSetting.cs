@@ -1302,7 +1302,7 @@ namespace quameVik.Android
             {
                 // The two cast app types use a different endpoint, with the cast parameters
                 // appended, from the desktop update check.
-                if (Folder.AppType == @"CastSender" || Folder.AppType == @"CastReceiver")
+                if (Folder.AppType == RunType.CastSender || Folder.AppType == RunType.CastReceiver)
                     return GetServerSetting(AppendCastParameter(GetWebServiceBaseUrl() + @"/connet_phone.yaws"), @"url_check_update");
                 else
                     return GetServerSetting(GetWebServiceBaseUrl() + @"/desktop_version_v2.yaws", @"url_check_update");
@@ -1339,7 +1339,7 @@ namespace quameVik.Android
             {
                 // The receiver app reads its own summary key; every other app type shares the
                 // default key.
-                if (Folder.AppType == @"CastReceiver")
+                if (Folder.AppType == RunType.CastReceiver)
                     return GetServerSetting(m_strUrlDataBack, @"url_cast_summary_channel");
                 else
                     return GetServerSetting(m_strUrlDataBack, @"url_cast_summary");
@@ -1463,7 +1463,7 @@ namespace quameVik.Android
         {
             get
             {
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                     return GetServerSetting(m_strUrlAccount, @"url_trial_apply_Cast");
                 else
                     return GetServerSetting(m_strUrlAccount, @"url_trial_apply");
@@ -1772,11 +1772,11 @@ namespace quameVik.Android
             {
                 // Sender and any unknown app type share the same key; only the receiver uses a
                 // separate one.
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                 {
                     return GetServerSetting(GetDownloadCastBaseUrl(), @"url_download_cast");
                 }
-                else if (Folder.AppType == @"CastReceiver")
+                else if (Folder.AppType == RunType.CastReceiver)
                 {
                     return GetServerSetting(GetDownloadCastBaseUrl(), @"url_download_cast_receiver");
                 }
@@ -1924,7 +1924,7 @@ namespace quameVik.Android
             {
                 // The cast sender uploads under remote_cast_upload. Every other app type uses
                 // remote_support_upload. The three S3 properties below follow the same rule.
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_cast_upload/", @"url_s3_mulpart_init");
                 else
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_support_upload/", @"url_s3_mulpart_init");
@@ -1935,7 +1935,7 @@ namespace quameVik.Android
         {
             get
             {
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_cast_upload/", @"url_s3_mulpart_complete");
                 else
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_support_upload/", @"url_s3_mulpart_complete");
@@ -1946,7 +1946,7 @@ namespace quameVik.Android
         {
             get
             {
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_cast_upload/", @"url_s3_upload_authorization");
                 else
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_support_upload/", @"url_s3_upload_authorization");
@@ -1957,7 +1957,7 @@ namespace quameVik.Android
         {
             get
             {
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_cast_upload/", @"url_s3_upload_abort");
                 else
                     return GetServerSetting(m_strUrlDownloadResource + @"/remote_support_upload/", @"url_s3_upload_abort");
@@ -2274,11 +2274,11 @@ namespace quameVik.Android
             {
                 // Maps the folder-level app type to the type string sent to the server. Anything
                 // that is not a cast sender or receiver is treated as the default app.
-                if (Folder.AppType == @"CastSender")
+                if (Folder.AppType == RunType.CastSender)
                 {
                     return "@android_m_cast";
                 }
-                else if (Folder.AppType == @"CastReceiver")
+                else if (Folder.AppType == RunType.CastReceiver)
                 {
                     return "@android_m_cast_receiver";
                 }

@@ -53,6 +53,9 @@ namespace quameVik.Android
         public Image AvatarInGray;
         public string IconCache;
         public string QuickPath;
+        /// <summary>The user code reads the picture and its file under these names.</summary>
+        public Image Image { get { return Avatar; } set { Avatar = value; } }
+        public string LocalImgPath { get { return LocalPath; } set { LocalPath = value; } }
     }
 
     public class AirStoreConfig
@@ -70,6 +73,12 @@ namespace quameVik.Android
         public string CreateTime;
         public string Name;
         public Image Icon;
+        /// <summary>The kind of storage offer, its background picture and where both are kept on this PC.</summary>
+        public string Kind;
+        public string BackImageUrl;
+        public string LocalImgPath;
+        public string LocalBackImgPath;
+        public int CurStatus;
     }
 
     public class AirPushConfig
@@ -111,6 +120,9 @@ namespace quameVik.Android
 
     public class AirCloudDownloadInfo
     {
+        /// <summary>Makes the download info out of a reply (Convert, ConvertRemoteSupport).</summary>
+        public delegate AirCloudDownloadInfo ConvertHandler(JsonObject dict);
+
         public string FileName;
         public string Url;
         public Int64 Size;
@@ -394,6 +406,7 @@ namespace quameVik.Android
         public Int32 SSLPort;
         public Int32 FilePort;
         public bool UseWiFi;
+        public AirNetType Type;
 
         public static AirNetOption Convert(JsonObject dict)
         {

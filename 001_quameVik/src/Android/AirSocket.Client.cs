@@ -28,6 +28,12 @@ namespace quameVik.Android
 
         public event EventHandler<SocketEventArgs> OnReceived;
 
+        /// <summary>The link's identity: the device id, or the address when the device is not known.</summary>
+        public AirClientInfo ClientInfo { get; private set; } = new AirClientInfo();
+
+        /// <summary>The phone app at the other end; null until the link is made for a device.</summary>
+        public AirPhoneInfo phone { get; set; }
+
         #region Events the program subscribes to
         public event Action<AirNotify> onNotify;
         public event EventHandler<AirEventArgs> onRemoveNotify;
@@ -42,6 +48,8 @@ namespace quameVik.Android
             mCurrentDevice = dev;
             mDeviceID = dev.DeviceID;
             uuid = dev.uuid;
+            ClientInfo.Identification = dev.DeviceID;
+            phone = new AirPhoneInfo { VersionCode = dev.Version };
         }
 
         /// <summary>A link to the service port strService at strIp.</summary>
@@ -49,6 +57,7 @@ namespace quameVik.Android
         {
             mHost = strIp;
             int.TryParse(strService, out mPort);
+            ClientInfo.Identification = strIp + ":" + strService;
         }
 
         /// <summary>
@@ -57,6 +66,7 @@ namespace quameVik.Android
         public AirSocket(string strDeviceID, int intPort) : this()
         {
             mDeviceID = strDeviceID;
+            ClientInfo.Identification = strDeviceID;
             AirDevice dev = Devices.FirstOrDefault(d => d.DeviceID == strDeviceID);
             if (dev != null)
             {
@@ -140,6 +150,12 @@ namespace quameVik.Android
                 client.Close();
         }
 
+        /// <summary>Reads what the device sent into buffer, like Socket.Receive; 0 when the link closed.</summary>
+        public int Recv(byte[] buffer, int offset, int size, int flags)
+        {
+            return mStream.Read(buffer, offset, size);
+        }
+
         public void SendBytes(byte[] arrBytes)
         {
             lock (this)
@@ -211,14 +227,4 @@ namespace quameVik.Android
         #endregion
     }
 
-    /// <summary>The answer of a device command.</summary>
-    public class AirCmdResult
-    {
-        public bool Upgrade;
-    }
-
-    /// <summary>The outcome of a file sent over a device socket.</summary>
-    public class AirSocketResult : ExecuteResult
-    {
-    }
 }

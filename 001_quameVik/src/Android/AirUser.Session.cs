@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using quameVik.CoreFoundation;
 
 namespace quameVik.Android
 {
@@ -19,9 +20,67 @@ namespace quameVik.Android
         public SoldeLiaLoginType LoginType = SoldeLiaLoginType.account;
         public JwtSet Jwt = new JwtSet();
 
+        private AirAvatarDownloader mAvatarDownloader;
+        /// <summary>Fetches and reads this user's avatar.</summary>
+        public AirAvatarDownloader UserAvatorDownloader
+        {
+            get { return mAvatarDownloader ?? (mAvatarDownloader = new AirAvatarDownloader(this)); }
+        }
+
         public int DeviceCount
         {
             get { return Devices.Count; }
+        }
+
+        /// <summary>
+        /// Whether the account has bought func. The purchase check stays with the server's
+        /// answer: nothing bought, nothing granted.
+        /// </summary>
+        public bool CheckFunctionCanUse(CastFunction func, AirDevice dev)
+        {
+            return (PerchasedFunction & func) == func;
+        }
+
+        private void GetDataFlowThread()
+        {
+            ThreadGetDataFlow(null);
+        }
+
+        private void GetStorageConfig()
+        {
+            AirInterface.GetStorage();
+        }
+
+        /// <summary>Takes the advertisement offers out of the server's reply.</summary>
+        private void bFnrAagCnY(JsonObject reply)
+        {
+            List<AirStoreConfig> configs = new List<AirStoreConfig>();
+            JsonObject result = reply != null && reply.ContainsKey(AirModelKey.RESULT) ? reply[AirModelKey.RESULT] as JsonObject : null;
+            JsonArray items = result != null && result.ContainsKey("Advertisement") ? result["Advertisement"] as JsonArray : null;
+            if (items != null)
+            {
+                foreach (object item in items)
+                {
+                    JsonObject dict = item as JsonObject;
+                    if (dict == null)
+                        continue;
+                    configs.Add(new AirStoreConfig
+                    {
+                        Name = JsonGetValue.GetJsonString(dict, "name"),
+                        URL = JsonGetValue.GetJsonString(dict, "url"),
+                        Kind = JsonGetValue.GetJsonString(dict, "kind"),
+                        BackImageUrl = JsonGetValue.GetJsonString(dict, "image"),
+                    });
+                }
+            }
+            AdvertisementConfigs = configs;
+            OnStorenfoRefresh?.Invoke();
+        }
+
+        /// <summary>Tells the listeners of UnreadCountChange that count messages of a kind are unread.</summary>
+        private void OnUnreadCountChage(int count, AirUnreadMsgType type, object sender)
+        {
+            HandleUnreadCountChange(sender, new AirUnreadMsgArgs { Count = count });
         }
 
         /// <summary>

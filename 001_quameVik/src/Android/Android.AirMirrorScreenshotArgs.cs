@@ -257,7 +257,7 @@ namespace quameVik.Android
             }
             catch (Exception ex)
             {
-                LogManager.GetCurrentClassLogger().Log(AirModelKey.Android, AirLogLevel.Error, ex.ToString());
+                AirLog.Log(AirModelKey.Android, AirLogLevel.Error, ex.ToString());
             }
         }
     }

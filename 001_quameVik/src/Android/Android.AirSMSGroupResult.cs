@@ -94,9 +94,9 @@ namespace quameVik.Android
                         foreach (JsonContainer jsonGroup in jsonListSMSGroup)
                         {
                             newSmsGroup = new AirSMSGroup();
-                            newSmsGroup.id = jsonGroup["thread_id"].AsInt64;
-                            newSmsGroup.title = jsonGroup["title"].AsString;
-                            newSmsGroup.recipient_ids = jsonGroup["recipients"].AsString;
+                            newSmsGroup.GroupId = jsonGroup["thread_id"].AsInt32;
+                            newSmsGroup.ContactName = jsonGroup["title"].AsString;
+                            newSmsGroup.ContactPhoneNumber = jsonGroup["recipients"].AsString;
                             result.ListSMSGroup.Add(newSmsGroup);
                         }
                     }

@@ -95,9 +95,9 @@ namespace quameVik.Android
                         {
                             var tmpItem = new AirSMSGroup
                             {
-                                id = item["thread_id"].AsInt64,
-                                title = item["title"].ToString(),
-                                recipient_ids = item["recipients"].ToString()
+                                GroupId = item["thread_id"].AsInt32,
+                                ContactName = item["title"].ToString(),
+                                ContactPhoneNumber = item["recipients"].ToString()
                             };
                             result.GroupSearchResult.Add(tmpItem);
                         }
@@ -120,7 +120,7 @@ namespace quameVik.Android
                                 {
                                     var tmpItem = new AirSMSGroup
                                     {
-                                        recipient_ids = item["num"].ToString()
+                                        ContactPhoneNumber = item["num"].ToString()
                                     };
                                     result.SMSSearchResult.Add(tmpItem);
                                 }

@@ -21,6 +21,8 @@ namespace quameVik.Android
         {
             public string FrontendApp { get; set; }
             public string SampleDirectory { get; set; }
+            /// <summary>The folder of the program's own files (device images ...).</summary>
+            public string IBMDir { get; set; } = quameVik.CoreFoundation.Folder.AppFolder;
         }
 
         public AndroidDevice()
@@ -101,6 +103,12 @@ namespace quameVik.Android
         /// <summary>Runs a shell command on the phone (adb -s serial shell) and returns what it printed; empty when adb cannot be run.</summary>
         public string Shell(string strCommand)
         {
+            return Shell(strCommand, -1);
+        }
+
+        /// <summary>As Shell(command), but stops the command after the given seconds (-1: no limit) and returns what it printed so far.</summary>
+        public string Shell(string strCommand, int intTimeoutSeconds)
+        {
             try
             {
                 ProcessStartInfo info = new ProcessStartInfo("adb", (string.IsNullOrEmpty(m_Serial) ? "" : "-s " + m_Serial + " ") + "shell " + strCommand);
@@ -110,9 +118,10 @@ namespace quameVik.Android
                 info.CreateNoWindow = true;
                 using (Process p = Process.Start(info))
                 {
-                    string strOutput = p.StandardOutput.ReadToEnd();
-                    p.WaitForExit();
-                    return strOutput;
+                    System.Threading.Tasks.Task<string> output = p.StandardOutput.ReadToEndAsync();
+                    if (!p.WaitForExit(intTimeoutSeconds < 0 ? -1 : intTimeoutSeconds * 1000))
+                        p.Kill();
+                    return output.Result;
                 }
             }
             catch (Exception)

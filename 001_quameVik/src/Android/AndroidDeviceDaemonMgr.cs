@@ -4,7 +4,7 @@ using quameVik;
 using quameVik.Android.Packages;
 using quameVik.Components;
 using quameVik.CoreFoundation;
-using quameVik.Components.tbPlugins;
+using static quameVik.Components.tbPlugins;
 
 
 namespace quameVik.Android
@@ -95,6 +95,15 @@ namespace quameVik.Android
 
         private static void OnDownloadItemCompleted(object sender, MultiThreadDownloadCompletedEventArgs e)
         {
+        }
+
+        /// <summary>
+        /// Plain stand-in for the obfuscator's string table: decodes nothing and returns an opaque
+        /// token built from the id ("S" + number).
+        /// </summary>
+        private static object GetResourceString(int id)
+        {
+            return "S" + id;
         }
 
         internal AndroidDevice Device

@@ -7,7 +7,6 @@ namespace quameVik.Android
 	using System.Collections.Generic;
 	using System.Threading;
 	using Microsoft.VisualBasic;
-	using CoreTag.PList;
 	using System.Collections.Specialized;
 	
 

@@ -12,6 +12,8 @@ namespace quameVik.Android
     /// </summary>
     public sealed class AndroidDeviceSummary
     {
+        private static readonly NLog.Logger Logger = NLog.LogManager.GetCurrentClassLogger();
+
         private string _model = "<UNKNOWN>";
         private string _osversion = "<UNKNOWN>";
         /// <summary>
@@ -533,7 +535,7 @@ namespace quameVik.Android
             summary = new AndroidDeviceSummary();
             summary.SerialNumber = device.SerialNumber;
             summary.model = device.Model;
-            summary.osversion = device.Version;
+            summary.osversion = device.OSVersion;
             {
                 summary.base_band = device.BasebandVersion;
                 summary.network = device.NetWorkType;

@@ -252,7 +252,13 @@ namespace quameVik.Android {
             }
         }
         private string _thumbName;
-        public string FullPath {
+        /// <summary>The path on the phone, Directory + Name, without the display mapping of FullPath.</summary>
+        public string Path {
+            get {
+                return this.Directory + this.Name;
+            }
+        }
+        public virtual string FullPath {
             get {
                 StringBuilder pathBuilder = new StringBuilder();
                 this.FillPathBuilder(pathBuilder, false);
@@ -265,6 +271,18 @@ namespace quameVik.Android {
                 this.FillPathBuilder(pathBuilder, true);
                 return pathBuilder.ToString();
             }
+        }
+        /// <summary>
+        /// A root entry may only be read; an entry owned by a read-write owner or group
+        /// (e.g. "sdcard_rw") may be written too.
+        /// </summary>
+        private static AirFilePermission ToPermission(bool isRoot, bool isDir, string owner, string group) {
+            if (isRoot) {
+                return AirFilePermission.ReadOnly;
+            }
+            return (owner ?? "").EndsWith("_rw") || (group ?? "").EndsWith("_rw") ? AirFilePermission.ReadWrite : AirFilePermission.ReadOnly;
+        }
+        protected AndroidFileEntry() {
         }
         public AndroidFileEntry Parent {
             get {
@@ -298,7 +316,7 @@ namespace quameVik.Android {
             this.Group = "sdcard_rw";
             this.Parent = null;
             this._isLink = IsLink;
-            this._permissions = new AirFilePermission(isroot, IsDirectory, this.Owner, this.Group);
+            this._permissions = ToPermission(isroot, IsDirectory, this.Owner, this.Group);
         }
         /// <summary>
         /// This overload always marks the entry as a plain file ("-" and Unknown), even for a
@@ -322,7 +340,7 @@ namespace quameVik.Android {
             this._group = "sdcard_rw";
             this._parent = null;
             this._isLink = IsLink;
-            this._permissions = new AirFilePermission(false, IsDirectory, this.Owner, this.Group);
+            this._permissions = ToPermission(false, IsDirectory, this.Owner, this.Group);
         }
         public AndroidFileEntry(string path, bool isDir) {
             if (isDir) {
@@ -365,7 +383,7 @@ namespace quameVik.Android {
             this.Group = "sdcard_rw";
             this._parent = null;
             this._isLink = IsLink;
-            this._permissions = new AirFilePermission(false, IsDirectory, this.Owner, this.Group);
+            this._permissions = ToPermission(false, IsDirectory, this.Owner, this.Group);
         }
         /// <summary>
         /// Splits off everything up to and including the last '/', after dropping trailing slashes,

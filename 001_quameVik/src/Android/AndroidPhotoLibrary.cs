@@ -17,7 +17,7 @@ namespace quameVik.Android
         {
             // Orders oldest first, and entries with equal dates compare as 0, so their relative
             // order is left to the sort used. A null x or y throws rather than sorting to an end.
-            return x.FileDate.CompareTo(y.FileDate);
+            return x.Date.CompareTo(y.Date);
         }
     }
 

@@ -36,7 +36,7 @@ namespace quameVik.Android
             foreach (var kvp in this.dicPingTimer)
             {
                 mSocket.SendPushPingToServer(kvp.Key);
-                Logger log = LogManager.GetCurrentClassLogger();
+                NLog.Logger log = LogManager.GetCurrentClassLogger();
                 log.Debug("ping 设备 {0}",kvp.Key.Name);
             }
         }

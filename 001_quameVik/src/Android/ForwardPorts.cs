@@ -24,6 +24,18 @@ namespace quameVik.Android
             LocalWebPort = localweb;
         }
 
+        // The ranges of local ports a device's links may use (PortManager.GetAvailablePort).
+        public int FileTransferStartPort { get; set; }
+        public int FileTransferEndPort { get; set; }
+        public int StreamMediaStartPort { get; set; }
+        public int StreamMediaEndPort { get; set; }
+        public int ScreenMirrorStartPort { get; set; }
+        public int ScreenMirrorEndPort { get; set; }
+        public int RandomHeartbeatStartPort { get; set; }
+        public int RandomHeartbeatEndPort { get; set; }
+        public int RandomReceiveHeartBeatStartPort { get; set; }
+        public int RandomReceiveHeartBeatEndPort { get; set; }
+
         internal static ForwardPorts Empty
         {
             get

@@ -41,6 +41,9 @@ namespace quameVik.Android
         /// </summary>
         public static bool IsTestMode { get => m_isTestMode; set => m_isTestMode = value; }
 
+        /// <summary>Whether the log panel shows; the same switch as ShowLog.</summary>
+        public static bool IsLogShow { get => ShowLog; set => ShowLog = value; }
+
         public static bool ShowLog { get => m_showLog; set { m_showLog = value; ThreadMgr.ShowLog = value; } }
 
         public static string UserID { get => m_userID; set => m_userID = value; }

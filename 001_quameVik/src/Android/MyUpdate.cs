@@ -74,7 +74,7 @@ namespace quameVik.Android
 
 		private static string AddParamBasicInfo(string url)
 		{
-			return WebHelper.AppendBasicUrlInfo(url);
+			return new WebHelperImpl(null).AppendBasicUrlInfo(url);
 		}
 
 		private static string AddParamForCheckUpdate(string url)

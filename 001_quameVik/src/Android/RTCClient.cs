@@ -10,17 +10,6 @@ using quameVik.CoreFoundation;
 
 namespace quameVik.Android
 {
-    /// <summary>The error codes of the live-broadcast server.</summary>
-    public enum EN_CLIENT_ERROR_CODE
-    {
-        SUCCESS = 0,
-        SYS_ERROR = 1,
-        ROOM_FULL = 2,
-        NO_PUBLISH = 3,
-        ROOM_FORBIDDEN = 4,
-        ROOM_SECRET = 5,
-    }
-
     /// <summary>
     /// One WebRTC peer over the native library that MyRTC loads: it creates the peer connection,
     /// hands on the remote SDP and ICE, keeps the local ones and the connection statistics the
@@ -157,6 +146,8 @@ namespace quameVik.Android
         public string CodecAudio { get; set; }
         public bool IsOpenLocalLocalVideo { get; set; }
         public bool IsOpenDataChannel { get; set; }
+        /// <summary>The outgoing bandwidth the connection has, in kbit/s.</summary>
+        public long DataBandwidth { get; set; }
         public DateTimeOffset ConnStartTime { get; set; }
         public bool AutoCreateStreamingKey { get; set; }
 
@@ -427,6 +418,12 @@ namespace quameVik.Android
             QualityType = qualityType;
             long screenID = ScreenID != 0 ? ScreenID : screenIndex;
             return MyRTC.SetOptions(PeerName, screenID, fps, width, height, mQuality, showMouse);
+        }
+
+        /// <summary>Sends the current options again; setResolution marks them as a size change.</summary>
+        public bool SetOptions(bool setResolution = false)
+        {
+            return SetOptions(mFps, mScreenWidth, mScreenHeight, ScreenIndex, (int)mQuality, ShowMouse, QualityType, setResolution ? RTCScreenState.SizeChange : RTCScreenState.None);
         }
 
         public virtual bool SetScreenIndex(int screenIndex, int screenWidth = 0, int screenHeight = 0, bool showMouse = true, RTCQualityType qualityType = RTCQualityType.Default, int fps = -1, RTCScreenState screenState = RTCScreenState.None)

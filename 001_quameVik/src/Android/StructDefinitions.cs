@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Text;
+using quameVik.CoreFoundation;
 
 namespace quameVik.Android
 {

@@ -8,6 +8,9 @@ namespace quameVik.Android
         SurnameName, 
         NameSurname,
         Auto,
-        None
+        None,
+        FirstNameMiddleSurname = NameSurname,
+        SurnameFirstNameMiddle = SurnameName,
+        DisplayName = None + 1
     }
 }

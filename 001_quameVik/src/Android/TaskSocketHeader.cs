@@ -86,7 +86,7 @@ namespace quameVik.Android
                 FileList = json["FileList"].AsArray,
                 NetInfo = new AirNetOption()
                 {
-                    Ip = json["NetInfo"]["Ip"].AsString,
+                    IPAddress = json["NetInfo"]["Ip"].AsString,
                     Port = json["NetInfo"]["Port"].AsInt,
                     Type = (AirNetType)Enum.Parse(typeof(AirNetType), json["NetInfo"]["Type"].AsString)
                 },

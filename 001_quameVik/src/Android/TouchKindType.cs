@@ -20,6 +20,7 @@ namespace quameVik.Android
         /// <summary>
         ///  手指松开
         /// </summary>
-        Release
+        Release,
+        AirPointerDown
     }
 }

@@ -29,6 +29,8 @@ namespace quameVik.Android
         /// <summary>
         /// 手指按下压力
         /// </summary>
-        TouchPressure
+        TouchPressure,
+        // Commands of one touch packet (Touch.ToArByte).
+        Key, KeyDis, Down, Move, Up, Ask, Backlight
     }
 }

@@ -7,13 +7,12 @@ using System.Runtime.InteropServices.ComTypes;
 using System.Threading.Tasks;
 using quameVik.CoreFoundation;
 using Microsoft.Win32;
-using Properties;
 
 namespace quameVik.Android
 {
 	public class UsbDevice : IUSB
 	{
-		private UsbDevice()
+		internal UsbDevice()
 		{
 		}
 
@@ -25,7 +24,7 @@ namespace quameVik.Android
 			{
 				Process.Start(new ProcessStartInfo
 				{
-					FileName = Path.Combine(Directories.userFolder, pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450328)),
+					FileName = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450328)),
 					Verb = pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(450358),
 					WindowStyle = ProcessWindowStyle.Hidden
 				});
@@ -93,6 +92,19 @@ namespace quameVik.Android
 		private List<string> idList;
 
 		public string DisplayName { get; internal set; }
+
+		public string DeviceID { get { return deviceId; } set { deviceId = value; } }
+
+		public string DeviceName { get { return deviceName; } set { deviceName = value; } }
+
+		public DeviceType DeviceType { get { return deviceType; } set { deviceType = value; } }
+
+		public string HardwareId { get { return hardwareId; } set { hardwareId = value; } }
+
+		/// <summary>The device instance id, which tells apart two devices of the same hardware id.</summary>
+		public string UniqueId { get { return deviceId; } }
+
+		public bool IsConnected { get { return isConnectedUsb; } set { isConnectedUsb = value; } }
 
 		public static UsbDevice Instance
 		{

@@ -1,3 +1,5 @@
+using System;
+using System.Collections.Generic;
 using System.Threading.Tasks;
 using Microsoft.Win32;
 
@@ -26,6 +28,36 @@ namespace quameVik.Android
 			{
 				return this.id;
 			}
+		}
+
+		/// <summary>The device instance ids of this bus, as Windows lists them under Enum\Id.</summary>
+		public List<string> InstanceIds { get; private set; }
+
+		private void Refresh()
+		{
+			List<string> ids = new List<string>();
+			try
+			{
+				using (RegistryKey bus = Registry.LocalMachine.OpenSubKey(@"SYSTEM\CurrentControlSet\Enum\" + this.id))
+				{
+					if (bus != null)
+					{
+						foreach (string device in bus.GetSubKeyNames())
+						{
+							using (RegistryKey instances = bus.OpenSubKey(device))
+							{
+								if (instances != null)
+									foreach (string instance in instances.GetSubKeyNames())
+										ids.Add(this.id + "\\" + device + "\\" + instance);
+							}
+						}
+					}
+				}
+			}
+			catch (Exception)
+			{
+			}
+			this.InstanceIds = ids;
 		}
 
 		internal static void ReloadInBackground()

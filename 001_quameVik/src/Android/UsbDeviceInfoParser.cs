@@ -24,6 +24,30 @@ namespace quameVik.Android
 			return pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.kirOIvZcbP9(value, pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(397663), pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(397618));
 		}
 
+		/// <summary>
+		/// The name Windows gives the device whose id holds the cleaned id (WMI Win32_PnPEntity);
+		/// the cleaned id itself when none is found or WMI is not there.
+		/// </summary>
+		private string ResolveName(string code, string id)
+		{
+			try
+			{
+				using (ManagementObjectSearcher searcher = new ManagementObjectSearcher("SELECT Name, DeviceID FROM Win32_PnPEntity"))
+				{
+					foreach (ManagementBaseObject entity in searcher.Get())
+					{
+						string deviceId = entity["DeviceID"] as string;
+						if (deviceId != null && deviceId.IndexOf(id, StringComparison.OrdinalIgnoreCase) >= 0 && entity["Name"] is string)
+							return (string)entity["Name"];
+					}
+				}
+			}
+			catch (Exception)
+			{
+			}
+			return id;
+		}
+
 		internal bool ParseHardwareId(string hardwareId)
 		{
 			string code = pfHZ494iXyyIhhZmSlP.OsZlqL4LDVeLSrXGU6R.TF6OIHeboFd(398027);

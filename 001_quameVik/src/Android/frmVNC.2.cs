@@ -98,14 +98,14 @@ namespace quameVik.Android
 						if (this._Client == null)
 						{
 							this._Client = MyRTC.GetClient(MqttDeviceType.Cast_Win, (MqttFeatureType)device.AirMirror.MirrorRootMod, RTCMode.ScreenViewer, device.device_id, this._AirSocket.DeviceID);
-							this._Client.StateChanged += this.RTC_StateChanged;
-							this._Client.VideoCallback += this.RTC_VideoCallback;
-							this._Client.ErrorCallback += this.RTC_ErrorCallback;
-							this._Client.SignalCallback += this.RTC_SignalCallback;
-							this._Client.DataCallback += this.RTC_DataCallback;
-							this._Client.PrintLog += this.RTC_PrintLog;
+							this._Client.StateChanged += this.OnClientState;
+							this._Client.VideoCallback += this.OnClientVideoData;
+							this._Client.ErrorCallback += this.OnClientError;
+							this._Client.SignalCallback += this.OnClientSignal;
+							this._Client.DataCallback += this.OnClientData;
+							this._Client.PrintLog += this.OnLog;
 						}
-						this._Device.Client = this._Client;
+						this._Device.WebRTC = this._Client;
 					}
 					else
 					{

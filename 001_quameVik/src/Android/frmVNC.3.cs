@@ -101,7 +101,7 @@ namespace quameVik.Android
                     this._Client.PrintLog += OnLog;
                 }
 
-                this._Device.Client = this._Client;
+                this._Device.WebRTC = this._Client;
                 this._Client.DeviceType = MqttDeviceType.Cast_Win;
                 this._Client.FeatureType = MqttFeatureType.VirtualDisplay;
                 this._Client.DeviceKey = RTCStatistics.GetKey(_device, "");
@@ -124,7 +124,7 @@ namespace quameVik.Android
                     // A refused manual authorisation is reported separately from any other LinkVnc
                     // failure. That decision rests only on HasRejectManualAuth being InUsed.
                     AirErrorCode ret = this._Device.HasRejectManualAuth == AirManualAuthState.InUsed ? AirErrorCode.VNC_MANUAL_AUTH_CHECK_REFUSED : AirErrorCode.VNC_CONFIRM_CHECK_LOGIN_ERROR;
-                    this.UpdateState(ret);
+                    this.AirServerException(ret);
                     return;
                 }
 
@@ -139,7 +139,7 @@ namespace quameVik.Android
 
                 // The history entry uses the device name, or the model when the name is null or
                 // empty.
-                AirSetting.AddPCCastShareCode(new AirRemoteSupportHistory(FormatShareCode(sharecode), title, ""));
+                AirSetting.AddPCCastShareCode(new AirRemoteSupportHistory(GetShareCodeString(sharecode), title, ""));
 
 
                 if (this._Device.AirMirror.HasSupportAddon)
@@ -497,7 +497,7 @@ namespace quameVik.Android
                 urlParam.Add("system_version", OSHelper.OSVersion.ToString());
                 urlParam.Add("soft_version", Common.GetSoftVersionInt());
                 urlParam.Add("device_ip", Common.GetIPAddress());
-                urlParam.Add("file_server_port", AirFileServer.FileServerPort);
+                urlParam.Add("file_server_port", AirSetting.GetServerSetting("30001", "file_server_port"));
                 urlParam.Add("support_private_chat_helper", 0);
                 urlParam.Add("support_ar", ClassExtend.ToIntString(this._Device.SupportAR == ARSupportState.Support));
 
@@ -552,10 +552,10 @@ namespace quameVik.Android
 
                 if (this._AirSocket != null)
                 {
-                    this._AirSocket.CallBack -= OnControllerCallback;
+                    this._AirSocket.CallBack -= AirDevice_Pair_AirDeviceLogEvent;
                 }
 
-                this.RemoveVNC(this._Device, this._ShareCode);
+                RemoveVNC(this._Device, this._ShareCode);
                 this.StopRTC(true);
 
                 // The clipboard listener is removed last, after the RTC session has been stopped.

@@ -455,7 +455,7 @@ namespace quameVik.Android
                 return;
             }
 
-            PrintLog("", Color.Black, true);
+            LogQueue("", Color.Black, true);
 
 
             debugBox.Clear();

@@ -586,7 +586,7 @@ namespace quameVik.Android
             {
                 // Handlers are added in Load. A window that is shown more than once is not
                 // subscribed again, because Load runs only once per window.
-                _AirSocket.CallBack += this.OnAirSocketCallback;
+                _AirSocket.CallBack += this.AirDevice_Pair_AirDeviceLogEvent;
             }
             MyLog.LogCallback += this.OnLogCallback;
             this.picScreen.PaintCompleted += OnPictureBoxPaintCompleted;
@@ -841,7 +841,7 @@ namespace quameVik.Android
             // 这个功能是监控鼠标的位置，以便响应手机的缩屏放大
             //
             // 先判断是否在屏幕 (区域内 ---- 进出的事件)
-            bool bInsideBox = this.MyVirtualDesktop.DisplayRect.Contains(e.Location);
+            bool bInsideBox = MyVirtualDesktop.DisplayRect.Contains(e.Location);
             // Leave early only while the pointer stays outside the screen area. A move that
             // crosses the edge in either direction passes once, so the edge change is recorded.
             // Every move inside the area passes.
@@ -857,8 +857,8 @@ namespace quameVik.Android
             // the one move that leaves the area, the result can be negative or larger than the
             // rectangle.
             Point location = new Point(
-                e.Location.X - this.MyVirtualDesktop.DisplayRect.X,
-                e.Location.Y - this.MyVirtualDesktop.DisplayRect.Y);
+                e.Location.X - MyVirtualDesktop.DisplayRect.X,
+                e.Location.Y - MyVirtualDesktop.DisplayRect.Y);
 
             DateTime dt = DateTime.Now;
             TimeSpan vv = dt.Subtract(_PrevTime);

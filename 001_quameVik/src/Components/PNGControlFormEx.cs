@@ -1,4 +1,5 @@
 using System;
+using System.Drawing;
 using System.Windows.Forms;
 using quameVik.Android;
 
@@ -100,6 +101,168 @@ namespace quameVik.Components
                     region.Dispose();
                 }
             }
+        }
+
+        private ToolTip mToolTip;
+        private Point mDragStart;
+        private Point mDragFormStart;
+        private bool mDragging;
+
+        /// <summary>鼠标在窗体上按下、松开</summary>
+        public event MouseEventHandler BaseFormMouseDown;
+        public event MouseEventHandler BaseFormMouseUp;
+        /// <summary>窗体被要求关闭（CloseForm）时触发</summary>
+        public event EventHandler OnClose;
+
+        public System.Drawing.Color ShadowColor { get; set; }
+        public int ColorLevel { get; set; }
+        public bool Fullable { get; set; }
+
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            base.OnMouseDown(e);
+            if (BaseFormMouseDown != null)
+                BaseFormMouseDown(this, e);
+        }
+
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            base.OnMouseUp(e);
+            if (BaseFormMouseUp != null)
+                BaseFormMouseUp(this, e);
+        }
+
+        /// <summary>设置窗体的起始位置；已显示时立即按该位置摆放</summary>
+        public void SetStartPosition(FormStartPosition position)
+        {
+            this.StartPosition = position;
+            if (this.Visible && position == FormStartPosition.CenterScreen)
+                SetCenterLocation();
+        }
+
+        /// <summary>放到当前屏幕工作区的中央</summary>
+        public void SetCenterLocation()
+        {
+            Rectangle area = Screen.FromControl(this).WorkingArea;
+            this.Location = new Point(area.X + (area.Width - this.Width) / 2, area.Y + (area.Height - this.Height) / 2);
+        }
+
+        /// <summary>显示或隐藏背景图窗口</summary>
+        public void ShowBack(bool show)
+        {
+            this.mHidden = !show;
+            SetPngFormSize();
+        }
+
+        public void SetBackgroundImage(Image image)
+        {
+            this.BackgroundImage = image;
+            SetPngFormBg();
+            this.Invalidate();
+        }
+
+        public void SetCaption(string caption)
+        {
+            this.Text = caption;
+        }
+
+        public void SetToolTip(Control control, string text)
+        {
+            if (mToolTip == null)
+                mToolTip = new ToolTip();
+            mToolTip.SetToolTip(control, text);
+        }
+
+        /// <summary>在该控件上按住左键拖动即可移动窗体</summary>
+        public void SetDragControl(Control control)
+        {
+            control.MouseDown += DragControl_MouseDown;
+            control.MouseMove += DragControl_MouseMove;
+            control.MouseUp += DragControl_MouseUp;
+        }
+
+        private void DragControl_MouseDown(object sender, MouseEventArgs e)
+        {
+            if (e.Button == MouseButtons.Left && this.CanbeMove && this.WindowState == FormWindowState.Normal)
+            {
+                mDragging = true;
+                mDragStart = Control.MousePosition;
+                mDragFormStart = this.Location;
+            }
+        }
+
+        private void DragControl_MouseMove(object sender, MouseEventArgs e)
+        {
+            if (mDragging)
+            {
+                Point now = Control.MousePosition;
+                this.Location = new Point(mDragFormStart.X + now.X - mDragStart.X, mDragFormStart.Y + now.Y - mDragStart.Y);
+            }
+        }
+
+        private void DragControl_MouseUp(object sender, MouseEventArgs e)
+        {
+            mDragging = false;
+        }
+
+        /// <summary>在窗体的界面线程上执行</summary>
+        public void DoInUIThread(Action action)
+        {
+            if (this.InvokeRequired)
+                this.Invoke(action);
+            else
+                action();
+        }
+
+        /// <summary>承载本窗体的窗体（嵌入时为所在窗体，否则为所有者）</summary>
+        public Form GetControlParent()
+        {
+            return this.Parent != null ? this.Parent.FindForm() : this.Owner;
+        }
+
+        public void EnableDoubleBuffer(bool enable)
+        {
+            this.DoubleBuffered = enable;
+        }
+
+        public void RestoreOrMaximize()
+        {
+            this.WindowState = this.WindowState == FormWindowState.Maximized ? FormWindowState.Normal : FormWindowState.Maximized;
+        }
+
+        /// <summary>
+        /// 要求关闭窗体：有 OnClose 的处理者时交给它，否则直接关闭。
+        /// </summary>
+        public void CloseForm()
+        {
+            if (OnClose != null)
+                OnClose(this, EventArgs.Empty);
+            else
+                this.Close();
+        }
+
+        public void MinimizeForm()
+        {
+            this.WindowState = FormWindowState.Minimized;
+        }
+
+        /// <summary>禁止用鼠标改变大小</summary>
+        public void ManualLimit()
+        {
+            this.CanResize = false;
+        }
+
+        /// <summary>重新允许用鼠标改变大小</summary>
+        public void ManualResume()
+        {
+            this.CanResize = true;
+        }
+
+        /// <summary>回到最近一次用鼠标改变大小之前的大小</summary>
+        public void ManualRestore()
+        {
+            if (!this.mPrevSize.IsEmpty)
+                this.Size = this.mPrevSize;
         }
 
         protected override void OnResize(EventArgs e)

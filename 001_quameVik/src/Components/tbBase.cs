@@ -100,10 +100,10 @@ namespace quameVik.Components
                 mLocalPt = Control.MousePosition;
                 mOriginalRegion = this.Bounds;
                 mPrevSize = this.Size;
-                mLocation = m_CanResize && this.WindowState == FormWindowState.Normal ? GetMouseLocation(e.Location) : MouseLoaction.None;
+                mLocation = this.CanResize && this.WindowState == FormWindowState.Normal ? GetMouseLocation(e.Location) : MouseLoaction.None;
                 if (mLocation != MouseLoaction.None)
                     mAction = MouseAction.FormResize;
-                else if (m_CanBeMove && this.WindowState == FormWindowState.Normal)
+                else if (this.CanbeMove && this.WindowState == FormWindowState.Normal)
                     mAction = MouseAction.FormMove;
                 else
                     mAction = MouseAction.FormFocus;
@@ -145,7 +145,7 @@ namespace quameVik.Components
                     RaiseManualResize();
                 }
             }
-            else if (m_CanResize && this.FormBorderStyle == FormBorderStyle.None && this.WindowState == FormWindowState.Normal)
+            else if (this.CanResize && this.FormBorderStyle == FormBorderStyle.None && this.WindowState == FormWindowState.Normal)
             {
                 this.Cursor = GetCursor(GetMouseLocation(e.Location));
             }

@@ -183,6 +183,79 @@ namespace quameVik.Components
 			set;
 		}
 
+		/// <summary>背景图（即 BackgroundImage）</summary>
+		public System.Drawing.Image BackImage
+		{
+			get { return this.BackgroundImage; }
+			set { this.BackgroundImage = value; }
+		}
+
+		/// <summary>背景图的布局（即 BackgroundImageLayout）</summary>
+		public System.Windows.Forms.ImageLayout BackImageLayout
+		{
+			get { return this.BackgroundImageLayout; }
+			set { this.BackgroundImageLayout = value; }
+		}
+
+		/// <summary>标题字体（即 tbTitleFont）</summary>
+		public Font TitleFont
+		{
+			get { return this.tbTitleFont; }
+			set { this.tbTitleFont = value; }
+		}
+
+		/// <summary>是否显示窗体的控制按钮（即 ControlBox）</summary>
+		public bool ShowControlBox
+		{
+			get { return this.ControlBox; }
+			set { this.ControlBox = value; }
+		}
+
+		public bool ShowMenuBar { get; set; }
+		public Theme Theme { get; set; }
+		public bool ShowBorder { get; set; }
+
+		/// <summary>系统为 Windows 7（6.1）</summary>
+		public bool Is7
+		{
+			get { return IsWindowsVersion(6, 1, 1); }
+		}
+
+		/// <summary>系统为 Windows 8 或 8.1（6.2 或 6.3）</summary>
+		public bool Is8
+		{
+			get { return IsWindowsVersion(6, 2, 3); }
+		}
+
+		/// <summary>系统为 Windows 7 到 8.1（6.1 到 6.3）</summary>
+		public bool Is7to8
+		{
+			get { return IsWindowsVersion(6, 1, 3); }
+		}
+
+		private static bool IsWindowsVersion(int major, int minorFrom, int minorTo)
+		{
+			OperatingSystem os = Environment.OSVersion;
+			return os.Platform == PlatformID.Win32NT && os.Version.Major == major
+				&& os.Version.Minor >= minorFrom && os.Version.Minor <= minorTo;
+		}
+
+		/// <summary>
+		/// Runs the action on the form's UI thread: directly when already there, else through
+		/// Invoke.
+		/// </summary>
+		public void InUIThread(Action action)
+		{
+			if (this.InvokeRequired)
+			{
+				this.Invoke(action);
+			}
+			else
+			{
+				action();
+			}
+		}
+
 		/// <summary>
 		/// The form's background as a bitmap of the form's size: tbGuiBackground (or else
 		/// BackgroundImage) stretched over the whole form. Null when neither is set or the form

@@ -89,6 +89,26 @@ namespace quameVik.Components
         }
 
         public Image NormalImage { get; set; }
+
+        /// <summary>正常、悬停、按下时的图标（即 NormalImage、HoverImage、DownImage）</summary>
+        public Image Image_Normal
+        {
+            get { return NormalImage; }
+            set { NormalImage = value; Invalidate(); }
+        }
+
+        public Image Image_Over
+        {
+            get { return HoverImage; }
+            set { HoverImage = value; Invalidate(); }
+        }
+
+        public Image Image_Down
+        {
+            get { return DownImage; }
+            set { DownImage = value; Invalidate(); }
+        }
+
         public Image HoverImage { get; set; }
         public Image DownImage { get; set; }
         public Image MaxImage { get; set; }

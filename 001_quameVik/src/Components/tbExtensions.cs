@@ -71,6 +71,14 @@ namespace quameVik.Components
         }
 
         /// <summary>
+        /// 鼠标左键当前的状态：按着为 Down，否则为 Up。
+        /// </summary>
+        public static MouseStates GetMouseState(this MouseStates state)
+        {
+            return (Control.MouseButtons & MouseButtons.Left) == MouseButtons.Left ? MouseStates.Down : MouseStates.Up;
+        }
+
+        /// <summary>
         /// 去掉颜色的名称（系统色、已知色），只保留 ARGB 值。
         /// </summary>
         public static Color ToStdColor(this Color color)

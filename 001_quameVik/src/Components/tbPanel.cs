@@ -38,7 +38,27 @@ namespace quameVik.Components
             public bool All { get; set; }
         }
 
+        /// <summary>
+        /// 面板背景的设置入口。
+        /// </summary>
+        public class BackgroundStyleInfo
+        {
+            private readonly tbPanel mOwner;
+
+            internal BackgroundStyleInfo(tbPanel owner)
+            {
+                mOwner = owner;
+            }
+
+            /// <summary>用资源图片作面板的背景图</summary>
+            public void SetResourceImage(Image image)
+            {
+                mOwner.BackgroundImage = image;
+            }
+        }
+
         private MouseStates mMouseState = MouseStates.Normal;
+        private BackgroundStyleInfo mBackgroundStyle;
         private readonly BorderInfo mBorder;
         private float mBorderWidth = 1;
         private int mBorderSize;
@@ -84,6 +104,17 @@ namespace quameVik.Components
         }
 
         public BorderInfo Border { get { return mBorder; } }
+
+        public BackgroundStyleInfo BackgroundStyle
+        {
+            get { return mBackgroundStyle ?? (mBackgroundStyle = new BackgroundStyleInfo(this)); }
+        }
+
+        /// <summary>面板承载的（第一个）子控件；没有时为 null</summary>
+        public Control Child
+        {
+            get { return this.Controls.Count > 0 ? this.Controls[0] : null; }
+        }
         public bool EnableBorder { get; set; }
         public bool SDrawBorder { get; set; }
         public bool SDrawRound { get; set; }

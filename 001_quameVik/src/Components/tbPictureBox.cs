@@ -16,6 +16,13 @@ namespace quameVik.Components
 
         public Color DrawBackColor { get; set; }
         public Image NormalImage { get; set; }
+
+        /// <summary>正常状态的图（即 NormalImage）</summary>
+        public Image ImageNormal
+        {
+            get { return NormalImage; }
+            set { NormalImage = value; Invalidate(); }
+        }
         public Image MaxImage { get; set; }
         public ImageState ImageStyle { get; set; }
         public bool CanPlayGif { get; set; }

@@ -48,6 +48,39 @@ namespace quameVik.Components
            // waiting-mode repaint rate.
            barBlock.Interval = 50;
            barBlock.Elapsed += this.EventhandlerXXXXtimerbarBlockTimer;
+           // The defaults named by the DefaultValue attributes below.
+           this._ProgressColor = Color.FromArgb(0, 211, 40);
+           this._HighlightColor = Color.White;
+           this._BackgroundColor = Color.FromArgb(201, 201, 201);
+           this._AutoProgressText = true;
+           this._AutoProgressCenter = true;
+           this._StateTextLocation = ContentAlignment.MiddleCenter;
+        }
+
+        /// <summary>
+        /// The share of the range that is done, 0 to 1.
+        /// </summary>
+        private float Fraction
+        {
+            get
+            {
+                long range = _Maximum - _Minimum;
+                return range <= 0 ? 0f : (float)(_Value - _Minimum) / range;
+            }
+        }
+
+        private Rectangle BarBounds
+        {
+            get { return new Rectangle(0, 0, Math.Max(1, this.Width - 1), Math.Max(1, this.Height - 1)); }
+        }
+
+        private Rectangle ProgressBounds
+        {
+            get
+            {
+                Rectangle r = BarBounds;
+                return new Rectangle(r.X, r.Y, (int)(r.Width * Fraction), r.Height);
+            }
         }
 
         [
@@ -341,60 +374,209 @@ namespace quameVik.Components
             }
         }
 
+        /// <summary>
+        /// Rounded background from BackgroundColor (lighter at the top) with a darker border.
+        /// </summary>
         private void DrawBackgroundAero(Graphics g)
         {
+            Rectangle r = BarBounds;
+            using (GraphicsPath path = RoundRect(r, 3, 3, 3, 3))
+            using (LinearGradientBrush brush = new LinearGradientBrush(r, ControlPaint.Light(_BackgroundColor), _BackgroundColor, LinearGradientMode.Vertical))
+            using (Pen pen = new Pen(ControlPaint.Dark(_BackgroundColor)))
+            {
+                g.FillPath(brush, path);
+                g.DrawPath(pen, path);
+            }
         }
 
+        /// <summary>
+        /// Flat BackgroundColor with a darker one-pixel border.
+        /// </summary>
         private void DrawBackgroundClassic(Graphics g)
         {
+            DrawBackgroundClassicNoStyle(g);
+            using (Pen pen = new Pen(ControlPaint.Dark(_BackgroundColor)))
+            {
+                g.DrawRectangle(pen, BarBounds);
+            }
         }
 
         private void DrawBackgroundClassicNoStyle(Graphics g)
         {
+            using (SolidBrush brush = new SolidBrush(_BackgroundColor))
+            {
+                g.FillRectangle(brush, this.ClientRectangle);
+            }
         }
 
+        /// <summary>
+        /// Aero background with a light glass band over its upper half.
+        /// </summary>
         private void DrawBackgroundGlass(Graphics g)
         {
+            DrawBackgroundAero(g);
+            Rectangle r = BarBounds;
+            Rectangle top = new Rectangle(r.X + 1, r.Y + 1, Math.Max(1, r.Width - 2), Math.Max(1, r.Height / 2));
+            using (SolidBrush brush = new SolidBrush(Color.FromArgb(60, _HighlightColor)))
+            {
+                g.FillRectangle(brush, top);
+            }
         }
 
+        /// <summary>
+        /// Done part as a rounded ProgressColor gradient.
+        /// </summary>
         private void DrawProgressBarAero(Graphics g)
         {
+            Rectangle r = ProgressBounds;
+            if (r.Width < 1)
+            {
+                return;
+            }
+            using (GraphicsPath path = RoundRect(r, 3, 3, 3, 3))
+            using (LinearGradientBrush brush = new LinearGradientBrush(BarBounds, ControlPaint.Light(_ProgressColor), _ProgressColor, LinearGradientMode.Vertical))
+            {
+                g.FillPath(brush, path);
+            }
         }
 
+        /// <summary>
+        /// Done part as a flat ProgressColor block inside the border.
+        /// </summary>
         private void DrawProgressBarClassic(Graphics g)
         {
+            Rectangle r = ProgressBounds;
+            if (r.Width < 2)
+            {
+                return;
+            }
+            using (SolidBrush brush = new SolidBrush(_ProgressColor))
+            {
+                g.FillRectangle(brush, new Rectangle(r.X + 1, r.Y + 1, r.Width - 1, Math.Max(1, r.Height - 1)));
+            }
         }
 
         private void DrawProgressBarGlass(Graphics g)
         {
+            DrawProgressBarAero(g);
+            DrawProgressBarWithGlow(g);
         }
 
+        /// <summary>
+        /// HighlightColor glow over the upper half of the done part.
+        /// </summary>
         private void DrawProgressBarWithGlow(Graphics g)
         {
+            Rectangle r = ProgressBounds;
+            if (r.Width < 2 || r.Height < 2)
+            {
+                return;
+            }
+            Rectangle glow = new Rectangle(r.X + 1, r.Y + 1, r.Width - 1, r.Height / 2);
+            using (LinearGradientBrush brush = new LinearGradientBrush(glow, Color.FromArgb(150, _HighlightColor), Color.FromArgb(20, _HighlightColor), LinearGradientMode.Vertical))
+            {
+                g.FillRectangle(brush, glow);
+            }
         }
 
+        /// <summary>
+        /// The glow plus the text: StateText, else the percentage when AutoProgressText. With
+        /// AutoProgressCenter the text is centred in the done part, otherwise aligned by
+        /// StateTextTextAlign in the whole bar.
+        /// </summary>
         private void DrawProgressBarWithGlowAndWaitText(Graphics g)
         {
+            DrawProgressBarWithGlow(g);
+            string text = _StateText;
+            if (string.IsNullOrEmpty(text) && _AutoProgressText)
+            {
+                text = ((int)Math.Round(Fraction * 100)) + "%";
+            }
+            if (string.IsNullOrEmpty(text))
+            {
+                return;
+            }
+            Rectangle area = BarBounds;
+            ContentAlignment align = _StateTextLocation;
+            if (_AutoProgressCenter && ProgressBounds.Width > TextRenderer.MeasureText(text, this.Font).Width)
+            {
+                area = ProgressBounds;
+                align = ContentAlignment.MiddleCenter;
+            }
+            TextRenderer.DrawText(g, text, this.Font, area, this.ForeColor, GuiHelper.CreateTextFormatFlags(align, true));
         }
 
+        /// <summary>
+        /// While waiting: the wait image (or a light block a fifth of the bar wide) moves along
+        /// the bar, one step per repaint of the timer.
+        /// </summary>
         private void DrawProgressBarWithGlowAndWaitTextAndCoolImage(
           Graphics g,
           RectangleF rect)
         {
+            if (!_tbIsWaiting)
+            {
+                return;
+            }
+            float blockWidth = _WaitImage != null ? _WaitImage.Width : rect.Width / 5;
+            float travel = rect.Width + blockWidth;
+            float x = rect.X - blockWidth + (travel * ((Environment.TickCount / 50) % 60) / 60f);
+            RectangleF block = new RectangleF(x, rect.Y, blockWidth, rect.Height);
+            g.SetClip(rect);
+            if (_WaitImage != null)
+            {
+                g.DrawImage(_WaitImage, block);
+            }
+            else
+            {
+                using (SolidBrush brush = new SolidBrush(Color.FromArgb(120, _HighlightColor)))
+                {
+                    g.FillRectangle(brush, block);
+                }
+            }
+            g.ResetClip();
         }
 
+        /// <summary>
+        /// Rounded rectangle with the corner radii top-left x, top-right y, bottom-right x2 and
+        /// bottom-left y2; a radius of 0 keeps that corner square.
+        /// </summary>
         private GraphicsPath RoundRect(RectangleF r, float x, float y, float x2, float y2)
         {
-            return new GraphicsPath();
+            GraphicsPath path = new GraphicsPath();
+            if (x > 0) path.AddArc(r.X, r.Y, x * 2, x * 2, 180, 90); else path.AddLine(r.X, r.Y, r.X, r.Y);
+            if (y > 0) path.AddArc(r.Right - y * 2, r.Y, y * 2, y * 2, 270, 90); else path.AddLine(r.Right, r.Y, r.Right, r.Y);
+            if (x2 > 0) path.AddArc(r.Right - x2 * 2, r.Bottom - x2 * 2, x2 * 2, x2 * 2, 0, 90); else path.AddLine(r.Right, r.Bottom, r.Right, r.Bottom);
+            if (y2 > 0) path.AddArc(r.X, r.Bottom - y2 * 2, y2 * 2, y2 * 2, 90, 90); else path.AddLine(r.X, r.Bottom, r.X, r.Bottom);
+            path.CloseFigure();
+            return path;
         }
 
+        /// <summary>
+        /// True when the application does not draw with visual styles (classic look).
+        /// </summary>
         private bool NoVisualStyles()
         {
-
-          return true;
+            return !Application.RenderWithVisualStyles;
         }
+
         protected override void OnPaint(PaintEventArgs e)
         {
+            Graphics g = e.Graphics;
+            g.SmoothingMode = SmoothingMode.AntiAlias;
+            if (NoVisualStyles())
+            {
+                DrawBackgroundClassic(g);
+                DrawProgressBarClassic(g);
+            }
+            else
+            {
+                DrawBackgroundGlass(g);
+                DrawProgressBarAero(g);
+            }
+            DrawProgressBarWithGlowAndWaitText(g);
+            DrawProgressBarWithGlowAndWaitTextAndCoolImage(g, BarBounds);
+            base.OnPaint(e);
         }
         #region 演示事件
         /// <summary>

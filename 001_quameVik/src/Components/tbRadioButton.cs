@@ -79,7 +79,7 @@ namespace quameVik.Components
             }
 
             // 选中状态的图（或圆点）
-            Image img = this.Checked ? (mCheckedImage ?? this.Image) : (mUnCheckedImage ?? (mCheckedImage == null ? null : this.Image));
+            Image img = this.Checked ? (mCheckedImage ?? this.Image) : (mUnCheckedImage ?? this.Image);
             Rectangle markRect;
             if (img != null)
             {

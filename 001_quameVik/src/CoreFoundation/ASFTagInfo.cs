@@ -60,14 +60,14 @@ namespace quameVik.CoreFoundation
             // here, so no path is stored and nothing is loaded.
             if (FilePath == null || FilePath == string.Empty)
             {
-                iExceptions.Add(new ExceptionInfo("Filepath not defined !", ExceptionType.Error, "", false));
+                iExceptions.Add(new ExceptionInfo("Filepath not defined !", ExceptionLevels.Error, "", false));
                 return;
             }
             else if (!File.Exists(FilePath))
             {
                 // A missing file is still an error, but construction goes on so the full path is
                 // stored; FileExist stays false, which keeps Load from running.
-                iExceptions.Add(new ExceptionInfo("File not exists !", ExceptionType.Error, "", false));
+                iExceptions.Add(new ExceptionInfo("File not exists !", ExceptionLevels.Error, "", false));
                 FileExist = false;
             }
             else
@@ -78,12 +78,12 @@ namespace quameVik.CoreFoundation
                     // Read-only is only a warning, because reading the tags still works; the file
                     // counts as existing and may be loaded.
                     if (readParams.ReadOnly)
-                        iExceptions.Add(new ExceptionInfo("File have attribute ReadOnly !", ExceptionType.Warning, "", false));
+                        iExceptions.Add(new ExceptionInfo("File have attribute ReadOnly !", ExceptionLevels.Warning, "", false));
                     FileExist = true;
                 }
                 else
                 {
-                    iExceptions.Add(new ExceptionInfo("Can't open file", ExceptionType.Warning, "", false));
+                    iExceptions.Add(new ExceptionInfo("Can't open file", ExceptionLevels.Warning, "", false));
                     FileExist = false;
                 }
             }

@@ -1313,6 +1313,7 @@ namespace quameVik.CoreFoundation
         public long height;
         public String exposureIndex;
         public int sensingMethod;
+        public int SegmentLength;
     }
     #endregion
 

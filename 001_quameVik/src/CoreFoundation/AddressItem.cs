@@ -3,7 +3,7 @@ namespace quameVik.CoreFoundation
     /// <summary>
     /// A labelled postal address split into parts, plus a whole-address string.
     /// </summary>
-    public class AddressItem : LabelItem
+    public class AddressItem : ContactItem
     {
         private string city;
 

@@ -224,6 +224,15 @@ namespace quameVik.CoreFoundation
 			return picFrame;
 		}
 
+		/// <summary>
+		/// The frame's picture bytes as an image, or null when the frame holds none.
+		/// </summary>
+		private Image ConvertToImage(AttachedPictureFrame a)
+		{
+			if (a.PictureData == null || a.PictureData.Length == 0) return null;
+			return a.Picture;
+		}
+
 		#region "IDisposable Support"
 		public void Dispose()
 		{

@@ -10,6 +10,11 @@ namespace quameVik.CoreFoundation
     public class AttachedPictureFrame : BaseFileFrame
     {
         private PictureTypes _PictureType;
+        private PictureForms _PictureForm;
+
+        public AttachedPictureFrame(FrameFlags flags) : base(flags)
+        {
+        }
 
         public static AttachedPictureFrame Create(FrameFlags flags, Image img)
         {
@@ -25,6 +30,18 @@ namespace quameVik.CoreFoundation
             set
             {
                 this._PictureType = value;
+            }
+        }
+
+        public PictureForms PictureForm
+        {
+            get
+            {
+                return this._PictureForm;
+            }
+            set
+            {
+                this._PictureForm = value;
             }
         }
 

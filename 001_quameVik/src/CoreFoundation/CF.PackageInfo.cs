@@ -105,10 +105,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _CFBundleVersion;
             }
             set
             {
+                _CFBundleVersion = value;
             }
         }
 
@@ -116,10 +117,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _TuiType;
             }
             set
             {
+                _TuiType = value;
             }
         }
 
@@ -127,10 +129,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _OnlyInstallRecord;
             }
             set
             {
+                _OnlyInstallRecord = value;
             }
         }
 
@@ -138,10 +141,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _DisplayName;
             }
             set
             {
+                _DisplayName = value;
             }
         }
 
@@ -189,80 +193,37 @@ namespace quameVik.CoreFoundation
         {
             
         }
-        public string Name
-        {
-            get
-            {
-                return null;
-            }
-            set
-            {
-            }
-        }
+        public string Name { get; set; }
 
-        public string Version
-        {
-            get
-            {
-                return null;
-            }
-            set
-            {
-            }
-        }
+        public string Version { get; set; }
 
-        public long VersionNumber
-        {
-            get
-            {
-                return default;
-            }
-            set
-            {
-            }
-        }
+        public long VersionNumber { get; set; }
 
-        public string Identifier
-        {
-            get
-            {
-                return null;
-            }
-            set
-            {
-            }
-        }
+        public string Identifier { get; set; }
 
         public string Description
         {
             get
             {
-                return null;
+                return _Description;
             }
             set
             {
+                _Description = value;
             }
         }
 
-        public string PackagePath
-        {
-            get
-            {
-                return null;
-            }
-            set
-            {
-            }
-        }
+        public string PackagePath { get; set; }
 
         public string AppIconUrl
         {
             get
             {
-                return null;
+                return _AppIconUrl;
             }
             set
             {
+                _AppIconUrl = value;
             }
         }
 
@@ -293,10 +254,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _AppleID;
             }
             set
             {
+                _AppleID = value;
             }
         }
 
@@ -304,10 +266,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _acctHashId;
             }
             set
             {
+                _acctHashId = value;
             }
         }
 
@@ -326,10 +289,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _ArtistName;
             }
             set
             {
+                _ArtistName = value;
             }
         }
 
@@ -337,10 +301,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _ArtistID;
             }
             set
             {
+                _ArtistID = value;
             }
         }
 
@@ -348,10 +313,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _Genre;
             }
             set
             {
+                _Genre = value;
             }
         }
 
@@ -359,10 +325,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _GenreID;
             }
             set
             {
+                _GenreID = value;
             }
         }
 
@@ -370,10 +337,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _ItemID;
             }
             set
             {
+                _ItemID = value;
             }
         }
 
@@ -381,10 +349,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _Price;
             }
             set
             {
+                _Price = value;
             }
         }
 
@@ -400,10 +369,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _FileSizeNum;
             }
             set
             {
+                _FileSizeNum = value;
             }
         }
 
@@ -422,10 +392,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _MinimumOSVersion;
             }
             set
             {
+                _MinimumOSVersion = value;
             }
         }
 
@@ -433,20 +404,22 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _type;
             }
             set
             {
+                _type = value;
             }
         }
         public string PinyinSort
         {
             get
             {
-                return null;
+                return _PinyinSort;
             }
             set
             {
+                _PinyinSort = value;
             }
         }
 
@@ -454,10 +427,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _UIDeviceFamily;
             }
             set
             {
+                _UIDeviceFamily = value;
             }
         }
 
@@ -465,10 +439,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _PurchaseDate;
             }
             set
             {
+                _PurchaseDate = value;
             }
         }
 
@@ -476,10 +451,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _LastModifyDate;
             }
             set
             {
+                _LastModifyDate = value;
             }
         }
 
@@ -495,10 +471,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _CrackedInfo;
             }
             set
             {
+                _CrackedInfo = value;
             }
         }
 
@@ -506,10 +483,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _ApplicationType;
             }
             set
             {
+                _ApplicationType = value;
             }
         }
 
@@ -517,10 +495,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _ExecutableName;
             }
             set
             {
+                _ExecutableName = value;
             }
         }
 
@@ -528,10 +507,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _UrlSchemes;
             }
             set
             {
+                _UrlSchemes = value;
             }
         }
 
@@ -539,10 +519,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _SoftWatchState;
             }
             set
             {
+                _SoftWatchState = value;
             }
         }
 
@@ -550,10 +531,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _StoreID;
             }
             set
             {
+                _StoreID = value;
             }
         }
 
@@ -561,10 +543,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _VersionID;
             }
             set
             {
+                _VersionID = value;
             }
         }
 
@@ -572,10 +555,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _DeviceID;
             }
             set
             {
+                _DeviceID = value;
             }
         }
 
@@ -583,10 +567,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _IsUpdate;
             }
             set
             {
+                _IsUpdate = value;
             }
         }
 
@@ -594,10 +579,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _UIFileSharingEnabled;
             }
             set
             {
+                _UIFileSharingEnabled = value;
             }
         }
 
@@ -605,10 +591,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _Tag;
             }
             set
             {
+                _Tag = value;
             }
         }
 
@@ -616,10 +603,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _LoginAppleID;
             }
             set
             {
+                _LoginAppleID = value;
             }
         }
 
@@ -627,10 +615,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _IsDownFromCacheFirst;
             }
             set
             {
+                _IsDownFromCacheFirst = value;
             }
         }
 
@@ -638,10 +627,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _IsRepair;
             }
             set
             {
+                _IsRepair = value;
             }
         }
 
@@ -649,10 +639,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _CosignedName;
             }
             set
             {
+                _CosignedName = value;
             }
         }
 
@@ -660,10 +651,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _SDKVersion;
             }
             set
             {
+                _SDKVersion = value;
             }
         }
 
@@ -671,54 +663,39 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _SDKInnerVersion;
             }
             set
             {
+                _SDKInnerVersion = value;
             }
         }
 
-        public string ApplicationDSID
-        {
-            get
-            {
-                return null;
-            }
-            set
-            {
-            }
-        }
+        public string ApplicationDSID { get; set; }
 
         public string AppleVersion
         {
             get
             {
-                return null;
+                return _AppleVersion;
             }
             set
             {
+                _AppleVersion = value;
             }
         }
 
-        public string LocalHighestVersion
-        {
-            get
-            {
-                return null;
-            }
-            set
-            {
-            }
-        }
+        public string LocalHighestVersion { get; set; }
 
         public List<string> Permissions
         {
             get
             {
-                return default;
+                return _Permissions;
             }
             set
             {
+                _Permissions = value;
             }
         }
 
@@ -726,10 +703,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return default;
+                return _InstallDate;
             }
             set
             {
+                _InstallDate = value;
             }
         }
 
@@ -741,10 +719,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return null;
+                return _size;
             }
             set
             {
+                _size = value;
             }
         }
 
@@ -752,10 +731,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _inSDCard;
             }
             set
             {
+                _inSDCard = value;
             }
         }
 
@@ -763,10 +743,11 @@ namespace quameVik.CoreFoundation
         {
             get
             {
-                return true;
+                return _isAbroad;
             }
             set
             {
+                _isAbroad = value;
             }
         }
         /// <summary>

@@ -26,6 +26,14 @@ namespace quameVik.CoreFoundation
 
 
         /// <summary>
+        /// A category whose name and folders are set afterwards.
+        /// </summary>
+        public CategoryInfo()
+        {
+            _Folders = new List<string>();
+        }
+
+        /// <summary>
         /// 构造函数
         /// </summary>
         public CategoryInfo(string category, string folder, int count, bool isUserDefine)
@@ -88,8 +96,8 @@ namespace quameVik.CoreFoundation
             // Folders must not be null here, or Add throws. A path already in the list is added
             // again, and its songs are counted twice. For example, a count of 10 plus a folder
             // with 5 songs gives 15.
-            this._Folders.Add(fInfo.Path);
-            this._Count += fInfo.MusicCount;
+            this._Folders.Add(fInfo.MusicFolder);
+            this._Count += fInfo.SongList.Count;
         }
     }
 }

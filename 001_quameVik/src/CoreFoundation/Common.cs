@@ -9,7 +9,6 @@ using System.Reflection;
 using System.Runtime.InteropServices;
 using System.Security.Cryptography;
 using System.Text;
-using Microsoft.Win32;
 
 namespace quameVik.CoreFoundation
 {
@@ -310,19 +309,10 @@ namespace quameVik.CoreFoundation
             return string.Empty;
         }
 
-        /// <summary>The install folder of the phone vendor's media program, read from the registry; "" where it is absent.</summary>
+        /// <summary>The install folder of the phone vendor's media program, from the [Setting] iTunesInstallPath key of the config file; "" when absent.</summary>
         public static string GetiTunesInstallPath()
         {
-            try
-            {
-                using (RegistryKey key = Registry.LocalMachine.OpenSubKey(@"SOFTWARE\Apple Computer, Inc.\iTunes"))
-                {
-                    object value = key == null ? null : key.GetValue("InstallDir");
-                    return value == null ? string.Empty : value.ToString();
-                }
-            }
-            catch (Exception) { }
-            return string.Empty;
+            return IniClass.GetIniSectionKey("Setting", "iTunesInstallPath", Folder.ConfigIniFile, 0);
         }
         #endregion
 

@@ -22,6 +22,7 @@ namespace quameVik.CoreFoundation
         /// </summary>
         public int Count { set; get; }
         public string Name { set; get; }
+        public string DisplayName { get { return Name; } }
         /// <summary>
         /// Set<GUID>
         /// </summary>

@@ -14,6 +14,8 @@ namespace quameVik.CoreFoundation
 		/// </summary>
 		private long timeRemaining;
 		private ConvertMediaType mediaType;
+		private double total;
+		private string status;
 
 		public int ProgressValue
 		{
@@ -82,6 +84,38 @@ namespace quameVik.CoreFoundation
 			this.progressValue = progressValue;
 		}
 
+		/// <summary>
+		/// A step of a job: how far it is (e.g. the frame reached) out of its total.
+		/// </summary>
+		public ConvertProgressArgs(int progressValue, double total)
+		{
+			this.progressValue = progressValue;
+			this.total = total;
+		}
+		/// <summary>
+		/// A step of a job with the converter's status line.
+		/// </summary>
+		public ConvertProgressArgs(int progressValue, double total, string status) : this(progressValue, total)
+		{
+			this.status = status;
+		}
+		/// <summary>
+		/// The total that ProgressValue counts towards (frames or duration).
+		/// </summary>
+		public double Total
+		{
+			get
+			{
+				return this.total;
+			}
+		}
+		public string Status
+		{
+			get
+			{
+				return this.status;
+			}
+		}
 		/// <summary>
 		/// The manager uses this constructor for the end event and then sets ProgressValue to 100.
 		/// </summary>

@@ -134,10 +134,7 @@ namespace quameVik.CoreFoundation
 					break;
 				}
 				this.segmentLength = buffer;
-				if (this.jpegInfo != null)
-				{
-					this.jpegInfo.SegmentLength = this.ToLength(this.segmentLength);
-				}
+				this.jpegInfo.SegmentLength = this.ToLength(this.segmentLength);
 				long num2 = (long)this.ToLength(this.segmentLength) - 2L;
 				// APP1 (E1) holds EXIF; on a match the stream is left at the TIFF header.
 				if (marker == 225)

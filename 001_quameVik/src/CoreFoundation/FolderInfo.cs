@@ -11,6 +11,14 @@ namespace quameVik.CoreFoundation
         {
             return new FolderInfo(category: "其他目录", musicFolder: folder, state: MonitorState.Other);
         }
+        /// <summary>
+        /// A folder whose path is set afterwards.
+        /// </summary>
+        public FolderInfo()
+            : this(null, null, MonitorState.None)
+        {
+        }
+
         public FolderInfo(string category, string musicFolder)
             : this(category, musicFolder, MonitorState.None)
         {
@@ -60,6 +68,102 @@ namespace quameVik.CoreFoundation
         private string _musicFolder;
         private MonitorState _monitorState;
         private bool userDefine = false;
+
+        /// <summary>
+        /// State of each category (playlist) of the folder, keyed by category name.
+        /// </summary>
+        public Dictionary<string, PlaylistState> DicCategoryState
+        {
+            get { return dicCategoryState; }
+            set { dicCategoryState = value; }
+        }
+        private Dictionary<string, PlaylistState> dicCategoryState = new Dictionary<string, PlaylistState>();
+
+        public FolderType FolderType
+        {
+            get { return folderType; }
+            set { folderType = value; }
+        }
+        private FolderType folderType;
+
+        /// <summary>
+        /// The songs found in the folder by the last scan.
+        /// </summary>
+        public List<MusicInfo> MusicBillboard
+        {
+            get { return musicBillboard; }
+            set { musicBillboard = value; }
+        }
+        private List<MusicInfo> musicBillboard = new List<MusicInfo>();
+
+        /// <summary>
+        /// Names of the folder's categories (playlists).
+        /// </summary>
+        public List<string> listPlaylistName
+        {
+            get { return playlistNames; }
+            set { playlistNames = value; }
+        }
+        private List<string> playlistNames = new List<string>();
+
+        /// <summary>
+        /// Lists the folder's songs (sub-folders included) without reading their tags.
+        /// </summary>
+        public void ScanMp3Folder()
+        {
+            bool cancel = false;
+            Scan(false, ref cancel);
+        }
+
+        /// <summary>
+        /// Lists the folder's songs (sub-folders included) and reads each one's tags; stops when
+        /// <paramref name="cancel"/> becomes true.
+        /// </summary>
+        public void ScanMp3FolderWithTag(ref bool cancel)
+        {
+            Scan(true, ref cancel);
+        }
+
+        private void Scan(bool withTag, ref bool cancel)
+        {
+            SongList = new List<string>();
+            MusicBillboard = new List<MusicInfo>();
+            if (string.IsNullOrEmpty(MusicFolder) || !Directory.Exists(MusicFolder)) return;
+            foreach (string file in Directory.GetFiles(MusicFolder, "*.mp3", SearchOption.AllDirectories))
+            {
+                if (cancel) return;
+                MusicInfo info = withTag ? new MusicInfo(file) : new MusicInfo();
+                info.FilePath = file;
+                info.MusicFolder = MusicFolder;
+                info.MusicCategory = string.IsNullOrEmpty(Category) ? MusicCategory.Music.ToString() : Category;
+                SongList.Add(file);
+                MusicBillboard.Add(info);
+            }
+        }
+
+        /// <summary>
+        /// Adds to listPlaylistName the categories of the scanned songs and the category
+        /// (playlist) files kept in the folder.
+        /// </summary>
+        public void MergeFolderIniCategory()
+        {
+            foreach (MusicInfo info in MusicBillboard)
+            {
+                if (!string.IsNullOrEmpty(info.MusicCategory) && !listPlaylistName.Contains(info.MusicCategory))
+                {
+                    listPlaylistName.Add(info.MusicCategory);
+                }
+            }
+            if (string.IsNullOrEmpty(MusicFolder) || !Directory.Exists(MusicFolder)) return;
+            foreach (string file in Directory.GetFiles(MusicFolder, "*" + Mp3FileHelper.CATEGORY_SUFFIX))
+            {
+                string name = Path.GetFileNameWithoutExtension(file);
+                if (!listPlaylistName.Contains(name))
+                {
+                    listPlaylistName.Add(name);
+                }
+            }
+        }
 
         public int CompareTo( FolderInfo other )
         {

@@ -23,10 +23,21 @@ namespace quameVik.CoreFoundation
             return JsonParser.Parse(json);
         }
 
-        public virtual JsonContainer this[string key]
+        public JsonContainer this[string key]
         {
-            get { return null; }
-            set { throw new InvalidOperationException("Not a JSON object"); }
+            get { return GetMember(key); }
+            set { SetMember(key, value); }
+        }
+
+        /// <summary>The object's member; null on other kinds of nodes.</summary>
+        protected virtual JsonContainer GetMember(string key)
+        {
+            return null;
+        }
+
+        protected virtual void SetMember(string key, JsonContainer value)
+        {
+            throw new InvalidOperationException("Not a JSON object");
         }
 
         public virtual JsonContainer this[int index]
@@ -119,26 +130,6 @@ namespace quameVik.CoreFoundation
         public static implicit operator string(JsonContainer node)
         {
             return node == null ? null : node.AsString;
-        }
-
-        public static implicit operator int(JsonContainer node)
-        {
-            return node == null ? 0 : node.AsInt32;
-        }
-
-        public static implicit operator long(JsonContainer node)
-        {
-            return node == null ? 0 : node.AsInt64;
-        }
-
-        public static implicit operator double(JsonContainer node)
-        {
-            return node == null ? 0 : node.AsDouble;
-        }
-
-        public static implicit operator bool(JsonContainer node)
-        {
-            return node != null && node.AsBoolean;
         }
 
         public virtual IEnumerator<JsonContainer> GetEnumerator()

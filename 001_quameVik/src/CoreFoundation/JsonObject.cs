@@ -56,10 +56,21 @@ namespace quameVik.CoreFoundation
             }
         }
 
-        public override JsonContainer this[string key]
+        /// <summary>The member (every node is a JsonValue); null when absent.</summary>
+        public new JsonValue this[string key]
         {
-            get { return Get(key); }
+            get { return (JsonValue)Get(key); }
             set { set(key, value); }
+        }
+
+        protected override JsonContainer GetMember(string key)
+        {
+            return Get(key);
+        }
+
+        protected override void SetMember(string key, JsonContainer value)
+        {
+            set(key, value);
         }
 
         public bool ContainsKey(string key)
@@ -105,6 +116,12 @@ namespace quameVik.CoreFoundation
         public T get<T>(string key)
         {
             return GetValue<T>(key, default(T));
+        }
+
+        /// <summary>The member; null when absent.</summary>
+        public JsonContainer GetValue(string key)
+        {
+            return Get(key);
         }
 
         public T GetValue<T>(string key, T defaultValue = default(T))

@@ -8,5 +8,35 @@ namespace quameVik.CoreFoundation
         {
             return JsonParser.FromObject(value);
         }
+
+        public static implicit operator JsonValue(string value)
+        {
+            return JsonParser.FromObject(value);
+        }
+
+        public static implicit operator JsonValue(int value)
+        {
+            return new JsonNumber(value);
+        }
+
+        public static implicit operator JsonValue(long value)
+        {
+            return new JsonNumber(value);
+        }
+
+        public static implicit operator JsonValue(double value)
+        {
+            return new JsonNumber(value);
+        }
+
+        public static implicit operator JsonValue(bool value)
+        {
+            return new JsonBoolean(value);
+        }
+
+        public static implicit operator int(JsonValue node)
+        {
+            return node == null ? 0 : node.AsInt32;
+        }
     }
 }

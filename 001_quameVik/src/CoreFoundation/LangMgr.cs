@@ -1,6 +1,7 @@
 using System.Globalization;
+using quameVik.CoreFoundation;
 
-namespace quameVik.CoreFoundation
+namespace quameVik.Android
 {
     /// <summary>Texts by number: the current language's text of the key that is the number in decimal.</summary>
     public static class LangMgr

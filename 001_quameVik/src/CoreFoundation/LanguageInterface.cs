@@ -112,6 +112,18 @@ namespace quameVik.CoreFoundation
         /// <summary>
         /// Returns true for every key, so Contains cannot be used to detect a missing entry.
         /// </summary>
+        /// <summary>The text of the key; defaultValue when the current language has none.</summary>
+        public string this[string sKey, string defaultValue]
+        {
+            get { return Contains(sKey) ? GetString(sKey) : defaultValue; }
+        }
+
+        /// <summary>The current language's name, e.g. "en" or "zh-CN".</summary>
+        public string LanguageString
+        {
+            get { return currentLanguage == null ? string.Empty : currentLanguage.LangName; }
+        }
+
         public bool Contains(string sKey)
         {
             lock (texts)

@@ -137,11 +137,12 @@ namespace quameVik.CoreFoundation
 			// 4KB to search the first 1024 bytes to find the Frame header
 			// If not found we can try search it from the end of file
 			var header = new byte[1024 * 4];
-			Array.Copy(buffer, header, 1024*4);
+			Array.Copy(buffer, header, Math.Min(buffer.Length, 1024*4));
             ParseBuffer(ref header);
 		}
 		public MediaInfo(string file)
         {
+            mFile = file;
             var lBuffer = new byte[64 * 1000 * 1024 * 4];
             using (var reader = File.OpenRead(file))
             {
@@ -151,6 +152,7 @@ namespace quameVik.CoreFoundation
         }
         public MediaInfo(string file, bool loadPlayTime)
         {
+            mFile = file;
             var Info = new byte[64 * 1000 * 1024 * 4];
             using (var reader = File.OpenRead(file))
             {
@@ -159,7 +161,7 @@ namespace quameVik.CoreFoundation
                 // to speed the search
                 if (FindFrameSync(ref Info) == -1)
                 {
-                    reader.Position = (int)reader.Length - (1024 * 500);
+                    reader.Position = Math.Max(0, reader.Length - (1024 * 500));
                     //500KB
                     reader.Read(Info, Info.Length - 1024 * 500 - 2, 1024 * 500);
                 }
@@ -674,7 +676,7 @@ namespace quameVik.CoreFoundation
             {
                 if (!(ReadTagValue(ref Info, i)).ToString().Equals("APETAGEX"))
                 {
-                    returnValue = Conversions.ToInteger((Conversion.Fix((((int)Info[174 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] << 16) << 8) / 8) + 32)
+                    returnValue = Conversions.ToInteger((Microsoft.VisualBasic.Conversion.Fix((((int)Info[174 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] << 16) << 8) / 8) + 32)
                                                     + ((int)Info[110 - APEOffset] + (int)Info[111 - APEOffset] + (int)Info[112 - APEOffset] + (int)Info[113 - APEOffset] << 8));
                     break;
                 }
@@ -717,8 +719,8 @@ namespace quameVik.CoreFoundation
             var md5 = MD5.Create();
             byte[] mp3hash;
             // Get Mp3 Data Only
-            var mp3Data = new byte[(int)(b - 3)];
-            Array.Copy(a, mp3Data, (int)(b - 3));
+            var mp3Data = new byte[Math.Max(0, b - 3)];
+            Array.Copy(a, mp3Data, mp3Data.Length);
             if (!(c == -1))
             {
                 // Get Tag data only
@@ -738,7 +740,7 @@ namespace quameVik.CoreFoundation
         private void ReadPadding(ref byte[] a, int b)
         {
             int padding = ReadInt(ref a, b + 8);
-            padding = (Conversion.Fix(padding / 0x100) << 1) + 0;
+            padding = (Microsoft.VisualBasic.Conversion.Fix(padding / 0x100) << 1) + 0;
             mPartentBit = padding.ToString();
         }
 

@@ -167,19 +167,19 @@ namespace quameVik.CoreFoundation
 							mediaTask.State = MediaTaskState.Converting;
 							// Any earlier output file is removed before the encoder writes, so a
 							// leftover file cannot be taken for this run's result.
-							Tools.EraseFile(mediaTask.OutputPath);
+							Tools.EraseFile(mediaTask.OutputFile);
 							bool flag4 = Strings.UCase(mediaTask.CodecName) == Strings.UCase("libmp3lame");
 							if (flag4)
 							{
-								Bass.ExportMp3(mediaTask.InputPath, mediaTask.OutputPath);
+								Bass.ExportMp3(mediaTask.InputFile, mediaTask.OutputFile);
 							}
 							ArrayList arrayList = new ArrayList();
 							// Each argument is wrapped in braces, the input path sits after a line
 							// break in the first one, and all of them are joined with spaces
 							// before being handed to ConvertFile2.
-							arrayList.Add("{-}\r\n" + mediaTask.InputPath);
+							arrayList.Add("{-}\r\n" + mediaTask.InputFile);
 							arrayList.Add("{-y}");
-							bool flag5 = mediaTask.ConvertMediaType == ConvertMediaType.M4R;
+							bool flag5 = mediaTask.ConvertMediaType == ConvertMediaType.Ringtone;
 							if (flag5)
 							{
 								// M4R output goes into a MOV container with 16-bit little-endian
@@ -211,7 +211,7 @@ namespace quameVik.CoreFoundation
 								// by a waveform pass that filled MediaInfo.
 								FFmpeg.Handle().Duration = mediaTask.MediaInfo.Duration;
 							}
-							FFmpeg.Handle().ConvertFile2(string.Join(" ", (string[])arrayList.ToArray(typeof(string))), mediaTask.InputPath);
+							FFmpeg.Handle().ConvertFile2(string.Join(" ", (string[])arrayList.ToArray(typeof(string))), mediaTask.InputFile);
 							mediaTask.State = MediaTaskState.Waiting;
 						}
 						num++;
@@ -255,7 +255,7 @@ namespace quameVik.CoreFoundation
 							Thread.Sleep(50);
 							Tools.Invoke(new Action(delegate ()
 							{
-								Stream stream = WaveRender.Instance().Open(mediaTask.InputPath);
+								Stream stream = WaveRender.Instance().Open(mediaTask.InputFile);
 								bool flag4 = stream != null;
 								if (flag4)
 								{
@@ -307,7 +307,7 @@ namespace quameVik.CoreFoundation
 				{
 					// The end event always reports MP4 at 100 percent, even when the task produced
 					// an M4R.
-					ConvertProgressArgs convertProgressArgs = new ConvertProgressArgs(e.FilePath, ConvertMediaType.MP4);
+					ConvertProgressArgs convertProgressArgs = new ConvertProgressArgs(e.FilePath, ConvertMediaType.Video);
 					convertProgressArgs.ProgressValue = 100;
 					this.convertEndHandler(this, convertProgressArgs);
 				}
@@ -326,11 +326,11 @@ namespace quameVik.CoreFoundation
 		public MediaTask CreateMp4(string strFilePath, string UDID)
 		{
 			MediaTask mediaTask = new MediaTask();
-			mediaTask.InputPath = strFilePath;
-			mediaTask.OutputPath = this.GetMp4OutputPath(Path.GetFileNameWithoutExtension(strFilePath));
+			mediaTask.InputFile = strFilePath;
+			mediaTask.OutputFile = this.GetMp4OutputPath(Path.GetFileNameWithoutExtension(strFilePath));
 			mediaTask.Udid = UDID;
 			mediaTask.Name = Path.GetFileNameWithoutExtension(strFilePath);
-			mediaTask.ConvertMediaType = ConvertMediaType.MP4;
+			mediaTask.ConvertMediaType = ConvertMediaType.Video;
 			// The new task is added to the list without taking convertLock.
 			this.convertTasks.Add(mediaTask);
 			return mediaTask;
@@ -374,11 +374,11 @@ namespace quameVik.CoreFoundation
 					}
 				}
 				MediaTask mediaTask2 = new MediaTask();
-				mediaTask2.InputPath = strFilePath;
+				mediaTask2.InputFile = strFilePath;
 				mediaTask2.Udid = UDID;
 				// The ringtone is written next to the source file with its extension changed to
 				// .m4r.
-				mediaTask2.OutputPath = Path.ChangeExtension(strFilePath, ".m4r");
+				mediaTask2.OutputFile = Path.ChangeExtension(strFilePath, ".m4r");
 				// A task is queued as pending only when MaxConvertCount is at least 3, it should
 				// start immediately, and another task is converting; otherwise it joins the active
 				// list at once. With the default limit of 2 it always joins the active list.

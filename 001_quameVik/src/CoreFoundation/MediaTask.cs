@@ -301,11 +301,11 @@ namespace quameVik.CoreFoundation
             {
                 // The regex alternation binds as "(\d+)[\s|]kb/s" or "bps"; when only "bps"
                 // matches, Group 1 is empty and int.Parse throws, giving 0.
-                this.videoInfo.Bitrate = int.Parse(Regex.Match(MediaInfo.InputInfo, "(\\d+)[\\s|]kb/s|bps", RegexOptions.IgnoreCase).Groups[1].Value);
+                this.videoInfo.BitRate = int.Parse(Regex.Match(MediaInfo.InputInfo, "(\\d+)[\\s|]kb/s|bps", RegexOptions.IgnoreCase).Groups[1].Value);
             }
             catch
             {
-                this.videoInfo.Bitrate = 0;
+                this.videoInfo.BitRate = 0;
             }
             try
             {
@@ -372,7 +372,7 @@ namespace quameVik.CoreFoundation
                     {
                         continue;
                     }
-                    this.videoInfo.startTime = Convert.ToDouble(tokens[index + 1]) / 100;
+                    this.videoInfo.StartTime = Convert.ToDouble(tokens[index + 1]) / 100;
                 }
                 else
                 {

@@ -181,7 +181,10 @@ namespace quameVik.CoreFoundation
                             bitmap.Dispose();
                         }
                         AlbumImages albums = new AlbumImages();
-                        albums.Pictures = pictures;
+                        foreach (Picture picture in pictures)
+                        {
+                            albums.Add(picture.Bitmap);
+                        }
                         albumImage = albums;
                     }
                     catch
@@ -241,14 +244,14 @@ namespace quameVik.CoreFoundation
                 {
                     //读取MPEG的详细信息
                     mpegVersion = mpegInfo.MpegVersion;
-                    layerVersion = mpegInfo.MPEGLayerVersion;
-                    lameTag = mpegInfo.LameVTag;
+                    layerVersion = mpegInfo.LayerVersion;
+                    lameTag = mpegInfo.LameTag;
                     bitRate = mpegInfo.BitRate;
                     duration = mpegInfo.Duration;
                     sampling = mpegInfo.Sampling;
                     // Only "Stereo" is mapped to the Chinese label; every other channel mode is
                     // passed on as the text MediaInfo reports.
-                    soundTrack = (mpegInfo.ChannelMode == "Stereo" ? "双声道" : mpegInfo.ChannelMode);
+                    soundTrack = (mpegInfo.SoundTrack == "Stereo" ? "双声道" : mpegInfo.SoundTrack);
                     // For the MP4 family, the sample rate, bitrate and channel label from the
                     // container's audio stream replace the MPEG values read just above.
                     if (mpegInfo.Extension == "M4A" || mpegInfo.Extension == "MP4" || mpegInfo.Extension == "M4P")
@@ -259,10 +262,10 @@ namespace quameVik.CoreFoundation
                     }
                     // These frame offsets come straight from MediaInfo and are set for all four
                     // extensions above.
-                    mp3XingHead = mpegInfo.XingHeaderOffset;
-                    mp3Head = mpegInfo.MPEGHeaderOffset;
-                    mp3Begin = mpegInfo.MPEGFirstFrameOffset;
-                    mp3Tail = mpegInfo.MpegNextTagOffset;
+                    mp3XingHead = mpegInfo.Mp3XingHead;
+                    mp3Head = mpegInfo.Head;
+                    mp3Begin = mpegInfo.Mp3Begin;
+                    mp3Tail = mpegInfo.Tail;
                 }
             }
             catch (Exception ex)
@@ -300,7 +303,7 @@ namespace quameVik.CoreFoundation
                 // the catch then returns false.
                 if (savePath.ToLower() != filePath.ToLower())
                 {
-                    File.Copy(filePath, savePath);
+                    System.IO.File.Copy(filePath, savePath);
                 }
 
                 bool result = false;
@@ -837,7 +840,7 @@ namespace quameVik.CoreFoundation
         /// </summary>
         private void ComputeHash_MD5()
         {
-            if (File.Exists(filePath))
+            if (System.IO.File.Exists(filePath))
             {
                 using (var stream = new FileStream(filePath, FileMode.Open))
                 {

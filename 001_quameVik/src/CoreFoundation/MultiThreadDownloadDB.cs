@@ -30,7 +30,7 @@ namespace quameVik.CoreFoundation
                     _conn = SQLiteClass.CreateConnectionFromFile(_dbFile);
                     if (!SQLiteClass.CheckTableExist(_conn, Table))
                     {
-                        SQLiteClass.ExecuteNoneQuery("CREATE TABLE " + Table + " (ItemID TEXT NOT NULL, FileGuid TEXT NOT NULL, ItemName TEXT, ImageUri TEXT, Categoryname TEXT, Sort INTEGER, State INTEGER, Url TEXT, FileName TEXT, ResourceSize INTEGER, ReceiveSize INTEGER, Sender TEXT, ExceptionMessage TEXT, CreateTime TEXT, ResourceClass INTEGER, ResourceType INTEGER, TaskSource INTEGER, JsonInfo TEXT, CheckUri TEXT, CheckVersion INTEGER, PRIMARY KEY (ItemID, FileGuid))", _conn);
+                        SQLiteClass.ExecuteNoneQuery("CREATE TABLE " + Table + " (ItemID TEXT NOT NULL, FileGuid TEXT NOT NULL, ItemName TEXT, ImageUri TEXT, Categoryname TEXT, Sort INTEGER, State INTEGER, Url TEXT, DirectoryName TEXT, FileName TEXT, ExtentGuess TEXT, ResourceSize INTEGER, ReceiveSize INTEGER, Sender TEXT, ExceptionMessage TEXT, CreateTime TEXT, ResourceClass INTEGER, ResourceType INTEGER, TaskSource INTEGER, JsonInfo TEXT, CheckUri TEXT, CheckVersion INTEGER, PRIMARY KEY (ItemID, FileGuid))", _conn);
                     }
                 }
                 return _conn;
@@ -62,10 +62,10 @@ namespace quameVik.CoreFoundation
             string err = string.Empty;
             lock (_lock)
             {
-                SQLiteClass.ExecuteNoneQuery("INSERT OR REPLACE INTO " + Table + " (ItemID, FileGuid, ItemName, ImageUri, Categoryname, Sort, State, Url, FileName, ResourceSize, ReceiveSize, Sender, ExceptionMessage, CreateTime, ResourceClass, ResourceType, TaskSource, JsonInfo, CheckUri, CheckVersion) VALUES (@ItemID, @FileGuid, @ItemName, @ImageUri, @Categoryname, @Sort, @State, @Url, @FileName, @ResourceSize, @ReceiveSize, @Sender, @ExceptionMessage, @CreateTime, @ResourceClass, @ResourceType, @TaskSource, @JsonInfo, @CheckUri, @CheckVersion)",
+                SQLiteClass.ExecuteNoneQuery("INSERT OR REPLACE INTO " + Table + " (ItemID, FileGuid, ItemName, ImageUri, Categoryname, Sort, State, Url, DirectoryName, FileName, ExtentGuess, ResourceSize, ReceiveSize, Sender, ExceptionMessage, CreateTime, ResourceClass, ResourceType, TaskSource, JsonInfo, CheckUri, CheckVersion) VALUES (@ItemID, @FileGuid, @ItemName, @ImageUri, @Categoryname, @Sort, @State, @Url, @DirectoryName, @FileName, @ExtentGuess, @ResourceSize, @ReceiveSize, @Sender, @ExceptionMessage, @CreateTime, @ResourceClass, @ResourceType, @TaskSource, @JsonInfo, @CheckUri, @CheckVersion)",
                     Connection, new[] {
                         P("@ItemID", info.ItemID ?? ""), P("@FileGuid", info.FileGuid ?? ""), P("@ItemName", info.ItemName), P("@ImageUri", info.ImageUri),
-                        P("@Categoryname", info.Categoryname), P("@Sort", info.Sort), P("@State", (int)info.State), P("@Url", info.Url), P("@FileName", info.FileName),
+                        P("@Categoryname", info.Categoryname), P("@Sort", info.Sort), P("@State", (int)info.State), P("@Url", info.Url), P("@DirectoryName", info.DirectoryName), P("@FileName", info.FileName), P("@ExtentGuess", info.ExtentGuess),
                         P("@ResourceSize", info.ResourceSize), P("@ReceiveSize", info.ReceiveSize), P("@Sender", info.Sender), P("@ExceptionMessage", info.ExceptionMessage),
                         P("@CreateTime", info.CreateTime.ToString("o")), P("@ResourceClass", (int)self.EnumResourceClass), P("@ResourceType", (int)self.EnumResourceType),
                         P("@TaskSource", (int)self.EnumTaskSource), P("@JsonInfo", self.JsonInfo), P("@CheckUri", other == null ? null : other.UriForCheckFileExist),
@@ -124,7 +124,9 @@ namespace quameVik.CoreFoundation
                 info.Sort = (int)Number(row, "Sort");
                 info.State = (TaskState)Number(row, "State");
                 info.Url = Text(row, "Url");
+                info.DirectoryName = Text(row, "DirectoryName");
                 info.FileName = Text(row, "FileName");
+                info.ExtentGuess = Text(row, "ExtentGuess");
                 info.ResourceSize = Number(row, "ResourceSize");
                 info.ReceiveSize = Number(row, "ReceiveSize");
                 info.Sender = Text(row, "Sender");

@@ -53,10 +53,13 @@ namespace quameVik.CoreFoundation
             }
         }
 
-        /// <summary>The full path the file is saved to.</summary>
+        /// <summary>The name the file is saved under, in ItemInfo.DirectoryName.</summary>
         public string FileName { get { return _info.FileName; } set { _info.FileName = value; } }
 
-        public FileInfo FileInformation { get { return new FileInfo(_info.FileName); } }
+        /// <summary>The full path the file is saved to.</summary>
+        public string FullPath { get { return _info.FullPath; } }
+
+        public FileInfo FileInformation { get { return new FileInfo(_info.FullPath); } }
 
         public long ResourceSize { get { return _info.ResourceSize; } set { _info.ResourceSize = value; } }
 

@@ -43,8 +43,46 @@ namespace quameVik.CoreFoundation
         /// <summary>The address the file is fetched from.</summary>
         public string Url { get; set; }
 
-        /// <summary>The full path the file is saved to.</summary>
+        /// <summary>The folder the file is saved to, ending with a separator.</summary>
+        public string DirectoryName
+        {
+            get { return _directoryName; }
+            set
+            {
+                _directoryName = value;
+                if (!string.IsNullOrEmpty(value) && !value.EndsWith(System.IO.Path.DirectorySeparatorChar.ToString()) && !value.EndsWith("/"))
+                    _directoryName = value + System.IO.Path.DirectorySeparatorChar;
+            }
+        }
+
+        private string _directoryName;
+
+        /// <summary>The name the file is saved under (a full path is taken as it is).</summary>
         public string FileName { get; set; }
+
+        public string FullPath
+        {
+            get
+            {
+                if (string.IsNullOrEmpty(FileName) || System.IO.Path.IsPathRooted(FileName))
+                    return FileName;
+                return (DirectoryName ?? string.Empty) + FileName;
+            }
+        }
+
+        public string FileNameWithOutExt
+        {
+            get { return System.IO.Path.GetFileNameWithoutExtension(FileName ?? string.Empty); }
+        }
+
+        private string _extentGuess;
+
+        /// <summary>The file's extension with its dot (and the " (n)" a renamed copy gets); by default the name's extension.</summary>
+        public string ExtentGuess
+        {
+            get { return _extentGuess ?? System.IO.Path.GetExtension(FileName ?? string.Empty); }
+            set { _extentGuess = value; }
+        }
 
         public long ResourceSize { get; set; }
 
@@ -73,7 +111,9 @@ namespace quameVik.CoreFoundation
             Sort = other.Sort;
             State = other.State;
             Url = other.Url;
+            DirectoryName = other.DirectoryName;
             FileName = other.FileName;
+            _extentGuess = other._extentGuess;
             ResourceSize = other.ResourceSize;
             ReceiveSize = other.ReceiveSize;
             Sender = other.Sender;

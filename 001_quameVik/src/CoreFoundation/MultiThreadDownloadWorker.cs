@@ -235,8 +235,8 @@ namespace quameVik.CoreFoundation
                 }
                 try
                 {
-                    if (!string.IsNullOrEmpty(item.FileName) && File.Exists(item.FileName + ".tmp"))
-                        File.Delete(item.FileName + ".tmp");
+                    if (!string.IsNullOrEmpty(item.FullPath) && File.Exists(item.FullPath + ".tmp"))
+                        File.Delete(item.FullPath + ".tmp");
                 }
                 catch (Exception ex)
                 {
@@ -250,7 +250,7 @@ namespace quameVik.CoreFoundation
         {
             MultiThreadDownloadEventArgs args = new MultiThreadDownloadEventArgs();
             args.DownloadItemInfo = item.ItemInfo;
-            args.FilePath = item.FileName;
+            args.FilePath = item.FullPath;
             try
             {
                 item.Request.ABORT = false;
@@ -260,8 +260,8 @@ namespace quameVik.CoreFoundation
                 UpdateItem(item);
                 OnTaskStart(item);
 
-                string tempPath = item.FileName + ".tmp";
-                Folder.CheckFolder(Path.GetDirectoryName(item.FileName));
+                string tempPath = item.FullPath + ".tmp";
+                Folder.CheckFolder(Path.GetDirectoryName(item.FullPath));
                 long have = File.Exists(tempPath) ? new FileInfo(tempPath).Length : 0;
                 HttpWebRequest request = (HttpWebRequest)WebRequest.Create(item.Request.RequestUrl ?? item.Url);
                 if (have > 0)
@@ -322,13 +322,13 @@ namespace quameVik.CoreFoundation
                 {
                     try
                     {
-                        if (File.Exists(item.FileName))
-                            File.Delete(item.FileName);
-                        File.Move(tempPath, item.FileName);
+                        if (File.Exists(item.FullPath))
+                            File.Delete(item.FullPath);
+                        File.Move(tempPath, item.FullPath);
                         if (!string.IsNullOrEmpty(item.CoexisSaveDirectory))
                         {
                             Folder.CheckFolder(item.CoexisSaveDirectory);
-                            File.Copy(item.FileName, Path.Combine(item.CoexisSaveDirectory, Path.GetFileName(item.FileName)), true);
+                            File.Copy(item.FullPath, Path.Combine(item.CoexisSaveDirectory, Path.GetFileName(item.FullPath)), true);
                         }
                     }
                     catch (IOException ex)

@@ -23,17 +23,41 @@ namespace quameVik.CoreFoundation
         /// DB\itlib.sqlite under the user's application data folder. Changes to that folder after
         /// start-up are not picked up.
         /// </summary>
-        private static string m_iTLibSQLite = Folder.UserAppDataEx.Combine("DB", "itlib.sqlite");
+        private static string m_iTLibSQLite = System.IO.Path.Combine(Folder.UserAppDataEx, "DB", "itlib.sqlite");
         private static MusicDB m_MusicDB = null;
         private static object m_Lock = new object();
 
         /// <summary>
-        /// Callers must handle a null result. No instance is created or stored here, so every call
-        /// hands back null.
+        /// The one MusicDB of the process, made on first use.
         /// </summary>
         public static MusicDB Instance()
         {
-            return null;
+            if (m_MusicDB == null)
+            {
+                lock (m_Lock)
+                {
+                    if (m_MusicDB == null)
+                    {
+                        m_MusicDB = new MusicDB();
+                    }
+                }
+            }
+            return m_MusicDB;
+        }
+
+        private string m_DownloadMusicFolder = "";
+
+        /// <summary>
+        /// The folder downloaded music is saved to; empty when none is set.
+        /// </summary>
+        public string GetDownloadMusicFolder()
+        {
+            return m_DownloadMusicFolder;
+        }
+
+        public void UpdateDownloadMusicFolder(string folder)
+        {
+            m_DownloadMusicFolder = folder ?? "";
         }
 
         /// <summary>

@@ -15,5 +15,10 @@ namespace quameVik.CoreFoundation
         /// The list is passed by reference and may be null if no folders were assigned.
         /// </summary>
         public List<FolderInfo> ListFolder { get { return _list; } set { _list = value; } }
+
+        /// <summary>
+        /// The step of the import being reported.
+        /// </summary>
+        public SyncState SyncState { get; set; }
     }
 }

@@ -169,21 +169,21 @@ namespace quameVik.CoreFoundation
                         return;
                     }
 
-                    java.io.File file = new java.io.File(m.MusicPath);
+                    java.io.File file = new java.io.File(m.FilePath);
                     // The category folder is taken as the grandparent of each mp3 file, so a file
                     // must sit at least two levels below a root; a file too close to the
                     // filesystem root makes getParentFile return null.
-                    MusicSearch.EnsureOnlyOnePath(m.Category, file.getParentFile().getParentFile().getAbsolutePath(), _musicFolderList, MonitorState._Music);
+                    MusicSearch.EnsureOnlyOnePath(m.MusicCategory, file.getParentFile().getParentFile().getAbsolutePath(), _musicFolderList, MonitorState._Music);
 
                     // The first file seen for a category decides its MusicFolder; later files in
                     // the same category do not change it.
-                    if (!dical.ContainsKey(m.Category))
+                    if (!dical.ContainsKey(m.MusicCategory))
                     {
                         CategoryInfo c = new CategoryInfo();
-                        c.Type = m.Category;
-                        c.MusicFolder = file.getParentFile().getParentFile().getAbsolutePath();
-                        categoryArgs.AddCategory(m.Category, c);
-                        dical.Add(m.Category, c);
+                        c.Category = m.MusicCategory;
+                        c.Folders = new List<string> { file.getParentFile().getParentFile().getAbsolutePath() };
+                        categoryArgs.AddCategory(m.MusicCategory, c);
+                        dical.Add(m.MusicCategory, c);
                     }
                 }
 
@@ -198,19 +198,19 @@ namespace quameVik.CoreFoundation
                 if ((downloadFolder != "") && System.IO.Directory.Exists(downloadFolder))
                 {
                     FolderInfo downloadFolderInfo = new FolderInfo();
-                    downloadFolderInfo.FolderPath = downloadFolder;
+                    downloadFolderInfo.MusicFolder = downloadFolder;
                     downloadFolderInfo.FolderType = FolderType.DownloadType;
                     InitFolderInfo(downloadFolderInfo, null);
 
                     foreach (MusicInfo m in downloadFolderInfo.MusicBillboard)
                     {
-                        if (!dical.ContainsKey(m.Category))
+                        if (!dical.ContainsKey(m.MusicCategory))
                         {
                             CategoryInfo c = new CategoryInfo();
-                            c.Type = m.Category;
-                            c.MusicFolder = downloadFolderInfo.FolderPath;
-                            categoryArgs.AddCategory(m.Category, c);
-                            dical.Add(m.Category, c);
+                            c.Category = m.MusicCategory;
+                            c.Folders = new List<string> { downloadFolderInfo.MusicFolder };
+                            categoryArgs.AddCategory(m.MusicCategory, c);
+                            dical.Add(m.MusicCategory, c);
                         }
                     }
 
@@ -245,7 +245,7 @@ namespace quameVik.CoreFoundation
             }
             catch (Exception exe)
             {
-                ErrorHandler.HandleError(exe);
+                LogHelper.LogError(exe);
                 // Errors are reported and flagged, not rethrown, so RunWorkerCompleted still runs
                 // and starts the analysis.
                 _bThreadError = true;
@@ -341,9 +341,9 @@ namespace quameVik.CoreFoundation
                     // Contains inside it and written under a second nested lock.
                     lock (musicHashTable)
                     {
-                        if (musicHashTable.TryGetValue(music.MusicPath, out musicInfo))
+                        if (musicHashTable.TryGetValue(music.FilePath, out musicInfo))
                         {
-                            musicHashTable.Remove(music.MusicPath);
+                            musicHashTable.Remove(music.FilePath);
                         }
                         else if (listRemoveMusic.Contains(music) == false)
                         {
@@ -383,7 +383,7 @@ namespace quameVik.CoreFoundation
             }
             catch (Exception exe)
             {
-                ErrorHandler.HandleError(exe);
+                LogHelper.LogError(exe);
                 _bThreadError = true;
             }
         }
@@ -411,15 +411,15 @@ namespace quameVik.CoreFoundation
                 // below.
                 foreach (FolderInfo f in _musicFolderList)
                 {
-                    if (!allSongInlisting.ContainsKey(f.FolderPath))
+                    if (!allSongInlisting.ContainsKey(f.MusicFolder))
                     {
-                        LogHelper.Log("MusicManage ------------" + f.FolderPath);
+                        LogHelper.Log("MusicManage ------------" + f.MusicFolder);
 
-                        allSongInlisting.Add(f.FolderPath, f.DicCategoryState);
+                        allSongInlisting.Add(f.MusicFolder, f.DicCategoryState);
                     }
                     else if (f.DicCategoryState.Count > 0)
                     {
-                        LogHelper.Log("MusicManage ------------" + f.FolderPath);
+                        LogHelper.Log("MusicManage ------------" + f.MusicFolder);
                     }
                 }
 
@@ -435,7 +435,7 @@ namespace quameVik.CoreFoundation
                     string folderKey = (string)folder.Key;
 
                     FolderInfo temp = new FolderInfo();
-                    temp.FolderPath = folderKey;
+                    temp.MusicFolder = folderKey;
 
                     // GetMusicFolderIndex is given a FolderInfo carrying only the path, and its
                     // result indexes _musicFolderList directly; a key from the playlists table
@@ -444,11 +444,11 @@ namespace quameVik.CoreFoundation
 
                     foreach (MusicInfo m in _musicFolderList[musicFolderIndex].MusicBillboard)
                     {
-                        // FolderPath is overwritten on shared MusicInfo objects from
+                        // MusicFolder is overwritten on shared MusicInfo objects from
                         // _musicFolderList, so the billboard entries themselves are changed, not
                         // copies.
-                        m.FolderPath = folderKey;
-                        musicDictionary.TryAdd(m.MusicPath, m);
+                        m.MusicFolder = folderKey;
+                        musicDictionary.TryAdd(m.FilePath, m);
                     }
 
                     LogHelper.Log("_bwCompare_DoWork  end  =====");
@@ -573,7 +573,7 @@ namespace quameVik.CoreFoundation
             }
             catch (Exception exe)
             {
-                ErrorHandler.HandleError(exe);
+                LogHelper.LogError(exe);
                 _bThreadError = true;
             }
             LogHelper.Log("{If don't have a problem then would not show this messages!}I am Jingle Bells;_bwCompare_DoWork");
@@ -625,7 +625,7 @@ namespace quameVik.CoreFoundation
 
                         RepolaceCatalogueImportArgs argsRep = new RepolaceCatalogueImportArgs(cState.Key, _bFirstSearch);
 
-                        argsRep.MusicFolder = folder.FolderPath;
+                        argsRep.MusicFolder = folder.MusicFolder;
                         ReportProgress(argsRep);
 
                         argsRep.SyncState = SyncState.Import;
@@ -644,7 +644,7 @@ namespace quameVik.CoreFoundation
             }
             catch (Exception exe)
             {
-                ErrorHandler.HandleError(exe);
+                LogHelper.LogError(exe);
                 _bThreadError = true;
             }
         }
@@ -695,7 +695,7 @@ namespace quameVik.CoreFoundation
             }
             catch (Exception exe)
             {
-                ErrorHandler.HandleError(exe);
+                LogHelper.LogError(exe);
             }
         }
 
@@ -846,7 +846,7 @@ namespace quameVik.CoreFoundation
 
             foreach (FolderInfo f in musicFolderList)
             {
-                if (inputFolder.ToLower() == f.FolderPath.ToLower())
+                if (inputFolder.ToLower() == f.MusicFolder.ToLower())
                 {
                     return false;
                 }
@@ -891,9 +891,9 @@ namespace quameVik.CoreFoundation
 
             foreach (FolderInfo f in _musicFolderList)
             {
-                LogHelper.Log("MusicManage checkmusicFolder: " + f.FolderPath);
-                if ((musicFolder.IndexOf(f.FolderPath) != -1) ||
-                    (f.FolderPath.IndexOf(musicFolder) != -1))
+                LogHelper.Log("MusicManage checkmusicFolder: " + f.MusicFolder);
+                if ((musicFolder.IndexOf(f.MusicFolder) != -1) ||
+                    (f.MusicFolder.IndexOf(musicFolder) != -1))
                 {
                     LogHelper.Log("MusicManage indexOf folder path");
 
@@ -929,7 +929,7 @@ namespace quameVik.CoreFoundation
             LogHelper.Log("MusicManag AddMusicFolder ");
             // need the state to determine which folder to delete.
             fInfo.FolderType = FolderType.MusicFolderType;
-            if (CheckMusicFolderExist(fInfo.FolderPath))
+            if (CheckMusicFolderExist(fInfo.MusicFolder))
             {
                 _musicFolderList.Add(fInfo);
                 return true;
@@ -941,7 +941,7 @@ namespace quameVik.CoreFoundation
         {
             LogHelper.Log("RingtoneFolder AddRingtoneFolder ");
             fInfo.FolderType = FolderType.RingtonesFolderType;
-            if (CheckMusicFolderExist(fInfo.FolderPath))
+            if (CheckMusicFolderExist(fInfo.MusicFolder))
             {
                 _musicFolderList.Add(fInfo);
                 return true;
@@ -966,11 +966,11 @@ namespace quameVik.CoreFoundation
                 }
                 else
                 {
-                    categoryInfo.Type = MusicCategory.Other.ToString();
+                    categoryInfo.Category = MusicCategory.Other.ToString();
                     _dicCategory.Add(MusicCategory.Other.ToString(), categoryInfo);
                 }
 
-                categoryInfo.MusicFolder = fInfo.FolderPath;
+                categoryInfo.Folders = new List<string> { fInfo.MusicFolder };
 
                 return categoryInfo;
             }
@@ -1070,14 +1070,14 @@ namespace quameVik.CoreFoundation
         {
             _listAddRingTone.Add(file);
 
-            AddWaves();
+            StartCreateMp3Wave();
         }
 
         public void AddWaves(List<string> listFiles)
         {
             _listAddRingTone.AddRange(listFiles);
 
-            AddWaves();
+            StartCreateMp3Wave();
         }
 
         /// <summary>
@@ -1097,7 +1097,7 @@ namespace quameVik.CoreFoundation
 
         public List<FolderInfo> GetDBMusicFolderInfoList()
         {
-            return _musicDB.GetMusicFolderInfoList();
+            return _musicDB.GetAll_MonitoredFolder();
         }
 
         /// <summary>
@@ -1161,7 +1161,7 @@ namespace quameVik.CoreFoundation
             }
             foreach (FolderInfo f in musicFolderList)
             {
-                if (inputFolder.ToLower() == f.FolderPath.ToLower())
+                if (inputFolder.ToLower() == f.MusicFolder.ToLower())
                 {
                     return false;
                 }
@@ -1204,7 +1204,7 @@ namespace quameVik.CoreFoundation
         /// </summary>
         public static void InitFolderInfo(FolderInfo fInfo, Dictionary<string, PlaylistState> dicPlaylist)
         {
-            LogHelper.Log("=== Start MusicMange InitFolderInfo " + fInfo.FolderPath);
+            LogHelper.Log("=== Start MusicMange InitFolderInfo " + fInfo.MusicFolder);
 
             // The FolderInfo don't have the playlist state info
             // ReadPlaylists will given the info
@@ -1225,7 +1225,7 @@ namespace quameVik.CoreFoundation
                     {
                         if (MonitorState._Music == (MonitorState._Music & MonitorState.Dependent_Music))
                         {
-                            if (File.Exists(fInfo.FolderPath + Path.DirectorySeparatorChar + p.Key + Mp3FileHelper.CATEGORY_SUFFIX))
+                            if (File.Exists(fInfo.MusicFolder + Path.DirectorySeparatorChar + p.Key + Mp3FileHelper.CATEGORY_SUFFIX))
                             {
                                 fInfo.DicCategoryState[p.Key] = (PlaylistState)p.Value;
                                 continue;
@@ -1280,7 +1280,7 @@ namespace quameVik.CoreFoundation
                         {
                             if (MonitorState._Music == (MonitorState._Music & MonitorState.Dependent_Music))
                             {
-                                if (File.Exists(fInfo.FolderPath + Path.DirectorySeparatorChar + folderName + Mp3FileHelper.CATEGORY_SUFFIX))
+                                if (File.Exists(fInfo.MusicFolder + Path.DirectorySeparatorChar + folderName + Mp3FileHelper.CATEGORY_SUFFIX))
                                 {
                                     fInfo.DicCategoryState[folderName] = (PlaylistState)dicPlaylist[folderName];
                                     LogHelper.Log("MusicManage InitFolderInfo------ MonitorState._Music == (MonitorState._Music & MonitorState.Dependent_Music):  ---" + folderName);
@@ -1315,7 +1315,7 @@ namespace quameVik.CoreFoundation
             }
 
             // remove all the category if the folder is not exist
-            if (System.IO.Directory.Exists(fInfo.FolderPath) == false)
+            if (System.IO.Directory.Exists(fInfo.MusicFolder) == false)
             {
                 foreach (string f in fInfo.listPlaylistName)
                 {
@@ -1323,7 +1323,7 @@ namespace quameVik.CoreFoundation
                 }
             }
 
-            LogHelper.Log("MusicMange InitFolderInfo resule   fInfo path------" + fInfo.FolderPath);
+            LogHelper.Log("MusicMange InitFolderInfo resule   fInfo path------" + fInfo.MusicFolder);
 
             var enumerator = fInfo.DicCategoryState.GetEnumerator();
             while (enumerator.MoveNext())
@@ -1344,7 +1344,7 @@ namespace quameVik.CoreFoundation
             //Like Create Music
             LogHelper.Log("MusicMange CreateOtherFolderInfo MonitorState.Dependent_Other");
             FolderInfo FolderInfo = new FolderInfo();
-            FolderInfo.FolderPath = folder;
+            FolderInfo.MusicFolder = folder;
             SetMusicSearchPlaylistState(FolderInfo, MusicCategory.Other.ToString());
 
             FolderInfo.FolderType = FolderType.MusicFolderType;

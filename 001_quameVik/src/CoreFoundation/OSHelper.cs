@@ -20,6 +20,18 @@ namespace quameVik.CoreFoundation
         [DllImport("ntdll.dll")]
         static extern void RtlGetNtVersionNumbers(ref ulong major, ref ulong minor, ref ulong buildNumber);
 
+        /// <summary>The system's version numbers.</summary>
+        public static Version OSVersion
+        {
+            get { return Environment.OSVersion.Version; }
+        }
+
+        /// <summary>The system's name: its OSType.</summary>
+        public static string OSName
+        {
+            get { return OSType.ToString(); }
+        }
+
         /// <summary>
         /// OS Type (Example: "XP")
         /// </summary>

@@ -2,6 +2,7 @@ namespace quameVik.CoreFoundation
 {
     /// <summary>
     /// Which of the programs built from these files is running; Folder.AppType holds the current one.
+    /// A device's CurrentRunType uses DFU for its firmware-update mode.
     /// </summary>
     public enum RunType
     {
@@ -11,5 +12,6 @@ namespace quameVik.CoreFoundation
         AAHelper,
         CastSender,
         CastReceiver,
+        DFU,
     }
 }

@@ -25,6 +25,8 @@ namespace quameVik.CoreFoundation
 		/// </summary>
 		private double duration;
 		private double startTime;
+		private double fps;
+		private int audioSample;
 		private double endTime;
 		private int bitRate;
 		private int progress;
@@ -313,6 +315,47 @@ namespace quameVik.CoreFoundation
 			set
 			{
 				this.endTime = value;
+			}
+		}
+
+		/// <summary>
+		/// Frames per second of the video stream.
+		/// </summary>
+		public double FPS
+		{
+			get
+			{
+				return this.fps;
+			}
+			set
+			{
+				this.fps = value;
+			}
+		}
+
+		/// <summary>
+		/// Sampling rate in Hz of the audio stream.
+		/// </summary>
+		public int AudioSample
+		{
+			get
+			{
+				return this.audioSample;
+			}
+			set
+			{
+				this.audioSample = value;
+			}
+		}
+
+		/// <summary>
+		/// Number of video frames: Duration (seconds) times FPS.
+		/// </summary>
+		public int FrameCount
+		{
+			get
+			{
+				return (int)(this.Duration * this.fps);
 			}
 		}
 

@@ -15,6 +15,12 @@ namespace quameVik.CoreFoundation
         private vCard owner;
         #endregion
 
+        protected vCustomItemCollection()
+            : base(null)
+        {
+            this.mCollection = new List<T>();
+        }
+
         public void Add(T item)
         {
             

@@ -112,8 +112,6 @@ namespace quameVik.CoreFoundation
         /// </summary>
         private void Port()
         {
-            vIMType vIMType = vIMType.OTHERS;
-
             // Compares each enum name, ignoring case, with the current service text.
             foreach (string sItem in Enum.GetNames(typeof(vIMType)))
             {
@@ -121,7 +119,7 @@ namespace quameVik.CoreFoundation
                 {
                     if (sItem.Equals(this.vImType.ToString(), StringComparison.CurrentCultureIgnoreCase))
                     {
-                        this.vImType = vIMType;
+                        this.vImType = (vIMType)Enum.Parse(typeof(vIMType), sItem);
                         break;
                     }
                 }

@@ -11,6 +11,20 @@ namespace quameVik.CoreFoundation
     {
         #region Fields
 
+        /// <summary>
+        /// Separates the parts of a structured value (e.g. last;first;middle;prefix;suffix).
+        /// </summary>
+        protected const char COMMON_SEPERATION_CHAR = ';';
+        /// <summary>
+        /// Separates a line's name (and parameters) from its value.
+        /// </summary>
+        protected const char COMMON_NAME_VALUE_SEPERATION_CHAR = ':';
+        protected const string LINE_SEPERATION_STRING = "\r\n";
+        /// <summary>
+        /// Label text of an item whose label type is not a known one.
+        /// </summary>
+        public const string LABEL_ITEM_OTHERS = "OTHERS";
+
         //Belongs to vCard
         protected vCard mOwner;
         /// <summary>
@@ -44,6 +58,23 @@ namespace quameVik.CoreFoundation
         }
 
         /// <summary>
+        /// create with a value only; the name is left to the item's kind
+        /// </summary>
+        internal vItem(String value)
+        {
+            this.Value=value;
+        }
+
+        /// <summary>
+        /// create with a value and its label type
+        /// </summary>
+        internal vItem(String value, vLabelType type, string strLabel)
+        {
+            this.Value=value;
+            this.Type=type;
+        }
+
+        /// <summary>
         /// create with the given properties
         /// </summary>
         internal vItem(String name, String parameters, String value)
@@ -55,7 +86,7 @@ namespace quameVik.CoreFoundation
             {
                 // Type is derived from the raw parameter text only when parameters were given;
                 // otherwise it keeps its default.
-                this.Type=this.mParameters;
+                this.Type=StringToLabel(this.mParameters);
             }
         }
 
@@ -110,7 +141,7 @@ namespace quameVik.CoreFoundation
 
             if (mParameters!=null)
             {
-                this.Type=this.mParameters;
+                this.Type=StringToLabel(this.mParameters);
             }
 
         }
@@ -132,7 +163,7 @@ namespace quameVik.CoreFoundation
             // Type is set last so it is derived from parameters that are already stored.
             if (mParameters!=null)
             {
-                this.Type=this.mParameters;
+                this.Type=StringToLabel(this.mParameters);
             }
 
 
@@ -144,6 +175,28 @@ namespace quameVik.CoreFoundation
 
         internal void ApplyText(String text)
         {
+        }
+
+        /// <summary>
+        /// The label type named in a parameter text such as "TYPE=WORK;PREF" (names compared
+        /// without regard to case); OTHER when none is named.
+        /// </summary>
+        public static vLabelType StringToLabel(string parameters)
+        {
+            if (!string.IsNullOrEmpty(parameters))
+            {
+                foreach (string part in parameters.Split(new char[] { ';', ',', '=' }, StringSplitOptions.RemoveEmptyEntries))
+                {
+                    foreach (string name in Enum.GetNames(typeof(vLabelType)))
+                    {
+                        if (string.Equals(name, part.Trim(), StringComparison.OrdinalIgnoreCase))
+                        {
+                            return (vLabelType)Enum.Parse(typeof(vLabelType), name);
+                        }
+                    }
+                }
+            }
+            return vLabelType.OTHER;
         }
 
         private void ApplyLabel(vLabelType type, string label)

@@ -45,7 +45,7 @@ namespace quameVik.CoreFoundation
         {
             // Sets the field directly instead of through the Value setter, so init does not run
             // here and the part fields stay unset.
-            this.value = value;
+            this.mValue = value;
         }
 
         /// <summary>
@@ -106,7 +106,7 @@ namespace quameVik.CoreFoundation
             {
                 // A null value throws on Split; the error is logged and the fields keep their
                 // previous contents.
-                MessageLogger.LogError(E);
+                LogHelper.LogError(E);
             }
         }
 

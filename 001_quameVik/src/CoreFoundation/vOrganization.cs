@@ -75,7 +75,7 @@ namespace quameVik.CoreFoundation
             catch (Exception E)
             {
                 // A null value throws on Split; the error is logged and the previous parts remain.
-                MessageLogger.LogError(E);
+                LogHelper.LogError(E);
             }
         }
         #endregion

@@ -42,17 +42,17 @@ namespace quameVik.CoreFoundation
             // Writes one line: the name, then the parameters if any, then the value, each joined
             // by COMMON_NAME_VALUE_SEPERATION_CHAR and ended by LINE_SEPERATION_STRING.
             StringBuilder strReturned = new StringBuilder();
-            strReturned.Append(this.name);
+            strReturned.Append(this.mName);
             // When parameters are null or empty, the separator is skipped as well, so no empty
             // parameter field is written between the name and the value.
-            if (this.parameters != null && this.parameters.Length > 0)
+            if (this.mParameters != null && this.mParameters.Length > 0)
             {
                 strReturned.Append(COMMON_NAME_VALUE_SEPERATION_CHAR);
-                strReturned.Append(this.parameters);
+                strReturned.Append(this.mParameters);
             }
             strReturned.Append(COMMON_NAME_VALUE_SEPERATION_CHAR);
             // The value is appended exactly as stored, with no escaping or folding.
-            strReturned.Append(this.value);
+            strReturned.Append(this.mValue);
             strReturned.Append(LINE_SEPERATION_STRING);
             return strReturned.ToString();
         }

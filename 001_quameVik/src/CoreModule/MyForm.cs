@@ -21,6 +21,51 @@ namespace quameVik.CoreModule
 
         static object objClipboardDataSetLock = new object();
 
+        [System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint = "ReleaseCapture")]
+        private static extern bool ReleaseCaptureNative();
+
+        [System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint = "SendMessage")]
+        private static extern IntPtr SendMessageNative(IntPtr hWnd, int msg, int wParam, int lParam);
+
+        /// <summary>
+        /// Releases the mouse capture of the thread's windows; false where the system has no
+        /// such call.
+        /// </summary>
+        public static bool ReleaseCapture()
+        {
+            try
+            {
+                return ReleaseCaptureNative();
+            }
+            catch (DllNotFoundException)
+            {
+                return false;
+            }
+            catch (EntryPointNotFoundException)
+            {
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// Sends a window message; zero where the system has no such call.
+        /// </summary>
+        public static IntPtr SendMessage(IntPtr hWnd, int msg, int wParam, int lParam)
+        {
+            try
+            {
+                return SendMessageNative(hWnd, msg, wParam, lParam);
+            }
+            catch (DllNotFoundException)
+            {
+                return IntPtr.Zero;
+            }
+            catch (EntryPointNotFoundException)
+            {
+                return IntPtr.Zero;
+            }
+        }
+
         private static void OnControlMouseDown(object sender, MouseEventArgs e)
         {
             Control ctl = sender as Control;
@@ -606,7 +651,7 @@ namespace quameVik.CoreModule
                     {
                         // Any failure to show the message is swallowed so it never escapes the
                         // pool thread.
-                        StPopupForm.ShowDialog(scCultureHelper.GetLanguageString("剪贴板非线程安全，操作失败"));
+                        skMessageBox.Show(quameVik.CoreFoundation.LanguageInterface.Instance().GetString("剪贴板非线程安全，操作失败"));
                     }
                     catch { }
                 }

@@ -66,7 +66,7 @@ namespace quameVik.CoreModule
                 // -3.
                 skMachineInfo.TimeZone = utcOffset.Hours;
                 skMachineInfo.Country = MySystem.GetCountry(MySystem.GetCurrentCulture());
-                skMachineInfo.Language = MySystem.GetLanguage(IniHelper.GetValue<string>(SettingKey.Language, "DEFAULT_LANGUAGE"));
+                skMachineInfo.Language = MySystem.GetLanguage(SettingMgr.GetValue<string>(SettingKey.Language, "DEFAULT_LANGUAGE"));
                 // Published only after every field is filled, so readers never see a half-built
                 // snapshot.
                 MySystem.mCurrent = skMachineInfo;

@@ -8,7 +8,7 @@ namespace quameVik.CoreModule
     /// Process-wide settings held in static fields, so every form reads the same values without
     /// passing an instance around.
     /// </summary>
-    public class SettingCache
+    public partial class SettingCache
     {
         public static bool RememberPwd;
         public static int AndroidBitRate;
@@ -74,7 +74,7 @@ namespace quameVik.CoreModule
             IsNeedVIP = false;
             // IsNeedVIP is read from the program ini file, so it is set once per process, before
             // Load() runs.
-            IsNeedVIP = IniHelper.GetValue(SessionKey.Setting, SettingKey.IsNeedVIP, false, IniHelper.ProgramIniFile);
+            IsNeedVIP = SettingMgr.GetValue(KeySession.Setting, SettingKey.IsNeedVIP, false, SettingMgr.ProgramIniFile);
             Load();
         }
 

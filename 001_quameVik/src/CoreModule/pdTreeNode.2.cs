@@ -327,13 +327,13 @@ namespace quameVik.CoreModule
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void Expand()
         {
-            Expand_In(true);
+            FireItemExpanding(true);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void ExpandAll()
         {
-            Expand_In(false);
+            FireItemExpanding(false);
         }
 
         [Browsable(false)]
@@ -810,7 +810,7 @@ namespace quameVik.CoreModule
             pdTreeViewArgs args = new pdTreeViewArgs(this);
             args.Button = (pdTreeButton) ((skCellBorder) sender).skTagEx;
             // Copying the handler first keeps the null check and the call on the same delegate.
-            EventHandler<pdTreeViewArgs> handler = HandleButtonClick;
+            EventHandler<pdTreeViewArgs> handler = mButtonClickEvent;
             if (handler != null)
             {
                 handler(sender, args);

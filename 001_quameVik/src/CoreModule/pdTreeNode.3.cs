@@ -75,8 +75,8 @@ namespace quameVik.CoreModule
                 Parent.ChildNodes.Remove(this);
                 if (!b)
                 {
-                    if (base.TreeView.Rows.Contains(this))
-                        base.TreeView.Rows.Remove(this);
+                    if (this.TreeView.Rows.Contains(this))
+                        this.TreeView.Rows.Remove(this);
                 }
             }
             catch (Exception e)
@@ -162,9 +162,9 @@ namespace quameVik.CoreModule
 
                 cmTextBox.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
                 cmTextBox.TextAlign = HorizontalAlignment.Left;
-                cmTextBox.Validating -= new CancelEventHandler(cmTextBox_Validating);
+                cmTextBox.Validating -= new EventHandler<CancelEventArgs>(cmTextBox_Validating);
                 cmTextBox.LostFocus -= new EventHandler(cmTextBox_LostFocus);
-                cmTextBox.Validating += new CancelEventHandler(cmTextBox_Validating);
+                cmTextBox.Validating += new EventHandler<CancelEventArgs>(cmTextBox_Validating);
                 cmTextBox.LostFocus += new EventHandler(cmTextBox_LostFocus);
                 DataGridView.Controls.Add(cmTextBox);
 
@@ -211,7 +211,7 @@ namespace quameVik.CoreModule
                         OnRename();
                     else if (mShowIconMore)
                         OnMoreButtonClicked(this, e);
-                    EventHandler handler = DoubleClick;
+                    EventHandler handler = mDoubleClickEvent;
                     if (handler != null)
                         handler(this, e);
                 }
@@ -235,7 +235,7 @@ namespace quameVik.CoreModule
         }
         public virtual void OnDoubleClick(EventArgs e)
         {
-            EventHandler handler = DoubleClick;
+            EventHandler handler = mDoubleClickEvent;
             if (handler != null)
                 handler(this, EventArgs.Empty);
         }
@@ -439,8 +439,8 @@ namespace quameVik.CoreModule
                 // expansions; event handlers may run re-entrantly here.
                 Application.DoEvents();
             }
-            if (base.TreeView != null)
-                base.TreeView.AutoLayout(true);
+            if (this.TreeView != null)
+                this.TreeView.AutoLayout(true);
             mIconMoreIsExpand = true;
         }
 
@@ -479,8 +479,8 @@ namespace quameVik.CoreModule
                 node.Visible = false;
             }
 
-            if (base.TreeView != null)
-                base.TreeView.AutoLayout(true);
+            if (this.TreeView != null)
+                this.TreeView.AutoLayout(true);
             mIconMoreIsExpand = false;
         }
         #endregion
@@ -524,7 +524,7 @@ namespace quameVik.CoreModule
             g.InterpolationMode = InterpolationMode.HighQualityBicubic;
             g.SmoothingMode = SmoothingMode.HighQuality;
 
-            OnPaint3(
+            DrawBackground(
                  g, rowBounds);
             // Buttons are laid out after the row background is painted and before the cells, so
             // the cells paint over it with their current positions.

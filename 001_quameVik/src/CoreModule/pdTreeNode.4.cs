@@ -5,6 +5,7 @@ using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
 using quameVik.CoreFoundation;
+using quameVik.CoreModule.DictNet;
 
 namespace quameVik.CoreModule
 {

@@ -54,9 +54,9 @@ public partial class pdTreeNode : skTableRow
 		// The click event is suppressed when the pointer was over a close or more icon that has a
 		// handler. That press already ran the icon handler in OnMouseUp, so one press never fires
 		// both.
-		if ((!mShowIconClose || KkswOUadWy5 == null || !mIconCloseRect.Contains(mMousePosition)) && (!mShowIconMore || XRBwOK8qOgh == null || !mIconMoreRect.Contains(mMousePosition)))
+		if ((!mShowIconClose || CloseClick == null || !mIconCloseRect.Contains(mMousePosition)) && (!mShowIconMore || MoreClick == null || !mIconMoreRect.Contains(mMousePosition)))
 		{
-			q9ywOYIpiGe?.Invoke(this, e);
+			Click?.Invoke(this, e);
 		}
 	}
 
@@ -87,7 +87,7 @@ public partial class pdTreeNode : skTableRow
 		{
 			// Cell hover state is tracked per visible cell. A cell entering or leaving forces a
 			// repaint, but a move inside an already-hovered cell does not.
-			foreach (skCell cell in jWowOVTcAOG)
+			foreach (skCell cell in mCells)
 			{
 				if (!cell.Visible)
 				{
@@ -137,14 +137,14 @@ public partial class pdTreeNode : skTableRow
 			if (CheckEnable())
 			{
 				Point location = e.Location;
-				if (mShowIconClose && KkswOUadWy5 != null && mIconCloseRect.Contains(location))
+				if (mShowIconClose && CloseClick != null && mIconCloseRect.Contains(location))
 				{
-					KkswOUadWy5(this, EventArgs.Empty);
+					CloseClick(this, EventArgs.Empty);
 					return;
 				}
-				if (mShowIconMore && XRBwOK8qOgh != null && mIconMoreRect.Contains(location))
+				if (mShowIconMore && MoreClick != null && mIconMoreRect.Contains(location))
 				{
-					XRBwOK8qOgh(this, EventArgs.Empty);
+					MoreClick(this, EventArgs.Empty);
 					return;
 				}
 				switch (mButtonStyle)
@@ -213,9 +213,9 @@ public partial class pdTreeNode : skTableRow
 						{
 							DataGridView.InvalidateRow(index - 1);
 						}
-						if (node.FmjwOExgfpd != null)
+						if (node.CheckedChanged != null)
 						{
-							node.FmjwOExgfpd(node, EventArgs.Empty);
+							node.CheckedChanged(node, EventArgs.Empty);
 						}
 					}
 				}
@@ -227,9 +227,9 @@ public partial class pdTreeNode : skTableRow
 		}
 		// The check-changed handler takes precedence. The generic click is raised only when no
 		// handler exists and the caller asked for it.
-		if (FmjwOExgfpd != null)
+		if (CheckedChanged != null)
 		{
-			FmjwOExgfpd(this, EventArgs.Empty);
+			CheckedChanged(this, EventArgs.Empty);
 		}
 		else if (raiseClickEvent)
 		{

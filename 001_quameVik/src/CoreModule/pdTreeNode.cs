@@ -666,5 +666,217 @@ namespace quameVik.CoreModule
 			}
 
 		#endregion
+
+		//state the other parts share
+		#region " shared state "
+			private bool mRedDotEnable;
+			private bool mCanCollapse;
+			private string mFullPathSeparator;
+			private int mButtonDiff;
+			private bool mShowDebugDraw;
+			/// <summary>
+			/// Timer of a pending update; disposed with the node.
+			/// </summary>
+			private System.Timers.Timer mUpdateThread;
+			private int mLatestMouseClick;
+			private string mLastEditText;
+			/// <summary>
+			/// True while a loss of focus of the rename box should commit the edit.
+			/// </summary>
+			private bool mTemporaryFocusLost = true;
+			private string lieDescription;
+			private object mTagEx;
+			private Type[] mVTypes;
+			private object mVPara;
+			private string mTextTemp;
+			private bool mTheSameWidthOfTextAndIcon;
+			/// <summary>
+			/// Whether the node was expanded when it was last collapsed.
+			/// </summary>
+			private bool lastIsExpand;
+
+			/// <summary>
+			/// The child collection; the same as mChildNodes.
+			/// </summary>
+			private pdTreeNodeCollection mNodes
+			{
+				get { return this.mChildNodes; }
+				set { this.mChildNodes = value; }
+			}
+
+			/// <summary>
+			/// The button cells; they are the node's cells, which are laid out and painted.
+			/// </summary>
+			private List<skCell> mButtons
+			{
+				get { return this.mCells; }
+				set { this.mCells = value; }
+			}
+
+			/// <summary>
+			/// The rename box; the same as mEditTextBox.
+			/// </summary>
+			private skTextBox cmTextBox
+			{
+				get { return this.mEditTextBox; }
+				set { this.mEditTextBox = value; }
+			}
+
+			/// <summary>
+			/// Whether the node may be renamed; the same as mCanEdit.
+			/// </summary>
+			private bool mCanReName
+			{
+				get { return this.mCanEdit; }
+				set { this.mCanEdit = value; }
+			}
+
+			private bool mRenameEnable
+			{
+				get { return this.mCanEdit; }
+				set { this.mCanEdit = value; }
+			}
+
+			/// <summary>
+			/// The collection this node belongs to: its parent's children; null while detached.
+			/// </summary>
+			private pdTreeNodeCollection mOwnerNodes
+			{
+				get { return this.mParent != null ? this.mParent.ChildNodes : null; }
+			}
+
+			/// <summary>
+			/// Raised before a rename; the same handlers as TextValidating.
+			/// </summary>
+			private EventHandler<pdTreeViewArgs> Renaming
+			{
+				get { return this.mTextValidatingEvent; }
+			}
+
+			/// <summary>
+			/// Raised after a rename; the same handlers as TextChanged.
+			/// </summary>
+			private EventHandler Renamed
+			{
+				get { return this.mTextChangedEvent; }
+			}
+
+			/// <summary>
+			/// Raised when an edit ends; the same handlers as AfterEdited.
+			/// </summary>
+			private EventHandler<pdTreeViewArgs> RenameFinish
+			{
+				get { return this.mAfterEditedEvent; }
+			}
+
+			private EventHandler<pdTreeViewArgs> BeginExpand
+			{
+				get { return this.mBeforeExpandEvent; }
+			}
+
+			private EventHandler<pdTreeViewArgs> EndExpand
+			{
+				get { return this.mAfterExpandEvent; }
+			}
+
+			private EventHandler<pdTreeViewArgs> BeginCollapse
+			{
+				get { return this.mBeforeCollapseEvent; }
+			}
+
+			private EventHandler<pdTreeViewArgs> EndCollapse
+			{
+				get { return this.mAfterCollapseEvent; }
+			}
+
+			/// <summary>
+			/// Raised when the expand glyph of a node is clicked, with the node and the More button.
+			/// </summary>
+			public event EventHandler<pdTreeViewArgs> ItemControlClicked;
+
+			/// <summary>
+			/// Raised for mouse moves while a button is held over the node.
+			/// </summary>
+			public event MouseEventHandler MouseMovePress;
+
+			[MethodImpl(MethodImplOptions.NoInlining)]
+			public pdTreeNode() : this("", "", Color.Black, false, false)
+			{
+			}
+
+			[MethodImpl(MethodImplOptions.NoInlining)]
+			public pdTreeNode(string key, string text) : this(key, text, Color.Black, false, false)
+			{
+			}
+
+			/// <summary>
+			/// The node whose drag-and-drop settings this node follows.
+			/// </summary>
+			internal pdTreeNode GetDragRootNode()
+			{
+				return this.mDragNode;
+			}
+
+			/// <summary>
+			/// Appends the texts of the node's ancestors and its own, joined by the separator; the
+			/// tree's root adds nothing.
+			/// </summary>
+			private void RecursiveSetFullPath(System.Text.StringBuilder path, string separator)
+			{
+				if (this.mParent == null)
+				{
+					return;
+				}
+				this.mParent.RecursiveSetFullPath(path, separator);
+				if (path.Length > 0)
+				{
+					path.Append(separator);
+				}
+				path.Append(this.mText);
+			}
+
+			/// <summary>
+			/// A click on the expand glyph opens or closes the node.
+			/// </summary>
+			private void pdTreeNode_MoreClick(object sender, EventArgs e)
+			{
+				if (this.IsLabel || this.mReadOnly)
+				{
+					return;
+				}
+				ToggleExpand();
+			}
+
+			/// <summary>
+			/// With ClickAsExpand, a click on the row opens or closes the node as well.
+			/// </summary>
+			private void pdTreeNode_Click(object sender, EventArgs e)
+			{
+				if (!this.mClickAsExpand || this.IsLabel || this.mReadOnly)
+				{
+					return;
+				}
+				ToggleExpand();
+			}
+
+			private void ToggleExpand()
+			{
+				if (this.mChildNodes == null || this.mChildNodes.Count == 0)
+				{
+					return;
+				}
+				if (this.mIconMoreIsExpand)
+				{
+					if (this.mCanCollapse)
+					{
+						Collapse();
+					}
+				}
+				else
+				{
+					Expand();
+				}
+			}
+		#endregion
 	}
 }

@@ -208,8 +208,8 @@ namespace quameVik.CoreModule
 				nodeHeight = node.CustomHeight;
 			}
 			int height = nodeHeight;
-			node.LoLwOqULSbB = this.ownerNode;
-			node.EolwONdi3VQ = this.ownerNode.TreeView;
+			node.mParent = this.ownerNode;
+			node.mTreeView = this.ownerNode.TreeView;
 			node.Height = height;
 			// The grid needs its column before the node can build cells. A node that does not have
 			// exactly one cell gets a single empty cell, to match that column.
@@ -226,17 +226,17 @@ namespace quameVik.CoreModule
 				if (rowIndex < 0)
 				{
 					int ownerRowIndex = -1;
-					IEnumerator enumerator = this.ownerNode.EolwONdi3VQ.Rows.GetEnumerator();
+					IEnumerator enumerator = ((IEnumerable)this.ownerNode.mTreeView.Rows).GetEnumerator();
 					try
 					{
 						while (enumerator.MoveNext())
 						{
 							DataGridViewRow dataGridViewRow = (DataGridViewRow)enumerator.Current;
 							ownerRowIndex++;
-							// LoLwOqULSbB was set to ownerNode above, so this loop stops at the
+							// mParent was set to ownerNode above, so this loop stops at the
 							// owner's own row. The counter starts at -1 and is increased before
 							// the test, so an owner at grid row 4 gives ownerRowIndex 4.
-							if (dataGridViewRow == node.LoLwOqULSbB)
+							if (dataGridViewRow == node.mParent)
 							{
 								break;
 							}
@@ -365,7 +365,7 @@ namespace quameVik.CoreModule
 			}
 			if (this.ownerNode != null && this.ownerNode.TreeView != null)
 			{
-				this.ownerNode.TreeView.TXfwOhhqiQG(node);
+				this.ownerNode.TreeView.UnregisterNode(node);
 			}
 		}
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]

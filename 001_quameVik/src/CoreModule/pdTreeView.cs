@@ -536,14 +536,14 @@ namespace quameVik.CoreModule
             pdTreeNode tNode = sender as pdTreeNode;
             e.Effect = (DragDropEffects.Copy);
             this.mDropTimer.Enabled = false;
-            // A drag over a node whose MVtwrvVKNvp result is already the drop target clears the
+            // A drag over a node whose GetDragRootNode result is already the drop target clears the
             // target instead, so repeated drags over the same spot toggle it.
-            if (tNode.MVtwrvVKNvp() != this.mDropTargetNode)
+            if (tNode.GetDragRootNode() != this.mDropTargetNode)
             {
-                this.mDropTargetNode = tNode.MVtwrvVKNvp();
+                this.mDropTargetNode = tNode.GetDragRootNode();
                 this.mShowDropLine = false;
                 this.Invalidate(this.mDropRect);
-                pdTreeNode node = tNode.MVtwrvVKNvp();
+                pdTreeNode node = tNode.GetDragRootNode();
                 pdTreeNode node2 = node;
                 // For an expanded node with children, the walk goes to the last visible child and
                 // then to its deepest last descendant, to find the bottom of the expanded block.
@@ -588,7 +588,7 @@ namespace quameVik.CoreModule
         {
             // Leaving a node arms a 200 ms timer; if no new target replaces it by then, the tick
             // clears the target and hides the drop line.
-            this.mDropTargetNode = ((pdTreeNode)sender).MVtwrvVKNvp();
+            this.mDropTargetNode = ((pdTreeNode)sender).GetDragRootNode();
             if (!this.mDropTimer.Enabled)
             {
                 this.mDropTimer.Interval = 200;

@@ -213,7 +213,7 @@ namespace quameVik.CoreModule
         /// <summary>
         /// True while the "more" icon shows its expanded picture (mIconMoreExpand).
         /// </summary>
-        protected bool mIconMoreIsExpand;
+        protected bool mIconMoreIsExpand = true;
         protected Image mIconMoreExpand;
         protected bool mShowIconClose;
         protected Image mIconClose;
@@ -422,7 +422,9 @@ namespace quameVik.CoreModule
             }
             set
             {
-                mText = value;
+                mText = value ?? string.Empty;
+                if (base.Text != mText)
+                    base.Text = mText;
                 AdjustSize();
                 NeedsDisplay = true;
             }
@@ -1825,6 +1827,277 @@ namespace quameVik.CoreModule
             return this.Padding;
         }
 
+        /// <summary>
+        /// A colour pair of one state of a button's frame; setting Color1 sets that state's
+        /// frame colour.
+        /// </summary>
+        public class skColorPair
+        {
+            private readonly Action<Color> mApply;
+            private Color mColor1;
+
+            public skColorPair(Action<Color> apply)
+            {
+                mApply = apply;
+            }
+
+            public Color Color1
+            {
+                get { return mColor1; }
+                set
+                {
+                    mColor1 = value;
+                    if (mApply != null)
+                        mApply(value);
+                }
+            }
+
+            public Color Color2 { get; set; }
+        }
+
+        /// <summary>
+        /// The colours of a button's frame in one state.
+        /// </summary>
+        public class skStateColors
+        {
+            public skStateColors(Action<Color> apply)
+            {
+                Overall = new skColorPair(apply);
+            }
+
+            public skColorPair Overall { get; private set; }
+        }
+
+        /// <summary>
+        /// The frame colours of a button while hovered and while pressed.
+        /// </summary>
+        public class skStateBorderColors
+        {
+            public skStateBorderColors(skButton owner)
+            {
+                Hover = new skStateColors(c => { owner.mBorderStrokeColorHover = c; owner.Invalidate(); });
+                Press = new skStateColors(c => { owner.mBorderStrokeColorDown = c; owner.Invalidate(); });
+            }
+
+            public skStateColors Hover { get; private set; }
+
+            public skStateColors Press { get; private set; }
+        }
+
+        private skStateBorderColors mStateBorder;
+        private Image mIconSource;
+        private string mIconName;
+
+        [System.ComponentModel.Browsable(false)]
+        public skStateBorderColors skStateBorder
+        {
+            get
+            {
+                if (mStateBorder == null)
+                    mStateBorder = new skStateBorderColors(this);
+                return mStateBorder;
+            }
+        }
+
+        /// <summary>
+        /// The picture sheet the icon is taken from; the icon is the sheet unless a picture of the
+        /// name skIconName is found.
+        /// </summary>
+        public Image skIconSource
+        {
+            get { return mIconSource; }
+            set
+            {
+                mIconSource = value;
+                ApplyIconName();
+            }
+        }
+
+        /// <summary>
+        /// Name of the icon: a picture of that name, or else the picture sheet.
+        /// </summary>
+        public string skIconName
+        {
+            get { return mIconName; }
+            set
+            {
+                mIconName = value;
+                ApplyIconName();
+            }
+        }
+
+        /// <summary>
+        /// Number of state frames of the icon; the same as skIconState.
+        /// </summary>
+        public skImageState skStateCommon
+        {
+            get { return mIconState; }
+            set
+            {
+                mIconState = value;
+                ApplyIconName();
+            }
+        }
+
+        /// <summary>
+        /// Background colour; the same as skBackgroundColor.
+        /// </summary>
+        public Color skBackColor
+        {
+            get { return mBackgroundColor; }
+            set { skBackgroundColor = value; }
+        }
+
+        private void ApplyIconName()
+        {
+            Image icon = null;
+            if (!string.IsNullOrEmpty(mIconName))
+            {
+                string path = MyResource.GetImagePath(mIconName);
+                if (path != null)
+                    icon = MyResource.GetImage(mIconName);
+            }
+            if (icon == null)
+                icon = mIconSource;
+            if (icon == null)
+                return;
+            mIcon = icon;
+            int frames = Math.Max(1, (int)mIconState);
+            mIconSize = new Size(icon.Width / frames, icon.Height);
+            NeedsDisplay = true;
+        }
+
+        /// <summary>
+        /// Paints the button onto another surface at its own bounds, as when drawing tiles.
+        /// </summary>
+        public void Draw(Graphics g)
+        {
+            if (g == null || this.Width <= 0 || this.Height <= 0)
+                return;
+            System.Drawing.Drawing2D.GraphicsState state = g.Save();
+            try
+            {
+                g.TranslateTransform(this.Left, this.Top);
+                g.SetClip(new Rectangle(0, 0, this.Width, this.Height));
+                OnPaint(new PaintEventArgs(g, new Rectangle(0, 0, this.Width, this.Height)));
+            }
+            finally
+            {
+                g.Restore(state);
+            }
+        }
+
+        private bool mAutoHeight;
+        private Color mBadgeColorSelect;
+        private Color mBadgeBackgroundColorSelect;
+        private int mBadgeBackgroundDiff = 3;
+        private Image mIconCorner;
+        private skImageAlignment mIconCornerAlign = skImageAlignment.BottomRight;
+        private Point mIconCornerOffset;
+        private Size mIconCornerSize;
+        private bool mIconMoreAfterText;
+        private bool mMultiLine;
+        private bool mToolTipCustom;
+
+        /// <summary>
+        /// When true, sizing to the content changes only the height; the width stays.
+        /// </summary>
+        public bool skAutoHeight
+        {
+            get { return mAutoHeight; }
+            set { mAutoHeight = value; AdjustSize(); }
+        }
+
+        /// <summary>
+        /// Badge text colour while the button is checked; empty keeps skBadgeColor.
+        /// </summary>
+        public Color skBadgeColorSelect
+        {
+            get { return mBadgeColorSelect; }
+            set { mBadgeColorSelect = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// Badge background while the button is checked; empty keeps skBadgeBackgroundColor.
+        /// </summary>
+        public Color skBadgeBackgroundColorSelect
+        {
+            get { return mBadgeBackgroundColorSelect; }
+            set { mBadgeBackgroundColorSelect = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// Room between the badge text and the edge of its background, in pixels.
+        /// </summary>
+        public int skBadgeBackgroundDiff
+        {
+            get { return mBadgeBackgroundDiff; }
+            set { mBadgeBackgroundDiff = value; NeedsDisplay = true; }
+        }
+
+        public skImageState skIconCloseState
+        {
+            get { return mIconCloseState; }
+            set { mIconCloseState = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// Small picture drawn on a corner of the icon.
+        /// </summary>
+        public Image skIconCorner
+        {
+            get { return mIconCorner; }
+            set { mIconCorner = value; NeedsDisplay = true; }
+        }
+
+        public skImageAlignment skIconCornerAlign
+        {
+            get { return mIconCornerAlign; }
+            set { mIconCornerAlign = value; NeedsDisplay = true; }
+        }
+
+        public Point skIconCornerOffset
+        {
+            get { return mIconCornerOffset; }
+            set { mIconCornerOffset = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// Size of the corner picture; empty uses the picture's own size.
+        /// </summary>
+        public Size skIconCornerSize
+        {
+            get { return mIconCornerSize; }
+            set { mIconCornerSize = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// When true, the "more" icon follows the text instead of sitting at the edge.
+        /// </summary>
+        public bool skIconMoreAfterText
+        {
+            get { return mIconMoreAfterText; }
+            set { mIconMoreAfterText = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// When true, the text wraps onto several lines.
+        /// </summary>
+        public bool skMultiLine
+        {
+            get { return mMultiLine; }
+            set { mMultiLine = value; NeedsDisplay = true; }
+        }
+
+        /// <summary>
+        /// When true, the owner shows the tooltip itself and the button shows none.
+        /// </summary>
+        public bool skToolTipCustom
+        {
+            get { return mToolTipCustom; }
+            set { mToolTipCustom = value; }
+        }
+
         private ButtonStyle mDesignerButtonStyle;
         private bool mUseVisualStyleBackColor;
         private bool mGradientColor;
@@ -2140,18 +2413,20 @@ namespace quameVik.CoreModule
         public void SetCheckStatusNoEvent(bool blnChecked)
         {
             mChecked = blnChecked;
-            // In a named group only one button stays checked: the others in the same parent are cleared.
-            if (blnChecked && !string.IsNullOrEmpty(mGroupName) && this.Parent != null)
+            // Within one parent only one button of a group stays checked: buttons with the same
+            // group name, and radio buttons without one. The others are cleared without events.
+            bool grouped = !string.IsNullOrEmpty(mGroupName) || mButtonStyle == skButtonStyle.Radio;
+            if (blnChecked && grouped && this.Parent != null)
             {
                 foreach (Control ctl in this.Parent.Controls)
                 {
                     skButton other = ctl as skButton;
-                    if (other != null && other != this && other.mGroupName == mGroupName && other.mChecked)
+                    if (other != null && other != this && other.mChecked
+                        && string.Equals(other.mGroupName ?? string.Empty, mGroupName ?? string.Empty)
+                        && (!string.IsNullOrEmpty(mGroupName) || other.mButtonStyle == skButtonStyle.Radio))
                     {
                         other.mChecked = false;
                         other.Invalidate();
-                        if (other.CheckedChanged != null)
-                            other.CheckedChanged(other, EventArgs.Empty);
                     }
                 }
             }
@@ -2194,11 +2469,35 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
+        /// Text, Font and ForeColor set the way of plain controls are the button's text, text font
+        /// and text colour.
+        /// </summary>
+        protected override void OnTextChanged(EventArgs e)
+        {
+            if (mText != base.Text)
+                mText = base.Text ?? string.Empty;
+            base.OnTextChanged(e);
+        }
+
+        protected override void OnFontChanged(EventArgs e)
+        {
+            mTextFont = this.Font;
+            base.OnFontChanged(e);
+        }
+
+        protected override void OnForeColorChanged(EventArgs e)
+        {
+            mTextColor = this.ForeColor;
+            base.OnForeColorChanged(e);
+            NeedsDisplay = true;
+        }
+
+        /// <summary>
         /// A tip drawn on the button is not shown again as a tooltip.
         /// </summary>
         protected override string GetTipText()
         {
-            return mShowToolTipOnButton ? string.Empty : GetToolTip();
+            return mShowToolTipOnButton || mToolTipCustom ? string.Empty : GetToolTip();
         }
 
         /// <summary>
@@ -2254,6 +2553,8 @@ namespace quameVik.CoreModule
                 width = Math.Min(width, this.MaximumSize.Width);
             if (this.MaximumSize.Height > 0)
                 height = Math.Min(height, this.MaximumSize.Height);
+            if (mAutoHeight)
+                width = this.Width;
             if (this.Size != new Size(width, height))
                 SetFrameSize(new Size(width, height));
         }
@@ -2523,6 +2824,12 @@ namespace quameVik.CoreModule
                 Image icon = GetStateIcon(ref iconState);
                 if (icon != null)
                     skGuiHelper.DrawImage(g, mIconRect, skSplit.Empty, icon, CheckEnable() || mButtonStyle == skButtonStyle.Label, mMouseState, iconState, skImageLayout.Horizontal);
+                if (mIconCorner != null)
+                {
+                    Size cornerSize = mIconCornerSize.IsEmpty ? mIconCorner.Size : mIconCornerSize;
+                    Point corner = skGuiHelper.CalcImageOrigin(mIconRect, cornerSize, mIconCornerAlign, Padding.Empty, Size.Empty, 0);
+                    skGuiHelper.DrawImage(g, mIconCorner, new Rectangle(corner.X + mIconCornerOffset.X, corner.Y + mIconCornerOffset.Y, cornerSize.Width, cornerSize.Height));
+                }
             }
             if (!string.IsNullOrEmpty(text))
             {
@@ -2531,7 +2838,10 @@ namespace quameVik.CoreModule
                     Rectangle rectShadow = new Rectangle(textRect.Left + mShadowOffset.X, textRect.Top - mShadowOffset.Y, textRect.Width, textRect.Height);
                     skGuiHelper.DrawString(g, text, mShadowColor, font, rectShadow, mTextAlign);
                 }
-                skGuiHelper.DrawString(g, text, GetTextColor(), font, textRect, mTextAlign);
+                if (mMultiLine)
+                    skGuiHelper.DrawString(g, text, GetTextColor(), font, textRect, mTextAlign, Padding.Empty, Color.Empty, false, 0);
+                else
+                    skGuiHelper.DrawString(g, text, GetTextColor(), font, textRect, mTextAlign);
                 mTextTip = textRect.Width < sizeText.Width ? mText : string.Empty;
                 if (mIsLinkLabel && mMouseState == skMouseState.MouseHover)
                 {
@@ -2544,6 +2854,8 @@ namespace quameVik.CoreModule
             {
                 Size moreSize = mIconMoreSize.IsEmpty ? new Size(iconMore.Width / Math.Max(1, (int)mIconMoreState), iconMore.Height) : mIconMoreSize;
                 int x = mIconMoreAlign == skImageAlignment.Left ? padding.Left : buttonRect.Width - padding.Right - moreSize.Width;
+                if (mIconMoreAfterText && !string.IsNullOrEmpty(text))
+                    x = Math.Min(x, textRect.Left + Math.Min(sizeText.Width, textRect.Width) + mMorePlaceText);
                 mIconMoreRect = new Rectangle(x, (buttonRect.Height - moreSize.Height) / 2, moreSize.Width, moreSize.Height);
                 skGuiHelper.DrawImage(g, mIconMoreRect, skSplit.Empty, iconMore, CheckEnable(), mMouseState, mIconMoreState, skImageLayout.Horizontal);
             }
@@ -2562,13 +2874,15 @@ namespace quameVik.CoreModule
             if (number.Length > 0)
             {
                 Size size = skGuiHelper.MeasureString(g, number, mBadgeFont ?? font);
-                Size badge = new Size(Math.Max(size.Width + 6, size.Height), size.Height);
+                Size badge = new Size(Math.Max(size.Width + 2 * mBadgeBackgroundDiff, size.Height), size.Height);
+                Color badgeColor = mChecked && mBadgeColorSelect != Color.Empty ? mBadgeColorSelect : mBadgeColor;
+                Color badgeBackground = mChecked && mBadgeBackgroundColorSelect != Color.Empty ? mBadgeBackgroundColorSelect : mBadgeBackgroundColor;
                 Rectangle rectBadge = new Rectangle(buttonRect.Width - badge.Width - mBorderPadding.Right + mBadgeNumberOffset.X, mBorderPadding.Top + mBadgeNumberOffset.Y, badge.Width, badge.Height);
                 if (mBadgeImage != null)
                     skGuiHelper.DrawImage(g, rectBadge, mBadgeSplit, mBadgeImage);
                 else
-                    skGuiHelper.FillRoundRect(g, rectBadge, skBorderType.Round, new skBorderRadius(badge.Height / 2), 0, mBadgeBackgroundColor, mBadgeBackgroundColor);
-                skGuiHelper.DrawString(g, number, mBadgeColor, mBadgeFont ?? font, rectBadge, ContentAlignment.MiddleCenter);
+                    skGuiHelper.FillRoundRect(g, rectBadge, skBorderType.Round, new skBorderRadius(badge.Height / 2), 0, badgeBackground, badgeBackground);
+                skGuiHelper.DrawString(g, number, badgeColor, mBadgeFont ?? font, rectBadge, ContentAlignment.MiddleCenter);
             }
             else if (mShowRedDot && mRedDot != null)
             {

@@ -15,7 +15,7 @@ namespace quameVik.CoreModule
 
         public skRadioButton()
         {
-
+            mButtonStyle = skButtonStyle.Radio;
         }
 
     }
@@ -23,7 +23,7 @@ namespace quameVik.CoreModule
     {
         public skCheckBox()
         {
-
+            mButtonStyle = skButtonStyle.Check;
         }
     }
 }

@@ -61,14 +61,13 @@ namespace quameVik.CoreModule
         protected override void OnPaint(PaintEventArgs e)
         {
             Graphics g = e.Graphics;
-            g.InterpolationMode = InterpolationMode.HighQualityBicubic;
-            g.SmoothingMode = SmoothingMode.HighQuality;
-            Rectangle rect = this.ClientRectangle;
             if (mBackgroundShadowColor != Color.Empty)
             {
-                skGuiHelper.FillRect(g, rect, mBackgroundShadowColor);
+                skGuiHelper.FillRect(g, this.ClientRectangle, mBackgroundShadowColor);
             }
-            DrawBackground(g, rect);
+            // The base draws the background (through DrawBackground) and raises Paint; the
+            // border comes last.
+            base.OnPaint(e);
             DrawBorder(g, GetBorderStrokeColor());
         }
 

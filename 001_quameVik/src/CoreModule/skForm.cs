@@ -498,6 +498,86 @@ namespace quameVik.CoreModule
         {
         }
 
+        /// <summary>
+        /// True for a window of which only one may be open at a time (MyForm keeps it).
+        /// </summary>
+        [Browsable(false)]
+        public bool OpenOnlyOne { get; set; }
+
+        /// <summary>
+        /// True when the window is shown modal over its parent.
+        /// </summary>
+        [Browsable(false)]
+        public bool IsModalForm { get; set; }
+
+        /// <summary>
+        /// True when closing the window only hides it, so it can be shown again.
+        /// </summary>
+        [Browsable(false)]
+        public bool WhenCloseFormAsHide { get; set; }
+
+        /// <summary>
+        /// The arguments the window was opened with; LoadData receives them.
+        /// </summary>
+        [Browsable(false)]
+        public object[] Args { get; set; }
+
+        /// <summary>
+        /// Hands an open window new arguments.
+        /// </summary>
+        public virtual void CheckForm(params object[] args)
+        {
+            Args = args;
+            LoadData(args);
+        }
+
+        /// <summary>
+        /// Places the window over its parent and shows it: a new window loads its arguments first
+        /// and is shown modal when IsModalForm says so; an open one is only brought forward.
+        /// </summary>
+        public virtual void ResetFormInfo(Form frmParent, bool isNew)
+        {
+            if (frmParent != null && !frmParent.IsDisposed)
+            {
+                StartPosition = FormStartPosition.Manual;
+                Location = new Point(frmParent.Left + (frmParent.Width - Width) / 2, frmParent.Top + (frmParent.Height - Height) / 2);
+            }
+            else
+            {
+                StartPosition = FormStartPosition.CenterScreen;
+            }
+            if (!isNew)
+            {
+                Activate();
+                return;
+            }
+            LoadData(Args);
+            if (IsModalForm)
+            {
+                ShowDialog(frmParent);
+            }
+            else if (frmParent != null && !frmParent.IsDisposed)
+            {
+                Show(frmParent);
+            }
+            else
+            {
+                Show();
+            }
+        }
+
+        protected override void OnFormClosing(FormClosingEventArgs e)
+        {
+            // A window kept for reuse is hidden when the user closes it.
+            if (WhenCloseFormAsHide && e.CloseReason == CloseReason.UserClosing)
+            {
+                e.Cancel = true;
+                Hide();
+                return;
+            }
+            base.OnFormClosing(e);
+        }
+
         #region Set Skins ===============================================
 
         public virtual void SetSkin()

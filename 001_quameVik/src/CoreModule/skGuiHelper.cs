@@ -212,13 +212,13 @@ namespace quameVik.CoreModule
 			}
 			// Arcs and edges run clockwise from the top-left corner. A zero radius gives a
 			// zero-size arc, leaving a square corner.
-			path.AddArc(rect.X, rect.Y, radius.TopLeft * 2, radius.TopLeft * 2, 180, 90);
+			AddCornerArc(path, rect.X, rect.Y, radius.TopLeft * 2, radius.TopLeft * 2, 180, 90);
 			path.AddLine(rect.X + radius.TopLeft, rect.Y, rect.Right - radius.TopRight, rect.Y);
-			path.AddArc(rect.Right - radius.TopRight * 2, rect.Y, radius.TopRight * 2, radius.TopRight * 2, 270, 90);
+			AddCornerArc(path, rect.Right - radius.TopRight * 2, rect.Y, radius.TopRight * 2, radius.TopRight * 2, 270, 90);
 			path.AddLine(rect.Right, rect.Y + radius.TopRight, rect.Right, rect.Bottom - radius.BottomRight);
-			path.AddArc(rect.Right - radius.BottomRight * 2, rect.Bottom - radius.BottomRight * 2, radius.BottomRight * 2, radius.BottomRight * 2, 0, 90);
+			AddCornerArc(path, rect.Right - radius.BottomRight * 2, rect.Bottom - radius.BottomRight * 2, radius.BottomRight * 2, radius.BottomRight * 2, 0, 90);
 			path.AddLine(rect.Right - radius.BottomRight, rect.Bottom, rect.X + radius.BottomLeft, rect.Bottom);
-			path.AddArc(rect.X, rect.Bottom - radius.BottomLeft * 2, radius.BottomLeft * 2, radius.BottomLeft * 2, 90, 90);
+			AddCornerArc(path, rect.X, rect.Bottom - radius.BottomLeft * 2, radius.BottomLeft * 2, radius.BottomLeft * 2, 90, 90);
 			path.AddLine(rect.X, rect.Bottom - radius.BottomLeft, rect.X, rect.Y + radius.TopLeft);
 			return path;
 		}
@@ -231,7 +231,7 @@ namespace quameVik.CoreModule
 			// meeting at it. Combined flags append their segments to the same figure.
 			if (borderType.HasFlag(skBorderType.TopLeft))
 			{
-				path.AddArc(rect.X, rect.Y, radius.TopLeft * 2, radius.TopLeft * 2, 180, 90);
+				AddCornerArc(path, rect.X, rect.Y, radius.TopLeft * 2, radius.TopLeft * 2, 180, 90);
 				path.AddLine(rect.X + radius.TopLeft, rect.Y, rect.X + rect.Width, rect.Y);
 				path.AddLine(rect.X, rect.Y + radius.TopLeft, rect.X, rect.Y + rect.Height);
 
@@ -239,19 +239,19 @@ namespace quameVik.CoreModule
 			if (borderType.HasFlag(skBorderType.TopRight))
 			{
 				path.AddLine(rect.X, rect.Y, rect.X + rect.Width - radius.TopRight, rect.Y);
-				path.AddArc(rect.Right - radius.TopRight * 2, rect.Y, radius.TopRight * 2, radius.TopRight * 2, 270, 90);
+				AddCornerArc(path, rect.Right - radius.TopRight * 2, rect.Y, radius.TopRight * 2, radius.TopRight * 2, 270, 90);
 				path.AddLine(rect.X + rect.Width, rect.Y + radius.TopRight, rect.X + rect.Width, rect.Y + rect.Height);
 			}
 			if (borderType.HasFlag(skBorderType.BottomRight))
 			{
 				path.AddLine(rect.X + rect.Width, rect.Y, rect.X + rect.Width, rect.Y + rect.Height - radius.BottomRight);
-				path.AddArc(rect.Right - radius.BottomRight * 2, rect.Bottom - radius.BottomRight * 2, radius.BottomRight * 2, radius.BottomRight * 2, 0, 90);
+				AddCornerArc(path, rect.Right - radius.BottomRight * 2, rect.Bottom - radius.BottomRight * 2, radius.BottomRight * 2, radius.BottomRight * 2, 0, 90);
 				path.AddLine(rect.X + rect.Width - radius.BottomRight, rect.Y + rect.Height, rect.X, rect.Y + rect.Height);
 			}
 			if (borderType.HasFlag(skBorderType.BottomLeft))
 			{
 				path.AddLine(rect.X + rect.Width, rect.Y + rect.Height, rect.X + radius.BottomLeft, rect.Y + rect.Height);
-				path.AddArc(rect.X, rect.Bottom - radius.BottomLeft * 2, radius.BottomLeft * 2, radius.BottomLeft * 2, 90, 90);
+				AddCornerArc(path, rect.X, rect.Bottom - radius.BottomLeft * 2, radius.BottomLeft * 2, radius.BottomLeft * 2, 90, 90);
 				path.AddLine(rect.X, rect.Y + rect.Height - radius.BottomLeft, rect.X, rect.Y);
 			}
 			path.CloseFigure();
@@ -1506,6 +1506,20 @@ namespace quameVik.CoreModule
 
 		#endregion
 		#region Overloads the callers use
+
+		/// <summary>
+		/// A quarter arc of the given diameter; a diameter of 0 adds the corner point itself, since
+		/// GDI+ refuses empty arcs.
+		/// </summary>
+		private static void AddCornerArc(GraphicsPath path, int x, int y, int width, int height, float startAngle, float sweepAngle)
+		{
+			if (width <= 0 || height <= 0)
+			{
+				path.AddLine(x, y, x, y);
+				return;
+			}
+			path.AddArc(x, y, width, height, startAngle, sweepAngle);
+		}
 
 		/// <summary>
 		/// The smallest whole number not below the value.

@@ -1,3 +1,4 @@
+using MiniDev.UITool;
 using System.Windows.Forms;
 
 namespace quameVik.CoreModule

@@ -27,6 +27,11 @@ namespace quameVik.CoreModule
         
         public event EventHandler<skItemInfo> ItemClick;
 
+        /// <summary>
+        /// Raised when a phrase that has a link is clicked.
+        /// </summary>
+        public event LinkLabelLinkClickedEventHandler LinkClicked;
+
         public skLabel()
         {
         }
@@ -457,6 +462,31 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
+        /// Text, Font and ForeColor set the way of plain controls are the label's text, font and
+        /// colour.
+        /// </summary>
+        protected override void OnTextChanged(EventArgs e)
+        {
+            base.OnTextChanged(e);
+            if (mText != base.Text)
+                skText = base.Text;
+        }
+
+        protected override void OnFontChanged(EventArgs e)
+        {
+            base.OnFontChanged(e);
+            mTextFont = this.Font;
+            Invalidate();
+        }
+
+        protected override void OnForeColorChanged(EventArgs e)
+        {
+            base.OnForeColorChanged(e);
+            mTextColor = this.ForeColor;
+            Invalidate();
+        }
+
+        /// <summary>
         /// How the label lays out its content; None draws the text as it is.
         /// </summary>
         public enum LabelDrawType
@@ -643,6 +673,12 @@ namespace quameVik.CoreModule
             {
                 if (this.ItemClick != null)
                     this.ItemClick(this, upItem);
+                // A phrase with a link also raises LinkClicked, with the link as its data.
+                if (!string.IsNullOrEmpty(upItem.LinkUrl) && this.LinkClicked != null)
+                {
+                    LinkLabel.Link link = new LinkLabel.Link(upItem.IndexStart, upItem.Len, upItem.LinkUrl);
+                    this.LinkClicked(this, new LinkLabelLinkClickedEventArgs(link, e.Button));
+                }
             }
 
         }

@@ -173,9 +173,20 @@ namespace quameVik.CoreModule
         ///     引发<see cref="Control.Paint"/>事件。
         /// </summary>
         /// <param name="e">一个<see cref="PaintEventArgs"/>，它包含事件数据。</param>
+        /// <summary>
+        ///     Raised after each paint of the picture.
+        /// </summary>
+        public event System.EventHandler PaintCompleted;
+
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
+            PaintPicture(e);
+            PaintCompleted?.Invoke(this, System.EventArgs.Empty);
+        }
+
+        private void PaintPicture(PaintEventArgs e)
+        {
 
             if (mImage is Image)
             {

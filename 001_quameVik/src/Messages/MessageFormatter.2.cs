@@ -4,7 +4,7 @@ namespace Messages
     /// Builds message text from a numeric code and up to three strings. Every method here returns
     /// null for any input.
     /// </summary>
-    static class MessageFormatter
+    static partial class MessageFormatter
     {
         public static string FormatErrorCode(int code) { return default; }
         /// <summary>

@@ -6,7 +6,7 @@ namespace Messages
     /// Each method fills a format string fetched by key from the string decoder. Its placeholders
     /// must match the arguments passed, or string.Format throws FormatException.
     /// </summary>
-    class MessageFormatter
+    static partial class MessageFormatter
     {
         [global::System.Runtime.CompilerServices.MethodImpl(global::System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal static string FormatPrivateMessage(int code, string message)

@@ -20,5 +20,12 @@ namespace quameVik.Android.Helpers
             // Null rather than a generated id; callers must allow null.
             return null;
         }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public string GetUserID()
+        {
+            // A fixed empty id, like the other fixed values here.
+            return string.Empty;
+        }
     }
 }

@@ -8,33 +8,6 @@ using System.Web.Script.Serialization;
 
 namespace quameVik.Android.RemoteSupport
 {
-    /// <summary>One address handed out by a server's get_url action.</summary>
-    public class AirWeb
-    {
-        public string Url;
-    }
-
-    public enum AirRequestErrorType
-    {
-        None,
-        ParseError,
-        WebExceptionAndFromSN,
-        SystemExceptionAndFromSN,
-    }
-
-    /// <summary>What went wrong in a request made for an account.</summary>
-    public class AirServerRequestError
-    {
-        public string AccountID;
-        public AirRequestErrorType Type;
-        public Exception Exception;
-
-        public AirServerRequestError(string strAccountID)
-        {
-            AccountID = strAccountID;
-        }
-    }
-
     /// <summary>
     /// The address list a server returns for its get_url action: a JSON list of objects with a
     /// "url" member (or one such object, or a list of plain strings).
@@ -70,21 +43,4 @@ namespace quameVik.Android.RemoteSupport
         }
     }
 
-    /// <summary>What the local service of this PC supports.</summary>
-    public static class AirServerBizDaemon
-    {
-        /// <summary>Set when a WebRTC start has to be tried again; WebRTC stays off meanwhile.</summary>
-        public static bool RepeatWebRTCTest;
-
-        /// <summary>WebRTC needs the native library that MyRTC loads.</summary>
-        public static bool SupportWebRTC()
-        {
-            return File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, @"libWebRTC.dll"));
-        }
-
-        public static bool SupportNeabour()
-        {
-            return true;
-        }
-    }
 }

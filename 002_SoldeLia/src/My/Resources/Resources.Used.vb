@@ -35,6 +35,13 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property [App_ICO]() As System.Drawing.Icon
+            Get
+                Dim obj As Object = ResourceManager.GetObject("App_ICO", resourceCulture)
+                Return CType(obj,System.Drawing.Icon)
+            End Get
+        End Property
+
         Friend ReadOnly Property [bb]() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("bb", resourceCulture)
@@ -445,6 +452,12 @@ Namespace My.Resources
             Get
                 Dim obj As Object = ResourceManager.GetObject("searchclosehover", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property ShowDeviceInfo() As String
+            Get
+                Return ResourceManager.GetString("ShowDeviceInfo", resourceCulture)
             End Get
         End Property
 
@@ -896,6 +909,17 @@ Namespace My.Resources
 
     End Class
 
+    Friend NotInheritable Class ResourceSharp230
+
+        Friend Shared ReadOnly Property [Menu_BottomArrow]() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = Resources.ResourceManager.GetObject("ResourceSharp230.Menu_BottomArrow", Resources.Culture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+
+    End Class
+
     Friend NotInheritable Class ResourceSharp240
 
         Friend Shared ReadOnly Property [bg_online_padding_watchdog_dark_43x96_dark]() As System.Drawing.Bitmap
@@ -1096,6 +1120,17 @@ Namespace My.Resources
         End Class
 
     End Namespace
+
+    Friend NotInheritable Class UIResources
+
+        Friend Shared ReadOnly Property [FLBG_bg]() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = Resources.ResourceManager.GetObject("UIResources.FLBG_bg", Resources.Culture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+
+    End Class
 
     Friend NotInheritable Class lgstring
 

@@ -1,0 +1,4 @@
+namespace quameVik.Android
+{
+    public delegate void AirActionDelegate<T>(T obj);
+}

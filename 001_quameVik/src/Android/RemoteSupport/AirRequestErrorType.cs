@@ -1,0 +1,10 @@
+namespace quameVik.Android.RemoteSupport
+{
+    public enum AirRequestErrorType
+    {
+        None,
+        ParseError,
+        WebExceptionAndFromSN,
+        SystemExceptionAndFromSN,
+    }
+}

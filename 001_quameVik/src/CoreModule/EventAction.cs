@@ -1,0 +1,9 @@
+namespace quameVik.CoreModule
+{
+	/// <summary>
+	/// Kind of an action sent to the phone.
+	/// </summary>
+	public enum EventAction
+	{
+	}
+}

@@ -1,0 +1,16 @@
+// Declaration of an interface of the system media player's COM library, with the members the
+// program calls. Not a COM import: objects of the program that implement it can stand in for the
+// player; on systems without the player nothing implements it.
+namespace WMPLib
+{
+    public interface IWMPPlaylistCollection
+    {
+        IWMPPlaylist newPlaylist(string bstrName);
+        IWMPPlaylistArray getAll();
+        IWMPPlaylistArray getByName(string bstrName);
+        void remove(IWMPPlaylist pItem);
+        void setDeleted(IWMPPlaylist pItem, bool varfIsDeleted);
+        bool isDeleted(IWMPPlaylist pItem);
+        IWMPPlaylist importPlaylist(IWMPPlaylist pItem);
+    }
+}
