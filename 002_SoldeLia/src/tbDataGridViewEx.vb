@@ -34,14 +34,23 @@ Public Class tbDataGridViewEx
         End If
 
         ' None means no button is pending on this cell, so nothing is raised.
-        If cellButtonCell.DownButton = CellButtons.None Then
+        If cellButtonCell.DownButton = CellButtonStyle.None Then
             Return
         End If
         Dim evt = New CellButtonEventArgs(cellButtonCell.RowIndex, cellButtonCell.DownButton, e)
         OnCellButtonClick(evt)
         ' Cleared after raising so a later mouse up without a new press raises nothing.
-        cellButtonCell.DownButton = CellButtons.None
+        cellButtonCell.DownButton = CellButtonStyle.None
 
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected rows from the grid.
+    ''' </summary>
+    Public Sub DeleteSelectRow()
+        For Each row As DataGridViewRow In Me.SelectedRows.Cast(Of DataGridViewRow)().ToList()
+            If Not row.IsNewRow Then Me.Rows.Remove(row)
+        Next
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, keyData As System.Windows.Forms.Keys) As Boolean

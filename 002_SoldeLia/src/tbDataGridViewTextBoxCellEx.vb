@@ -13,6 +13,10 @@ Public Class tbDataGridViewTextBoxCellEx
     Public Property tbHasDelete As Boolean = True
     Public Property tbButtonImgFirst As Image = Nothing
     Public Property CrackedInfo As CrakedInfo = Nothing
+    ''' <summary>
+    ''' The cell button pressed and not yet released; tbDataGridViewEx reports it on mouse up.
+    ''' </summary>
+    Public Property DownButton As CellButtonStyle = CellButtonStyle.None
 
     Protected Overrides Sub Paint(g As Graphics, clipBounds As Rectangle, cellBounds As Rectangle, rowIndex As Integer, elementState As DataGridViewElementStates, value As Object, formattedValue As Object, errorText As String, cellStyle As DataGridViewCellStyle, advancedBorderStyle As DataGridViewAdvancedBorderStyle, paintParts As DataGridViewPaintParts)
     End Sub

@@ -59,9 +59,9 @@ namespace quameVik.Android
         /// Static, so all collectors share one download database, while m_downloadFile and
         /// m_actionCollectDB belong to each instance.
         /// </summary>
-        private static MultiThreadDownloadDB m_multiThreadDownloadDB = new MultiThreadDownloadDB();
+        private static MultiThreadDownloadDB m_multiThreadDownloadDB = DatebaseInterface._Instance;
         private MultiThreadDownload m_downloadFile;
-        private ActionCollectDB m_actionCollectDB = new ActionCollectDB();
+        private ActionCollectDB m_actionCollectDB = ActionCollectDB.GetInstance();
         /// <summary>
         /// Static lock, because _fileDic below is static and shared across instances; an instance
         /// lock would not serialise access to it.

@@ -273,7 +273,7 @@ namespace quameVik.Android
             set { m_Manu = value; }
         }
 
-        public int device_type { get; set; }
+        public AirDeviceType device_type { get; set; }
 
         public AirDeviceType DeviceType { get; set; }
 
@@ -438,6 +438,11 @@ namespace quameVik.Android
 
         /// <summary>Where a remote-support connection to the device stands; set through SetRemoteSupportConnectStatus.</summary>
         public AirRemoteSupportConnectStatus mRemoteSupportConnectStatus;
+
+        public int RemoteSupportStatus
+        {
+            get { return (int)mRemoteSupportConnectStatus; }
+        }
 
         public event EventHandler<AirEventArgs> OnRemoteSupportConnectStatusChanged;
 

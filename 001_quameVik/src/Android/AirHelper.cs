@@ -23,7 +23,6 @@ using System.Threading;
 using System.Web;
 using System.Net.Cache;
 using InTheHand.Net;
-using InTheHand.Net.Sockets;
 using InTheHand.Net.Bluetooth;
 using QRCoder;
 

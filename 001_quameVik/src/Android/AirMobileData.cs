@@ -1806,6 +1806,11 @@ namespace quameVik.Android
         {
             
         }
+
+        public virtual ExecuteResult SendFunctionKey(AirDevice dev, AccessibilityFunctionKey fkKey)
+        {
+            return null;
+        }
         #endregion
 
         #region SendKeyboard

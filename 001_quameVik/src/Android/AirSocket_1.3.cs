@@ -14,7 +14,6 @@ using System.Collections.Specialized;
 using System.Runtime.CompilerServices;
 using WebSocket4Net;
 using SuperSocket.ClientEngine;
-using InTheHand.Net.Sockets;
 using InTheHandBt = InTheHand.Net;
 using NLog;
 using jmdns;

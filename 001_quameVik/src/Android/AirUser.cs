@@ -722,7 +722,7 @@ namespace quameVik.Android
                             if ((obj3 != null) && obj3.ContainsKey("StorageConfig"))
                             {
                                 List<AirStoreConfig> objA = new List<AirStoreConfig>();
-                                objA = (List<AirStoreConfig>)obj3["StorageConfig"];
+                                objA = MyJson.DeserializeFromObject<List<AirStoreConfig>>(obj3["StorageConfig"]);
 
                                 foreach (AirStoreConfig config in objA)
                                 {

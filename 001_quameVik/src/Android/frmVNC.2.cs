@@ -10,7 +10,6 @@ using quameVik.CoreFoundation;
 using System.Threading;
 using InTheHand.Net;
 using InTheHand.Net.Bluetooth;
-using InTheHand.Net.Sockets;
 using quameVik.Data;
 using quameVik.Android.SOS;
 using System.Runtime.CompilerServices;

@@ -442,7 +442,7 @@ namespace quameVik.Android
                         // 完成后提示
                         if (!_unit.Contains(AirUnitConstant.StudioAll))
                         {
-                            skSplashBox.Show("点击这里查看被求助端的画面", this, 3d, -1);
+                            skSplashBoxNew.Show("点击这里查看被求助端的画面", this, 3d, -1);
                         }
                     }
                 }

@@ -51,8 +51,19 @@ namespace quameVik.Components
 			base.Shown += tbBaseForm_Shown;
 		}
 
+		private bool m_InitControlsDone;
+
+		/// <summary>
+		/// The controls are set up once, on the first load, unless a derived form already ran
+		/// the base InitControls itself.
+		/// </summary>
 		private void tbBaseForm_Load(object sender, EventArgs e)
 		{
+			if (!this.m_InitControlsDone)
+			{
+				this.InitControls();
+				this.m_InitControlsDone = true;
+			}
 			this.BeforeFormShow();
 		}
 
@@ -155,6 +166,7 @@ namespace quameVik.Components
 
 		protected virtual void InitControls()
 		{
+			this.m_InitControlsDone = true;
 		}
 
 		protected virtual void BeforeFormShow()

@@ -457,9 +457,9 @@ namespace quameVik.Components
             switch (PaintState)
             {
                 case MouseStates.Down:
-                    return FirstColor(ColorMouseDown, FillColorDown, DownColor);
+                    return FirstColor(ColorMouseDown, FillColorDown, DownColor, FlatAppearance.MouseDownBackColor);
                 case MouseStates.Hover:
-                    return FirstColor(ColorMouseOver, FillColorOver, HotColor);
+                    return FirstColor(ColorMouseOver, FillColorOver, HotColor, FlatAppearance.MouseOverBackColor);
                 case MouseStates.Disabled:
                     return FirstColor(ColorNormal, FillColor, NormalColor);
                 default:
@@ -630,7 +630,7 @@ namespace quameVik.Components
 
             // 5. 边框
             Color border = GetStateBorderColor();
-            if (!border.IsEmpty && border.A > 0 && (this.ShowRect || this.BorderStyle != BorderStyle.None || this.BorderStyleColorIsCustom || !this.BorderColor.IsEmpty))
+            if (!border.IsEmpty && border.A > 0 && (this.ShowRect || this.BorderStyle != BorderStyle.None || this.BorderStyleColorIsCustom || !this.BorderColor.IsEmpty || !mNormalState.BorderColor.IsEmpty))
             {
                 using (Pen pen = new Pen(border))
                 {
@@ -640,6 +640,13 @@ namespace quameVik.Components
                         g.DrawRectangle(pen, 0, 0, rect.Width - 1, rect.Height - 1);
                 }
             }
+            else if (this.FlatStyle == FlatStyle.Flat && this.FlatAppearance.BorderSize > 0 && !this.FlatAppearance.BorderColor.IsEmpty)
+            {
+                using (Pen pen = new Pen(this.FlatAppearance.BorderColor, this.FlatAppearance.BorderSize))
+                    g.DrawRectangle(pen, 0, 0, rect.Width - 1, rect.Height - 1);
+            }
+            if (this.DisplayFocus && this.Focused)
+                ControlPaint.DrawFocusRectangle(g, Rectangle.Inflate(rect, -2, -2));
             if (path != null)
                 path.Dispose();
         }

@@ -15,6 +15,17 @@ namespace quameVik.Components
             this.AutoSetCellContent = true;
         }
 
+        /// <summary>值为按钮文字</summary>
+        public override System.Type ValueType
+        {
+            get { return typeof(string); }
+        }
+
+        public override System.Type FormattedValueType
+        {
+            get { return typeof(string); }
+        }
+
         /// <summary>被点中的按钮的信息（默认为 tbCellButtonInfo）</summary>
         public object Info
         {

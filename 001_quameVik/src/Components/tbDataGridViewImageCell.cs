@@ -13,6 +13,11 @@ namespace quameVik.Components
             get { return typeof(Image); }
         }
 
+        public override System.Type FormattedValueType
+        {
+            get { return typeof(Image); }
+        }
+
         protected override object GetFormattedValue(object value, int rowIndex, ref DataGridViewCellStyle cellStyle,
             System.ComponentModel.TypeConverter valueTypeConverter, System.ComponentModel.TypeConverter formattedValueTypeConverter,
             DataGridViewDataErrorContexts context)

@@ -42,6 +42,11 @@ namespace quameVik.CoreFoundation
         /// <returns></returns>
         public static ActionCollectDB GetInstance()
         {
+            lock (m_objDataSetLock)
+            {
+                if (m_actionCollectDB == null)
+                    m_actionCollectDB = new ActionCollectDB();
+            }
             return m_actionCollectDB;
         }
 

@@ -870,6 +870,8 @@ namespace quameVik.CoreFoundation
         /// </summary>
         bool IsConnected { get; }
 
+        RunType CurrentRunType { get; }
+
         /// <summary>
         /// 获取当前设备的应用
         /// </summary>

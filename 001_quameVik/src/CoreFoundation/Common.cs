@@ -298,15 +298,18 @@ namespace quameVik.CoreFoundation
             return string.IsNullOrEmpty(id) ? "0" : id;
         }
 
-        public static string GetFileVersion(string path)
+        public static Version GetFileVersion(string path)
         {
             try
             {
                 if (File.Exists(path))
-                    return FileVersionInfo.GetVersionInfo(path).FileVersion ?? string.Empty;
+                {
+                    FileVersionInfo info = FileVersionInfo.GetVersionInfo(path);
+                    return new Version(info.FileMajorPart, info.FileMinorPart, info.FileBuildPart, info.FilePrivatePart);
+                }
             }
             catch (Exception) { }
-            return string.Empty;
+            return new Version(0, 0, 0, 0);
         }
 
         /// <summary>The install folder of the phone vendor's media program, from the [Setting] iTunesInstallPath key of the config file; "" when absent.</summary>
@@ -340,11 +343,11 @@ namespace quameVik.CoreFoundation
             }
         }
 
-        public static Process ProcessStart(string fileName, string args)
+        public static Process ProcessStart(string fileName, string[] args)
         {
             try
             {
-                return Process.Start(new ProcessStartInfo(fileName, args ?? string.Empty) { UseShellExecute = false });
+                return Process.Start(new ProcessStartInfo(fileName, string.Join(" ", (args ?? new string[0]).Select(a => a.Contains(" ") ? "\"" + a + "\"" : a))) { UseShellExecute = false });
             }
             catch (Exception ex)
             {

@@ -1,7 +1,14 @@
 // Plain stand-in for a class of the obfuscator that hid the program's own strings. It decodes
 // nothing: each call returns an opaque token built from its argument ("S" + number) or member name.
-namespace NLogRef
+public static class NLogRef
 {
+    public const string Log3ff0922d0e20 = "Log3ff0922d0e20";
+
+    public static class LoggerAirWarning
+    {
+        public const string Info5t0d = "Info5t0d";
+    }
+
     public static class LogMsg
     {
         public const string AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode = "AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode";

@@ -265,6 +265,11 @@ namespace quameVik.CoreFoundation
         /// <summary>
         /// 格式化时长[格式如下：HH:mm:ss ]
         /// </summary>
+        public static string FormatDuration(long timeSeconds)
+        {
+            return FormatDuration((int)timeSeconds);
+        }
+
         public static string FormatDuration(int timeSeconds)
         {
             string text;

@@ -14,6 +14,13 @@ namespace quameVik.CoreModule
         private static skMachineInfo mCurrent;
 
         /// <summary>
+        /// Collects the machine's information now (through the static constructor), not on first use.
+        /// </summary>
+        public static void Init()
+        {
+        }
+
+        /// <summary>
         /// Null if the static constructor failed at any step, so callers must check before use.
         /// </summary>
         public static skMachineInfo Current
