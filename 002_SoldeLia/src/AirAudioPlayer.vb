@@ -32,7 +32,7 @@ Public Class AirAudioPlayer
     End Sub
     Shared Sub PlayStartTransfile()
 
-        ThreadPool.QueueUserWorkItem(AddressOf PlayFileBlock, Path.Combine(CORE.DataPath, "start.wav"))
+        ThreadPool.QueueUserWorkItem(AddressOf PlayFileBlock, Path.Combine(quameVik.CoreFoundation.Folder.ApplicationDataFolder, "start.wav"))
     End Sub
     Shared Sub PlayFile(ByVal strFileName As String)
 

@@ -47,6 +47,15 @@ Public Class CellButtonEventArgs
         End Set
     End Property
 
+    ''' <summary>
+    ''' The row of the cell, Nothing without a cell.
+    ''' </summary>
+    Public ReadOnly Property DataGridViewRow() As DataGridViewRow
+        Get
+            Return If(_cell Is Nothing, Nothing, _cell.OwningRow)
+        End Get
+    End Property
+
     Private _bound As Rectangle
     Public Property Bound() As Rectangle
         Get

@@ -3,11 +3,11 @@ Imports quameVik.CoreFoundation
 
 Public Class ContactHelper
     Public Shared Function GetSortContactName(ByVal cont As Contact) As String
-        Return ContactHelper.GetContactName(cont, cont.SortFullName)
+        Return ContactHelper.GetContactName(cont, ContactHelper.GetSortFullName(cont))
     End Function
 
     Public Shared Function GetShowContactName(ByVal cont As Contact) As String
-        Return ContactHelper.GetContactName(cont, cont.ShowFullName)
+        Return ContactHelper.GetContactName(cont, ContactHelper.GetShowFullName(cont))
     End Function
 
     ''' <summary>
@@ -16,13 +16,13 @@ Public Class ContactHelper
     ''' </summary>
     Public Shared Function GetContactName(ByVal cont As Contact, ByVal strName As String) As String
         If String.IsNullOrEmpty(strName) AndAlso cont.PhoneNumbers.Count > 0 Then
-            Return cont.PhoneNumbers(0).Number
+            Return cont.PhoneNumbers(0).Value
         End If
         Return strName
     End Function
 
     Public Shared Function GetSortFullName(ByVal cont As Contact) As String
-        Return ContactHelper.GetSortFullName(cont.FirstName, cont.LastName, cont.MiddleName, cont.DisplayName)
+        Return ContactHelper.GetSortFullName(cont.FirstName, cont.LastName, cont.MiddleName, If(cont.NameItem Is Nothing, Nothing, cont.NameItem.DisplayName))
     End Function
 
     Public Shared Function GetSortFullName(ByVal firstName As String, ByVal lastName As String, ByVal middlename As String, ByVal displayName As String) As String
@@ -32,7 +32,7 @@ Public Class ContactHelper
     End Function
 
     Public Shared Function GetShowFullName(ByVal cont As Contact) As String
-        Return ContactHelper.GetShowFullName(cont.FirstName, cont.LastName, cont.MiddleName, cont.DisplayName)
+        Return ContactHelper.GetShowFullName(cont.FirstName, cont.LastName, cont.MiddleName, If(cont.NameItem Is Nothing, Nothing, cont.NameItem.DisplayName))
     End Function
 
     Public Shared Function GetShowFullName(ByVal firstName As String, ByVal lastName As String, ByVal middlename As String, ByVal displayName As String) As String

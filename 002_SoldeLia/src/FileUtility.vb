@@ -51,7 +51,7 @@ Public Class FileUtility
     Private Shared Sub ShowAskReplace(state As Object)
         Dim mArgs As AskReplaceState = TryCast(state, AskReplaceState)
         Dim bInUnpromt As Boolean = False
-        Dim result As FileOperate = FileOperate.Replace
+        Dim result As FileOperate = FileOperate.CopyAndReplace
         mArgs.Result = New AskResult With {
                 .bInUnpromt = bInUnpromt,
                 .operation = result

@@ -356,9 +356,9 @@ End Class
 Public Class MediaEventArgs
     Private _files As String()
     Private _node As tbTreeNode
-    Private _type As MediaType
+    Private _type As AndroidMediaTypes
 
-    Public Sub New(arrFile As String(), node As tbTreeNode, type As MediaType)
+    Public Sub New(arrFile As String(), node As tbTreeNode, type As AndroidMediaTypes)
     End Sub
 
     Public Property Files As String()
@@ -377,8 +377,8 @@ Public Class MediaEventArgs
         End Get
     End Property
 
-    Public Property Type As MediaType
-        Set(value As MediaType)
+    Public Property Type As AndroidMediaTypes
+        Set(value As AndroidMediaTypes)
         End Set
         Get
             Return Nothing

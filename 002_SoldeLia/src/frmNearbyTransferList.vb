@@ -53,6 +53,10 @@ Public Class frmNearbyTransferList
     ''' </summary>
     ''' <param name="device"></param>
     ''' <remarks></remarks>
+    Public Sub New()
+        Me.New(Nothing)
+    End Sub
+
     Public Sub New(ByVal device As AirDevice)
         ' 此调用是设计器所必需的。
         InitializeComponent()
@@ -71,7 +75,7 @@ Public Class frmNearbyTransferList
     Protected Overrides Sub InitControls()
         ' The constructor does not create the manager. TaskCount, HasTransfering and every button
         ' handler depend on InitControls having run first.
-        Me.mDownloadManager = New quameVik.CoreFoundation.MultiThreadDownload()
+        Me.mDownloadManager = quameVik.CoreFoundation.MultiThreadDownload.Instance()
 
         Me.dgvItem.ReadOnly = True
         Me.dgvItem.AllowUserToResizeRows = False
@@ -148,7 +152,7 @@ Public Class frmNearbyTransferList
         For Each row As DataGridViewRow In Me.dgvItem.SelectedRows()
             Dim item As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
             If item IsNot Nothing AndAlso item.State <> MultiThreadDownloadState.Succeed Then
-                mDownloadManager.Enqueue(item)
+                mDownloadManager.Start(item)
             End If
         Next
 
@@ -157,9 +161,10 @@ Public Class frmNearbyTransferList
     Private Sub btnStop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnStop.Click
         Dim selectedRows As New List(Of DataGridViewRow)
         Me.GetSelectedRows(selectedRows)
-        ' No delete arguments are passed, so stopping never asks about files. An empty selection
-        ' still reaches RemoveTask as an empty list.
-        mDownloadManager.RemoveTask(selectedRows)
+        ' Stopping never asks about files; rows without a download item are skipped.
+        For Each row As DataGridViewRow In selectedRows
+            mDownloadManager.Stop(TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem))
+        Next
     End Sub
 
     ''' <summary>
@@ -199,7 +204,7 @@ Public Class frmNearbyTransferList
                     ' The removal runs behind a waiting form and uses the selectedRows list
                     ' captured above.
                     ActionHelper.ShowWaitingForm(Me, Sub(action As ActionFuncType)
-                                                         Me.mDownloadManager.RemoveTask(selectedRows, MultiThreadDownloadDeleteFileArgs.createArgs(Me.mDownloadManager.TempPath, chkResult))
+                                                         Me.RemoveTask(selectedRows, MultiThreadDownloadDeleteFileArgs.createArgs(quameVik.CoreFoundation.Folder.GetTempFolder(), chkResult))
                                                      End Sub)
                 End If
             End If
@@ -213,12 +218,12 @@ Public Class frmNearbyTransferList
             If MessageBox.Show(Me, L.Str1222, L.Str1221, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 ' Only a Yes on the second question builds delete arguments. Otherwise args stays
                 ' Nothing and only the records go.
-                args = MultiThreadDownloadDeleteFileArgs.onlyFullFile(Me.mDownloadManager.TempPath)
+                args = MultiThreadDownloadDeleteFileArgs.onlyFullFile(quameVik.CoreFoundation.Folder.GetTempFolder())
             End If
 
 
             ActionHelper.ShowWaitingForm(Me, Sub(action As ActionFuncType)
-                                                 Me.mDownloadManager.RemoveTask(selectedRows, args)
+                                                 Me.RemoveTask(selectedRows, args)
                                              End Sub)
 
         End If
@@ -234,11 +239,11 @@ Public Class frmNearbyTransferList
         Dim item As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(selectedRows(0).Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
         ' The last decimal digit of TaskPriority bounds the move. A digit of 0 blocks moving up,
         ' so 30 cannot move up while 31 can.
-        If item Is Nothing OrElse item.TaskPriority Mod 10 = 0 Then
+        If item Is Nothing OrElse item.Sort Mod 10 = 0 Then
             Return
         End If
 
-        Me.mDownloadManager.MoveUpTask(selectedRows(0))
+        Me.MoveTask(item, -1)
     End Sub
 
     ''' <summary>
@@ -272,11 +277,11 @@ Public Class frmNearbyTransferList
 
         Dim item As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(selectedRows(0).Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
         ' A last digit of 9 blocks moving down, so 39 cannot move down while 38 can.
-        If item Is Nothing OrElse item.TaskPriority Mod 10 = 9 Then
+        If item Is Nothing OrElse item.Sort Mod 10 = 9 Then
             Return
         End If
 
-        Me.mDownloadManager.MoveDownTask(selectedRows(0))
+        Me.MoveTask(item, 1)
     End Sub
 #End Region
 
@@ -336,7 +341,7 @@ Public Class frmNearbyTransferList
 
     End Sub
 
-    Private Sub dgvItem_CellMouseDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvItem.CellMouseDoubleClick
+    Private Sub dgvItem_CellMouseDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgvItem.CellMouseDoubleClick
         Return
     End Sub
 
@@ -474,9 +479,9 @@ Public Class frmNearbyTransferList
     Public Sub LoadDownloadData()
         Dim listTask As New List(Of quameVik.CoreFoundation.MultiThreadDownloadItem)
 
-        ' IIf returns Object, so its result is cast back to InstallArgs. With mInstallToUserPath
-        ' off, Nothing is passed. Both IIf branches are always evaluated.
-        Me.mDownloadManager.PopulateTasks(Me.ConnectDevice.ID, CType(IIf(Me.mInstallToUserPath, InstallArgs.AutoMedia, Nothing), InstallArgs), listTask, True)
+        ' The waiting tasks first, then the running ones.
+        listTask.AddRange(Me.mDownloadManager.WaitingList)
+        listTask.AddRange(Me.mDownloadManager.DownloadingList)
 
         ' Rows loaded from the database are inserted at the beginning of the list.
         Me.AddDownloadTask(listTask, True, True)
@@ -537,7 +542,7 @@ Public Class frmNearbyTransferList
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Public Sub OnDownloaded(ByVal sender As Object, ByVal e As quameVik.CoreFoundation.DataTransferEventArgs)
-        Dim tempItem As MultiThreadDownloadItem = TryCast(e.Item, MultiThreadDownloadItem)
+        Dim tempItem As MultiThreadDownloadItem = TryCast(e.Tag, MultiThreadDownloadItem)
         If tempItem Is Nothing Then
             Return
         End If
@@ -557,7 +562,84 @@ Public Class frmNearbyTransferList
     Public Sub RemoveOneRow(ByVal args As quameVik.CoreFoundation.DataTransferEventArgs)
     End Sub
 
+#Region "任务操作"
+
+    ''' <summary>
+    ''' Stops and removes the tasks of the rows, with their rows; args, when given, says which files go too.
+    ''' </summary>
+    Private Sub RemoveTask(ByVal rows As List(Of DataGridViewRow), Optional ByVal args As MultiThreadDownloadDeleteFileArgs = Nothing)
+        For Each row As DataGridViewRow In rows
+            Dim item As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
+            If item IsNot Nothing Then
+                Me.mDownloadManager.Stop(item)
+                Me.mDownloadManager.Delete(item)
+                If args IsNot Nothing Then args.DeleteFiles(item)
+            End If
+            Me.InUIThread(Sub() If row.DataGridView IsNot Nothing Then Me.dgvItem.Rows.Remove(row))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Swaps the place of the item with the task step places before (negative) or after it, and stores the order.
+    ''' </summary>
+    Private Sub MoveTask(ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem, ByVal step1 As Integer)
+        Dim other As quameVik.CoreFoundation.MultiThreadDownloadItem = Nothing
+        For Each row As DataGridViewRow In Me.dgvItem.Rows
+            Dim task As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
+            If task IsNot Nothing AndAlso task.Sort = item.Sort + step1 Then other = task
+        Next
+        If other IsNot Nothing Then other.Sort = item.Sort
+        item.Sort = item.Sort + step1
+
+        Dim infos As New List(Of MultiThreadDownloadItemInfo)
+        infos.Add(item.ItemInfo)
+        If other IsNot Nothing Then infos.Add(other.ItemInfo)
+        Me.mDownloadManager.SaveSort(infos)
+        Me.RefreshAllRows()
+    End Sub
+
+    ''' <summary>
+    ''' Stops every task of the list, then runs whenStopped.
+    ''' </summary>
+    Private Sub StopAllClickHandler(ByVal whenStopped As Action)
+        Dim rows As New List(Of DataGridViewRow)
+        Me.GetSelectedRows(rows, False)
+        For Each row As DataGridViewRow In rows
+            Me.mDownloadManager.Stop(TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem))
+        Next
+        If whenStopped IsNot Nothing Then whenStopped()
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the part files of the tasks that did not finish.
+    ''' </summary>
+    Private Sub RemoveTempFileClickHandler()
+        Dim rows As New List(Of DataGridViewRow)
+        Me.GetSelectedRows(rows, False)
+        Dim args As MultiThreadDownloadDeleteFileArgs = MultiThreadDownloadDeleteFileArgs.createArgs(quameVik.CoreFoundation.Folder.GetTempFolder(), False)
+        For Each row As DataGridViewRow In rows
+            Dim item As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
+            If item IsNot Nothing AndAlso item.State <> TaskState.DownloadSucceed Then args.DeleteFiles(item)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens the folder in the file manager; a file's path opens its folder.
+    ''' </summary>
+    Private Sub OpenDirectory(ByVal path As String)
+        If System.IO.File.Exists(path) Then path = System.IO.Path.GetDirectoryName(path)
+        If System.IO.Directory.Exists(path) Then Process.Start(path)
+    End Sub
+
+    Public Sub RefreshList()
+        Me.RefreshAllRows()
+    End Sub
+
+#End Region
+
 #Region "属性"
+
+    Public Property ConnectDevice As AirDevice
 
     Public Property mApplication As quameVik.Components.IApplication
         Get
@@ -570,7 +652,7 @@ Public Class frmNearbyTransferList
 
     Public ReadOnly Property TaskCount As Integer
         Get
-            Return Me.mDownloadManager.TaskCount
+            Return Me.mDownloadManager.GetCount()
         End Get
     End Property
 
@@ -580,8 +662,8 @@ Public Class frmNearbyTransferList
     ''' </summary>
     Public ReadOnly Property HasTransfering As Boolean
         Get
-            Dim count As Integer = Me.mDownloadManager.HasTransfering()
-            Return count > 0 OrElse Me.mDownloadManager.TaskCount > count
+            Dim count As Integer = Me.mDownloadManager.GetDownloadingCount()
+            Return count > 0 OrElse Me.mDownloadManager.GetCount() > count
         End Get
     End Property
 

@@ -7,6 +7,16 @@ Public Class tbDataGridViewEx
     Public Event ShowToolTip As EventHandler(Of CellButtonEventArgs)
     Public Event ShowCollectToolTip(ByVal rowIndex As Integer, ByVal isShowTip As Boolean)
     Public Event CellCollectButtonClick(ByVal rowIndex As Integer)
+    Public Event TextActionClick As EventHandler(Of CellButtonEventArgs)
+    Public Event BtnHandleClick As EventHandler(Of CellButtonEventArgs)
+
+    Public Sub OnTextActionClick(e As CellButtonEventArgs)
+        RaiseEvent TextActionClick(Me, e)
+    End Sub
+
+    Public Sub OnBtnHandleClick(e As CellButtonEventArgs)
+        RaiseEvent BtnHandleClick(Me, e)
+    End Sub
 
     Public Sub OnCellButtonClick(e As CellButtonEventArgs)
         RaiseEvent CellButtonClick(Me, e)
@@ -37,7 +47,7 @@ Public Class tbDataGridViewEx
         If cellButtonCell.DownButton = CellButtonStyle.None Then
             Return
         End If
-        Dim evt = New CellButtonEventArgs(cellButtonCell.RowIndex, cellButtonCell.DownButton, e)
+        Dim evt = New CellButtonEventArgs(cellButtonCell.DownButton, cellButtonCell)
         OnCellButtonClick(evt)
         ' Cleared after raising so a later mouse up without a new press raises nothing.
         cellButtonCell.DownButton = CellButtonStyle.None

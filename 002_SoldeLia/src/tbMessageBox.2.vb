@@ -487,6 +487,16 @@ Partial Public Class tbMessageBox
                         imgInMessageBootom:=imgInMessageBootom, linkInfo:=linkInfo, linkText:=linkText, linkUrl:=linkUrl)
     End Function
 
+    ''' <summary>
+    ''' A question with a check box: okText is the text of the first button, blnChecked carries the
+    ''' check box's state back.
+    ''' </summary>
+    Public Shared Function ShowCheckBox(owner As Object, caption As String, text As String, strCheckText As String, okText As String, ByRef blnChecked As Boolean, buttons As MessageBoxButtons, icon As MessageBoxIcon, defaultButton As MessageBoxDefaultButton) As DialogResult
+        Dim tbIcon As tbMessageBoxIcon = tbMessageBoxIcon.None
+        [Enum].TryParse(icon.ToString(), tbIcon)
+        Return ShowCore(owner, text, caption, buttons, tbIcon, defaultButton, strCheckText, blnChecked, New String() {okText})
+    End Function
+
     Public Shared Overloads Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
         Return Nothing
     End Function

@@ -94,6 +94,9 @@ namespace quameVik.CoreFoundation
         /// <summary>Why the last run failed; empty when it did not.</summary>
         public string ExceptionMessage { get; set; }
 
+        /// <summary>The kind of the last failure; None when it did not fail.</summary>
+        public MultiThreadDownloadError Error { get; set; }
+
         public DateTime CreateTime { get; set; }
 
         public SelfDefineInfomation SelfDefineInfomation { get; set; }

@@ -56,11 +56,11 @@ Partial Friend Class tbWinGDI
     ''' ByRef structures are passed as pointers. Auto lets the runtime choose ANSI or Unicode entry
     ''' points.
     ''' </summary>
-    Public Declare Auto Function UpdateLayeredWindow Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal hdcDst As IntPtr, ByRef pptDst As WinPoint, ByRef psize As WinSize, ByVal hdcSrc As IntPtr, ByRef pptSrc As WinPoint, ByVal crKey As Integer, ByRef pblend As BLENDFUNCTION, ByVal dwFlags As Integer) As Bool
+    Public Declare Auto Function UpdateLayeredWindow Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal hdcDst As IntPtr, ByRef pptDst As WinPoint, ByRef psize As WinSize, ByVal hdcSrc As IntPtr, ByRef pptSrc As WinPoint, ByVal crKey As Integer, ByRef pblend As BLENDFUNCTION, ByVal dwFlags As Integer) As Boolean
     Public Declare Auto Function GetDC Lib "user32.dll" (ByVal hWnd As IntPtr) As IntPtr
     Public Declare Auto Function CreateCompatibleDC Lib "Gdi32.dll" (ByVal hDC As IntPtr) As IntPtr
-    Public Declare Auto Function DeleteDC Lib "Gdi32.dll" (ByVal hdc As IntPtr) As Bool
-    Public Declare Auto Function DeleteObject Lib "Gdi32.dll" (ByVal hObject As IntPtr) As Bool
+    Public Declare Auto Function DeleteDC Lib "Gdi32.dll" (ByVal hdc As IntPtr) As Boolean
+    Public Declare Auto Function DeleteObject Lib "Gdi32.dll" (ByVal hObject As IntPtr) As Boolean
 
     ''' <summary>
     ''' ExactSpelling stops the runtime searching for A/W suffixed names. ReleaseDC and SelectObject
