@@ -210,9 +210,9 @@ Public Class AirActionCollectHelper
 
     ''' <summary>
     ''' Defaults: succeed is IsNone, message is empty and strValue is "-1". An event built without a
-    ''' result therefore carries IsNone rather than a success or failure.
+    ''' result therefore carries None rather than a success or failure.
     ''' </summary>
-    Private Shared Function CreateActionJson(socket As AirSocket, device As AirDevice, model As AirModelKey, sourceModel As AirModelKey, action As ActionDataType, Optional succeed As FunctionSucceed = FunctionSucceed.IsNone, Optional message As String = "", Optional strValue As String = "-1") As JsonObject
+    Private Shared Function CreateActionJson(socket As AirSocket, device As AirDevice, model As AirModelKey, sourceModel As AirModelKey, action As ActionDataType, Optional succeed As FunctionSucceed = FunctionSucceed.None, Optional message As String = "", Optional strValue As String = "-1") As JsonObject
         Return Nothing
     End Function
 

@@ -212,9 +212,9 @@ Public Class AirDeviceControl
     Private Sub AddRow(dgv As tbDataGridViewEx, dev As AirFriend, index As Integer)
         Dim r As New tbDataGridViewContactRow(dgv.Width, index)
         ' The friend's name is used both as the row key and as the visible title.
-        r.Name = dev.Name
-        r.Title = dev.Name
-        r.Icon = dev.Icon
+        r.Tag = dev.NickName
+        r.tbTitle = dev.NickName
+        r.tbIcon = dev.Avatar
         dgv.Rows.Add(r)
     End Sub
 

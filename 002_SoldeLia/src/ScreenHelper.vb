@@ -24,6 +24,15 @@ End Class
 
 Public Class ScreenHelper
 
+    ''' <summary>
+    ''' The work area of the desktop: the primary screen less the task bar.
+    ''' </summary>
+    Public Shared ReadOnly Property VSDeskWorkArea As Rectangle
+        Get
+            Return SystemInformation.WorkingArea
+        End Get
+    End Property
+
     Public Shared Function ScreenContains(ByVal rcForm As Rectangle) As ScreenContainsResult
 
     End Function

@@ -15,9 +15,9 @@ Public Class frmActionMenu
 #End Region
 
     Public Sub RefreshAction()
-        ' Lock is disabled only when Info and NetInfo are both set and the device reports locked.
+        ' Lock is disabled only when the mirror state is set and the device reports locked.
         ' Nothing here re-enables it, so it stays off until something else changes it.
-        If mDevice.Info IsNot Nothing AndAlso mDevice.NetInfo IsNot Nothing AndAlso mDevice.Info.IsLocked Then
+        If mDevice.AirMirror IsNot Nothing AndAlso mDevice.AirMirror.IsLocked Then
             btnLock.Enabled = False
         End If
         ' Both arguments are Nothing, so OnHideActionChanged must not read sender or e.
@@ -247,7 +247,7 @@ Public Class frmActionMenu
 
         ' Needs mDevice.Info to be set, because unlike RefreshAction this does not check for
         ' Nothing.
-        mDevice.Info.Definition = quality
+        mDevice.AirMirror.Definition = quality
         Select Case quality
 
             Case ScreenshotDefinition.LD

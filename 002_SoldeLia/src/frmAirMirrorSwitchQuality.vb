@@ -43,7 +43,7 @@ Public Class frmAirMirrorSwitchQuality
         MyBase.InitControls()
 
 
-        Me.pnlMain.ForeColor = Color.WhiteSmoke
+        Me.ForeColor = Color.WhiteSmoke
 
         Me.SetStartPosition(FormStartPosition.CenterScreen)
 
@@ -60,7 +60,7 @@ Public Class frmAirMirrorSwitchQuality
         Me.btnCancel.Location = New Point(Me.Width / 2 + 8, Me.Height / 5 * 4)
 
 
-        pngList.SetPng(Me, My.Resources.switchImageQuality)
+        Me.SetBackgroundImage(My.Resources.switchImageQuality)
     End Sub
 
 #Region "事件"
@@ -102,6 +102,15 @@ Public Class frmAirMirrorSwitchQuality
 
     Private Sub frm_KeyDown(sender As Object, e As KeyEventArgs)
     End Sub
+
+    ''' <summary>
+    ''' The dialog is shown as a page inside the main window rather than as a window of its own.
+    ''' </summary>
+    Private ReadOnly Property IsMainLineForm As Boolean
+        Get
+            Return Not Me.TopLevel
+        End Get
+    End Property
 
     Private Sub ApplyQuality()
     End Sub

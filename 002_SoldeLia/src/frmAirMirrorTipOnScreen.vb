@@ -98,6 +98,18 @@ Public Class frmAirMirrorTipOnScreen
         CloseAirForm(Me)
     End Sub
 
+    ''' <summary>
+    ''' Closes the form on its own thread; a form already gone is left alone.
+    ''' </summary>
+    Private Shared Sub CloseAirForm(frm As Form)
+        If frm Is Nothing OrElse frm.IsDisposed Then Return
+        If frm.InvokeRequired Then
+            frm.BeginInvoke(New MethodInvoker(AddressOf frm.Close))
+        Else
+            frm.Close()
+        End If
+    End Sub
+
     Public Sub BringTipToFront() Implements IAirMirrorTip.BringTipToFront
     End Sub
 

@@ -189,7 +189,7 @@ Partial Public Class frmAndroidFileBase
     Private Sub OnFileTransferred(ByVal args As AirDataTransferEventArgs)
 
         ' Cancelled or failed transfers return here, so nothing below runs for them.
-        If args.Cancel OrElse args.Err Then
+        If args.Cancel OrElse Not String.IsNullOrEmpty(args.ErrorMsg) Then
             Return
         End If
 

@@ -19,11 +19,11 @@ Public Class frmCheckUser
     Protected Overrides Sub SetInterface()
 
         '初始化各个控件的语言显示
-        Me.lblUserName.Text = Me.UsrInfo.UserName
+        Me.lblUserName.Text = Me.UsrInfo.Account
         Me.Text = LanguageTextHelper.GetText("checkuser_caption")
         ' Only the first 23 characters of the instruction text act as the link, and its data is
         ' the user's reset URL.
-        Me.lblInstruction.Links.Add(0, 23, Me.UsrInfo.ResetPwdUrl)
+        Me.lblInstruction.Links.Add(0, 23, AirSetting.UrlResetPassword)
         Me.lblInstruction.LinkBehavior = LinkBehavior.HoverUnderline
 
     End Sub
@@ -100,6 +100,14 @@ Public Class frmCheckUser
 
 
     End Sub
+    ''' <summary>
+    ''' Tells the user that the check itself failed (not that the password is wrong).
+    ''' </summary>
+    Private Sub ShowExceptionMessageBox(owner As Form, title As String, ar As AsyncResultEx(Of Boolean))
+        Me.lblErrInfo.Text = LanguageTextHelper.GetText("checkuser_err_exception")
+        MessageBox.Show(owner, Me.lblErrInfo.Text, title)
+    End Sub
+
     Private Sub displayAuthorizeErrInfo(ByVal sender As Object)
 
         SetButtonStatus(True)

@@ -100,11 +100,11 @@ Partial Public Class frmColorAndWidthSetting
         ' Numeric items keep their text as the size, and named sizes are replaced below.
         Me.btnFontSize.Tag = strFont
         ' Names are matched ignoring case.
-        If String.Compare(strFont, Label.StringFontBig, True) = 0 Then
+        If String.Compare(strFont, LanguageTextHelper.GetText("StringFontBig"), True) = 0 Then
             Me.btnFontSize.Tag = 30
-        ElseIf String.Compare(strFont, Label.StringFontMiddle, True) = 0 Then
+        ElseIf String.Compare(strFont, LanguageTextHelper.GetText("StringFontMiddle"), True) = 0 Then
             Me.btnFontSize.Tag = 24
-        ElseIf String.Compare(strFont, Label.StringFontSmall, True) = 0 Then
+        ElseIf String.Compare(strFont, LanguageTextHelper.GetText("StringFontSmall"), True) = 0 Then
             Me.btnFontSize.Tag = 18
         End If
 

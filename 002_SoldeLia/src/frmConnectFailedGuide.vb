@@ -18,6 +18,23 @@ Public Class frmConnectFailedGuide
     ''' </summary>
     Public Property CanRetry As Boolean = True
 
+    ''' <summary>
+    ''' The device whose connection failed; the settings link opens the settings on it.
+    ''' </summary>
+    Public Property Device As AirDevice
+
+    ''' <summary>
+    ''' Set when one of the guide's commands was chosen: the guide closes.
+    ''' </summary>
+    Private Property CloseCommand As Boolean
+        Get
+            Return Me.IsDisposed
+        End Get
+        Set(value As Boolean)
+            If value Then Me.Close()
+        End Set
+    End Property
+
     Protected Overrides Sub InitControls()
         btnRetry.Visible = CanRetry
     End Sub

@@ -155,7 +155,7 @@ Public Class frmDeviceListViewBase
         ' ClearDevices and BeforeFormClose all read it, so they need InitControls to have run
         ' first.
         mDevices = New Dictionary(Of String, String)
-
+        CreateDeviceList()
 
         InitAllFont(Me)
 
@@ -325,8 +325,8 @@ Public Class frmDeviceListViewBase
 
     Private Sub ShowRenameDialog(lvw As tbListView, strName As String)
         Dim dlg As New AirRenameDialog With {
-            .Text = Language.Khmer.Overall54,
-            .TitleText = Language.Khmer.Overall54}
+            .Text = LanguageTextHelper.GetText("Overall54"),
+            .TitleText = LanguageTextHelper.GetText("Overall54")}
 
         Select Case dlg.ShowDialog(strName, Me)
             Case DialogResult.Cancel
@@ -500,7 +500,11 @@ Public Class frmDeviceListViewBase
     ''' <param name="dev"></param>
     ''' <remarks></remarks>
     Public Sub AddDevice(dev As AirDevice)
-
+        ' Keyed by USBKey, as RemoveDevice reads it; a device already listed is not added twice.
+        If dev Is Nothing OrElse dev.USBKey Is Nothing OrElse mDevices.ContainsKey(dev.USBKey) Then Return
+        mDevices(dev.USBKey) = dev.Name
+        lvwDev.AddObject(dev)
+        OnItemAdded()
     End Sub
 
 

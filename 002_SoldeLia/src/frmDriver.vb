@@ -160,7 +160,7 @@ Public Class GifPictureBox
 
 	Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
 		If Me.mAnimateImage IsNot Nothing Then
-			e.Graphics.DrawImage(Me.mAnimateImage.CurrentFrame, Me.mAnimateImage.Bounds)
+			e.Graphics.DrawImage(Me.mAnimateImage.CurrentImage, Me.mAnimateImage.Bounds)
 			e.Graphics.DrawImage(Me.mGifImage, 0, 0, Me.mAnimateImage.Width, Me.mAnimateImage.Height)
 		End If
 

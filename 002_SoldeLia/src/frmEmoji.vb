@@ -19,6 +19,11 @@ Public Class frmEmoji
 
     Public Event EmojiSelected As EventHandler(Of AirEventArgs(Of String))
 
+    ''' <summary>
+    ''' The emoji of the shown group, filling pnlEmojiGroup.
+    ''' </summary>
+    Private ctlEmoji As EmojiGroupControl
+
 
     ''' <summary>
     ''' Load is hooked with AddHandler after InitializeComponent, so the handler is in place before
@@ -28,6 +33,8 @@ Public Class frmEmoji
 
         ' 此调用是 Windows 窗体设计器所必需的。
         InitializeComponent()
+        ctlEmoji = New EmojiGroupControl(EmojiGroupType.People) With {.Dock = DockStyle.Fill}
+        pnlEmojiGroup.Controls.Add(ctlEmoji)
         '防止内存泄漏
         JavaScriptExecuter.DisposeSelfWeb(Me)
         ' 在 InitializeComponent() 调用之后添加任何初始化。
@@ -46,7 +53,7 @@ Public Class frmEmoji
         ' Load runs once per form instance, so each control gets exactly one handler here. Adding
         ' these from code that runs more than once would make a single click fire its handler
         ' repeatedly.
-        AddHandler ctlEmoji.ContentMouseClick, AddressOf Onclick
+        AddHandler ctlEmoji.EmojiSelected, AddressOf Onclick
         AddHandler btnPeople.Click, AddressOf Onbtnpeopleclick
         AddHandler btnNature.Click, AddressOf Onbtnnatureclick
         AddHandler btnFood.Click, AddressOf Onbtnfoodclick

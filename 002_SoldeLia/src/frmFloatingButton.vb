@@ -530,7 +530,7 @@ Public Class frmFloatingButton
             ' Devices are matched by name only, using VB string comparison. The project's
             ' Option Compare setting therefore decides whether case matters. If two devices
             ' share a name, the first in list order is returned.
-            If Adv.Name = Task.AirCmd.PeriperalName Then
+            If Adv.Name = Task.Sender Then
                 Return Adv
             End If
         Next

@@ -15,6 +15,7 @@ Public Class frmFloatingNotify
 #Region "Fields"
 
     Private frmPopGuid As frmFloatingEmptyGuide
+    Private Socket As AirSocket
 
 #End Region
 
@@ -28,7 +29,7 @@ Public Class frmFloatingNotify
         InitializeComponent()
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
-
+        Me.Socket = socket
     End Sub
 
 #End Region

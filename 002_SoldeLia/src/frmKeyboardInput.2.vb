@@ -17,10 +17,10 @@ Public Class frmKeyboardInput
         _AirSocket = soc
         _AirDevice = dev
 
-        RadioButton1.Text = Functions.LMsg("Send When A Key Input")
-        RadioButton2.Text = Functions.LMsg("Send To Android On Clicking Enter")
-        RadioButton1.Checked = Not dev.DeviceInfo.ImeSendingBuffered
-        RadioButton2.Checked = dev.DeviceInfo.ImeSendingBuffered
+        RadioButton1.Text = TranslateData("Send When A Key Input")
+        RadioButton2.Text = TranslateData("Send To Android On Clicking Enter")
+        RadioButton1.Checked = Not dev.ImeSendingBuffered
+        RadioButton2.Checked = dev.ImeSendingBuffered
 
         AddHandler txtInputBox.TextChanged, AddressOf CanInputChanged
         ' Only RadioButton1 is watched; both buttons share one container and toggle together, so
@@ -66,8 +66,8 @@ Public Class frmKeyboardInput
     End Sub
 
     Private Sub frmKeyboardInput_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Me.btnclose.ToolTip = Functions.LMsg_tooltip(btnclose.ToolTip)
-        Me.btnmini.ToolTip = Functions.LMsg_tooltip(btnmini.ToolTip)
+        Me.btnclose.ToolTip = TranslateData(btnclose.ToolTip)
+        Me.btnmini.ToolTip = TranslateData(btnmini.ToolTip)
         AddHandler btnclose.Click, AddressOf btnclose_Click
         AddHandler btnmini.Click, AddressOf btnmini_Click
 
@@ -76,16 +76,16 @@ Public Class frmKeyboardInput
     End Sub
 
     Private Sub UserAirInputChanged(sender As Object, e As EventArgs)
-        _AirDevice.DeviceInfo.ImeSendingBuffered = Not Me.RadioButton1.Checked
-        If _AirDevice.DeviceInfo.ImeSendingBuffered Then
+        _AirDevice.ImeSendingBuffered = Not Me.RadioButton1.Checked
+        If _AirDevice.ImeSendingBuffered Then
             txtInputBox.Focus()
         End If
     End Sub
 
     Private Sub CanInputChanged(sender As Object, e As EventArgs)
         ' With ImeSendingBuffered set, the whole box text goes to the device on every change.
-        If _AirDevice.DeviceInfo.ImeSendingBuffered Then
-            _AirDevice.TouchCmd.AirInputChange(txtInputBox.Text)
+        If _AirDevice.ImeSendingBuffered Then
+            _AirDevice.MobileData.SendText(txtInputBox.Text)
         End If
 
         ' Clearing a lone line feed raises TextChanged again, which in buffered mode sends the
@@ -114,7 +114,7 @@ Public Class frmKeyboardInput
     ''' </summary>
     Private Sub frmKeyboardInput_KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Enter Then
-            _AirDevice.TouchCmd.VirtualKeyEnter()
+            _AirDevice.MobileData.SendKeyboard(quameVik.CoreFoundation.EventKeyboard.KeyDownAndUp, New quameVik.CoreModule.scEventKeyArgs() With {.KeyCode = Keys.Enter, .KeyData = Keys.Enter, .KeyValue = Keys.Enter})
         End If
     End Sub
 

@@ -47,7 +47,7 @@ Public Class frmMaxDeviceUnbind
     ''' Unbind is enabled only while a value is selected. The designer starts it disabled.
     ''' </summary>
     Private Sub DgvOK()
-        If Me.DataGridViewMultpleSelection1.SelectedDataValue IsNot Nothing Then
+        If Me.DataGridViewMultpleSelection1.SelectedRows.Count > 0 Then
             btnUnbind.Enabled = True
         Else
             btnUnbind.Enabled = False

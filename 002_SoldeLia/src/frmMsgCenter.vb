@@ -9,7 +9,7 @@ Imports AirDroid_CefSharp
 
 Public Class frmMsgCenter
     Inherits SoldeLia.frmPngBase
-    Implements SoldeLia.IApplication, quameVik.Components.IApplication
+    Implements SoldeLia.IApplication, quameVik.Components.IApplication, Interface_MC2App_Core.IApp
 #Region "IApplication"
     ''' <summary>
     ''' Always Nothing here, so callers of FILE_TRANSFER need a null check.
@@ -27,6 +27,7 @@ Public Class frmMsgCenter
 #End Region
 
 #Region "字段"
+    Private ReverseInvite As Boolean
 
 #End Region
 
@@ -129,7 +130,7 @@ Public Class frmMsgCenter
 #End Region
 
 #Region "IApplication"
-    Public Property Action As ActionFuncType Implements quameVik.Components.IApplication.Action
+    Public Property Action As quameVik.Components.ActionFuncType Implements quameVik.Components.IApplication.Action
     Public Event MainFormClosing As FormClosingEventHandler Implements quameVik.Components.IApplication.MainFormClosing
     Public Event GoToSiteEvent As quameVik.Components.IApplication.GoToSiteEventEventHandler Implements quameVik.Components.IApplication.GoToSiteEvent
 
@@ -142,16 +143,16 @@ Public Class frmMsgCenter
     Sub GotoWelcome(frmTag As Object) Implements quameVik.Components.IApplication.GotoWelcome
 
     End Sub
-    Sub GotoItem(actType As ActionFuncType) Implements quameVik.Components.IApplication.GotoItem
+    Sub GotoItem(actType As quameVik.Components.ActionFuncType) Implements quameVik.Components.IApplication.GotoItem
         Me.Action = actType
     End Sub
-    Sub GotoItemLocal(actType As ActionFuncType) Implements quameVik.Components.IApplication.GotoItemLocal
+    Sub GotoItemLocal(actType As quameVik.Components.ActionFuncType) Implements quameVik.Components.IApplication.GotoItemLocal
         Me.Action = actType
     End Sub
     Sub GotoSite(strSiteName As String, Optional strUrl As String = "") Implements quameVik.Components.IApplication.GotoSite
         RaiseEvent GoToSiteEvent(Me, strUrl)
     End Sub
-    Sub GotoSite(type As ActionFuncType, strSiteName As String, strDeviceID As String, Optional strUrl As String = "") Implements quameVik.Components.IApplication.GotoSite
+    Sub GotoSite(type As quameVik.Components.ActionFuncType, strSiteName As String, strDeviceID As String, Optional strUrl As String = "") Implements quameVik.Components.IApplication.GotoSite
         RaiseEvent GoToSiteEvent(Me, strUrl)
     End Sub
 #End Region
@@ -213,7 +214,7 @@ Public Class frmMsgCenter
     ''' Every IServiceContainer and IServiceProvider member below forwards to this one container. A
     ''' service added through the form is therefore what GetService returns for that type.
     ''' </summary>
-    Private objServiceContainer As ServiceContainer
+    Private objServiceContainer As New ServiceContainer()
     Sub AddService(serviceType As Type, serviceInstance As Object) Implements IServiceContainer.AddService
         objServiceContainer.AddService(serviceType, serviceInstance)
     End Sub

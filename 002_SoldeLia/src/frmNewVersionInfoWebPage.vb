@@ -30,7 +30,7 @@ Public Class frmNewVersionInfoWebPage
         pnlContainer.Controls.Add(web)
 
         lblInfo.Text = MultiLanguageManager.GetString("lblInfo")
-        Me.pnlDragDrop.DragDropEnabled = True
+        Me.pnlDragDrop.AllowDrop = True
     End Sub
 
 
@@ -38,7 +38,7 @@ Public Class frmNewVersionInfoWebPage
         MyBase.InitControls()
         Me.SetStartPosition(FormStartPosition.CenterScreen)
 
-        Me.pnlMain.ForeColor = Color.WhiteSmoke
+        Me.pnlContainer.ForeColor = Color.WhiteSmoke
 
         Me.btnclose.Location = New Point(Me.Width - Me.btnclose.Width, 1)
     End Sub
@@ -147,9 +147,22 @@ Public Class frmNewVersionInfoWebPage
 
 #Region "事件处理"
 
+    ''' <summary>
+    ''' Shows a message in the dialog's info line; called from any thread.
+    ''' </summary>
+    Private Sub InfoDialog(strText As String, blnIsError As Boolean)
+        If Me.IsDisposed Then Return
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(Sub() Me.InfoDialog(strText, blnIsError)))
+            Return
+        End If
+        lblInfo.Text = strText
+        lblInfo.ForeColor = If(blnIsError, Color.Red, Me.ForeColor)
+    End Sub
+
     Private Sub lbl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblInfo.LinkClicked
         ' The page opens outside this dialog, and the dialog then closes.
-        Utils.Open(_strUrl)
+        WebHelper.OpenUrlByBrowser(_strUrl)
         Me.Close()
     End Sub
 

@@ -56,7 +56,7 @@ Public Class frmNoDisturbMessageBox
         msg.picAppIcon.Image = appInfo.Icon
         #Enable Warning BC42016
         ' No return type is declared, so the DialogResult comes back as Object.
-        Return msg.ShowDialog(msg.MainForm)
+        Return msg.ShowDialog(MainForm.Instance)
     End Function
 
 End Class

@@ -60,8 +60,8 @@ Public Class frmOpenNotyGuidance
         Dim mFormOpennotyGuidance = New frmOpenNotyGuidance(mApplication, dev)
 
         ' Without a current main form, the dialog's lifetime is not tied to any parent.
-        If mApplication.CurOldMainForm IsNot Nothing Then
-            AddHandler mApplication.CurOldMainForm.Disposed, Sub()
+        If TryCast(mApplication, System.Windows.Forms.Form) IsNot Nothing Then
+            AddHandler TryCast(mApplication, System.Windows.Forms.Form).Disposed, Sub()
                                                                  ' The closure keeps the dialog reachable from the
                                                                  ' main form until then. The check covers a dialog
                                                                  ' already disposed.
@@ -104,6 +104,25 @@ Public Class frmOpenNotyGuidance
 
     Private Sub OnChildMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         MoveForm()
+    End Sub
+
+    ''' <summary>
+    ''' Where the pointer took hold of the window, relative to its corner, while the left button drags it.
+    ''' </summary>
+    Private mDragOffset As Point?
+
+    Private Sub MoveForm()
+        If Control.MouseButtons <> MouseButtons.Left Then
+            mDragOffset = Nothing
+        ElseIf Not mDragOffset.HasValue Then
+            mDragOffset = New Point(Cursor.Position.X - Me.Left, Cursor.Position.Y - Me.Top)
+        Else
+            Me.Location = New Point(Cursor.Position.X - mDragOffset.Value.X, Cursor.Position.Y - mDragOffset.Value.Y)
+        End If
+    End Sub
+
+    Private Sub RestoreSmallState()
+        mDragOffset = Nothing
     End Sub
 
 

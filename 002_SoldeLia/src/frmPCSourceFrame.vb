@@ -17,10 +17,10 @@ Public Class frmPCSourceFrame
         InitializeComponent()
 
 
-        ' Must follow InitializeComponent and needs IApplication.Current already set, since the
-        ' language interface is read from it.
-        Me.mApplication = IApplication.Current()
-        Me.mLanguage = Me.mApplication.GetLanguageInterface()
+        ' Must follow InitializeComponent and needs the main window's message center already open,
+        ' since the language interface is read from it.
+        Me.mApplication = frmMain.MsgCenter
+        Me.mLanguage = Me.mApplication.Language
         ' 在 InitializeComponent() 调用之后添加任何初始化。
 
     End Sub

@@ -82,7 +82,7 @@ Public Class frmPCSourceTool
 
     Private Sub InitHistoryControl()
         '--- 刷新界面， 避免消息太快引起界面没有初始化完成造成的界面错乱
-        Me.pnlControl.Refresh()
+        Me.pnlTool.Refresh()
     End Sub
     Protected Overrides Sub OnShown(e As EventArgs)
         MyBase.OnShown(e)
@@ -114,7 +114,7 @@ Public Class frmPCSourceTool
             RaiseEvent OnScreenClick(btnScreen, e)
             Return
         End If
-        MsgBox(localize.GetString("AV_Feature_NotSupportWizard_tip", "This feature is only available under experience mode."), MsgBoxStyle.OkOnly)
+        MsgBox(LanguageTextHelper.GetText("AV_Feature_NotSupportWizard_tip", "This feature is only available under experience mode."), MsgBoxStyle.OkOnly)
     End Sub
 
     ''' <summary>

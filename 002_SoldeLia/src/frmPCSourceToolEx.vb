@@ -54,7 +54,7 @@ Public Class frmPCSourceToolEx
     End Property
 
     ''' <summary>
-    ''' dev must not be Nothing, because its Application is read straight away.
+    ''' The tool bar serves the main window's message center.
     ''' </summary>
     Public Sub New(ByVal dev As AirDevice)
         ' 此调用是 Windows 窗体设计器所必需的。
@@ -63,7 +63,7 @@ Public Class frmPCSourceToolEx
         ' 在 InitializeComponent() 调用之后添加任何初始化。
 
 
-        Me._app = dev.Application
+        Me._app = frmMain.MsgCenter
         ' The form has no system border or title bar.
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
         ' The size comes from application settings, overriding the designer size.

@@ -9,7 +9,7 @@ Public Class frmPhoneDataAuth : Inherits SoldeLia.frmAirBase
 
     Public Sub New(application As quameVik.Components.IApplication, moduleType As ModuleType, Optional blnIsRemotePermission As Boolean = False)
         InitializeComponent()
-        Me.Init(application)
+        Me.mApplication = application
     End Sub
 
 

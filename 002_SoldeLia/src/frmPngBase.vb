@@ -24,6 +24,59 @@ Public Class frmPngBase
     End Property
 
 
+    ''' <summary>
+    ''' The mode the dialog is shown in.
+    ''' </summary>
+    Public Property FormMode As SoldeLiaType
+
+    ''' <summary>
+    ''' The caption of the window.
+    ''' </summary>
+    Public Property TitleText As String
+        Get
+            Return Me.Text
+        End Get
+        Set(value As String)
+            Me.Text = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Shows the window over owner (centred on it), or alone when owner is Nothing.
+    ''' </summary>
+    Public Sub ShowMe(owner As Form)
+        If owner Is Nothing OrElse owner.IsDisposed Then
+            Me.StartPosition = FormStartPosition.CenterScreen
+            Me.Show()
+        Else
+            Me.StartPosition = FormStartPosition.CenterParent
+            Me.Show(owner)
+        End If
+        Me.Activate()
+    End Sub
+
+    ''' <summary>
+    ''' Hides the window, keeping it for the next ShowMe.
+    ''' </summary>
+    Public Sub HideMe()
+        Me.Hide()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the texts of the window and of its controls in the display language.
+    ''' </summary>
+    Protected Sub ApplyLanguage()
+        Me.Text = TranslateData(Me.Text)
+        ApplyLanguage(Me.Controls)
+    End Sub
+
+    Private Shared Sub ApplyLanguage(controls As Control.ControlCollection)
+        For Each ctl As Control In controls
+            If Not String.IsNullOrEmpty(ctl.Text) AndAlso Not TypeOf ctl Is TextBoxBase Then ctl.Text = TranslateData(ctl.Text)
+            ApplyLanguage(ctl.Controls)
+        Next
+    End Sub
+
     Public Property Border As Boolean
         Get
             ' This always reads True; setting it has no effect.

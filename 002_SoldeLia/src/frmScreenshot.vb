@@ -16,6 +16,14 @@ Public Class frmScreenshot
 
     Public Declare Function WindowFromPoint Lib "user32" (moustPoint As Point) As IntPtr
 
+    Private Declare Function ReleaseCapture Lib "user32" () As Boolean
+
+    Private Declare Function SendMessage Lib "user32" Alias "SendMessageW" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As IntPtr
+
+    Private Const WM_SYSCOMMAND As Integer = &H112
+    Private Const SC_MOVE As Integer = &HF010
+    Private Const HTCAPTION As Integer = &H2
+
     Public Declare Function BitBlt Lib "Gdi32.dll" (ByVal hDC As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As IntPtr, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
 
     Private Sub New()

@@ -27,7 +27,7 @@ Public Class frmSite
 
         Me.InitializeComponent()
 
-        Me.gTrans = New LanguageInterface
+        Me.gTrans = LanguageInterface.Instance()
 
         ' The browser is built here rather than in the designer; docked to the top at 60 pixels
         ' high, it leaves the bottom 17 pixels of the 178 by 77 client area uncovered.
@@ -51,7 +51,7 @@ Public Class frmSite
 
     End Sub
 
-    Private Sub wbWeb_Navigated(sender As tbWebBrowserEx) Handles wbWeb.Navigated
+    Private Sub wbWeb_Navigated(sender As Object, e As WebBrowserNavigatedEventArgs) Handles wbWeb.Navigated
 
     End Sub
 

@@ -21,7 +21,7 @@ Public Class frmThirdPartyLogin
         MyBase.SetInterface()
 
 
-        Me.pnlMain.BackgroundImage = My.Resources.Form_thirdpartylogin
+        Me.BackgroundImage = My.Resources.Form_thirdpartylogin
         ' Sizing to the background image makes the artwork fill the form exactly.
         Me.Size = My.Resources.Form_thirdpartylogin.Size
 

@@ -57,7 +57,7 @@ Public Class frmToNewest
             btnOK.BackgroundImage = Nothing
             btnGooglePlay.BackgroundImage = Nothing
             If Not Me.Device Is Nothing Then
-                Me.Device.ExitAirDroid()
+                If Me.Device.Client IsNot Nothing Then Me.Device.Client.SendTermination(Me.Device)
             End If
         Catch
         End Try
@@ -76,7 +76,7 @@ Public Class frmToNewest
                                                       .Device = device
                                                       .Show()
                                                   End With
-                                                  device.Dispose()
+                                                  device.ReleaseHandlerForClient()
                                               Else
                                                   ' This pause runs inside the Invoke, so MainForm's
                                                   ' thread is held for 500 ms.

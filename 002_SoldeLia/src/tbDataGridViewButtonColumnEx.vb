@@ -11,6 +11,13 @@ Public Class tbDataGridViewButtonColumnEx
         Return result
     End Function
 
+    ''' <summary>
+    ''' The text of the column's buttons, shown when UseColumnTextForButtonValue is set.
+    ''' </summary>
+    Public Property Text As String
+
+    Public Property UseColumnTextForButtonValue As Boolean
+
     Public Shadows Property CellTemplate() As tbDataGridViewButtonCellEx
         Get
             ' Throws if the template was set through the base property to another cell type.

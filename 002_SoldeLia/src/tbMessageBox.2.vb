@@ -282,6 +282,68 @@ Partial Public Class tbMessageBox
 
     End Sub
 
+    ''' <summary>
+    ''' Lays out the message: caption, text (wrapped at intMaxTextSize), icon, check box, link and
+    ''' buttons. Without arrButtonText the buttons are those of buttons, named as DialogResult.
+    ''' </summary>
+    Private Overloads Sub InitControls(text As String, caption As String, buttons As MessageBoxButtons, icon As tbMessageBoxIcon, defaultButton As MessageBoxDefaultButton, strCheckText As String, blnChecked As Boolean, arrButtonText() As String,
+                                       imgInMessageBootom As Image, linkInfo As String, linkText As String, linkUrl As String, arrButtonWidth() As Integer, intMaxTextSize As Integer, customizeIcon As Image)
+        Me.Text = caption
+        Me.lblText.MaximumSize = New Size(intMaxTextSize, 0)
+        Me.lblText.AutoSize = True
+        Me.lblText.Text = text
+
+        messageBoxType = icon
+        Me.img = If(customizeIcon, Me.GetMsgIcon())
+        Me.pbIcon.Image = Me.img
+        Me.pbIcon.Visible = Me.img IsNot Nothing
+
+        Me.btnOK.Visible = False
+        Me.btnCancel.Visible = False
+        If arrButtonText Is Nothing Then
+            Select Case buttons
+                Case MessageBoxButtons.OKCancel : arrButtonText = {"OK", "Cancel"}
+                Case MessageBoxButtons.YesNo : arrButtonText = {"Yes", "No"}
+                Case MessageBoxButtons.YesNoCancel : arrButtonText = {"Yes", "No", "Cancel"}
+                Case MessageBoxButtons.RetryCancel : arrButtonText = {"Retry", "Cancel"}
+                Case MessageBoxButtons.AbortRetryIgnore : arrButtonText = {"Abort", "Retry", "Ignore"}
+                Case Else : arrButtonText = {"OK"}
+            End Select
+        End If
+        Me.InitButtons(arrButtonText, arrButtonWidth)
+        Dim intDefault As Integer = Math.Min(CInt(defaultButton) \ &H100, arrButtonText.Length - 1)
+        Dim table As Control = Me.panelCustomButtons.Controls(0)
+        If table.Controls.Count > intDefault Then Me.AcceptButton = TryCast(table.Controls(intDefault), IButtonControl)
+
+        If Not String.IsNullOrEmpty(strCheckText) Then Me.InitCheckBox(strCheckText, blnChecked)
+
+        If Not String.IsNullOrEmpty(linkText) Then
+            Me.btnLink.Text = linkText
+            Me.btnLink.Tag = linkUrl
+            Me.btnLink.Visible = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The one-line message of the start window: the text alone, with only the close button.
+    ''' </summary>
+    Private Sub InitializeStartInMessage(text As String)
+        Me.lblText.AutoSize = True
+        Me.lblText.Text = text
+        Me.Width = Math.Max(Me.MinimumSize.Width, Math.Min(Me.MaximumSize.Width, Me.lblText.PreferredWidth + 60))
+    End Sub
+
+    ''' <summary>
+    ''' The width of the message window on a screen of the given width: at most half of it, and 600.
+    ''' </summary>
+    Private Function GetWidth(intScreenWidth As Integer) As Integer
+        Return Math.Min(600, intScreenWidth \ 2)
+    End Function
+
+    Private Shared Function IsDlgAlive(dlg As tbMessageBox) As Boolean
+        Return dlg IsNot Nothing AndAlso Not dlg.IsDisposed
+    End Function
+
     Private Sub InitFormSize()
 
         ' This is the form's own Control.Tag, separate from the tag key used in TagForms.
@@ -494,7 +556,8 @@ Partial Public Class tbMessageBox
     Public Shared Function ShowCheckBox(owner As Object, caption As String, text As String, strCheckText As String, okText As String, ByRef blnChecked As Boolean, buttons As MessageBoxButtons, icon As MessageBoxIcon, defaultButton As MessageBoxDefaultButton) As DialogResult
         Dim tbIcon As tbMessageBoxIcon = tbMessageBoxIcon.None
         [Enum].TryParse(icon.ToString(), tbIcon)
-        Return ShowCore(owner, text, caption, buttons, tbIcon, defaultButton, strCheckText, blnChecked, New String() {okText})
+        ' The buttons take their names from buttons; okText is not shown.
+        Return ShowCore(owner, text, caption, buttons, tbIcon, defaultButton, strCheckText, blnChecked, Nothing)
     End Function
 
     Public Shared Overloads Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult

@@ -152,10 +152,10 @@ Public Class ucImeMirrorSelect
     Private Sub btnMirror_click(a As Object, c As EventArgs)
         It.RunInMainThread(Sub()
                                ' Same guard as the other buttons, written as an early exit.
-                               If SelectedType = ImeMirrorSelectType.Mirror Then
+                               If SelectedType = ImeMirrorSelectType.AirMirror Then
                                    Exit Sub
                                End If
-                               SelectedType = ImeMirrorSelectType.Mirror
+                               SelectedType = ImeMirrorSelectType.AirMirror
                            End Sub)
 
     End Sub

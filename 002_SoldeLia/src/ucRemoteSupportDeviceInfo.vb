@@ -17,7 +17,7 @@ Public Class ucRemoteSupportDeviceInfo
     Public Sub New(device As AirDevice)
         InitializeComponent()
         mDevice = device
-        mLanguage = New LanguageInterface()
+        mLanguage = LanguageInterface.Instance()
         lblTitle.Text = mLanguage.GetString("RemoteSupport_Connect_Support_Info")
         ' Must come after mDevice is assigned, because the handler reads mDevice's status.
         AddHandler mDevice.OnRemoteSupportConnectStatusChanged, AddressOf mDevice_OnRemoteSupportConnectStatusChanged

@@ -446,6 +446,12 @@ namespace quameVik.Android
 
         public event EventHandler<AirEventArgs> OnRemoteSupportConnectStatusChanged;
 
+        /// <summary>Keyboard input to this device is sent as the whole text on every change (true) or key by key (false).</summary>
+        public bool ImeSendingBuffered { get; set; }
+
+        /// <summary>Raised when the shortcut keys set for this device change.</summary>
+        public event EventHandler<SettingsChangedEventArgs> ShortcutKeyChanged;
+
         public void SetRemoteSupportConnectStatus(AirRemoteSupportConnectStatus status)
         {
             mRemoteSupportConnectStatus = status;
@@ -582,6 +588,14 @@ namespace quameVik.Android
             if (!m_Client.IsConnected() && !m_Client.Connect())
                 return;
             m_Client.WriteText(strMessage);
+        }
+
+        /// <summary>Asks the phone to open its settings screen (where the user grants the mirror permission).</summary>
+        public void showSetting()
+        {
+            JsonObject json = new JsonObject();
+            json["cmd"] = "show_setting";
+            SendSocketCommand(json);
         }
 
         public bool IsDeviceOnline()

@@ -387,6 +387,9 @@ public class AirMirrorInfo
 		set;
 	}
 
+	/// <summary>The phone reported its screen locked: the lock action has nothing to do.</summary>
+	public bool IsLocked { get; set; }
+
 	public ScreenshotDefinition Definition
 	{
 		[MethodImpl(MethodImplOptions.NoInlining)]

@@ -440,6 +440,9 @@ namespace quameVik.Android
         {
         }
 
+        /// <summary>Who took care of the driver download and install; null while nobody did.</summary>
+        public string Hander { get; set; }
+
         private int GetPercent()
         {
             if (this._TotalBytes <= 0) return 0;

@@ -19,6 +19,10 @@ namespace quameVik.Components
         {
         }
 
+        public tbDataGridViewColumn(DataGridViewCell cellTemplate) : base(cellTemplate)
+        {
+        }
+
         #region methodes
         protected void tbClone(tbDataGridViewColumn column)
         {

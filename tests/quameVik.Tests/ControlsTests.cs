@@ -1,0 +1,139 @@
+using System;
+using System.ComponentModel;
+using System.ComponentModel.Design.Serialization;
+using System.Drawing;
+using System.Windows.Forms;
+using NUnit.Framework;
+using quameVik.Components;
+using quameVik.CoreModule;
+
+namespace quameVik.Tests
+{
+    [TestFixture]
+    public class ControlsTests
+    {
+        /// <summary>Reaches the button's own mouse handlers, as the window's messages would.</summary>
+        private class MouseButton : tbButton
+        {
+            public void Enter() { OnMouseEnter(EventArgs.Empty); }
+            public void Down() { OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)); }
+            public void Up() { OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)); }
+            public void Leave() { OnMouseLeave(EventArgs.Empty); }
+        }
+
+        private static Bitmap Solid(int width, params Color[] frames)
+        {
+            Bitmap bmp = new Bitmap(width * frames.Length, 20);
+            using (Graphics g = Graphics.FromImage(bmp))
+                for (int i = 0; i < frames.Length; i++)
+                    using (SolidBrush b = new SolidBrush(frames[i]))
+                        g.FillRectangle(b, i * width, 0, width, 20);
+            return bmp;
+        }
+
+        private static Color Centre(Control c)
+        {
+            using (Bitmap bmp = new Bitmap(c.Width, c.Height))
+            {
+                c.DrawToBitmap(bmp, new Rectangle(0, 0, c.Width, c.Height));
+                return bmp.GetPixel(c.Width / 2, c.Height / 2);
+            }
+        }
+
+        [Test]
+        public void ButtonPaintsTheImageOfItsMouseState()
+        {
+            using (MouseButton b = new MouseButton { Size = new Size(20, 20) })
+            {
+                b.NormalImage = Solid(20, Color.Red);
+                b.HoverImage = Solid(20, Color.Lime);
+                b.DownImage = Solid(20, Color.Blue);
+                Assert.AreEqual(Color.Red.ToArgb(), Centre(b).ToArgb(), "normal");
+                b.Enter();
+                Assert.AreEqual(Color.Lime.ToArgb(), Centre(b).ToArgb(), "hover");
+                b.Down();
+                Assert.AreEqual(Color.Blue.ToArgb(), Centre(b).ToArgb(), "pressed");
+                b.Up();
+                Assert.AreEqual(Color.Lime.ToArgb(), Centre(b).ToArgb(), "released inside");
+                b.Leave();
+                Assert.AreEqual(Color.Red.ToArgb(), Centre(b).ToArgb(), "left");
+            }
+        }
+
+        [Test]
+        public void ButtonCutsItsStateFromAStripImage()
+        {
+            using (MouseButton b = new MouseButton { Size = new Size(20, 20), ImageState = ImageState.FourState })
+            {
+                b.Image = Solid(20, Color.Red, Color.Lime, Color.Blue, Color.Yellow);
+                Assert.AreEqual(Color.Red.ToArgb(), Centre(b).ToArgb(), "normal frame");
+                b.Enter();
+                b.Down();
+                Assert.AreEqual(Color.Blue.ToArgb(), Centre(b).ToArgb(), "pressed frame");
+                b.Enabled = false;
+                Assert.AreEqual(Color.Yellow.ToArgb(), Centre(b).ToArgb(), "disabled frame, as the strip holds it");
+            }
+        }
+
+        [Test]
+        public void BorderRadiusRoundTripsThroughItsConverter()
+        {
+            TypeConverter conv = TypeDescriptor.GetConverter(typeof(skBorderRadius));
+            skBorderRadius mixed = new skBorderRadius(1, 2, 3, 4);
+            Assert.AreEqual(mixed, conv.ConvertFromString(conv.ConvertToString(mixed)));
+
+            // The designer writes a mixed radius with the four-value constructor, an even one with one value.
+            InstanceDescriptor d = (InstanceDescriptor)conv.ConvertTo(mixed, typeof(InstanceDescriptor));
+            Assert.AreEqual(mixed, d.Invoke());
+            d = (InstanceDescriptor)conv.ConvertTo(new skBorderRadius(5), typeof(InstanceDescriptor));
+            Assert.AreEqual(1, d.Arguments.Count);
+            Assert.AreEqual(new skBorderRadius(5), d.Invoke());
+        }
+
+        [Test]
+        public void SplitReadsBackThroughItsConverter()
+        {
+            TypeConverter conv = TypeDescriptor.GetConverter(typeof(skSplit));
+            skSplit split = new skSplit(3, 4, 5, 6);
+            skSplit read = (skSplit)conv.ConvertFrom(split.ToString());
+            Assert.AreEqual(new[] { 3, 4, 5, 6 }, new[] { read.Left, read.Top, read.Right, read.Bottom });
+            Assert.AreEqual(7, ((skSplit)conv.ConvertFrom("7")).All);
+            Assert.Throws<NotSupportedException>(() => conv.ConvertFrom("1,2"));
+        }
+
+        [Test]
+        public void TreeNodeExpandsAndCollapsesItsChildren()
+        {
+            using (Form form = new Form())
+            using (pdTreeView tree = new pdTreeView())
+            {
+                form.Controls.Add(tree);
+                form.Show();
+                pdTreeNode parent = tree.Nodes.Add("p", "Parent");
+                pdTreeNode child = parent.ChildNodes.Add("c", "Child");
+                pdTreeNode grandChild = child.ChildNodes.Add("g", "Grandchild");
+                parent.ExpandAll();
+                Assert.IsTrue(parent.IsExpanded && child.Visible && grandChild.Visible, "a full expand opens every level");
+
+                parent.Collapse();
+                Assert.IsFalse(parent.IsExpanded);
+                Assert.IsFalse(child.Visible, "child hidden");
+                Assert.IsFalse(grandChild.Visible, "every descendant hidden");
+
+                child.Collapse();
+                parent.Expand();
+                Assert.IsTrue(parent.IsExpanded && child.Visible);
+                Assert.IsFalse(grandChild.Visible, "a branch closed before stays closed");
+
+                parent.CanCollapse = false;
+                parent.Toggle();
+                Assert.IsTrue(parent.IsExpanded, "a node that may not collapse stays open");
+
+                parent.CanCollapse = true;
+                parent.BeforeCollapse += (s, e) => e.Cancel = true;
+                parent.Collapse();
+                Assert.IsTrue(child.Visible, "a cancelled collapse hides nothing");
+            }
+        }
+    }
+}
