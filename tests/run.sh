@@ -11,14 +11,13 @@ run=(mono "$runner")
 "${run[@]}" tests/quameVik.Tests/bin/Debug/net48/quameVik.Tests.dll tests/SoldeLia.Tests/bin/Debug/net48/SoldeLia.Tests.dll \
   --inprocess --noheader --result=tests/TestResult.xml > tests/last-run.log 2>&1
 rc=$?
-grep -E "^\s*(Failed|Error) :|^\s*[0-9]+\) " tests/last-run.log | head -50
+[ $rc -eq 0 ] || sed -n '/Errors, Failures and Warnings/,/Run Settings/p' tests/last-run.log | head -80
 python3 - <<'PY'
 import xml.etree.ElementTree as ET, sys
 try:
     r = ET.parse('tests/TestResult.xml').getroot()
-    print(f"{r.get('passed')} passed, {r.get("failed")} failed")
+    print(f"{r.get('passed')} passed, {r.get('failed')} failed")
 except Exception as e:
     print("no test result:", e); print("0 passed, 1 failed")
 PY
-[ $rc -eq 0 ] || tail -30 tests/last-run.log
 exit $rc

@@ -35,7 +35,7 @@ Partial Class frmAndroidPlistEdit
         Me.menuSaveAndClose = New System.Windows.Forms.ToolStripMenuItem()
         Me.menuSaveToPC = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnSaveToDevice = New quameVik.Components.tbButton()
-        Me.txtLookUp = New SoldeLia.tbTextBoxPath()
+        Me.txtLookUp = New quameVik.Components.tbTextBoxPath()
         Me.tlpMain = New System.Windows.Forms.TableLayoutPanel()
         Me.btnRefresh = New quameVik.Components.tbButton()
         Me.btnUndo = New quameVik.Components.tbButton()

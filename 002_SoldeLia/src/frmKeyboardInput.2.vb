@@ -114,7 +114,7 @@ Public Class frmKeyboardInput
     ''' </summary>
     Private Sub frmKeyboardInput_KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Enter Then
-            _AirDevice.MobileData.SendKeyboard(quameVik.CoreFoundation.EventKeyboard.KeyDownAndUp, New quameVik.CoreModule.scEventKeyArgs() With {.KeyCode = Keys.Enter, .KeyData = Keys.Enter, .KeyValue = Keys.Enter})
+            _AirDevice.MobileData.SendKeyboard(quameVik.CoreModule.EventKeyboard.KeyDownAndUp, New quameVik.CoreModule.scEventKeyArgs() With {.KeyCode = Keys.Enter, .KeyData = Keys.Enter, .KeyValue = Keys.Enter})
         End If
     End Sub
 

@@ -106,13 +106,13 @@ Partial Public Class frmSOS
 
 
     ''' <summary>
-    ''' Returns the first form whose device Tag equals the ID, or Nothing when none does. Each
-    ''' form's Device must be set and its Tag convertible to String, or the cast throws.
+    ''' Returns the first form whose device ID equals the ID, or Nothing when none does. Each
+    ''' form's Device must be set.
     ''' </summary>
     Public Shared Function HasSameDeviceForm(strDeviceID As String) As frmSOS
         Dim frmResult As frmSOS = Nothing
         For Each frm As frmSOS In mShownForms.Values
-            If CType(frm.Device.Tag, String) = strDeviceID Then
+            If frm.Device.ID = strDeviceID Then
                 frmResult = frm
                 Exit For
             End If
@@ -173,7 +173,7 @@ Partial Public Class frmSOS
         Me.SetCenterLocation
         Me.AddButtonMenu(btnclose)
         Me.btnMax.Hide()
-        AddHandler g_Setting.SettingsChanged, AddressOf Me.OnSettingsChanged
+        AddHandler AirSetting.SettingsChanged, AddressOf Me.OnSettingsChanged
         AddHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
         AddHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
         Me.SetDragControl(Me.pnlTop)
@@ -328,23 +328,23 @@ Partial Public Class frmSOS
         MyBase.SetInterface()
         Me.tltShowDeviceInfo.SetToolTip(Me.btnShowDeviceInfo, My.Resources.ShowDeviceInfo)
         Me.btnRotate.BackColor = Color.FromArgb(225, 225, 225)
-        Me.btnRotate.SetBorderColor(Color.FromArgb(200, 200, 200))
+        Me.btnRotate.BorderColor = Color.FromArgb(200, 200, 200)
         Me.btnUp.BackColor = Color.FromArgb(225, 225, 225)
-        Me.btnUp.SetBorderColor(Color.FromArgb(200, 200, 200))
+        Me.btnUp.BorderColor = Color.FromArgb(200, 200, 200)
         Me.btnDown.BackColor = Color.FromArgb(225, 225, 225)
-        Me.btnDown.SetBorderColor(Color.FromArgb(200, 200, 200))
+        Me.btnDown.BorderColor = Color.FromArgb(200, 200, 200)
 
         Me.pnlTool.BorderSize = 0
         Me.pnlTool.BackColor = Me.pnlBottom.BackColor
         Me.tlpTools.BackColor = Me.pnlBottom.BackColor
         Me.btnShortCut.BackColor = Me.pnlBottom.BackColor
-        Me.btnShortCut.SetBorderColor(Color.Empty)
+        Me.btnShortCut.BorderColor = Color.Empty
         Me.tlpMain.BackColor = Color.FromArgb(225, 225, 225)
         Me.tlpMain.Margin = New Padding(0)
         Me.btnControlCenter.BackColor = Me.pnlRight.BackColor
-        Me.btnControlCenter.SetBorderColor(Color.Empty)
+        Me.btnControlCenter.BorderColor = Color.Empty
         Me.btnNotification.BackColor = Me.pnlRight.BackColor
-        Me.btnNotification.SetBorderColor(Color.Empty)
+        Me.btnNotification.BorderColor = Color.Empty
         Me.TbPanel10.BorderColor = Color.FromArgb(225, 225, 225)
         Me.TbPanel11.BorderColor = Color.FromArgb(225, 225, 225)
         Me.lnkOpration.LinkColor = Color.FromArgb(33, 130, 229)

@@ -29,28 +29,28 @@ Partial Class frmSOS
     Friend WithEvents tsmiIME As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnHelp As quameVik.CoreModule.skButton
     Friend WithEvents btnCoordinate As quameVik.CoreModule.skButton
-    Friend WithEvents btnShortCut As quameVik.CoreModule.skButton
-    Friend WithEvents btnUp As quameVik.CoreModule.skButton
-    Friend WithEvents btnDown As quameVik.CoreModule.skButton
-    Friend WithEvents btnNotification As quameVik.CoreModule.skButton
-    Friend WithEvents btnControlCenter As quameVik.CoreModule.skButton
-    Friend WithEvents btnTask As quameVik.CoreModule.skButton
-    Friend WithEvents btnHome As quameVik.CoreModule.skButton
-    Friend WithEvents btnBack As quameVik.CoreModule.skButton
-    Friend WithEvents btnCloseScreen As quameVik.CoreModule.skButton
-    Friend WithEvents btnRotate As quameVik.CoreModule.skButton
-    Friend WithEvents btnMicrophone As quameVik.CoreModule.skButton
-    Friend WithEvents btnListening As quameVik.CoreModule.skButton
-    Friend WithEvents btnControl As quameVik.CoreModule.skButton
-    Friend WithEvents btnVip As quameVik.CoreModule.skButton
-    Friend WithEvents btnSettings As quameVik.CoreModule.skButton
-    Friend WithEvents btnAddForm As quameVik.CoreModule.skButton
-    Friend WithEvents btnQRCode As quameVik.CoreModule.skButton
-    Friend WithEvents btnMini As quameVik.CoreModule.skButton
-    Friend WithEvents btnMax As quameVik.CoreModule.skButton
-    Friend WithEvents btnclose As quameVik.CoreModule.skButton
-    Friend WithEvents btnTopMost As quameVik.CoreModule.skButton
-    Friend WithEvents picConnectType As quameVik.CoreModule.skPictureBox
-    Friend WithEvents lblDeviceName As quameVik.CoreModule.skButton
+    Friend WithEvents btnShortCut As quameVik.Components.tbButton
+    Friend WithEvents btnUp As quameVik.Components.tbButton
+    Friend WithEvents btnDown As quameVik.Components.tbButton
+    Friend WithEvents btnNotification As quameVik.Components.tbButton
+    Friend WithEvents btnControlCenter As quameVik.Components.tbButton
+    Friend WithEvents btnTask As quameVik.Components.tbButton
+    Friend WithEvents btnHome As quameVik.Components.tbButton
+    Friend WithEvents btnBack As quameVik.Components.tbButton
+    Friend WithEvents btnCloseScreen As quameVik.Components.tbButton
+    Friend WithEvents btnRotate As quameVik.Components.tbButton
+    Friend WithEvents btnMicrophone As quameVik.Components.tbButton
+    Friend WithEvents btnListening As quameVik.Components.tbButton
+    Friend WithEvents btnControl As quameVik.Components.tbButton
+    Friend WithEvents btnVip As quameVik.Components.tbButton
+    Friend WithEvents btnSettings As quameVik.Components.tbButton
+    Friend WithEvents btnAddForm As quameVik.Components.tbButton
+    Friend WithEvents btnQRCode As quameVik.Components.tbButton
+    Friend WithEvents btnMini As quameVik.Components.tbButton
+    Friend WithEvents btnMax As quameVik.Components.tbButton
+    Friend WithEvents btnclose As quameVik.Components.tbButton
+    Friend WithEvents btnTopMost As quameVik.Components.tbButton
+    Friend WithEvents picConnectType As quameVik.Components.tbButton
+    Friend WithEvents lblDeviceName As quameVik.Components.tbLabel
     Friend WithEvents picSplit4 As System.Windows.Forms.PictureBox
 End Class

@@ -23,6 +23,8 @@ Public Class frmUSBConnection
 	Private mThread As Thread
 
 	Private mIsInline As Boolean = True
+	' The window that downloads and installs the driver for this connection.
+	Private mDriverForm As SoldeLia.frmUSBDeviceControl
 	''' <summary>
 	''' Always reports True and ignores assignments; the constructor's flag is kept only in
 	''' mIsInline.
@@ -37,9 +39,11 @@ Public Class frmUSBConnection
 
 	Protected Overrides Sub InitControls()
 		' Skipped in the designer so it never subscribes to the live USB manager.
-		If Not IsDesignMode Then
-			AddHandler ObjectMgr.UsbManager.Changed, AddressOf OnUsbChanged
-			AddHandler ObjectMgr.UsbManager.DriverDownloadInstall, AddressOf OnDoDriverDownloadInstall
+		If Not Me.DesignMode Then
+			AddHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
+			AddHandler UsbManager.Manager.DriverDownloadInstall, Sub(s, ev)
+																	  If mDriverForm IsNot Nothing Then mDriverForm.OnDoDriverDownloadInstall(ev)
+																  End Sub
 		End If
 	End Sub
 
@@ -48,6 +52,7 @@ Public Class frmUSBConnection
 		InitializeComponent()
 
 		mIsInline = blnIsInline
+		mDriverForm = driverFrm
 		InitControls()
 
 

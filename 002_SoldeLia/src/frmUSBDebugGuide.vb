@@ -10,14 +10,14 @@ Public Class frmUSBDebugGuide
 
 #Region "static method"
     ''' <summary>
-    ''' Shows the guide as a modeless window, owned by the top-most control and centred over the
-    ''' device's client area.
+    ''' Shows the guide as a modeless window, owned by the main window and centred over its
+    ''' client area.
     ''' </summary>
     Public Shared Sub ShowGuide(ByVal device As UsbDevice)
         Dim frm = New frmUSBDebugGuide(device)
-        Dim parent = device.[GetTopMostControl]()
+        Dim parent As Form = If(MainForm.Instance, Form.ActiveForm)
         Dim x As Integer, y As Integer
-        Dim rect = device.ClientRectangle
+        Dim rect = parent.ClientRectangle
 #Disable Warning BC42016 ' 数据类型转换从 Double 到 Integer。
         ' The "/" gives a Double that is rounded back to Integer, e.g. (800 - 686) / 2 = 57.
         x = rect.Location.X + (rect.Width - frm.Width) / 2
@@ -55,22 +55,22 @@ Public Class frmUSBDebugGuide
 
 
         Dim SubStr As String = ""
-        lblBottomTitle.Text = JosStrings.FindText("UserGuide0001")
+        lblBottomTitle.Text = LanguageTextHelper.GetText("UserGuide0001")
         SubStr = lblBottomTitle.Text
         ' Text is cut only when it measures wider than the label's MaximumSize width.
         If lblBottomTitle.MaximumSize.Width < TextRenderer.MeasureText(SubStr, lblBottomTitle.Font).Width Then
             lblBottomTitle.Text = CutSubStr(SubStr, GetChars(SubStr, lblBottomTitle.MaximumSize.Width, lblBottomTitle.Font))
         End If
-        lblBottom.Text = JosStrings.FindText("UserGuide0002")
-        lnkBottom.Links(0).LinkData = JosStrings.FindText("UserGuideHyperlinkView")
-        lnkBottom.Text = JosStrings.FindText("UserGuide0003")
+        lblBottom.Text = LanguageTextHelper.GetText("UserGuide0002")
+        lnkBottom.Links(0).LinkData = LanguageTextHelper.GetText("UserGuideHyperlinkView")
+        lnkBottom.Text = LanguageTextHelper.GetText("UserGuide0003")
         lnkBottom.Links(0).Start = lblBottom.Text.Length + 1
-        lnkBottom.Links(0).Length = JosStrings.FindText("UserGuide0003").Length
+        lnkBottom.Links(0).Length = LanguageTextHelper.GetText("UserGuide0003").Length
 
 #If DEBUG = True Then
 #Else
         ' Debug builds keep the designer title instead of the localized one.
-        lblTitle.Text = JosStrings.FindText("UserGuide0000")
+        lblTitle.Text = LanguageTextHelper.GetText("UserGuide0000")
 #End If
 
         SubStr = lblTitle.Text
@@ -125,7 +125,7 @@ Public Class frmUSBDebugGuide
 
     Private Sub lnkBottom_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkBottom.LinkClicked
         ' LinkData is the localized address set in SetInterface.
-        Util.StartProcess(CType(e.Link.LinkData, String))
+        WebHelper.OpenUrlByBrowser(CType(e.Link.LinkData, String))
     End Sub
 
 #End Region

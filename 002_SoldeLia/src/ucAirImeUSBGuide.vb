@@ -31,8 +31,8 @@ Public Class ucAirImeUSBGuide
         langInstance = quameVik.CoreFoundation.CultureLanguge.GetLang("SoldeLia.ucAirH5ImeUSBGuide")
         ' Subscribes to the device's USB manager, which keeps a reference to this control while
         ' the handlers are attached.
-        AddHandler dev.USBDriverManager.UsbChanged, AddressOf OnUsbChanged
-        AddHandler dev.USBDriverManager.UsbStateChanged, AddressOf OnUsbStateChanged
+        AddHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
+        AddHandler UsbManager.Manager.OnUsbStateChanged, AddressOf OnUsbStateChanged
         ' 自适应高DPI
         Me.AutoScaleMode = AutoScaleMode.Dpi
     End Sub
@@ -55,9 +55,9 @@ Public Class ucAirImeUSBGuide
         ' including other Chinese variants, gets the English one.
         Select Case langInstance.LanguageString
             Case "zh-CN"
-                gifUri = New Uri(String.Format("file:///{0}air/AirIme_Enable.gif", CoreFoundation.Environment.ResourcesPath))
+                gifUri = New Uri(String.Format("file:///{0}/air/AirIme_Enable.gif", quameVik.CoreFoundation.Folder.AppFolder))
             Case Else
-                gifUri = New Uri(String.Format("file:///{0}air/AirIme_Enable_En.gif", CoreFoundation.Environment.ResourcesPath))
+                gifUri = New Uri(String.Format("file:///{0}/air/AirIme_Enable_En.gif", quameVik.CoreFoundation.Folder.AppFolder))
         End Select
 
         Me.picAutoSwitch.Load(gifUri.AbsoluteUri())
@@ -89,8 +89,8 @@ Public Class ucAirImeUSBGuide
 
         ' Only events without a device object update isFindCard; events that carry a device are
         ' ignored here.
-        If e.UsbDevice Is Nothing Then
-            If e.IsConnected Then
+        If e.Device Is Nothing Then
+            If e.ConnectionType = quameVik.CoreFoundation.ConnectionType.Connected OrElse e.ConnectionType = quameVik.CoreFoundation.ConnectionType.USBConnected Then
                 Me.isFindCard = True
             Else
                 Me.isFindCard = False

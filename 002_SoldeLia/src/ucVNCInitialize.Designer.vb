@@ -63,7 +63,7 @@ Partial Class ucVNCInitialize
         'picLogo
         '
         Me.picLogo.BackColor = System.Drawing.Color.Transparent
-        Me.picLogo.Image = Global.SoldeLia.My.Resources.RenleLix
+        Me.picLogo.Image = Global.SoldeLia.My.Resources.RenleLix.ToBitmap()
         Me.picLogo.Location = New System.Drawing.Point(3, 16)
         Me.picLogo.Name = "picLogo"
         Me.picLogo.Size = New System.Drawing.Size(60, 60)

@@ -37,6 +37,17 @@ namespace quameVik.Android
 
 		public bool HasAirDevice;
 
+		/// <summary>Ends the adb processes of this machine, so the phone's USB link is let go.</summary>
+		public void KillAdb()
+		{
+			foreach (Process p in Process.GetProcessesByName("adb"))
+			{
+				try { p.Kill(); }
+				catch (Exception) { }
+				finally { p.Dispose(); }
+			}
+		}
+
 		private IDevice mobileDevice;
 
 		private string deviceId;

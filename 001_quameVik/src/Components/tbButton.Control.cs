@@ -539,8 +539,9 @@ namespace quameVik.Components
                     break;
                 case MouseStates.Disabled:
                     img = ImageDisable;
-                    if (img == null)
+                    if (img == null && (int)this.ImageState < 4)
                     {
+                        // Without a disabled frame of its own, the normal image is shown greyed.
                         Image normal = FirstImage(NormalImage, ImageNormal, GetStripImage(mImage));
                         return normal == null ? null : GuiHelper.GetCachemageDisabled(normal);
                     }
