@@ -4,7 +4,8 @@ Imports System.Text
 
 ''' <summary>
 ''' Finds the other computers on the local network that run this program. Each one sends a HELLO
-''' datagram to the broadcast address on the nearby port (INI key NearbyPort, default 47631),
+''' datagram to the nearby address (INI key NearbyAddress: the network's broadcast address, by
+''' default this machine, 127.0.0.1) on the nearby port (INI key NearbyPort, default 47631),
 ''' answers a HELLO with HERE, and sends BYE when it stops. Devices holds what was heard.
 ''' </summary>
 Public Class AirNearbyDevices
@@ -27,11 +28,15 @@ Public Class AirNearbyDevices
         Dim intPort As Integer
         If Not Integer.TryParse(Config.GetValue("NearbyPort", ""), intPort) Then intPort = DefaultPort
         Port = intPort
+        Dim addr As IPAddress = Nothing
+        If Not IPAddress.TryParse(Config.GetValue("NearbyAddress", ""), addr) Then addr = IPAddress.Loopback
+        Address = addr
     End Sub
 
     Public ReadOnly Property LocalID As String
     Public Property LocalName As String
     Public ReadOnly Property Port As Integer
+    Public ReadOnly Property Address As IPAddress
 
     Public ReadOnly Property IsRunning As Boolean
         Get
@@ -83,14 +88,14 @@ Public Class AirNearbyDevices
     ''' Asks the network again; the answers come in through OnNearbyDevicesChanged.
     ''' </summary>
     Public Sub Refresh()
-        If Send("HELLO", New IPEndPoint(IPAddress.Broadcast, Port)) Then
+        If Send("HELLO", New IPEndPoint(Address, Port)) Then
             RaiseEvent OnNearbyDevicesRefreshed(Me, EventArgs.Empty)
         End If
     End Sub
 
     Public Sub [Stop]()
         If mClient Is Nothing Then Return
-        Send("BYE", New IPEndPoint(IPAddress.Broadcast, Port))
+        Send("BYE", New IPEndPoint(Address, Port))
         SyncLock mLock
             If mClient IsNot Nothing Then mClient.Close()
             mClient = Nothing

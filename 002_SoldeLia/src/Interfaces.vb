@@ -45,4 +45,7 @@ Public Interface IApplication
     Sub GotoSettings()
     Sub ExitApp()
     Sub GotoAirMirror(device As quameVik.Android.AirDevice)
+    ReadOnly Property UI As ApplicationUI
+    ReadOnly Property FontFamily As FontFamily
+    ReadOnly Property DeviceTracker As DeviceTracker
 End Interface

@@ -20,7 +20,8 @@ Public NotInheritable Class LanguageTextHelper
         Catch
             text = Nothing
         End Try
-        If String.IsNullOrEmpty(text) Then Return defaultText
+        ' The language answers a key it has no text for with the key itself.
+        If String.IsNullOrEmpty(text) OrElse text = key Then Return defaultText
         Return text
     End Function
 

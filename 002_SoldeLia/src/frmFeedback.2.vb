@@ -84,13 +84,14 @@ Public Class frmFeedback
             Dim tData = GetLogData()
             If Not String.IsNullOrEmpty(tData) Then
 
-                Dim ver = AppManager.Instance.Version & GetPcOsVer()
+                Dim ver = Application.ProductVersion & GetPcOsVer()
                 ' This is the value sent when no device is connected.
                 Dim car = "Non English"
                 Dim ServerIp As String = ""
-                If AppManager.Instance.DeviceConnectionManager.CurrentDevice IsNot Nothing Then
-                    car = AppManager.Instance.DeviceConnectionManager.CurrentDevice.DeviceBrand & " " & AppManager.Instance.DeviceConnectionManager.CurrentDevice.DeviceModel
-                    ServerIp = AppManager.Instance.DeviceConnectionManager.CurrentDevice.ServerIp
+                Dim dev As AirDevice = New DeviceTracker().Device
+                If dev IsNot Nothing Then
+                    car = dev.manu & " " & dev.Model
+                    ServerIp = dev.ip
                 End If
 
                 '再创建一个固定的附件名

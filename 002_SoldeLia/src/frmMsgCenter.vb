@@ -28,6 +28,8 @@ Public Class frmMsgCenter
 
 #Region "字段"
     Private ReverseInvite As Boolean
+    Private mUI As ApplicationUI
+    Private ReadOnly mDeviceTracker As New DeviceTracker()
 
 #End Region
 
@@ -62,6 +64,34 @@ Public Class frmMsgCenter
     Public ReadOnly Property Language As LanguageInterface Implements IApplication.Language, quameVik.Components.IApplication.Language
         Get
             Return Nothing
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The window services of this session (texts, its windows by name, dimming).
+    ''' </summary>
+    Public ReadOnly Property UI As ApplicationUI Implements IApplication.UI
+        Get
+            If mUI Is Nothing Then mUI = New ApplicationUI(Me)
+            Return mUI
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The font family the session's windows write in.
+    ''' </summary>
+    Public ReadOnly Property FontFamily As FontFamily Implements IApplication.FontFamily
+        Get
+            Return Me.Font.FontFamily
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The device selected in the main window.
+    ''' </summary>
+    Public ReadOnly Property DeviceTracker As DeviceTracker Implements IApplication.DeviceTracker
+        Get
+            Return mDeviceTracker
         End Get
     End Property
 

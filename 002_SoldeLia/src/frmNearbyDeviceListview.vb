@@ -5,7 +5,7 @@ Imports quameVik.Android
 Imports quameVik.Components
 
 ''' <summary>
-''' Lists the nearby devices held by NearbyHelper in mvwDevice. IntiData adds the helper handler and
+''' Lists the nearby devices held by NearbyHelper in lvwDev. IntiData adds the helper handler and
 ''' BeforeFormClose removes it, so keep those two in step.
 ''' </summary>
 Public Class frmNearbyDeviceListview
@@ -31,7 +31,7 @@ Public Class frmNearbyDeviceListview
         'This call is required by the  Windows Form Designer.
         InitializeComponent()
 
-        AddHandler RunMode.OnLanguageChanged, AddressOf OnLanguageChanged
+        AddHandler quameVik.CoreFoundation.LanguageInterface.Instance().DisplayLanguageChanged, AddressOf OnLanguageChanged
     End Sub
     Private Sub OnLanguageChanged()
     End Sub
@@ -82,7 +82,7 @@ Public Class frmNearbyDeviceListview
     Private Sub ShowTipAndGuide()
         ' The tip is shown only when the list area holds at most two rows. With RowHeight 40, a
         ' height of 80 shows it and a height of 81 does not.
-        Dim onlyShowTip = 2 * mvwDevice.RowHeight >= mvwDevice.ClientRectangle.Height
+        Dim onlyShowTip = 2 * lvwDev.RowHeight >= lvwDev.ClientRectangle.Height
 
         If onlyShowTip Then
             mTip.ShowMe()
@@ -98,8 +98,8 @@ Public Class frmNearbyDeviceListview
 
     'filter the no android device
     Private Sub FilterDevices()
-        If mvwDevice.Items.Count > 0 Then
-            Dim arr = mvwDevice.Items
+        If lvwDev.Items.Count > 0 Then
+            Dim arr = lvwDev.Objects
             Dim blnHadRemove = False
             ' Walks backwards so each RemoveObject leaves the indexes of the items not yet visited
             ' unchanged.
@@ -108,7 +108,7 @@ Public Class frmNearbyDeviceListview
                 Dim blnFind = False
 
                 If Not blnFind Then
-                    mvwDevice.RemoveObject(nd)
+                    lvwDev.RemoveObject(nd)
                     Thread.Yield()
                     blnHadRemove = True
                 End If
@@ -133,20 +133,20 @@ Public Class frmNearbyDeviceListview
         ' reached.
         Try
             Me.InUIThread(Sub()
-                              mvwDevice.SetObjects(NearbyHelper.Devices)
+                              lvwDev.SetObjects(NearbyHelper.Devices)
                           End Sub)
 
             InUIThread(Sub()
-                           picWifi.ResetControl()
+                           HideLoading()
                            '提示搜索不到设备后，如果这时候连接上了，要隐藏
-                           ctlNearbyTip.Visible = False
+                           mTip.Visible = False
 
                            Dim nearby = NearbyHelper.Devices
                            ' The ?. operators cope with a null list. When no device is selected,
                            ' selected is Nothing and the selection is cleared.
                            Dim selected = nearby?.Where(Function(o) o.Selected)?.FirstOrDefault
-                           mvwDevice.SelectedObject = selected
-                           mvwDevice.RefreshObject(selected)
+                           lvwDev.SelectedObject = selected
+                           lvwDev.RefreshObject(selected)
                        End Sub)
         Catch ex As Exception
 
@@ -178,8 +178,7 @@ Public Class frmNearbyDeviceListview
     End Sub
 
     Private Sub OnNearbyItemAdded(sender As Object, e As EventArgs)
-        InUIThread(Sub()
-                   End Sub)
+        OnGotNearbyDevice(sender, e)
     End Sub
 
     Private Sub OnNearbyDevicesChanged(sender As Object, e As AirNearbyDevicesChangedEventArgs)
@@ -235,7 +234,7 @@ Public Class frmNearbyDeviceListview
 
     Private Sub CalculateManagerListviewTop()
         InUIThread(Sub()
-                       mHtmlListview.Top = 42
+                       lvwDev.Top = 42
                    End Sub)
 
     End Sub
@@ -246,11 +245,11 @@ Public Class frmNearbyDeviceListview
 
     Protected Overloads Overrides Sub OnItemAdded()
         ' The handler is removed on its first call, so it runs once for each AddHandler.
-        RemoveHandler mvwDevice.ItemAdded, AddressOf OnItemAdded
+        RemoveHandler lvwDev.ItemAdded, AddressOf OnItemAdded
     End Sub
 
     Private Sub picMessaging_Click(sender As Object, e As EventArgs)
-        Dim arr = mvwDevice.SelectedObjects
+        Dim arr = lvwDev.SelectedObjects
         If arr Is Nothing OrElse arr.Count = 0 Then Exit Sub
 
     End Sub
@@ -258,7 +257,7 @@ Public Class frmNearbyDeviceListview
 
     Private Sub SubCalculateAlignManagerListviewHeight()
         InUIThread(Sub()
-                       mvwDevice.Top = 0
+                       lvwDev.Top = 0
                    End Sub)
     End Sub
 #End Region
@@ -269,8 +268,8 @@ Public Class frmNearbyDeviceListview
 
         CalculateWithTip()
 
-        mDeviceControl.AdjustSize(Me.Height)
-        mvwDevice.AdjustSize()
+        lvwDev.AdjustSize(Me.Height)
+        lvwDev.AdjustSize()
 
         ShowTipAndGuide()
     End Sub

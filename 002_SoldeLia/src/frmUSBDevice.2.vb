@@ -24,6 +24,9 @@ Public Class frmUSBDevice
         Me.Device = device
     End Sub
 
+    ''' <summary>The phone this window follows.</summary>
+    Public Property Device As UsbDevice
+
     Protected Overrides Sub InitControls()
         pnlMain.BackColor = frmTheme.DefaultTheme.BodyLightColor
         pnlTop.BackColor = frmTheme.DefaultTheme.BodyLightColor
@@ -50,19 +53,34 @@ Public Class frmUSBDevice
     Public Sub OnUsbChangedInvoke(sender As Object, e As UsbDeviceEventArgs)
         ' Events for other serials are ignored. Only this form's device drives the view.
         If e.Device.Serial = Me.Device.Serial Then
-            UpdateDeviceView(New UsbDevice(e.Device), New USBConnectState(e.Action))
+            UpdateDeviceView(e.Device, ToConnectState(e.ConnectionType))
         End If
     End Sub
 
+    ''' <summary>
+    ''' Plugged in without debugging: the guide to turn USB debugging on; reached by adb: connected
+    ''' (the window closes); anything else: no device (the window closes).
+    ''' </summary>
+    Private Shared Function ToConnectState(type As ConnectionType) As USBConnectState
+        Select Case type
+            Case ConnectionType.USBConnected
+                Return USBConnectState.NeedEnableUSBDebug
+            Case ConnectionType.ADBConnected, ConnectionType.USBDebugConnected
+                Return USBConnectState.Device
+            Case Else
+                Return USBConnectState.NoDevice
+        End Select
+    End Function
+
     Public Sub OnUsbStateChanged(sender As Object, e As UsbDeviceEventArgs)
         ' A different device reaching Connected also triggers a TCP reconnect.
-        If e.Device.GetUniqueSerial <> Me.Device.GetUniqueSerial AndAlso e.Device.State = AndroidDeviceState.Connected Then
+        If e.Device.UniqueId <> Me.Device.UniqueId AndAlso e.Device.AndroidDevice.State = AndroidDeviceState.Connected Then
             TcpClientManager.Manager.TcpClientReconnected()
         End If
     End Sub
 
     Private Sub OnDoDriverDownloadInstall(sender As Object, e As UsbDriverEventArgs)
-        StartToInstallDriver(New UsbDevice(e.Device))
+        StartToInstallDriver(e.Device)
     End Sub
 
     Private Sub OnAndroidDeviceConnected(sender As Object, e As AndroidUsbEventArgs)
@@ -71,7 +89,7 @@ Public Class frmUSBDevice
 
     Public Sub OnAndroidDeviceNeedEnableUsbDebug(sender As Object, e As AndroidUsbEventArgs)
         DispatchPhasedEvent(Of EventHandler(Of AdbAdvicePopEventArgs))(Me, New AdbAdvicePopEventArgs(True))
-        SwitchView(LibErrorCode.EnableUsbDebug)
+        SwitchView(USBConnectState.NeedEnableUSBDebug)
     End Sub
 
     Public Sub OnRefreshConnectState()
@@ -88,25 +106,24 @@ Public Class frmUSBDevice
     Public Sub SwitchView(state As USBConnectState)
         AirLogger.Log(AirModelKey.Extend, AirLogLevel.Debug, "状态：" & state.ToString())
         Dim showHeight As Int32 = pnlTop.Height
-        Select state.ConnectState
-            ' DriverMustDownload does nothing in this block, but it then reaches the Case Else
+        Select state
+            ' A missing driver file does nothing in this block, but it then reaches the Case Else
             ' below, which disposes this window.
-            Case LibErrorCode.DriverMustDownload
+            Case USBConnectState.FileIsNotExistStatus
                 'it will come to here After ddm device. Here should not do anything
-            Case LibErrorCode.DriverMustInstall
-                ShowDriver(New frmDriverView(state))
-                ' This changes the caller's state object so the next Select takes the
-                ' EnableUsbDebug branch.
-                state.ConnectState = LibErrorCode.EnableUsbDebug
+            Case USBConnectState.StartInstall
+                ShowDriver(New frmDriver(Me.Device) With {.View = frmDriverView.Install})
+                ' The next Select then takes the USB debugging branch.
+                state = USBConnectState.NeedEnableUSBDebug
         End Select
-        Select Case state.ConnectState
-            Case LibErrorCode.Connecting
+        Select Case state
+            Case USBConnectState.Connecting
                 RemoveHandler btnclose.Click, AddressOf Me.OnRefreshConnectState
                 ShowConnecting()
-            Case LibErrorCode.ConnectFail
+            Case USBConnectState.Offline
                 AddHandler btnclose.Click, AddressOf Me.Dispose
                 ShowConnectFail()
-            Case LibErrorCode.EnableUsbDebug
+            Case USBConnectState.NeedEnableUSBDebug
                 AddHandler btnclose.Click, AddressOf Me.Dispose
                 ShowUsbDebugBriefGuide()
             Case Else
@@ -122,16 +139,16 @@ Public Class frmUSBDevice
         btnclose.Location = New Point(pnlTop.Right - btnclose.Width - 3, 1)
     End Sub
 
-    Public Sub UpdateDeviceView(dev As UsbDevice, state As USBConnectState)
-        AirLogger.Log(AirModelKey.CordovaExtend, AirLogLevel.Debug, "UpdateDeviceView state:" & state.ConnectState)
-        Select Case state.ConnectState
+    Public Sub UpdateDeviceView(dev As UsbDevice, state As USBConnectState, Optional e As UsbDriverEventArgs = Nothing)
+        AirLogger.Log(AirModelKey.CordovaExtend, AirLogLevel.Debug, "UpdateDeviceView state:" & state)
+        Select Case state
             ' All driver download and install states go through the progress handler instead of
             ' switching the view directly.
-            Case LibErrorCode.DriverMustDownload, LibErrorCode.DriverDownloading, LibErrorCode.DriverMustInstall, LibErrorCode.DriverInstalling, LibErrorCode.DriverInstallFail
-                UpdadateDownloadProcess(dev, state, state.UsbEventArg)
-            Case LibErrorCode.ConnectFail
+            Case USBConnectState.FileIsNotExistStatus, USBConnectState.Downloading, USBConnectState.StartInstall, USBConnectState.InstallFailed
+                UpdadateDownloadProcess(dev, state, e)
+            Case USBConnectState.Offline
                 SwitchView(state)
-            Case LibErrorCode.EnableUsbDebug
+            Case USBConnectState.NeedEnableUSBDebug
                 SwitchView(state)
                 RaiseEvent OnEndConnect(Me, EventArgs.Empty)
             ' Any state not listed here, such as a completed connection, closes the window after
@@ -150,10 +167,10 @@ Public Class frmUSBDevice
             End If
         End If
         Dim android As New AndroidDevice(dev)
-        AirLogger.Log(AirModelKey.CordovaExtend, AirLogLevel.Debug, "e.Mode:" & e.Mode.ToString() & LibErrorCode.AdbDriverName & "," & e.ItemsCount & "," & dev.Serial)
-        AirLogger.Log(AirModelKey.CordovaExtend, AirLogLevel.Debug, "state.ConnectState:" & state.ConnectState)
+        If e IsNot Nothing Then AirLogger.Log(AirModelKey.CordovaExtend, AirLogLevel.Debug, "e.Mode:" & e.DriverMode.ToString() & "," & e.TotalBytes & "," & dev.Serial)
+        AirLogger.Log(AirModelKey.CordovaExtend, AirLogLevel.Debug, "state.ConnectState:" & state)
         ' Download states stop here. Only install states reach SwitchView.
-        If state.ConnectState = LibErrorCode.DriverMustDownload Or state.ConnectState = LibErrorCode.DriverDownloading Then
+        If state = USBConnectState.FileIsNotExistStatus Or state = USBConnectState.Downloading Then
             Return
         End If
         SwitchView(state)
@@ -174,7 +191,7 @@ Public Class frmUSBDevice
         pnlMain.Controls.Add(view)
     End Sub
 
-    Private Sub ShowDriver(view As frmDriverView)
+    Private Sub ShowDriver(view As frmDriver)
         pnlMain.Controls.Clear()
         view.Device = Me.Device
         pnlMain.Controls.Add(view)
@@ -196,7 +213,7 @@ Public Class frmUSBDevice
         ' The pool work item takes the same lock, so InstallDriver waits until this method has
         ' updated the view and released it.
         Monitor.Enter(lockDev)
-        UpdateDeviceView(usbDev, New USBConnectState(LibErrorCode.DriverInstalling))
+        UpdateDeviceView(usbDev, USBConnectState.StartInstall)
         ' Install runs on a pool thread so the caller does not wait for it.
         ThreadPool.QueueUserWorkItem(AddressOf InstallDriver, usbDev)
         Monitor.Exit(lockDev)
@@ -214,25 +231,25 @@ Public Class frmUSBDevice
     End Sub
 
     Private Sub DisplayAndroidDriverForm(e As UsbDriverEventArgs)
-        Dim androidDriverForm = New frmDriverView(New USBConnectState(LibErrorCode.DriverMustDownload))
-        Me.SwitchView(New USBConnectState(LibErrorCode.DriverMustDownload))
+        Dim androidDriverForm = New frmDriver(e.Device) With {.View = frmDriverView.Downloading}
+        Me.SwitchView(USBConnectState.FileIsNotExistStatus)
         androidDriverForm.UsbDriverEventArgs = e
         androidDriverForm.Show()
     End Sub
 
     Public Sub ShowProgress(args As UsbDriverEventArgs)
-        Dim form As frmDriverView = New frmDriverView(New USBConnectState(LibErrorCode.DriverDownloading), True)
+        Dim form As frmDriver = New frmDriver(args.Device) With {.View = frmDriverView.Downloading, .ProgressView = frmDriverProgressView.Fake}
         form.UsbDriverEventArgs = args
-        form.Device = New AndroidDevice(args.Device)
-        Me.SwitchView(New USBConnectState(LibErrorCode.DriverDownloading))
+        form.Device = args.Device
+        Me.SwitchView(USBConnectState.Downloading)
     End Sub
 
     Private Sub OnReinstallDriver(sender As Object, e As EventArgs)
-        Me.SwitchView(New USBConnectState(LibErrorCode.DriverMustDownload))
+        Me.SwitchView(USBConnectState.FileIsNotExistStatus)
     End Sub
 
     Private Sub OnRetryConnect(sender As Object, e As EventArgs)
-        Me.SwitchView(New USBConnectState(LibErrorCode.Connecting))
+        Me.SwitchView(USBConnectState.Connecting)
         Me.OnRefreshConnectState()
     End Sub
 
@@ -242,6 +259,28 @@ Public Class frmUSBDevice
 
     Private Sub btnHasEnableDebumode_Click(sender As Object, e As EventArgs)
         Me.OnRefreshConnectState()
+    End Sub
+
+    ''' <summary>The control that holds the phone's name, when one is shown; Nothing otherwise.</summary>
+    Public Property DeviceNameContainer As Control
+
+    ''' <summary>The panel at the top of the window.</summary>
+    Public ReadOnly Property PanelButton As Control
+        Get
+            Return pnlTop
+        End Get
+    End Property
+
+    ''' <summary>The panel that shows the connecting, failure and guide views.</summary>
+    Public ReadOnly Property PanelConnecting As Control
+        Get
+            Return pnlMain
+        End Get
+    End Property
+
+    ''' <summary>Shows the top panel above the views, or the views alone.</summary>
+    Public Sub SetPanelDisplayChange(showTop As Boolean)
+        pnlTop.Visible = showTop
     End Sub
 
     Private m_DragCusorPoint As Point
@@ -269,7 +308,7 @@ Public Class frmUSBDevice
     Private Sub frmUSBDevice_KeyDown(sender As Object, e As KeyEventArgs)
         ' F7, F8 and F9 all start the driver download flow for this form's device.
         If (e.KeyCode = Keys.F7) OrElse (e.KeyCode = Keys.F8) OrElse (e.KeyCode = Keys.F9) Then
-            Call Me.OnDoDriverDownloadInstall(New UsbDriverEventArgs(Me.Device.ToUsbDevice, True))
+            Call Me.OnDoDriverDownloadInstall(New UsbDriverEventArgs(Nothing, Nothing) With {.Device = Me.Device})
         End If
     End Sub
 End Class

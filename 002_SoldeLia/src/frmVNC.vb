@@ -190,7 +190,7 @@ Partial Public Class frmVNC
                 CloseParent = True
             End If
 
-            Dim objInstalledApps = GetValue("AirMirror_InstalledApps", String.Empty)
+            Dim objInstalledApps = Config.GetValue("AirMirror_InstalledApps", String.Empty)
 
 
             ' This guards only against Nothing or a non-string value; the cached text maps product
@@ -616,7 +616,7 @@ Partial Public Class frmVNC
     End Sub
 
 
-    Private Sub OnInstallDriverProgress(sender As Object, e As InstallDriverArg)
+    Private Sub OnInstallDriverProgress(sender As Object, e As UsbDriverEventArgs)
     End Sub
 
     Public Function CheckFormIsMinisize(ctl As Control) As Boolean
@@ -986,7 +986,7 @@ Partial Public Class frmVNC
 
     Property ChangingDevice() As Boolean
 
-    Public ReadOnly Property AirMirrorControl As AirMirrorControl
+    Public ReadOnly Property AirMirrorControl As ucAirMirrorControl
 
     Private Sub OnMirrorScreenshot(sender As Object, e As AirMirrorScreenshotArgs)
 

@@ -15,16 +15,12 @@ Public Class tbDataGridViewContactRow
     ''' </summary>
     Sub New(ByVal isGroup As Boolean, ByVal groupText As String)
 
-
-        '此调用为设计器所必需的。
-        InitializeComponent()
-
         Me._rowType = ContactRowType.Group
         Me.tbImageLayout = ItemImageLayout.Center
     End Sub
 
     ''' <summary>
-    ''' Leaves RowType at the enum default and does not call InitializeComponent.
+    ''' Leaves RowType at the enum default.
     ''' </summary>
     Public Sub New()
 

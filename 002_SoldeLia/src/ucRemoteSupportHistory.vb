@@ -103,7 +103,8 @@ Public Class ucRemoteSupportHistory
             Me.txtRemark.Value = Web.HttpUtility.HtmlEncode(Me.txtRemarkEx.Text)
             Me.txtRemarkEx.Visible = False
             Me.mREState = RemarkEditState.Normal
-            AtManagerForm.RemoteReportRemarkChange(History.Code, _EncodeTextForPattern(Me.txtRemarkEx.Text))
+            History.Remark = _EncodeTextForPattern(Me.txtRemarkEx.Text)
+            AirSetting.AddPCCastShareCode(History)
         End If
 
         Me.btnEdit.Checked = False

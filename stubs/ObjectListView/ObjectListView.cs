@@ -26,6 +26,8 @@ namespace BrightIdeasSoftware
         public event CellEditEventHandler CellEditValidating;
         public event CellEditEventHandler CellEditFinished;
         public event BeforeSortingEventHandler BeforeSorting;
+        /// <summary>Raised after AddObject has put an object in the list.</summary>
+        public event EventHandler ItemAdded;
 
         public ObjectListView()
         {
@@ -162,6 +164,7 @@ namespace BrightIdeasSoftware
             mObjects.Add(obj);
             SortObjects();
             BuildList();
+            ItemAdded?.Invoke(this, EventArgs.Empty);
         }
 
         public void RemoveObject(object obj)
@@ -276,6 +279,15 @@ namespace BrightIdeasSoftware
         protected override void OnResize(EventArgs e)
         {
             base.OnResize(e);
+            ResizeFreeSpaceColumns();
+        }
+
+        /// <summary>Gives the list the height (when it is not docked and height is given), then fits the
+        /// columns that fill the free space to the list's width.</summary>
+        public void AdjustSize(int height = -1)
+        {
+            if (height >= 0 && Dock == DockStyle.None)
+                Height = height;
             ResizeFreeSpaceColumns();
         }
 

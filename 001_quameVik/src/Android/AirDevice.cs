@@ -387,6 +387,23 @@ namespace quameVik.Android
 
         public string ConnectFailedTip { get; set; }
 
+        /// <summary>The device can be reached now (online on the LAN, the WAN or a direct connection).</summary>
+        public bool Connected
+        {
+            get { return IsDeviceOnline(); }
+        }
+
+        /// <summary>The device's picture, shown on its tile; Nothing until one is loaded.</summary>
+        public System.Drawing.Image Image { get; set; }
+
+        /// <summary>The small icon drawn on the device's row of the mirror windows; the device's picture unless one is set.</summary>
+        public System.Drawing.Image VNCOnWindowIcon
+        {
+            get { return m_VNCOnWindowIcon ?? Image; }
+            set { m_VNCOnWindowIcon = value; }
+        }
+        private System.Drawing.Image m_VNCOnWindowIcon;
+
         public AirErrorCode ErrCode
         {
             get { return m_ErrCode; }
@@ -445,6 +462,9 @@ namespace quameVik.Android
         }
 
         public event EventHandler<AirEventArgs> OnRemoteSupportConnectStatusChanged;
+
+        /// <summary>Package names of the apps known to be installed on the device.</summary>
+        public List<string> InstalledApps { get; } = new List<string>();
 
         /// <summary>Keyboard input to this device is sent as the whole text on every change (true) or key by key (false).</summary>
         public bool ImeSendingBuffered { get; set; }
@@ -596,6 +616,14 @@ namespace quameVik.Android
             JsonObject json = new JsonObject();
             json["cmd"] = "show_setting";
             SendSocketCommand(json);
+        }
+
+        /// <summary>Reloads the device's values (its summary) from the phone, on a worker thread.</summary>
+        public void LoadDeviceValue()
+        {
+            AirMobileData data = MobileData;
+            if (data != null)
+                data.GetDeviceSummaryThread();
         }
 
         public bool IsDeviceOnline()

@@ -513,6 +513,13 @@ namespace quameVik.Android
             }
         }
 
+        /// <summary>The file of the signed-in user's avatar on this PC; null when no user or avatar is known.</summary>
+        public string GetCurrentUserAvatar()
+        {
+            AirUser user = mUser;
+            return user == null || user.AvatarInfo == null ? null : user.AvatarInfo.LocalImgPath;
+        }
+
         public string DeviceID
         {
             [MethodImpl(MethodImplOptions.NoInlining)]

@@ -27,6 +27,13 @@ namespace quameVik.Android
             get { return mAvatarDownloader ?? (mAvatarDownloader = new AirAvatarDownloader(this)); }
         }
 
+        /// <summary>A file of this user's has come down to this PC: the avatar downloader's Downloaded.</summary>
+        public event System.EventHandler<AirFileArgs> FileTransfer
+        {
+            add { UserAvatorDownloader.Downloaded += value; }
+            remove { UserAvatorDownloader.Downloaded -= value; }
+        }
+
         public int DeviceCount
         {
             get { return Devices.Count; }

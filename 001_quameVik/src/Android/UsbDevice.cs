@@ -117,6 +117,33 @@ namespace quameVik.Android
 
 		public bool IsConnected { get { return isConnectedUsb; } set { isConnectedUsb = value; } }
 
+		/// <summary>The phone's serial number: the last part of the device instance id (USB\VID_xxxx&amp;PID_xxxx\serial).</summary>
+		public string Serial
+		{
+			get
+			{
+				if (string.IsNullOrEmpty(deviceId)) return deviceId;
+				int i = deviceId.LastIndexOf('\\');
+				return i < 0 ? deviceId : deviceId.Substring(i + 1);
+			}
+		}
+
+		private AndroidDevice androidDevice;
+
+		/// <summary>The phone behind this USB device, reached through adb by its serial number.</summary>
+		public AndroidDevice AndroidDevice
+		{
+			get
+			{
+				if (androidDevice == null)
+					androidDevice = new AndroidDevice(this) { SerialNumber = Serial };
+				return androidDevice;
+			}
+		}
+
+		/// <summary>Set while the driver of this device is only advised (not asked for), so no driver view is shown.</summary>
+		public bool IsDdmAdvise { get; set; }
+
 		public static UsbDevice Instance
 		{
 			get

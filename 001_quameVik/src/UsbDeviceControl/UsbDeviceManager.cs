@@ -5,7 +5,7 @@ using quameVik.Android;
 
 namespace UsbDeviceControl
 {
-    class UsbDeviceManager
+    public class UsbDeviceManager
     {
         private List<UsbDevice> knownDevices;
 

@@ -1,0 +1,6 @@
+''' <summary>
+''' The way a nearby device is reached.
+''' </summary>
+Public Enum AirConnectMode
+    Wifi
+End Enum
