@@ -1,5 +1,3 @@
-Imports quameVik.Android
-
 ''' <summary>
 ''' The program's keeper of the phones' USB drivers and of adb: hands a driver that must be
 ''' downloaded and installed to the window that took it on (DoDriverDownloadInstall), installs a

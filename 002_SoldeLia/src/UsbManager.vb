@@ -22,6 +22,13 @@ Public Class UsbManager
     ''' <summary>A driver for a phone must be downloaded and installed.</summary>
     Public Event DriverDownloadInstall As EventHandler(Of UsbDriverEventArgs)
 
+    ''' <summary>A phone on USB must have USB debugging turned on before adb reaches it.</summary>
+    Public Event OnAndroidNeedEnableUsbDebug As EventHandler(Of AndroidUsbEventArgs)
+
+    Public Sub ReportAndroidNeedEnableUsbDebug(e As AndroidUsbEventArgs)
+        RaiseEvent OnAndroidNeedEnableUsbDebug(Me, e)
+    End Sub
+
     Public Sub ReportUsbChanged(e As UsbDeviceEventArgs)
         RaiseEvent OnUsbChanged(Me, e)
     End Sub

@@ -1,5 +1,3 @@
-Imports quameVik.Android
-
 Partial Class frmDriver
 
     ''' <summary>The driver download or install this view shows.</summary>

@@ -230,7 +230,7 @@ Public Class frmMsgCenter
     ''' Socket and User read through Master on every call rather than keeping a copy. They always
     ''' reflect what Master holds at that moment.
     ''' </summary>
-    ReadOnly Property Socket As AirSocket Implements Interface_MC2App_Core.IApp.Socket
+    ReadOnly Property Socket As AirSocket Implements Interface_MC2App_Core.IApp.Socket, quameVik.Components.IApplication.Client
         Get
             Return Master.Socket
         End Get

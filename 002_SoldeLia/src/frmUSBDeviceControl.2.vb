@@ -15,12 +15,30 @@ Partial Public Class frmUSBDeviceControl
     Public Sub New(ByVal device As AirDevice)
         ' 此调用是设计器所必需的。
         InitializeComponent()
+        panelTitle.Controls.Add(lbTitle)
+        panelBase.Controls.Add(panelTitle)
+        Me.Controls.Add(panelBase)
         If device IsNot Nothing Then
             mAssignedDevice = device
-            SharedCore.EventUsbChanged.Add(device.User.ClientId, AddressOf OnUsbChanged)
+            AddHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
 
-            SharedCore.EventAndroidNeedEnableUsbDebug.Add(device.User.ClientId, AddressOf OnAndroidDeviceNeedEnableUsbDebug)
+            AddHandler UsbManager.Manager.OnAndroidNeedEnableUsbDebug, AddressOf OnAndroidDeviceNeedEnableUsbDebug
         End If
+    End Sub
+
+    ' The body of the window and its title band; the device views sit in pnlMain below the title.
+    Friend WithEvents panelBase As New tbPanel With {.Dock = DockStyle.Fill}
+    Friend WithEvents panelTitle As New tbPanel With {.Dock = DockStyle.Top, .Height = 40}
+    Friend WithEvents lbTitle As New tbLabel With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft}
+
+    ''' <summary>Lets control paint through a back buffer, so the device views do not flicker.</summary>
+    Private Shared Sub SetDoubleBuffered(control As Control)
+        GetType(Control).GetProperty("DoubleBuffered", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(control, True, Nothing)
+    End Sub
+
+    ''' <summary>Runs action once after the given milliseconds, on a pool thread.</summary>
+    Private Sub TimerDelay(action As Action, milliseconds As Integer)
+        Task.Delay(milliseconds).ContinueWith(Sub(t) action())
     End Sub
 
     Protected Overrides Sub InitControls()
@@ -43,7 +61,7 @@ Partial Public Class frmUSBDeviceControl
     Private Sub InitDataGridView()
         SetDoubleBuffered(pnlMain)
 
-        Dim usbs = UsbDeviceManager.GetConnectedDevices()
+        Dim usbs = UsbDeviceControl.UsbDeviceManager.GetSharedInstance().GetConnectedDevices()
         If usbs IsNot Nothing Then
             Dim forceFind As Boolean = False
             If mAssignedDevice Is Nothing Then
@@ -55,7 +73,7 @@ Partial Public Class frmUSBDeviceControl
                 End If
             End If
             For Each dev In usbs
-                AddDevice(dev, dev.IsCommunicating, (forceFind OrElse dev.IsCommunicating), mAssignedDevice)
+                AddDevice(dev, dev.AndroidDevice.State = AndroidDeviceState.Connected, (forceFind OrElse dev.AndroidDevice.State = AndroidDeviceState.Connected), mAssignedDevice)
             Next
         End If
     End Sub
@@ -71,10 +89,10 @@ Partial Public Class frmUSBDeviceControl
             Exit Sub
         End If
 
-        If e.Action = quameVik.Android.UsbDeviceEventArgs.UsbAction.Added Then
-            Me.AddDevice(e.UsbDevice, False, False, mAssignedDevice)
-        ElseIf e.Action = quameVik.Android.UsbDeviceEventArgs.UsbAction.Removed Then
-            Me.RemoveDevice(e.UsbDevice)
+        If e.ConnectionType = ConnectionType.USBConnected Then
+            Me.AddDevice(e.Device, False, False, mAssignedDevice)
+        ElseIf e.ConnectionType = ConnectionType.USBDisconnected Then
+            Me.RemoveDevice(e.Device)
         End If
     End Sub
     Public Sub OnUsbStateChanged(ByVal sender As Object, ByVal e As quameVik.Android.UsbDeviceEventArgs) ''不需要处理，在AddDevice和RemoveDevice是处理的
@@ -155,7 +173,8 @@ Partial Public Class frmUSBDeviceControl
                                     End If
                                 Else
                                     If pnlMain.Controls.Contains(usbView) = False Then
-                                        CType(pnlMain.Child, WinFormPanel).Controls.Add(usbView)
+                                        usbView.TopLevel = False
+                                        pnlMain.Controls.Add(usbView)
                                     End If
                                     Dim TopOffSet As Integer = 8
                                     usbView.Left = 8
@@ -195,7 +214,7 @@ Partial Public Class frmUSBDeviceControl
                                 ' The entry is removed before closing the view, so a re-plugged
                                 ' device gets a fresh view; an unknown serial does nothing.
                                 mdicDevice.Remove(strDeviceID)
-                                usbView.DoClose()
+                                usbView.Close()
                             End If
                         End Sub)
 

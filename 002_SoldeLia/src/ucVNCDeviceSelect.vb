@@ -3,14 +3,17 @@ Public Class ucVNCDeviceSelect
 
     Private blnFirstLoad As Boolean = True
 
+    ''' <summary>The mirror this control is laid over.</summary>
+    Public Property hostDevice As VNCHost
+
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         MyBase.OnLoad(e)
         ' OnLoad can run again when the handle is recreated, so this flag keeps the device
         ' handlers from being attached twice.
         If blnFirstLoad Then
             blnFirstLoad = False
-            AddHandler MyDeviceMgrHelper.DeviceChanged, AddressOf MyDeviceMgrHelper_DeviceChanged
-            AddHandler MyDeviceMgrHelper.DeviceConnected, AddressOf MyDeviceMgrHelper_DeviceConnected
+            AddHandler Master.Socket.DeviceIconDownloadCallBack, AddressOf MyDeviceMgrHelper_DeviceChanged
+            AddHandler frmVNC.OnConnectSuccess, AddressOf MyDeviceMgrHelper_DeviceConnected
         End If
     End Sub
 

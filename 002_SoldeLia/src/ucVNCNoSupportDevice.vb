@@ -1,6 +1,9 @@
 Public Class ucVNCNoSupportDevice
     Inherits System.Windows.Forms.UserControl
 
+    ''' <summary>The mirror this control is laid over.</summary>
+    Public Property hostDevice As VNCHost
+
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         MyBase.OnLoad(e)
     End Sub

@@ -13,6 +13,11 @@ namespace quameVik.Components
         LanguageInterface Language { get; }
 
         /// <summary>
+        /// The signed-in user's socket.
+        /// </summary>
+        quameVik.Android.AirSocket Client { get; }
+
+        /// <summary>
         /// 当前操作
         /// </summary>
         ActionFuncType Action { get; set; }
