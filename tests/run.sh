@@ -4,7 +4,7 @@
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
-dotnet build SoldeLia.sln -c Debug -v q -clp:NoSummary || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
+dotnet build SoldeLia.sln -c Debug -v q -clp:NoSummary\;ErrorsOnly || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe)
 run=(mono "$runner")
 [ -z "${DISPLAY:-}" ] && run=(xvfb-run -a "${run[@]}")
