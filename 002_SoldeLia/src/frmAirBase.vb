@@ -17,6 +17,15 @@ Public Class frmAirBase
     Public Sub New()
     End Sub
 
+    ''' <summary>
+    ''' The signed-in user.
+    ''' </summary>
+    Protected ReadOnly Property CurrentUser As quameVik.Android.AirUser
+        Get
+            Return Master.User
+        End Get
+    End Property
+
     Public Property tbSelected() As Boolean
         Get
             Return _Selected

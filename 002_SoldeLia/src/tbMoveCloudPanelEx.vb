@@ -49,6 +49,25 @@ Public Class tbMoveCloudPanelEx
         End Get
     End Property
 
+    Public Property BackColorInner As Color = Color.Transparent
+    Public Property IsCurcleMode As Boolean
+    Public Property Radius As Integer
+    Public Property DragMode As Boolean
+
+    ''' <summary>
+    ''' The control the clouds move over; Nothing for this panel itself.
+    ''' </summary>
+    Public Property TargetControl As Control
+
+    ''' <summary>
+    ''' Starts the clouds inside parent, over target.
+    ''' </summary>
+    Public Sub StartMoveCloud(parent As Control, Optional target As Control = Nothing)
+        If parent IsNot Nothing AndAlso Me.Parent Is Nothing Then parent.Controls.Add(Me)
+        Me.TargetControl = target
+        Me.StartMoveCloud()
+    End Sub
+
     ''' <summary>
     ''' 开始移动云彩
     ''' </summary>

@@ -44,21 +44,22 @@ namespace quameVik.Components
 		protected LanguageInterface Language = null;
 		public tbBaseForm()
 		{
-			// Runs from the base constructor, before any derived constructor body, so overrides
-			// must not rely on fields the subclass sets in its own constructor.
-			this.SetInterface();
 			base.Load += tbBaseForm_Load;
 			base.Shown += tbBaseForm_Shown;
 		}
 
 		private bool m_InitControlsDone;
+		private bool m_SetInterfaceDone;
 
 		/// <summary>
-		/// The controls are set up once, on the first load, unless a derived form already ran
-		/// the base InitControls itself.
+		/// The interface and the controls are set up once, on the first load (after the derived
+		/// form has created its controls), unless a derived form already ran the base
+		/// SetInterface or InitControls itself.
 		/// </summary>
 		private void tbBaseForm_Load(object sender, EventArgs e)
 		{
+			if (!this.m_SetInterfaceDone)
+				this.SetInterface();
 			if (!this.m_InitControlsDone)
 			{
 				this.InitControls();
@@ -162,6 +163,7 @@ namespace quameVik.Components
 
 		protected virtual void SetInterface()
 		{
+			this.m_SetInterfaceDone = true;
 		}
 
 		protected virtual void InitControls()
