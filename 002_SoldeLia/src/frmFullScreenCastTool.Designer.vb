@@ -15,6 +15,67 @@ Partial Class frmFullScreenCastTool
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.tlpMain = New System.Windows.Forms.TableLayoutPanel()
+        Me.pnlLine = New quameVik.Components.tbPanel()
+        Me.btnExit = New quameVik.Components.tbButton()
+        Me.btnFit = New quameVik.Components.tbButton()
+        Me.btnRotation = New quameVik.Components.tbButton()
+        Me.btnSwitch = New quameVik.Components.tbButton()
+        Me.btnMicrophone = New quameVik.CoreModule.skButton()
+        Me.cmsListening = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.TbPanel1 = New quameVik.Components.tbPanel()
+        Me.btnControl = New quameVik.Components.tbButton()
+        Me.btnBack = New quameVik.Components.tbButton()
+        Me.btnHome = New quameVik.Components.tbButton()
+        Me.btnTask = New quameVik.Components.tbButton()
+        Me.btnControlCenter = New quameVik.Components.tbButton()
+        Me.btnNotification = New quameVik.Components.tbButton()
+        Me.TbPanel2 = New quameVik.Components.tbPanel()
+        Me.btnControlHelp = New quameVik.Components.tbButton()
+        Me.btnUp = New quameVik.Components.tbButton()
+        Me.btnDown = New quameVik.Components.tbButton()
+        Me.btnShortcutKey = New quameVik.Components.tbButton()
+        Me.cmuShortCut = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.tsmiSelectAll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiCopy = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiCut = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiPaste = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiUndo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiIME = New System.Windows.Forms.ToolStripMenuItem()
+        Me.btnCloseScreen = New quameVik.Components.tbButton()
+        Me.btnCoordinate = New quameVik.Components.tbButton()
+        Me.btnListening = New quameVik.CoreModule.skButton()
+        Me.SuspendLayout()
+        '
+        'tlpMain: the tool buttons in one row
+        '
+        Me.tlpMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tlpMain.RowCount = 1
+        Me.tlpMain.GrowStyle = System.Windows.Forms.TableLayoutPanelGrowStyle.AddColumns
+        Me.tlpMain.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnBack, Me.btnHome, Me.btnTask, Me.btnControlCenter, Me.btnNotification, Me.btnFit, Me.btnRotation, Me.btnSwitch, Me.btnListening, Me.btnMicrophone, Me.btnControl, Me.btnControlHelp, Me.btnUp, Me.btnDown, Me.btnShortcutKey, Me.btnCoordinate, Me.btnCloseScreen, Me.btnExit})
+        '
+        'pnlLine
+        '
+        Me.pnlLine.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.pnlLine.Height = 1
+        '
+        'cmuShortCut
+        '
+        Me.cmuShortCut.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiSelectAll, Me.tsmiCopy, Me.tsmiCut, Me.tsmiPaste, Me.tsmiUndo, Me.tsmiIME})
+        '
+        'frmFullScreenCastTool
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.ClientSize = New System.Drawing.Size(860, 40)
+        Me.Controls.Add(Me.tlpMain)
+        Me.Controls.Add(Me.pnlLine)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmFullScreenCastTool"
+        Me.ShowInTaskbar = False
+        Me.ResumeLayout(False)
+
     End Sub
 
     Friend WithEvents tlpMain As TableLayoutPanel

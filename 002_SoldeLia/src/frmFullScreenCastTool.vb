@@ -85,7 +85,7 @@ Public Class frmFullScreenCastTool
 
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            Return Nothing
+            Return MyBase.CreateParams
         End Get
     End Property
 

@@ -51,6 +51,7 @@ Partial Public Class frmPCSource
         MyBase.New()
         InitializeComponent()
         RegisterResize()
+        mShownForms(GetType(frmPCSource).ToString) = Me
 
         Me.SetInterface()
     End Sub

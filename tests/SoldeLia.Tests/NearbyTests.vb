@@ -1,45 +1,44 @@
-Imports SoldeLia
-
 ''' <summary>
-''' Job 6, nearby devices: the nearby list finds another copy of the program on this machine
-''' (the nearby address defaults to 127.0.0.1), and a copy that stops is forgotten.
+''' Job 6, nearby devices: the nearby list (discovery on 127.0.0.1, the default nearby address) shows
+''' a computer that says HELLO, and discovery forgets it when it says BYE. The other computer is
+''' the test's own socket on 127.0.0.1: a second copy bound to the same port on this machine gets
+''' none of the first one's datagrams (unicast reaches one socket of a port).
 ''' </summary>
 <TestFixture>
 Public Class NearbyTests
 
     <Test>
-    Public Sub NearbyListFindsAnotherCopyAndForgetsItWhenItStops()
-        Dim form As New frmNearbyDeviceListview(New quameVik.Android.AirUser())
-        Dim other As New AirNearbyDevices() With {.LocalName = "Other PC"}
+    Public Sub AComputerThatSaysHelloIsListedAndByeRemovesIt()
+        Dim form As New SoldeLia.frmNearbyDeviceListview(New AirUser())
+        Dim peer As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, 0))
         Try
             form.Show()
             Application.DoEvents()
-            Assert.IsTrue(NearbyHelper.Nearby.IsRunning, "opening the list starts the discovery")
-            Assert.IsTrue(other.Start())
-            Dim list As ListView = FindList(form)
+            Assert.IsTrue(SoldeLia.NearbyHelper.Nearby.IsRunning, "the nearby list starts no discovery")
+            Say(peer, "HELLO")
+            Dim list As ListView = All(form).OfType(Of ListView)().First()
             Assert.IsTrue(WaitFor(Function() list.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = "Other PC")),
-                          "the other copy is not listed")
-            Assert.IsTrue(WaitFor(Function() other.Devices.Any(Function(d) d.ID = NearbyHelper.Nearby.LocalID)),
-                          "the other copy did not hear this one")
+                          "the computer that said HELLO is not listed")
+            Assert.AreEqual("127.0.0.1", SoldeLia.NearbyHelper.Devices.Single(Function(d) d.ID = "peer-1").Address)
 
-            other.Stop()
-            Assert.IsTrue(WaitFor(Function() Not NearbyHelper.Devices.Any(Function(d) d.ID = other.LocalID)),
-                          "a copy that said goodbye is still known")
+            Say(peer, "BYE")
+            Assert.IsTrue(WaitFor(Function() Not SoldeLia.NearbyHelper.Devices.Any(Function(d) d.ID = "peer-1")),
+                          "a computer that said BYE is still known")
         Finally
-            other.Stop()
+            peer.Close()
             form.Close()
-            NearbyHelper.Nearby.Stop()
+            SoldeLia.NearbyHelper.Nearby.Stop()
         End Try
     End Sub
 
-    Private Shared Function FindList(parent As Control) As ListView
-        For Each c As Control In parent.Controls
-            If TypeOf c Is ListView Then Return CType(c, ListView)
-            Dim inner As ListView = FindList(c)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
+    Private Shared Function All(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(All(c)))
     End Function
+
+    Private Shared Sub Say(peer As Net.Sockets.UdpClient, kind As String)
+        Dim data As Byte() = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, "NEARBY1", kind, "peer-1", "Other PC"))
+        peer.Send(data, data.Length, New Net.IPEndPoint(Net.IPAddress.Loopback, SoldeLia.NearbyHelper.Nearby.Port))
+    End Sub
 
     Friend Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10) As Boolean
         Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)

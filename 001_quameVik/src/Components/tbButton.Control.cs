@@ -13,7 +13,7 @@ namespace quameVik.Components
     /// 按鼠标状态（正常、悬停、按下、禁用）绘制背景色、背景图、图标和文字；
     /// 每个属性保存所设的值，绘制时按状态选取。
     /// </summary>
-    public class tbButton : Button
+    public class tbButton : Button, ISupportInitialize
     {
         /// <summary>背景图的拉伸方式</summary>
         public enum ButtonStyle
@@ -703,5 +703,8 @@ namespace quameVik.Components
         }
 
         #endregion
+
+        public void BeginInit() { }
+        public void EndInit() { }
     }
 }

@@ -12,7 +12,7 @@ namespace quameVik.Components
     /// 文本标签控件。
     /// 需要设置Text属性和ForeColor。
     /// </summary>
-    public class tbLabel : System.Windows.Forms.Label
+    public class tbLabel : System.Windows.Forms.Label, ISupportInitialize
     {
         public object tbTag;
 
@@ -482,5 +482,9 @@ namespace quameVik.Components
         }
 
         #endregion
+
+        /// <summary>The designers bracket the label's settings with these; nothing waits for them.</summary>
+        public void BeginInit() { }
+        public void EndInit() { }
     }
 }

@@ -9,7 +9,7 @@ namespace quameVik.Components
     /// <summary>
     /// 自绘面板：底色（可渐变）、背景图、边框（颜色随鼠标状态）和圆角。
     /// </summary>
-    public class tbPanel : Panel
+    public class tbPanel : Panel, ISupportInitialize
     {
         /// <summary>圆角方式</summary>
         public enum RoundType
@@ -290,5 +290,9 @@ namespace quameVik.Components
         }
 
         #endregion
+
+        /// <summary>The designers bracket the panel's settings with these; nothing waits for them.</summary>
+        public void BeginInit() { }
+        public void EndInit() { }
     }
 }

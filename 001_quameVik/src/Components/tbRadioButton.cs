@@ -8,7 +8,7 @@ namespace quameVik.Components
     /// <summary>
     /// 自绘单选按钮：选中与未选中各用一张图（或颜色圆点），再画文字。
     /// </summary>
-    public class tbRadioButton : RadioButton
+    public class tbRadioButton : RadioButton, System.ComponentModel.ISupportInitialize
     {
         private Image mCheckedImage;
         private Image mUnCheckedImage;
@@ -117,5 +117,8 @@ namespace quameVik.Components
                 TextRenderer.DrawText(g, text, this.Font, textRect, fore, GuiHelper.CreateTextFormatFlags(this.TextAlign, true));
             }
         }
+
+        public void BeginInit() { }
+        public void EndInit() { }
     }
 }

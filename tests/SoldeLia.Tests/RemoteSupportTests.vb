@@ -1,0 +1,38 @@
+''' <summary>
+''' Job 10, remote support: a row of the access-code history shows its code in two halves, and a
+''' remark edited in the row is kept in the history file.
+''' </summary>
+<TestFixture>
+Public Class RemoteSupportTests
+
+    <Test>
+    Public Sub HistoryRowShowsTheCodeAndKeepsAnEditedRemark()
+        Dim old As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "vb-history-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", dir)
+        Dim host As New Form()
+        Try
+            Dim history As New AirRemoteSupportHistory("123456", "Office", "")
+            AirSetting.AddPCCastShareCode(history)
+            Dim row As New SoldeLia.ucRemoteSupportHistory(history)
+            host.Controls.Add(row)
+            host.Show()
+            Application.DoEvents()
+            Assert.AreEqual("123 456", row.Controls.Find("lblCode", True)(0).Text)
+
+            CType(row.Controls.Find("btnEdit", True)(0), Button).PerformClick()
+            Dim edit As Control = row.Controls.Find("txtRemarkEx", True)(0)
+            Assert.IsTrue(edit.Visible, "Edit opens no box")
+            Assert.AreEqual("Office", edit.Text)
+            edit.Text = "Work"
+            CType(row.Controls.Find("btnSave", True)(0), Button).PerformClick()
+            Assert.IsFalse(edit.Visible, "Save leaves the box open")
+            Assert.AreEqual("Work", AirSetting.GetPCCastShareCodeName("123456"), "the remark is not kept")
+        Finally
+            host.Close()
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", old)
+            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+End Class
