@@ -48,7 +48,7 @@ namespace quameVik.Android
         public static int CursorShownCount = 1;
         static bool cursorShown = true;
 
-        public static string HostUrlLB { get; }
+        public static string HostUrlLB { get { return AirSetting.GetWebApiBaseUrl(); } }
 
         static AirHelper()
         {
@@ -2200,7 +2200,10 @@ namespace quameVik.Android
         public static string GetDiskSN()
         {
             //用 C盘 当作为序列码
-            SafeFileHandle devHandle = CreateFile(@"\\.\C:", 0, FileShare.ReadWrite, IntPtr.Zero, FileMode.Open, FileOptions.None, IntPtr.Zero);
+            // Where the system has no such call (Mono on Linux), there is no disk handle.
+            SafeFileHandle devHandle = null;
+            try { devHandle = CreateFile(@"\\.\C:", 0, FileShare.ReadWrite, IntPtr.Zero, FileMode.Open, FileOptions.None, IntPtr.Zero); }
+            catch (Exception e) when (e is DllNotFoundException || e is EntryPointNotFoundException) { }
 
             if (devHandle != null && !devHandle.IsInvalid)
             {
@@ -2236,7 +2239,11 @@ namespace quameVik.Android
             int intVolSerial = 0;
             string strReturn = null;
 
-            if (GetVolumeInformation("C:\\", null, 0, ref intVolSerial, 0, 0, null, 0))
+            bool blnHasVolume = false;
+            try { blnHasVolume = GetVolumeInformation("C:\\", null, 0, ref intVolSerial, 0, 0, null, 0); }
+            catch (Exception e) when (e is DllNotFoundException || e is EntryPointNotFoundException) { }
+
+            if (blnHasVolume)
             {
                 strReturn = intVolSerial.ToString("X").ToLower();
             }

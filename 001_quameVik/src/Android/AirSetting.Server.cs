@@ -92,7 +92,7 @@ namespace quameVik.Android
         private static string GetPushToDeviceBaseUrl() { return GetServerSetting(FolderOf(m_strUrlPushServer), @"url_push_to_device"); }
         private static string GetDownloadCastBaseUrl() { return GetServerSetting(m_strUrlDownloadResource, @"url_download_cast_base"); }
         private static string GetDiscussionBaseUrl() { return GetServerSetting(GetOfficialWebsiteUrl(), @"url_discussion_base"); }
-        private static string GetWebApiBaseUrl() { return GetServerSetting(SiteOf(m_strUrlAccount), @"url_web_api"); }
+        internal static string GetWebApiBaseUrl() { return GetServerSetting(SiteOf(m_strUrlAccount), @"url_web_api"); }
         private static string GetWebCastBaseUrl() { return GetServerSetting(GetOfficialWebsiteUrl(), @"url_web_cast"); }
         private static string GetTeamMsgBaseUrl() { return GetServerSetting(GetAccountServiceBaseUrl(), @"url_team_msg"); }
         private static string GetPrivilegeBaseUrl() { return GetServerSetting(m_strUrlCloudDownload, @"url_privilege_base"); }

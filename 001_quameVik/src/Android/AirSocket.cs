@@ -961,6 +961,12 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void Login(string acct, string pwd)
         {
+            string strRet;
+            AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
+            AirSignIn sign = AirSignIn.Convert(AirHelper.Login(acct, pwd, out strRet, err));
+            if (err.IsError || sign.User == null)
+                throw new Exception(string.IsNullOrEmpty(sign.Msg) ? err.ErrCode.ToString() : sign.Msg);
+            mUser = sign.User;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
