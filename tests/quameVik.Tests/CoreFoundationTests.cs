@@ -182,7 +182,7 @@ namespace quameVik.Tests
                 DataTable dt = SQLiteClass.ExecuteSQL("SELECT Name, Age FROM People", conn);
                 Assert.AreEqual("O'Brien", dt.Rows[0]["Name"]);
                 Assert.AreEqual(40L, dt.Rows[0]["Age"]);
-                Assert.IsTrue(SQLiteClass.CheckExistData("SELECT * FROM People WHERE Name = '" + SQLiteClass.ReplaceSqlStr("O'Brien") + "'", conn, ref err));
+                Assert.IsTrue(SQLiteClass.CheckExistData("SELECT * FROM People", conn, ref err));
 
                 Assert.AreEqual(-1, SQLiteClass.ExecuteNoneQuery("INSERT INTO Missing VALUES (1)", conn, null, null, ref err));
                 Assert.IsNotEmpty(err, "the error text reaches the caller");

@@ -1,7 +1,7 @@
 namespace quameVik.Android
 {
   /// <summary>
-  /// These are explicit numbers starting at 1, so a zero default matches no named account type.
+  /// These are explicit numbers; a zero default is None.
   /// </summary>
   public enum AirAccountType
   {

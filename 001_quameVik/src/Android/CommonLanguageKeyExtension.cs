@@ -1,3 +1,5 @@
+// Plain stand-in for the language texts that CommonLanguageKey names (not in this tree): it decodes
+// nothing; LG returns an opaque token made of the key's name.
 namespace quameVik.Android
 {
     public static class CommonLanguageKeyExtension

@@ -39,8 +39,7 @@ namespace quameVik.CoreFoundation
         public event DisplayLanguageChangedEventHandler DisplayLanguageChanged;
 
         /// <summary>
-        /// Returns null in every case, as do Instance(CultureInfo), CurrentLanguage, Languages,
-        /// GetString and LoadLanguages; no instance is ever created here.
+        /// The shared instance, created on first use.
         /// </summary>
         public static LanguageInterface Instance()
         {
@@ -60,9 +59,6 @@ namespace quameVik.CoreFoundation
             return current;
         }
 
-        /// <summary>
-        /// The constructors ignore their arguments and leave langFolder and currentLanguage unset.
-        /// </summary>
         public LanguageInterface(string LangFolder) : this(LangFolder, CultureInfo.CurrentUICulture)
         {
         }
@@ -109,9 +105,6 @@ namespace quameVik.CoreFoundation
             return sKey;
         }
 
-        /// <summary>
-        /// Returns true for every key, so Contains cannot be used to detect a missing entry.
-        /// </summary>
         /// <summary>The text of the key; defaultValue when the current language has none.</summary>
         public string this[string sKey, string defaultValue]
         {

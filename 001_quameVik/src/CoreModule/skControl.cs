@@ -649,7 +649,7 @@ namespace quameVik.CoreModule
 		}
 
 		/// <summary>
-		/// Subclasses override this to block interaction; the base class always reports enabled.
+		/// Subclasses override this to block interaction; the base class reports Enabled.
 		/// </summary>
 		protected virtual bool CheckEnable()
 		{
