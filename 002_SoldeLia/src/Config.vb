@@ -18,7 +18,6 @@ Public NotInheritable Class Config
     Private Shared mLoaded As Boolean
     Private Shared mIsSkipVersion As Boolean
     Private Shared mCurrentPatchNotes As String = ""
-    Private Shared mF As Single = 0
 
     Private Sub New()
     End Sub
@@ -83,17 +82,7 @@ Public NotInheritable Class Config
     ''' </summary>
     Public Shared ReadOnly Property F As Single
         Get
-            If mF <= 0 Then
-                Try
-                    Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
-                        mF = g.DpiX / 96.0F
-                    End Using
-                Catch
-                    mF = 1.0F
-                End Try
-                If mF <= 0 Then mF = 1.0F
-            End If
-            Return mF
+            Return quameVik.CoreModule.skGuiHelper.DPIScale
         End Get
     End Property
 

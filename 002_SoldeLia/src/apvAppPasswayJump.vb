@@ -10,12 +10,7 @@ Public NotInheritable Class apvAppPasswayJump
     End Sub
 
     Public Sub Jump()
-        Dim url As String = AirSetting.UrlNearbyGuide
-        If String.IsNullOrEmpty(url) Then Return
-        Try
-            Process.Start(url)
-        Catch ex As ComponentModel.Win32Exception
-        End Try
+        WebHelper.OpenUrlByBrowser(AirSetting.UrlNearbyGuide)
     End Sub
 
 End Class

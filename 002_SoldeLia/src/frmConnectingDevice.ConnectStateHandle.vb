@@ -24,7 +24,6 @@ Partial Public Class frmConnectingDevice
         Private ReadOnly mDevice As AirDevice
         Private ReadOnly mForm As frmConnectingDevice
         Private ReadOnly mApplication As quameVik.Components.IApplication
-        Private ReadOnly mShowCancel As Boolean
         Private mState As ConnectState = ConnectState.State_Connecting_Device
         Private mPaused As Boolean
         Private mBusy As Boolean
@@ -33,7 +32,6 @@ Partial Public Class frmConnectingDevice
             mDevice = device
             mForm = form
             mApplication = application
-            mShowCancel = blnShowCancel
             mForm.loopTimer.Interval = 1000
             AddHandler mForm.loopTimer.Tick, Sub(s, e) Me.DoLoopState()
             mForm.btnclose.Visible = blnShowCancel

@@ -16,10 +16,6 @@ Public Class frmScreenshot
 
     Public Declare Function WindowFromPoint Lib "user32" (moustPoint As Point) As IntPtr
 
-    Private Declare Function ReleaseCapture Lib "user32" () As Boolean
-
-    Private Declare Function SendMessage Lib "user32" Alias "SendMessageW" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As IntPtr
-
     Private Const WM_SYSCOMMAND As Integer = &H112
     Private Const SC_MOVE As Integer = &HF010
     Private Const HTCAPTION As Integer = &H2
@@ -58,8 +54,8 @@ Public Class frmScreenshot
 
 
     Private Sub Drag()
-        ReleaseCapture()
-        SendMessage(Handle, WM_SYSCOMMAND, SC_MOVE Or HTCAPTION, 0)
+        quameVik.CoreModule.MyForm.ReleaseCapture()
+        quameVik.CoreModule.MyForm.SendMessage(Handle, WM_SYSCOMMAND, SC_MOVE Or HTCAPTION, 0)
     End Sub
 
     Protected Overrides Sub OnPaint(e As System.Windows.Forms.PaintEventArgs)

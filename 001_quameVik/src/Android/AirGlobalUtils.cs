@@ -8,7 +8,7 @@ namespace quameVik.Android
         /// <summary>The UTF-8 bytes of the text as lower-case hex.</summary>
         public static string ConvertString2Hex(string strText)
         {
-            return StringUtil.ToHex(Encoding.UTF8.GetBytes(strText ?? string.Empty));
+            return quameVik.CoreFoundation.Common.ToHexString(Encoding.UTF8.GetBytes(strText ?? string.Empty)).ToLowerInvariant();
         }
     }
 }

@@ -2221,13 +2221,7 @@ namespace quameVik.Android
         /// <summary>The lower-case MD5 hex of this PC's unique id.</summary>
         public static string GetUniqueIDHexMd5()
         {
-            using (System.Security.Cryptography.MD5 md5 = System.Security.Cryptography.MD5.Create())
-            {
-                StringBuilder builder = new StringBuilder();
-                foreach (byte b in md5.ComputeHash(Encoding.UTF8.GetBytes(GetUniqueID() ?? string.Empty)))
-                    builder.Append(b.ToString("x2"));
-                return builder.ToString();
-            }
+            return quameVik.CoreFoundation.Common.GetMd5Hex(GetUniqueID());
         }
 
         /// <summary>

@@ -37,23 +37,20 @@ namespace quameVik.Android
         /// <summary>Fetches the advertisement reply into AirModel.Instance.BrCRZFTigpl.</summary>
         public static bool GetAdvertise()
         {
-            try
-            {
-                AirModel.Instance.BrCRZFTigpl = JsonParser.ParseString(Get(AirSetting.UrlAdvertisement));
-                return AirModel.Instance.BrCRZFTigpl != null;
-            }
-            catch (Exception)
-            {
-                return false;
-            }
+            return LoadIntoModel(AirSetting.UrlAdvertisement);
         }
 
         /// <summary>Fetches the storage reply into AirModel.Instance.BrCRZFTigpl.</summary>
         public static bool GetStorage()
         {
+            return LoadIntoModel(AirSetting.GetServerSetting(AirSetting.UrlAdvertisement + "?action=storage", "url_storage_config"));
+        }
+
+        private static bool LoadIntoModel(string strUrl)
+        {
             try
             {
-                AirModel.Instance.BrCRZFTigpl = JsonParser.ParseString(Get(AirSetting.GetServerSetting(AirSetting.UrlAdvertisement + "?action=storage", "url_storage_config")));
+                AirModel.Instance.BrCRZFTigpl = JsonParser.ParseString(Get(strUrl));
                 return AirModel.Instance.BrCRZFTigpl != null;
             }
             catch (Exception)

@@ -1,5 +1,3 @@
-using System;
-
 namespace quameVik.Android
 {
     /// <summary>Unix time stamps of now.</summary>
@@ -7,12 +5,7 @@ namespace quameVik.Android
     {
         public static long GetNowTimestampSeconds()
         {
-            return DateTimeOffset.UtcNow.ToUnixTimeSeconds();
-        }
-
-        public static long GetNowTimestampMilliseconds()
-        {
-            return DateTimeOffset.UtcNow.ToUnixTimeMilliseconds();
+            return MyLog.GetNowTimestampSeconds();
         }
     }
 }

@@ -1,6 +1,4 @@
 using System.IO;
-using System.Security.Cryptography;
-using System.Text;
 
 namespace quameVik.Android
 {
@@ -10,16 +8,7 @@ namespace quameVik.Android
         /// <summary>The lower-case MD5 hex of a file's content; empty when there is no file.</summary>
         public static string GetFileMD5(string strPath)
         {
-            if (!File.Exists(strPath))
-                return string.Empty;
-            using (MD5 md5 = MD5.Create())
-            using (FileStream stream = File.OpenRead(strPath))
-            {
-                StringBuilder builder = new StringBuilder();
-                foreach (byte b in md5.ComputeHash(stream))
-                    builder.Append(b.ToString("x2"));
-                return builder.ToString();
-            }
+            return File.Exists(strPath) ? Helpers.Security.MD5(File.OpenRead(strPath), long.MaxValue) : string.Empty;
         }
 
         /// <summary>Where the picture of a storage offer of the account is kept.</summary>

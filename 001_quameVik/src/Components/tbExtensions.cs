@@ -14,44 +14,13 @@ namespace quameVik.Components
         /// </summary>
         public static PointF Location(this ContentAlignment align, Rectangle rect, SizeF size, Padding padding, int space)
         {
-            float left = rect.X + padding.Left;
-            float top = rect.Y + padding.Top;
-            float width = rect.Width - padding.Horizontal;
-            float height = rect.Height - padding.Vertical;
-            float x, y;
-            switch (align)
-            {
-                case ContentAlignment.TopLeft:
-                case ContentAlignment.MiddleLeft:
-                case ContentAlignment.BottomLeft:
-                    x = left + space;
-                    break;
-                case ContentAlignment.TopRight:
-                case ContentAlignment.MiddleRight:
-                case ContentAlignment.BottomRight:
-                    x = left + width - size.Width - space;
-                    break;
-                default:
-                    x = left + (width - size.Width) / 2;
-                    break;
-            }
-            switch (align)
-            {
-                case ContentAlignment.TopLeft:
-                case ContentAlignment.TopCenter:
-                case ContentAlignment.TopRight:
-                    y = top;
-                    break;
-                case ContentAlignment.BottomLeft:
-                case ContentAlignment.BottomCenter:
-                case ContentAlignment.BottomRight:
-                    y = top + height - size.Height;
-                    break;
-                default:
-                    y = top + (height - size.Height) / 2;
-                    break;
-            }
-            return new PointF(x, y);
+            Rectangle inner = new Rectangle(rect.X + padding.Left, rect.Y + padding.Top, rect.Width - padding.Horizontal, rect.Height - padding.Vertical);
+            PointF pt = GuiHelper.CalculateLocation(inner, size, align);
+            if ((align & (ContentAlignment.TopLeft | ContentAlignment.MiddleLeft | ContentAlignment.BottomLeft)) != 0)
+                pt.X += space;
+            else if ((align & (ContentAlignment.TopRight | ContentAlignment.MiddleRight | ContentAlignment.BottomRight)) != 0)
+                pt.X -= space;
+            return pt;
         }
 
         /// <summary>

@@ -53,7 +53,7 @@ namespace quameVik.CoreFoundation
                 Folder.CheckFolder(Path.GetDirectoryName(file));
                 List<string> lines = new List<string>();
                 foreach (KeyValuePair<string, string> pair in values)
-                    lines.Add(Convert.ToBase64String(Encoding.UTF8.GetBytes(pair.Key)) + ":" + Convert.ToBase64String(Encoding.UTF8.GetBytes(pair.Value)));
+                    lines.Add(Utility.Base64Encode(pair.Key, Encoding.UTF8) + ":" + Utility.Base64Encode(pair.Value, Encoding.UTF8));
                 File.WriteAllLines(file, lines.ToArray());
             }
         }
@@ -70,7 +70,7 @@ namespace quameVik.CoreFoundation
                     continue;
                 try
                 {
-                    values[Encoding.UTF8.GetString(Convert.FromBase64String(line.Substring(0, sep)))] = Encoding.UTF8.GetString(Convert.FromBase64String(line.Substring(sep + 1)));
+                    values[Utility.Base64Decode(line.Substring(0, sep), Encoding.UTF8)] = Utility.Base64Decode(line.Substring(sep + 1), Encoding.UTF8);
                 }
                 catch (FormatException)
                 {

@@ -97,9 +97,7 @@ namespace quameVik.CoreFoundation
 
         private static string ToHexString(byte[] bytes)
         {
-            StringBuilder sb = new StringBuilder(bytes.Length * 2);
-            foreach (byte x in bytes) sb.Append(x.ToString("x2"));
-            return sb.ToString();
+            return Common.ToHexString(bytes).ToLowerInvariant();
         }
 
         private static bool InRange(byte[] a, int b)

@@ -12,16 +12,15 @@ namespace quameVik.CoreModule
     /// </summary>
     public partial class SettingCache
     {
-        private const string Section = "Setting";
-
+        /// <summary>Through SettingMgr, which reads and writes the [Setting] section of the config file.</summary>
         public static string LoadValue(string strKey, string strDefault = "")
         {
-            return IniClass.GetIniSectionKey(Section, strKey, Folder.ConfigIniFile, strDefault);
+            return SettingMgr.GetValue(strKey, strDefault);
         }
 
         public static void SaveValue(string strKey, string strValue)
         {
-            IniClass.SetIniSectionKey(Section, strKey, strValue ?? string.Empty, Folder.ConfigIniFile);
+            SettingMgr.SetValue(strKey, strValue);
         }
 
         private static string Key(string name, string id)
@@ -29,42 +28,25 @@ namespace quameVik.CoreModule
             return name + "_" + id;
         }
 
-        private static long LoadLong(string key)
-        {
-            long n;
-            return long.TryParse(LoadValue(key), NumberStyles.Integer, CultureInfo.InvariantCulture, out n) ? n : 0;
-        }
-
-        private static int LoadInt(string key)
-        {
-            return (int)LoadLong(key);
-        }
-
-        private static bool LoadBool(string key, bool defaultValue)
-        {
-            bool b;
-            return bool.TryParse(LoadValue(key), out b) ? b : defaultValue;
-        }
-
         public static int USBiOSResolution
         {
-            get { return LoadInt("USBiOSResolution"); }
+            get { return SettingMgr.GetValue("USBiOSResolution", 0); }
             set { SaveValue("USBiOSResolution", value.ToString(CultureInfo.InvariantCulture)); }
         }
 
         public static int USBiOSFPS
         {
-            get { return LoadInt("USBiOSFPS"); }
+            get { return SettingMgr.GetValue("USBiOSFPS", 0); }
             set { SaveValue("USBiOSFPS", value.ToString(CultureInfo.InvariantCulture)); }
         }
 
-        public static int GetUSBAndroidResolution() { return LoadInt("USBAndroidResolution"); }
+        public static int GetUSBAndroidResolution() { return SettingMgr.GetValue("USBAndroidResolution", 0); }
         public static void SetUSBAndroidResolution(int value) { SaveValue("USBAndroidResolution", value.ToString(CultureInfo.InvariantCulture)); }
 
-        public static int GetUSBAndroidFPS() { return LoadInt("USBAndroidFPS"); }
+        public static int GetUSBAndroidFPS() { return SettingMgr.GetValue("USBAndroidFPS", 0); }
         public static void SetUSBAndroidFPS(int value) { SaveValue("USBAndroidFPS", value.ToString(CultureInfo.InvariantCulture)); }
 
-        public static long GetLatestPushMid(string strUserID) { return LoadLong(Key("LatestPushMid", strUserID)); }
+        public static long GetLatestPushMid(string strUserID) { return SettingMgr.GetValue(Key("LatestPushMid", strUserID), 0L); }
         public static void SetLatestPushMid(string strUserID, long value) { SaveValue(Key("LatestPushMid", strUserID), value.ToString(CultureInfo.InvariantCulture)); }
 
         /// <summary>Stored as one comma-separated value.</summary>
@@ -79,7 +61,7 @@ namespace quameVik.CoreModule
             SaveValue("LatestCrashTimeStamps", value == null ? string.Empty : string.Join(",", value));
         }
 
-        public static long GetLatestContactUpdatedTime(string strDeviceID) { return LoadLong(Key("LatestContactUpdatedTime", strDeviceID)); }
+        public static long GetLatestContactUpdatedTime(string strDeviceID) { return SettingMgr.GetValue(Key("LatestContactUpdatedTime", strDeviceID), 0L); }
         public static void SetLatestContactUpdatedTime(string strDeviceID, long lngUpdateTime) { SaveValue(Key("LatestContactUpdatedTime", strDeviceID), lngUpdateTime.ToString(CultureInfo.InvariantCulture)); }
 
         public static string GetScreenShotFolder() { return LoadValue("ScreenShotFolder", Folder.ScreenShotFolder); }
@@ -121,12 +103,12 @@ namespace quameVik.CoreModule
         public static void SetPublicKey(string value) { SaveValue("PublicKey", value); }
 
         public static string GetTextUnreadKeyPrefix() { return "TextUnread_"; }
-        public static int GetTextUnreadCount(string strDeviceID) { return LoadInt(GetTextUnreadKeyPrefix() + strDeviceID); }
+        public static int GetTextUnreadCount(string strDeviceID) { return SettingMgr.GetValue(GetTextUnreadKeyPrefix() + strDeviceID, 0); }
 
         public static string GetAvatarPath(string strUserID) { return LoadValue(Key("AvatarPath", strUserID)); }
         public static void SetAvatarPath(string strUserID, string strAvatarFileName) { SaveValue(Key("AvatarPath", strUserID), strAvatarFileName); }
 
-        public static long GetLastAvatarUpdateTime(string strUserID) { return LoadLong(Key("LastAvatarUpdateTime", strUserID)); }
+        public static long GetLastAvatarUpdateTime(string strUserID) { return SettingMgr.GetValue(Key("LastAvatarUpdateTime", strUserID), 0L); }
         public static void SetLastAvatarUpdateTime(string strUserID, long value) { SaveValue(Key("LastAvatarUpdateTime", strUserID), value.ToString(CultureInfo.InvariantCulture)); }
 
         public static string GetStoreConfig(string strUserID) { return LoadValue(Key("StoreConfig", strUserID)); }
@@ -135,20 +117,20 @@ namespace quameVik.CoreModule
         public static string GetDeviceID(string strUserID) { return LoadValue(Key("DeviceID", strUserID)); }
         public static void SetDeviceID(string strUserID, string strDeviceID) { SaveValue(Key("DeviceID", strUserID), strDeviceID); }
 
-        public static bool GetHasSaveChannel(string strUserID) { return LoadBool(Key("HasSaveChannel", strUserID), false); }
+        public static bool GetHasSaveChannel(string strUserID) { return SettingMgr.GetValue(Key("HasSaveChannel", strUserID), false); }
         public static void SetHasSaveChannel(string strUserID) { SaveValue(Key("HasSaveChannel", strUserID), bool.TrueString); }
 
         public static string GetUniqueID() { return LoadValue("UniqueID"); }
         public static void SetUniqueID(string value) { SaveValue("UniqueID", value); }
 
         /// <summary>True until the team tip has been marked shown for the user.</summary>
-        public static bool GetCanShowAirDroidTeamTip(string strUserID) { return !LoadBool(Key("TeamTipShown", strUserID), false); }
+        public static bool GetCanShowAirDroidTeamTip(string strUserID) { return !SettingMgr.GetValue(Key("TeamTipShown", strUserID), false); }
         public static void SetCanShowAirDroidTeamTip(string strUserID) { SaveValue(Key("TeamTipShown", strUserID), bool.TrueString); }
 
-        public static bool GetEnableUniversalClipboard(string strUserID) { return LoadBool(Key("EnableUniversalClipboard", strUserID), true); }
+        public static bool GetEnableUniversalClipboard(string strUserID) { return SettingMgr.GetValue(Key("EnableUniversalClipboard", strUserID), true); }
         public static void SetEnableUniversalClipboard(string strUserID, bool blnEnable) { SaveValue(Key("EnableUniversalClipboard", strUserID), blnEnable.ToString()); }
 
-        public static bool GetShowAirCloudGuide(string strDeviceID) { return LoadBool(Key("ShowAirCloudGuide", strDeviceID), true); }
+        public static bool GetShowAirCloudGuide(string strDeviceID) { return SettingMgr.GetValue(Key("ShowAirCloudGuide", strDeviceID), true); }
         public static void SetShowAirCloudGuide(string strDeviceID, bool blnEnable) { SaveValue(Key("ShowAirCloudGuide", strDeviceID), blnEnable.ToString()); }
 
         public static View GetFileManagerViewMode()
@@ -159,10 +141,10 @@ namespace quameVik.CoreModule
 
         public static void SetFileManagerViewMode(View viewShowMode) { SaveValue("FileManagerViewMode", viewShowMode.ToString()); }
 
-        public static bool GetDefaultMicrophoneEnable() { return LoadBool("DefaultMicrophoneEnable", true); }
+        public static bool GetDefaultMicrophoneEnable() { return SettingMgr.GetValue("DefaultMicrophoneEnable", true); }
         public static void SetDefaultMicrophoneEnable(bool value) { SaveValue("DefaultMicrophoneEnable", value.ToString()); }
 
-        public static bool GetDefaultSpeakerEnable() { return LoadBool("DefaultSpeakerEnable", true); }
+        public static bool GetDefaultSpeakerEnable() { return SettingMgr.GetValue("DefaultSpeakerEnable", true); }
         public static void SetDefaultSpeakerEnable(bool value) { SaveValue("DefaultSpeakerEnable", value.ToString()); }
 
         public static string GetIsFirstRunCast() { return LoadValue("IsFirstRunCast"); }

@@ -1,5 +1,4 @@
 using System.IO;
-using System.Text;
 
 namespace quameVik.Android.Helpers
 {
@@ -30,10 +29,7 @@ namespace quameVik.Android.Helpers
                     left -= read;
                 }
                 md5.TransformFinalBlock(new byte[0], 0, 0);
-                StringBuilder builder = new StringBuilder();
-                foreach (byte b in md5.Hash)
-                    builder.Append(b.ToString("x2"));
-                return builder.ToString();
+                return quameVik.CoreFoundation.Common.ToHexString(md5.Hash).ToLowerInvariant();
             }
         }
     }
