@@ -1,7 +1,8 @@
 // Stand-in for the account server's sign-in interface, an outside host that can't be had here. It
 // answers POST /api/login (the form of AirHelper.GetLoginReq): when the form's account (an) and
 // password (ap) match an account of the accounts file, the reply that AirSignIn.Convert reads, with
-// the account's fields as its user; else the error reply (result 0, msg).
+// the account's fields as its user; else the error reply (result 0, msg). Other routes are added by
+// the partial files beside this one, each to the route table in its own Add*Routes.
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;
@@ -15,15 +16,28 @@ using System.Web.Script.Serialization;
 
 namespace AccountServer
 {
-    public sealed class AccountListener : IDisposable
+    public sealed partial class AccountListener : IDisposable
     {
         private readonly HttpListener mListener = new HttpListener();
         private readonly string mAccountsFile;
+        /// <summary>Path → the reply to a request's form (query and body); a null reply answers 404.</summary>
+        private readonly Dictionary<string, Func<HttpListenerRequest, NameValueCollection, string>> mRoutes =
+            new Dictionary<string, Func<HttpListenerRequest, NameValueCollection, string>>();
+
+        partial void AddAccountRoutes();
+        partial void AddUpdateRoutes();
+        partial void AddCastRoutes();
+        partial void AddDeviceRoutes();
 
         public AccountListener(int port, string accountsFile)
         {
             mListener.Prefixes.Add("http://127.0.0.1:" + port + "/");
             mAccountsFile = accountsFile;
+            mRoutes["/api/login"] = (req, form) => req.HttpMethod == "POST" ? Login(form["an"], form["ap"]) : null;
+            AddAccountRoutes();
+            AddUpdateRoutes();
+            AddCastRoutes();
+            AddDeviceRoutes();
         }
 
         public void Start()
@@ -58,15 +72,17 @@ namespace AccountServer
         {
             using (HttpListenerResponse res = ctx.Response)
             {
-                if (ctx.Request.HttpMethod != "POST" || ctx.Request.Url.AbsolutePath != "/api/login")
+                Func<HttpListenerRequest, NameValueCollection, string> route;
+                NameValueCollection form = HttpUtility.ParseQueryString(ctx.Request.Url.Query);
+                using (StreamReader sr = new StreamReader(ctx.Request.InputStream, Encoding.UTF8))
+                    form.Add(HttpUtility.ParseQueryString(sr.ReadToEnd()));
+                string answer = mRoutes.TryGetValue(ctx.Request.Url.AbsolutePath, out route) ? route(ctx.Request, form) : null;
+                if (answer == null)
                 {
                     res.StatusCode = 404;
                     return;
                 }
-                NameValueCollection form;
-                using (StreamReader sr = new StreamReader(ctx.Request.InputStream, Encoding.UTF8))
-                    form = HttpUtility.ParseQueryString(sr.ReadToEnd());
-                byte[] reply = Encoding.UTF8.GetBytes(Login(form["an"], form["ap"]));
+                byte[] reply = Encoding.UTF8.GetBytes(answer);
                 res.ContentType = "application/json; charset=utf-8";
                 res.OutputStream.Write(reply, 0, reply.Length);
             }
