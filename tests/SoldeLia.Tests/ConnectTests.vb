@@ -1,16 +1,35 @@
 ''' <summary>
-''' Job 4, connecting a phone: the connecting window links the device through the account's socket,
-''' marks it connected and says so; without a device it reports a failure.
+''' Job 4, connecting a phone, through a real link to the stand-in phone (stubs/Phone) on free ports:
+''' the connecting window links the device over the LAN (the phone sees the WebSocket open) and
+''' reports a stopped phone as a failure; a device without a LAN address goes through the relay of the
+''' settings; what the phone pushes reaches the socket's events; data requests reach the phone.
 ''' </summary>
 <TestFixture>
 Public Class ConnectTests
 
+    ''' <summary>A stand-in phone with its own device id, in a fresh folder.</summary>
+    Friend Shared Function StartPhone(ByRef folder As String) As Phone.PhoneServer
+        folder = IO.Path.Combine(IO.Path.GetTempPath(), "phone-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "device.json"), "{""id"":""" & IO.Path.GetFileName(folder) & """}")
+        Return New Phone.PhoneServer(folder, 0, 0)
+    End Function
+
+    Friend Shared Function DeviceOf(phone As Phone.PhoneServer) As AirDevice
+        Return New AirDevice With {.DeviceID = phone.DeviceId, .IPForLan = "127.0.0.1", .Port = phone.LanPort, .Name = "Phone A"}
+    End Function
+
     <Test>
-    Public Sub ConnectingWindowReportsTheLinkOrItsFailure()
+    Public Sub ConnectingWindowLinksThePhoneOrReportsTheFailure()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = StartPhone(folder)
+        Dim dev As AirDevice = DeviceOf(phone)
+        Dim stopped As Phone.PhoneServer = StartPhone(folder)
+        Dim gone As AirDevice = DeviceOf(stopped)
+        stopped.Dispose()
         SoldeLia.Master.Socket = AirSocket.Instance
-        Dim phone As New AirDevice With {.Address = "127.0.0.1", .Port = 8888, .Name = "Phone A"}
-        Dim good As New SoldeLia.frmConnectingDevice(Nothing, phone)
-        Dim bad As New SoldeLia.frmConnectingDevice(Nothing, Nothing)
+        Dim good As New SoldeLia.frmConnectingDevice(Nothing, dev)
+        Dim bad As New SoldeLia.frmConnectingDevice(Nothing, gone)
         Try
             Dim succeeded As Boolean = False
             Dim failed As Boolean = False
@@ -19,12 +38,41 @@ Public Class ConnectTests
             good.Show()
             good.ConnectDevice(Nothing, EventArgs.Empty)
             bad.ConnectDevice(Nothing, EventArgs.Empty)
-            Assert.IsTrue(NearbyTests.WaitFor(Function() succeeded AndAlso failed, 5), "no answer from the connecting window")
-            Assert.AreEqual(AirDeviceStatus.Connected, phone.DeviceStatus)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() succeeded AndAlso failed, 30), "no answer from the connecting window")
+            Assert.AreEqual(1, phone.LinkCount, "the phone's WebSocket is not open")
+            Assert.IsTrue(dev.IsDeviceOnline())
+            Assert.IsInstanceOf(Of AirMobileData)(dev.DeviceData)
+            Assert.AreEqual(AirDeviceStatus.OFFLINE, gone.DeviceStatus)
         Finally
             good.Close()
             bad.Dispose()
             SoldeLia.Master.Socket = Nothing
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub DeviceWithoutLanAddressLinksThroughTheRelay()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = StartPhone(folder)
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
+        Dim shipped As String = IO.File.ReadAllText(cfg)
+        IO.File.WriteAllText(cfg, shipped.Replace("</root>", "<bb_ip>127.0.0.1</bb_ip><bb_port>" & phone.RelayPort & "</bb_port></root>"))
+        AirSetting.LoadDomainName(True)
+        Dim dev As New AirDevice With {.DeviceID = phone.DeviceId, .Name = "Phone B"}
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            Assert.AreEqual(AirDeviceStatus.WAN, dev.DeviceStatus)
+            Assert.AreEqual(1, phone.LinkCount)
+            StringAssert.Contains(phone.DeviceId, AirSocket.Instance.GetDataFromPhone(dev, AirSocket.URL_PING))
+            Dim other As New AirDevice With {.DeviceID = "no-such-phone"}
+            Assert.IsFalse(AirSocket.Instance.LinkDeviceEx(other, AirLinkDeviceType.Manual), "the relay linked a phone that is not there")
+        Finally
+            IO.File.WriteAllText(cfg, shipped)
+            AirSetting.LoadDomainName(True)
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
         End Try
     End Sub
 

@@ -25,10 +25,13 @@ namespace quameVik.Android
             lan7bbToken = device != null && device.DynamicData != null && device.DynamicData.ContainsKey("lan7bb") ? Convert.ToString(device.DynamicData["lan7bb"]) : string.Empty;
         }
 
-        /// <summary>Opens the link with the token, over the LAN when the device has a LAN address.</summary>
+        /// <summary>
+        /// Opens the link with the token, over the LAN when the device has a LAN address and was not
+        /// reached through the relay (OpenWebSocket's flag true means the relay).
+        /// </summary>
         private void ConnectToken()
         {
-            OpenWebSocket(device != null && !string.IsNullOrEmpty(device.IPForLan), lan7bbToken);
+            OpenWebSocket(device == null || string.IsNullOrEmpty(device.IPForLan) || device.DeviceStatus == AirDeviceStatus.WAN, lan7bbToken);
         }
 
         private void ProcessMessage(string strMessage)
@@ -64,10 +67,20 @@ namespace quameVik.Android
             }
         }
 
+        private int reconnecting;
+
+        /// <summary>Connects again after 3 s while the device is online; one wait at a time.</summary>
         private void Reconnect()
         {
-            if (device != null && device.IsDeviceOnline())
-                WebSocketConnect();
+            if (device == null || !device.IsDeviceOnline() || System.Threading.Interlocked.Exchange(ref reconnecting, 1) == 1)
+                return;
+            new System.Threading.Thread(() =>
+            {
+                System.Threading.Thread.Sleep(3000);
+                reconnecting = 0;
+                if (device.IsDeviceOnline())
+                    WebSocketConnect();
+            }) { IsBackground = true }.Start();
         }
     }
 

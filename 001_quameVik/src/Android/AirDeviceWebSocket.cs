@@ -225,12 +225,13 @@ namespace quameVik.Android
                     string strBBServerIP = SocketServerHandler.bb_ip;
                     string strBBServerPort = SocketServerHandler.bb_port;
 
-                    // With blnIsLAN false the link goes straight to the device's LAN IP and LAN
-                    // port; otherwise it uses the relay server address.
+                    // With blnIsLAN false the link goes straight to the device's LAN IP and port
+                    // (the LAN port where the device names none); otherwise it uses the relay
+                    // server address.
                     if (!blnIsLAN)
                     {
                         strBBServerIP = this.device.IPForLan;
-                        strBBServerPort = AirDeviceHelper.BB_LAN_PORT;
+                        strBBServerPort = this.device.Port > 0 ? this.device.Port.ToString() : AirDeviceHelper.BB_LAN_PORT;
                     }
                     Console.WriteLine("AirDeviceWebSocket OpenWebSocket strBBServerIP = " + strBBServerIP + " ; strBBServerPort = " + strBBServerPort);
 
@@ -323,6 +324,7 @@ namespace quameVik.Android
                 //遇到错误时，重试一次连接
                 Thread t = new Thread(() =>
                 {
+                    Thread.Sleep(1000);
                     //遇到系统错误时重开websocket
                     if (this.webSocket == null || (this.webSocket != null && this.webSocket.State != WebSocketState.Open))
                     {
@@ -537,8 +539,12 @@ namespace quameVik.Android
             Reconnect();
         }
 
+        // What waited for the link goes now, and both heartbeats start.
         private void OnOpened(object sender, EventArgs e)
         {
+            FlushPending();
+            StartHeartBeat();
+            StartDataHeartBeat();
         }
 
         //服务端主动关闭
@@ -620,7 +626,7 @@ namespace quameVik.Android
             }
 
             IDevice idev = device.DeviceData as IDevice;
-            if (idev.CurrentRunType == RunType.DFU)
+            if (idev != null && idev.CurrentRunType == RunType.DFU)
             {
                 //2018-1-23 屏蔽处于DFU状态时的ReadLog
             }

@@ -42,8 +42,8 @@ namespace quameVik.Android
         public event EventHandler onDisconnected;
         #endregion
 
-        /// <summary>A link to the device at its address and service port.</summary>
-        public AirSocket(AirDevice dev) : this(dev.service, dev.ip)
+        /// <summary>A link to the device at its address and service port (its Port where no service is announced).</summary>
+        public AirSocket(AirDevice dev) : this(string.IsNullOrEmpty(dev.service) ? dev.Port.ToString() : dev.service, dev.ip)
         {
             mCurrentDevice = dev;
             mDeviceID = dev.DeviceID;
@@ -72,7 +72,8 @@ namespace quameVik.Android
             {
                 mCurrentDevice = dev;
                 mHost = dev.ip;
-                int.TryParse(dev.service, out mPort);
+                if (!int.TryParse(dev.service, out mPort))
+                    mPort = dev.Port;
             }
             if (intPort != 0)
                 mPort = intPort;

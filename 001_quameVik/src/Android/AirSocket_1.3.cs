@@ -1,5 +1,7 @@
 using System;
 using System.IO;
+using System.Collections.Generic;
+using System.Linq;
 using System.Net.Sockets;
 using System.Net.WebSockets;
 using System.Windows.Forms;
@@ -267,15 +269,34 @@ namespace quameVik.Android
         }
 
         // 检查设备可用性     
+        // The LAN address first, else through the relay (the phone woken and its data address
+        // looked up); then the device's WebSocket is opened. True once the phone answered and the
+        // WebSocket is open; the device is then LAN or WAN, else OFFLINE.
         public bool LinkDeviceEx(AirDevice dev, AirLinkDeviceType linkType)
         {
-            // Reports true for every device and link type, including a null device, so true does
-            // not show that a link was made.
-            return true;
+            if (dev == null)
+                return false;
+            AirLinkDeviceInfo info = new AirLinkDeviceInfo { Device = dev, DeviceID = dev.DeviceID, StartType = linkType, CurrentTime = DateTime.Now, UserID = User != null ? User.ID : null };
+            if (dev.DeviceData == null)
+                dev.DeviceData = new AirMobileData(dev);
+            dev.DeviceStatus = AirDeviceStatus.Connecting;
+            ThreadLinkLAN(dev, true);
+            info.HasPing = dev.DeviceStatus == AirDeviceStatus.LAN;
+            if (!info.HasPing)
+                ThreadLinkWAN(info);
+            info.Status = dev.IsDeviceOnline() && LinkDataService(dev);
+            info.IsRemote = dev.DeviceStatus == AirDeviceStatus.WAN;
+            info.Result = !info.Status ? AirLinkDeviceResult.OffLine : info.IsRemote ? AirLinkDeviceResult.WANSuccess : AirLinkDeviceResult.LANSuccess;
+            info.ConnectTime = (DateTime.Now - info.CurrentTime).TotalMilliseconds;
+            if (!info.Status)
+                dev.DeviceStatus = AirDeviceStatus.OFFLINE;
+            it.Logging.Log("LinkDeviceEx " + dev.DeviceID + " " + linkType + ": " + info.Result + " in " + (int)info.ConnectTime + " ms");
+            return info.Status;
         }
 
         private void LinkDeviceExForThreadPool(AirLinkDeviceInfo obj)
         {
+            LinkDeviceEx(obj.Device, obj.StartType);
         }
 
         /// <summary>
@@ -283,7 +304,7 @@ namespace quameVik.Android
         /// </summary>      
         public void ThreadLinkLAN(Object obj)
         {
-            
+            ThreadLinkLAN(obj as AirDevice);
         }
 
         /// <summary>
@@ -291,7 +312,7 @@ namespace quameVik.Android
         /// </summary>
         public void ThreadLinkLAN(AirDevice dev)
         {
-
+            ThreadLinkLAN(dev, false);
         }
 
         /// <summary>
@@ -299,8 +320,17 @@ namespace quameVik.Android
         /// </summary>
         public void ThreadLinkLAN(AirDevice dev, bool blnMustPing)
         {
-
+            // Without blnMustPing a device whose LAN WebSocket is open is kept as it is.
+            if (dev == null || string.IsNullOrEmpty(dev.IPForLan))
+                return;
+            if (!blnMustPing && dev.DeviceStatus == AirDeviceStatus.LAN && AirDeviceWebSocket.WebSocketIsAlive(dev))
+                return;
+            if (GetDataFromLANPhone(dev, URL_PING, LAN_PING_TIMEOUT_SECONDS > 0 ? LAN_PING_TIMEOUT_SECONDS : 3, null) != null)
+                dev.DeviceStatus = AirDeviceStatus.LAN;
         }
+
+        /// <summary>The phone's answer to a ping of the data requests.</summary>
+        public const string URL_PING = "/sdctl/comm/ping/";
 
 
         public void GetBetaRelation(AirDevice dev)
@@ -320,9 +350,72 @@ namespace quameVik.Android
         }
 
         // 连接设备的后台操作线程    
+        // state: the AirLinkDeviceInfo of the link, or the device. The phone is woken through the
+        // account server, its data address looked up, and pinged there; it is WAN when it answers.
         public void ThreadLinkWAN(object state)
         {
+            AirLinkDeviceInfo info = state as AirLinkDeviceInfo;
+            AirDevice dev = info != null ? info.Device : state as AirDevice;
+            if (dev == null)
+                return;
+            Wakeup(dev);
+            string strAddress = GetDataAddressOf(dev);
+            if (info != null)
+                info.HasWAN7bb = strAddress != null;
+            if (strAddress != null && RequestPhone("http://" + strAddress + URL_PING + "?di=" + Uri.EscapeDataString(dev.DeviceID ?? string.Empty), WAN_CONN_TIMEOUT_SECONDS > 0 ? WAN_CONN_TIMEOUT_SECONDS : 10, null) != null)
+                dev.DeviceStatus = AirDeviceStatus.WAN;
+        }
 
+        /// <summary>
+        /// Where the phone's data requests go from afar ("ip:port"): the account server's transfer
+        /// address of the device, else the relay of the settings. Kept in the device's DynamicData.
+        /// </summary>
+        private string GetDataAddressOf(AirDevice dev)
+        {
+            string strAddress;
+            if (dev.DynamicData.TryGetValue("data_address", out strAddress))
+                return strAddress;
+            JsonObject jo = AirHelper.GetDataAddress(dev.DeviceID, new AirServerRequestErrorArgs());
+            strAddress = jo != null && !string.IsNullOrEmpty(jo.getString("ip")) ? jo.getString("ip") + ":" + jo.getString("port") : SocketServerHandler.bb_ip + ":" + SocketServerHandler.bb_port;
+            dev.DynamicData["data_address"] = strAddress;
+            return strAddress;
+        }
+
+        /// <summary>GET (or POST of postData) to a phone address; the reply text, or null when it failed or timed out.</summary>
+        private static string RequestPhone(string strUrl, int intTimeoutSecs, NameValueCollection postData)
+        {
+            byte[] reply = RequestPhoneBytes(strUrl, intTimeoutSecs, postData);
+            return reply == null ? null : System.Text.Encoding.UTF8.GetString(reply);
+        }
+
+        private static byte[] RequestPhoneBytes(string strUrl, int intTimeoutSecs, NameValueCollection postData)
+        {
+            try
+            {
+                System.Net.HttpWebRequest req = (System.Net.HttpWebRequest)System.Net.WebRequest.Create(strUrl);
+                req.Timeout = req.ReadWriteTimeout = Math.Max(1, intTimeoutSecs) * 1000;
+                req.Proxy = null;
+                if (postData != null)
+                {
+                    req.Method = "POST";
+                    req.ContentType = "application/x-www-form-urlencoded";
+                    byte[] body = System.Text.Encoding.UTF8.GetBytes(string.Join("&", postData.AllKeys.Select(k => Uri.EscapeDataString(k) + "=" + Uri.EscapeDataString(postData[k] ?? string.Empty))));
+                    using (Stream s = req.GetRequestStream())
+                        s.Write(body, 0, body.Length);
+                }
+                using (System.Net.WebResponse res = req.GetResponse())
+                using (Stream s = res.GetResponseStream())
+                using (MemoryStream ms = new MemoryStream())
+                {
+                    s.CopyTo(ms);
+                    return ms.ToArray();
+                }
+            }
+            catch (Exception ex)
+            {
+                it.Logging.Log("RequestPhone " + strUrl + ": " + ex.Message);
+                return null;
+            }
         }
 
         private void SkipThirdFingerprintValidate(AirDevice dev, JsonObject jsonReq)
@@ -330,14 +423,28 @@ namespace quameVik.Android
             
         }
 
+        // A message the phone sent on its WebSocket: JSON is handed to RecvComm, which raises the
+        // event of its type.
         public void Recv(AirDevice dev, String strMsg)
         {
-            
+            if (dev == null || string.IsNullOrEmpty(strMsg) || !strMsg.TrimStart().StartsWith("{"))
+                return;
+            try
+            {
+                RecvComm(dev, JsonParser.ParseString(strMsg), null, null);
+            }
+            catch (Exception ex)
+            {
+                it.Logging.Log("Recv " + dev.DeviceID + ": " + ex.Message);
+            }
         }
 
         public void Wakeup(AirDevice dev)
         {
-            
+            if (dev == null)
+                return;
+            Dictionary<string, string> cookies = new Dictionary<string, string>();
+            AirHelper.WakeupPhone(dev.DeviceID, User != null ? User.ID : string.Empty, dev.DeviceID, cookies);
         }
 
         public void StopWakeup(AirDevice dev)
@@ -345,9 +452,17 @@ namespace quameVik.Android
             
         }
 
+        // Tells the phone (an AirDevice) who this computer is once its WebSocket is open.
         private void SendHello(Object obj)
         {
-            
+            AirDevice dev = obj as AirDevice;
+            if (dev == null)
+                return;
+            JsonObject hello = new JsonObject();
+            hello.set("$type", "hello");
+            hello.set("pc", Environment.MachineName);
+            hello.set("account", User != null ? User.ID : string.Empty);
+            AirDeviceWebSocket.SendMessage(dev, hello.ToString());
         }
 
         private void SendRemoteSupportConnectReqInternal(AirDevice dev, out string strPid)
@@ -392,12 +507,15 @@ namespace quameVik.Android
             strPid = null;
         }
 
+        // A command to the phone on its WebSocket; strPid names it, and the phone's reply carries it.
         public void Send(AirDevice dev, string type, string cmd, out string strPid)
         {
-            
-            // The pid is always null for any type and command, so replies cannot be matched to
-            // this send by pid.
-            strPid = null;
+            strPid = Guid.NewGuid().ToString("N");
+            JsonObject msg = new JsonObject();
+            msg.set("$type", type);
+            msg.set("cmd", cmd);
+            msg.set("pid", strPid);
+            AirDeviceWebSocket.SendMessage(dev, msg.ToString());
         }
 
         private void WanPassAuthResponseProcess(AirDevice dev, string msgType, out string strPid)
@@ -433,9 +551,7 @@ namespace quameVik.Android
         // 发送设备事件
         public void SendDeviceEvent(AirDevice dev, string type, string cmd, out string strPid)
         {
-            
-            // The pid is always null for any event type and command.
-            strPid = null;
+            Send(dev, type, cmd, out strPid);
         }
         #endregion
 
@@ -555,45 +671,57 @@ namespace quameVik.Android
         //从设备端获得数据
         public string GetDataFromPhone(AirDevice dev, string strUrl)
         {
-            // Returns null for any device and url.
-            return null;
+            return GetDataFromPhone(dev, strUrl, true);
         }
 
         public string GetDataFromPhone(AirDevice dev, string strUrl, bool blnCanRetry)
         {
-            // Returns null whether or not retry is allowed.
-            return null;
+            return GetDataFromPhone(dev, strUrl, LAN_CONN_TIMEOUT_SECONDS, WAN_INTERFACE_TIMEOUT_SECNODS, blnCanRetry);
         }
 
         public string GetDataFromPhone(AirDevice dev, string strUrl, NameValueCollection postData)
         {
-            // Returns null and never reads postData.
-            return null;
+            return GetDataFromPhone(dev, strUrl, LAN_CONN_TIMEOUT_SECONDS, WAN_INTERFACE_TIMEOUT_SECNODS, true, postData);
         }
 
         public string GetDataFromPhone(AirDevice dev, string strUrl, int inLanTimeOut, int inWanTimeOut)
         {
-           // Returns null for any LAN or WAN timeout, including zero.
-           return null;
+            return GetDataFromPhone(dev, strUrl, inLanTimeOut, inWanTimeOut, true);
         }
 
         public String GetDataFromPhone(AirDevice dev, String strUrl, int inLanTimeOut, int inWanTimeOut, Boolean blnCanRetry)
         {
-           // Returns null for every timeout and retry choice.
-           return null;
+            return GetDataFromPhone(dev, strUrl, inLanTimeOut, inWanTimeOut, blnCanRetry, null);
         }
 
+        // strUrl is the path and query of the request on the phone; postData, when given, is posted
+        // as a form. A LAN device is asked at its address, any other at its data address with its
+        // id (di). A timeout of 0 or less takes 10 s (LAN) or 30 s (WAN). A failed request is tried
+        // once more (blnCanRetry), then after relinking the device (blnCanRelink). Null when the
+        // phone did not answer.
         public string GetDataFromPhone(AirDevice dev, string strUrl, int inLanTimeOut, int inWanTimeOut, bool blnCanRetry, NameValueCollection postData, bool blnCanRelink=true)
         {
-           // Returns null for every combination of arguments, and blnCanRelink defaults to true
-           // when omitted.
-           return null;
+            if (dev == null || string.IsNullOrEmpty(strUrl))
+                return null;
+            string strResult = null;
+            for (int i = 0; i < (blnCanRetry ? 2 : 1) && strResult == null; i++)
+            {
+                if (dev.DeviceStatus == AirDeviceStatus.LAN || (dev.DeviceStatus != AirDeviceStatus.WAN && !string.IsNullOrEmpty(dev.IPForLan)))
+                    strResult = GetDataFromLANPhone(dev, strUrl, inLanTimeOut, postData);
+                else
+                    strResult = RequestPhone("http://" + GetDataAddressOf(dev) + strUrl + (strUrl.Contains("?") ? "&" : "?") + "di=" + Uri.EscapeDataString(dev.DeviceID ?? string.Empty),
+                        inWanTimeOut > 0 ? inWanTimeOut : 30, postData);
+            }
+            if (strResult == null && blnCanRelink && LinkDeviceEx(dev, AirLinkDeviceType.InterfaceRetry))
+                return GetDataFromPhone(dev, strUrl, inLanTimeOut, inWanTimeOut, false, postData, false);
+            return strResult;
         }
 
         public string GetDataFromLANPhone(AirDevice dev, string strUrl, int inLanTimeOut, NameValueCollection postData)
         {
-            // Returns null for any device, url, timeout and post data.
-            return null;
+            if (dev == null || string.IsNullOrEmpty(dev.IPForLan) || string.IsNullOrEmpty(strUrl))
+                return null;
+            return RequestPhone("http://" + dev.IPForLan + ":" + (dev.Port > 0 ? dev.Port.ToString() : AirDeviceHelper.BB_LAN_PORT) + strUrl, inLanTimeOut > 0 ? inLanTimeOut : 10, postData);
         }
 
         
@@ -608,14 +736,26 @@ namespace quameVik.Android
         #region Image
         public Image GetImageFromPhone(AirDevice dev, string strUrl)
         {
-            // Returns null, so callers must not draw or dispose the image without a null check.
-            return null;
+            return GetImageFromPhone(dev, strUrl, LAN_CONN_TIMEOUT_SECONDS, WAN_INTERFACE_TIMEOUT_SECNODS);
         }
 
+        // The image at strUrl on the phone (LAN address, else the data address); null when it
+        // did not answer or the bytes are no image.
         public Image GetImageFromPhone(AirDevice dev, string strUrl, int inLanTimeOut, int inWanTimeOut)
         {
-            // Returns null for any timeout values.
-            return null;
+            if (dev == null || string.IsNullOrEmpty(strUrl))
+                return null;
+            byte[] data = dev.DeviceStatus != AirDeviceStatus.WAN && !string.IsNullOrEmpty(dev.IPForLan)
+                ? RequestPhoneBytes("http://" + dev.IPForLan + ":" + (dev.Port > 0 ? dev.Port.ToString() : AirDeviceHelper.BB_LAN_PORT) + strUrl, inLanTimeOut > 0 ? inLanTimeOut : 10, null)
+                : RequestPhoneBytes("http://" + GetDataAddressOf(dev) + strUrl + (strUrl.Contains("?") ? "&" : "?") + "di=" + Uri.EscapeDataString(dev.DeviceID ?? string.Empty), inWanTimeOut > 0 ? inWanTimeOut : 30, null);
+            try
+            {
+                return data == null ? null : Image.FromStream(new MemoryStream(data));
+            }
+            catch (ArgumentException)
+            {
+                return null;
+            }
         }
 
         private void GetDeviceIconForThreadPool(object obj)
@@ -633,15 +773,39 @@ namespace quameVik.Android
             return true;
         }
 
+        private readonly Dictionary<string, EventHandler<WebSocket4Net.DataReceivedEventArgs>> mDataHandlers = new Dictionary<string, EventHandler<WebSocket4Net.DataReceivedEventArgs>>();
+
+        // Opens the device's WebSocket (the OpenWebsocket request, over the LAN or the relay) and
+        // hands what the phone sends on it to Recv; true once it is open, within the connect timeout.
         public bool LinkDataService(AirDevice dev)
         {
-            // Reports true for any device, including null.
+            if (dev == null)
+                return false;
+            AirDeviceWebSocket wsket = AirDeviceWebSocket.GetAirDeviceWebSocket(dev);
+            lock (mDataHandlers)
+            {
+                if (!mDataHandlers.ContainsKey(dev.DeviceID))
+                {
+                    mDataHandlers[dev.DeviceID] = (s, e) => Recv(dev, System.Text.Encoding.UTF8.GetString(e.Data));
+                    wsket.websocket_DataReceived += mDataHandlers[dev.DeviceID];
+                }
+            }
+            if (!wsket.WebSocketIsOpen())
+                AirDeviceWebSocket.OpenWebSocket(dev, dev.DeviceStatus == AirDeviceStatus.LAN);
+            DateTime until = DateTime.Now.AddSeconds(LAN_CONN_TIMEOUT_SECONDS > 0 ? LAN_CONN_TIMEOUT_SECONDS : 10);
+            while (!wsket.WebSocketIsOpen() && DateTime.Now < until)
+                System.Threading.Thread.Sleep(100);
+            if (!wsket.WebSocketIsOpen())
+                return false;
+            SendHello(dev);
             return true;
         }
 
+        // Closes the WebSocket of the device this socket was made for.
         public void CloseDataService()
         {
-            
+            if (mCurrentDevice != null)
+                AirDeviceWebSocket.GetAirDeviceWebSocket(mCurrentDevice).CloseWebSocket(false);
         }
 
         private void OnWebSocketOpened(object obj, EventArgs e)
