@@ -113,7 +113,24 @@ Public Class AirDeviceControl
     Public Sub HideTitle()
     End Sub
 
-    Public Property ShowNearby As Boolean = True
+    Private mShowNearby As Boolean = True
+
+    ''' <summary>
+    ''' Whether the control has its nearby part; setting it True builds the part and starts discovery.
+    ''' </summary>
+    Public Property ShowNearby As Boolean
+        Get
+            Return mShowNearby
+        End Get
+        Set(value As Boolean)
+            mShowNearby = value
+            If value Then InitNearbyDevices()
+            If lvwNearby IsNot Nothing Then
+                lvwNearby.Visible = value
+                ucNearby.Visible = value
+            End If
+        End Set
+    End Property
 
     ''' <summary>
     ''' A call with one Boolean after the three list flags binds here and sets blnIsAirMirror. Only
@@ -264,14 +281,45 @@ Public Class AirDeviceControl
     End Function
 
     Private Sub NearbyDevicesReflash(sender As Object, args As EventArgs)
-
-
+        RefreshNearbyDevices()
     End Sub
+
+    ' The nearby part: the computers found, and under them the search line with its rescan link.
+    Private lvwNearby As BrightIdeasSoftware.ObjectListView
+    Private ucNearby As ucNearbyBottom
+    Private frmNearbyList As frmNearbyDeviceListview
+    Private frmNearbyHome As frmNearbyTransferListHome
 
     Private Sub InitNearbyDevices()
+        If currentNearbyDevices IsNot Nothing Then Return
+        currentNearbyDevices = NearbyHelper.Nearby
+        AddHandler currentNearbyDevices.OnNearbyDevicesChanged, AddressOf AirNearbyDevices_OnNearbyDevicesChanged
+        AddHandler currentNearbyDevices.OnNearbyDevicesCleared, AddressOf AirNearbyDevices_OnNearbyDevicesCleared
+        AddHandler currentNearbyDevices.OnNearbyDevicesRefreshed, AddressOf AirNearbyDevices_OnNearbyDevicesRefreshed
+        AddHandler currentNearbyDevices.OnNearbyDevicesError, AddressOf AirNearbyDevices_OnNearbyDevicesError
+
+        lvwNearby = New BrightIdeasSoftware.ObjectListView() With {.Dock = DockStyle.Bottom, .Height = 96, .View = View.Details,
+            .FullRowSelect = True, .MultiSelect = False, .HeaderStyle = ColumnHeaderStyle.None, .BorderStyle = BorderStyle.None}
+        lvwNearby.Columns.Add(New BrightIdeasSoftware.OLVColumn() With {.AspectName = "Name", .FillsFreeSpace = True})
+        AddHandler lvwNearby.DoubleClick, Sub() If lvwNearby.SelectedIndices.Count > 0 Then SelectNearbyDevice(lvwNearby.SelectedIndices(0))
+        ucNearby = New ucNearbyBottom() With {.Dock = DockStyle.Bottom}
+        AddHandler ucNearby.OnClickSearching, AddressOf NearbyDevicesReflash
+        Me.Controls.Add(lvwNearby)
+        Me.Controls.Add(ucNearby)
+
+        ' Receives what the nearby computers send: its transfer list opens in the main window.
+        frmNearbyHome = New frmNearbyTransferListHome()
+
+        If Not NearbyHelper.HadPermission Then Return
+        UpdateNearbyView()
     End Sub
 
+    ''' <summary>
+    ''' Scans the network again; newcomers show as they answer.
+    ''' </summary>
     Private Sub RefreshNearbyDevices()
+        NearbyHelper.RescanNatGateway()
+        UpdateNearbyView()
     End Sub
 
     Private Sub BtnModelName_Clicked(sender As Object, args As EventArgs)
@@ -284,20 +332,43 @@ Public Class AirDeviceControl
     End Sub
 
     Private Sub AirNearbyDevices_OnNearbyDevicesChanged(sender As Object, e As AirNearbyDevicesChangedEventArgs)
-
+        UpdateNearbyView()
     End Sub
 
     Private Sub AirNearbyDevices_OnNearbyDevicesCleared(sender As Object, e As EventArgs)
-
+        UpdateNearbyView()
     End Sub
 
     Private Sub AirNearbyDevices_OnNearbyDevicesRefreshed(sender As Object, e As EventArgs)
+        UpdateNearbyView()
     End Sub
+
+    ''' <summary>
+    ''' Discovery can't use the network: the firewall notice shows under the nearby part.
+    ''' </summary>
     Private Sub AirNearbyDevices_OnNearbyDevicesError(sender As Object, e As AirNearbyDevicesErrorEventArgs)
-
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(Sub() AirNearbyDevices_OnNearbyDevicesError(sender, e)))
+            Return
+        End If
+        If ucNeighBerWindow_bottom Is Nothing OrElse ucNeighBerWindow_bottom.IsDisposed Then
+            ucNeighBerWindow_bottom = New frmNeighborInfo(NeighborInfoType.FailedToStartBonjour, False)
+        End If
+        ucNeighBerWindow_bottom.Show()
     End Sub
 
+    ''' <summary>
+    ''' Lists the computers discovery knows, keeping the selected one.
+    ''' </summary>
     Private Sub UpdateNearbyView()
+        If lvwNearby Is Nothing Then Return
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf UpdateNearbyView))
+            Return
+        End If
+        Dim devices = NearbyHelper.Devices
+        lvwNearby.SetObjects(devices)
+        lvwNearby.SelectedObject = devices.FirstOrDefault(Function(o) o.Selected)
     End Sub
 
     Public Sub SelectDevice(index As Integer)
@@ -309,7 +380,20 @@ Public Class AirDeviceControl
     Public Sub SelectDeviceInAirMirror(index As Integer)
     End Sub
 
+    ''' <summary>
+    ''' Selects the nearby computer at index and opens the nearby list on it, where files dropped
+    ''' on it are sent.
+    ''' </summary>
     Public Sub SelectNearbyDevice(index As Integer)
+        Dim devices = NearbyHelper.Devices
+        If index < 0 OrElse index >= devices.Count Then Return
+        For Each dev In devices
+            dev.Selected = dev Is devices(index)
+        Next
+        UpdateNearbyView()
+        If frmNearbyList Is Nothing OrElse frmNearbyList.IsDisposed Then frmNearbyList = New frmNearbyDeviceListview(Nothing)
+        frmNearbyList.Show()
+        frmNearbyList.BringToFront()
     End Sub
 
     Public Function GetSelectedDevice() As AirDevice

@@ -1,11 +1,10 @@
 ''' <summary>
-''' A computer running this program that AirNearbyDevices found on the local network.
+''' A computer running this program that AirNearbyDevices found on the local network: its
+''' DeviceID, Name, and the Address and Port it speaks from.
 ''' </summary>
 Public Class NearbyDevice
+    Inherits AirDevice
 
-    Public Property ID As String
-    Public Property Name As String
-    Public Property Address As String
     Public Property Selected As Boolean
     Public Property LastSeen As DateTime
 

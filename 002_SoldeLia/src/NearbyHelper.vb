@@ -10,8 +10,28 @@ Public NotInheritable Class NearbyHelper
     ''' </summary>
     Public Shared Event OnNearbyItemsAdded As EventHandler
 
+    ''' <summary>
+    ''' Raised when a file a nearby device offered has joined the transfer list's queue.
+    ''' </summary>
+    Public Shared Event OnNearbyFileAccepted As EventHandler(Of AirFileArgs)
+
     Shared Sub New()
         AddHandler mNearby.OnNearbyDevicesChanged, AddressOf OnChanged
+        AddHandler mNearby.OnNearbyFileOffered, AddressOf OnFileOffered
+    End Sub
+
+    ''' <summary>
+    ''' Accepts a file a nearby device offers: its download from the device joins the download
+    ''' queue (shown by the nearby transfer list) and is written to the receive folder.
+    ''' </summary>
+    Private Shared Sub OnFileOffered(sender As Object, e As AirFileArgs)
+        Dim info As New quameVik.CoreFoundation.MultiThreadDownloadItemInfo With {
+            .ItemID = e.ID, .FileGuid = e.Device.DeviceID, .ItemName = e.Name, .Url = e.CloudURL,
+            .DirectoryName = AirSetting.ReceiveFileFolder, .FileName = e.Name,
+            .ResourceSize = e.TotalSize, .Sender = e.Device.Name}
+        info.SelfDefineInfomation.EnumTaskSource = quameVik.CoreFoundation.TaskSource.AirDroid
+        quameVik.CoreFoundation.MultiThreadDownload.Instance().NewTask(info)
+        RaiseEvent OnNearbyFileAccepted(sender, e)
     End Sub
 
     Private Sub New()

@@ -640,14 +640,22 @@ Public Class frmDeviceListViewBase
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Protected Sub Panel_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
-
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Return
+        Dim strFiles() As String = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
+        ' The device under the drop, else the selected one.
+        Dim pnt As Point = lvwDev.PointToClient(New Point(e.X, e.Y))
+        Dim item As OLVListItem = lvwDev.GetItemAt(pnt.X, pnt.Y)
+        Dim dev As AirDevice = TryCast(If(item IsNot Nothing, item.RowObject, lvwDev.SelectedObject), AirDevice)
+        If dev Is Nothing OrElse strFiles Is Nothing OrElse strFiles.Length = 0 Then Return
+        SendFiles(dev, strFiles)
     End Sub
 
     Private Sub Item_DragDrop(sender As System.Object, e As System.Windows.Forms.DragEventArgs)
     End Sub
 
     Public Sub SendFiles(dev As AirDevice, strFiles() As String)
-
+        SelectedDevice = dev
+        StartThread(AddressOf SendFilesThread, New Object() {dev, strFiles})
     End Sub
 
     ''' <summary>
@@ -660,9 +668,17 @@ Public Class frmDeviceListViewBase
     End Sub
 
     Private Sub StartThread(threadStart As Threading.ParameterizedThreadStart, state As System.Object)
+        Dim thd As New Threading.Thread(threadStart) With {.IsBackground = True}
+        thd.Start(state)
     End Sub
 
+    ''' <summary>
+    ''' state: the device and the files. A nearby computer is offered the files.
+    ''' </summary>
     Private Sub SendFilesThread(state As System.Object)
+        Dim arr() As Object = CType(state, Object())
+        Dim nearby As NearbyDevice = TryCast(arr(0), NearbyDevice)
+        If nearby IsNot Nothing Then NearbyHelper.Nearby.SendFiles(nearby, CType(arr(1), String()))
     End Sub
 #End Region
 

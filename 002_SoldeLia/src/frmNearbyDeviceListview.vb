@@ -40,6 +40,7 @@ Public Class frmNearbyDeviceListview
 
         HadNearby = NearbyHelper.HadPermission
         AddHandler NearbyHelper.OnNearbyItemsAdded, AddressOf OnNearbyItemAdded
+        AddHandler lvwDev.DoubleClick, AddressOf picMessaging_Click
     End Sub
     Dim mblnStop As Boolean
     Dim mblnWarnedNearby As Boolean
@@ -160,8 +161,16 @@ Public Class frmNearbyDeviceListview
     Private Sub OnNearbyAdded()
         SubCalculateAlignManagerListviewHeight()
     End Sub
+    ''' <summary>
+    ''' Shows the computers already known and watches for the others.
+    ''' </summary>
     Private Sub tbrmNearbyDevicesListview_Pre_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
+        OnGotNearbyDevice(sender, e)
+        CheckLostConnection(AirConnectMode.Wifi, True, True)
+    End Sub
 
+    Private Sub mGuide_OnClickSearching(sender As Object, e As EventArgs) Handles mGuide.OnClickSearching
+        OnRefresh()
     End Sub
     Private Sub tbrmNearbyDevicesListview_Pre_ResizeEnd(sender As Object, e As EventArgs)
 
@@ -252,6 +261,13 @@ Public Class frmNearbyDeviceListview
         Dim arr = lvwDev.SelectedObjects
         If arr Is Nothing OrElse arr.Count = 0 Then Exit Sub
 
+        ' The files chosen go to each selected computer.
+        Using dlg As New OpenFileDialog With {.Multiselect = True}
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            For Each dev As AirDevice In arr
+                SendFiles(dev, dlg.FileNames)
+            Next
+        End Using
     End Sub
 
 

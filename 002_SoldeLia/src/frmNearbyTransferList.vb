@@ -96,6 +96,7 @@ Public Class frmNearbyTransferList
 
         Me.dgvItem.ContextMenuStrip = Me.menuDownload
 
+        Me.InitQueue()
     End Sub
 
     ''' <summary>
@@ -116,8 +117,27 @@ Public Class frmNearbyTransferList
 
     End Sub
 
+    ''' <summary>
+    ''' The columns: name, size, state.
+    ''' </summary>
     Private Sub InitOthers()
+        Me.dgvItem.ColumnHeadersVisible = False
+        Me.dgvItem.Columns.Add("colName", "")
+        Me.dgvItem.Columns.Add("colSize", "")
+        Me.dgvItem.Columns.Add("colState", "")
+        Me.dgvItem.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+    End Sub
 
+    ''' <summary>
+    ''' Follows the download queue (once InitControls has it), starting with the tasks already queued.
+    ''' </summary>
+    Private Sub InitQueue()
+        AddHandler Me.mDownloadManager.TaskAdd, Sub(info) Me.InUIThread(Sub() Me.OnDownloadEnqueue(Me, TryCast(info.InformationExtend, MultiThreadDownloadItem)))
+        AddHandler Me.mDownloadManager.TaskStart, Sub(info) Me.InUIThread(Sub() Me.OnDownloadStart(Me, TryCast(info.InformationExtend, MultiThreadDownloadItem)))
+        AddHandler Me.mDownloadManager.DownloadItemCallBack, Sub(info) Me.InUIThread(AddressOf Me.RefreshAllRows)
+        AddHandler Me.mDownloadManager.DownloadItemCompleted, Sub(sender, e) Me.InUIThread(AddressOf Me.RefreshAllRows)
+
+        Me.LoadDownloadData()
     End Sub
 
     ''' <summary>
@@ -473,7 +493,9 @@ Public Class frmNearbyTransferList
 #Region "下载任务操作"
 
     Private Sub RefreshAllRows()
-
+        For Each row As DataGridViewRow In Me.dgvItem.Rows
+            Me.UpdateRow(row)
+        Next
     End Sub
 
     Public Sub LoadDownloadData()
@@ -489,11 +511,26 @@ Public Class frmNearbyTransferList
     End Sub
 
     Public Sub AddDownloadTask(ByRef listTask As List(Of quameVik.CoreFoundation.MultiThreadDownloadItem), Optional ByVal blnInsertBegin As Boolean = False, Optional ByVal blnLoadFronDB As Boolean = False)
-
+        For Each item As quameVik.CoreFoundation.MultiThreadDownloadItem In listTask
+            Me.AddTaskRow(item, If(blnInsertBegin, 0, -1))
+        Next
     End Sub
 
+    ''' <summary>
+    ''' One row per task of a nearby computer (TaskSource.AirDroid); a task already listed is left.
+    ''' </summary>
     Private Sub AddTaskRow(ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem, Optional ByVal index As Integer = -1, Optional ByVal blnSelect As Boolean = False)
-
+        If item Is Nothing OrElse item.SelfDefineInfomation.EnumTaskSource <> TaskSource.AirDroid Then Return
+        For Each r As DataGridViewRow In Me.dgvItem.Rows
+            If r.Tag Is item Then Return
+        Next
+        Dim row As New DataGridViewRow()
+        row.CreateCells(Me.dgvItem)
+        row.Tag = item
+        Me.UpdateRow(row)
+        If index < 0 OrElse index > Me.dgvItem.Rows.Count Then index = Me.dgvItem.Rows.Count
+        Me.dgvItem.Rows.Insert(index, row)
+        row.Selected = blnSelect
     End Sub
 
     Private Sub OnDownloadBytes(ByVal sender As Object, ByVal e As quameVik.CoreFoundation.MultiThreadDownloadEventArgs)
@@ -501,7 +538,8 @@ Public Class frmNearbyTransferList
     End Sub
 
     Private Sub OnDownloadStart(ByVal sender As Object, ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem)
-
+        Me.AddTaskRow(item)
+        Me.RefreshAllRows()
     End Sub
 
     Private Sub OnDownloadBegin(ByVal sender As Object, ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem)
@@ -521,7 +559,7 @@ Public Class frmNearbyTransferList
     End Sub
 
     Private Sub OnDownloadEnqueue(ByVal sender As Object, ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem)
-
+        Me.AddTaskRow(item, 0, True)
     End Sub
 
     ''' <summary>
@@ -690,7 +728,7 @@ Public Class frmNearbyTransferList
     End Sub
 
     Private Function GetStatusText(ByVal value As Integer) As String
-        Return Nothing
+        Return CType(value, TaskState).ToString()
 
     End Function
 
@@ -773,8 +811,15 @@ Public Class frmNearbyTransferList
         Return True
     End Function
 
+    ''' <summary>
+    ''' Shows the row's task: its name, bytes received of its size, and its state.
+    ''' </summary>
     Private Sub UpdateRow(ByVal row As DataGridViewRow)
-
+        Dim item As quameVik.CoreFoundation.MultiThreadDownloadItem = TryCast(row.Tag, quameVik.CoreFoundation.MultiThreadDownloadItem)
+        If item Is Nothing Then Return
+        row.Cells(0).Value = item.ItemName
+        row.Cells(1).Value = String.Format("{0} / {1}", item.ReceiveSize, item.ResourceSize)
+        row.Cells(2).Value = Me.GetStatusText(CInt(item.State))
     End Sub
 
 

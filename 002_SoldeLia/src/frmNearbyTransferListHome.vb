@@ -12,6 +12,12 @@ Partial Public Class frmNearbyTransferListHome
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         Call Me.InitializeComponent()
 
+        ' The list docks into the main window's content panel.
+        Me.frmTransferList.TopLevel = False
+        Me.frmTransferList.FormBorderStyle = FormBorderStyle.None
+        Me.frmTransferList.Dock = DockStyle.Fill
+        ' A file a nearby computer sends shows in the list in the main window.
+        AddHandler NearbyHelper.OnNearbyFileAccepted, Sub(a, c) MainForm.Invoke(New MethodInvoker(Sub() If frmMain.NoPaddingDockContentsPanel IsNot Nothing Then ShowTransferList(a, c)))
     End Sub
 
     Private Sub lblGuide_LinkClicked(a As Object, c As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -27,6 +33,8 @@ Partial Public Class frmNearbyTransferListHome
         Call NearbyTransferManager.Instance.HideGuide()
         Call NearbyTransferManager.Instance.StartDiscovery()
         Call frmMain.NoPaddingDockContentsPanel.Controls.Add(Me.frmTransferList)
+        Call Me.frmTransferList.Show()
+        Call Me.frmTransferList.BringToFront()
         Call Me.frmTransferList.RefreshList()
         Return
     End Sub

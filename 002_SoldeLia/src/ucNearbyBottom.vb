@@ -37,10 +37,11 @@ Public Class ucNearbyBottom
 
     End Sub
 
+    ''' <summary>
+    ''' A double click on the scan picture searches again, as the link does.
+    ''' </summary>
     Private Sub picScan_DoubleClick(sender As Object, e As EventArgs)
-
-
-
+        RaiseEvent OnClickSearching(Me, e)
     End Sub
 
 End Class

@@ -1,44 +1,95 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports quameVik.Android
+
 ''' <summary>
-''' Job 6, nearby devices: the nearby list (discovery on 127.0.0.1, the default nearby address) shows
-''' a computer that says HELLO, and discovery forgets it when it says BYE. The other computer is
-''' the test's own socket on 127.0.0.1: a second copy bound to the same port on this machine gets
-''' none of the first one's datagrams (unicast reaches one socket of a port).
+''' Job 6, nearby devices. The program's discovery (NearbyHelper.Nearby) meets a second copy of
+''' AirNearbyDevices started in the test, as a second copy of the program on this machine would.
 ''' </summary>
 <TestFixture>
 Public Class NearbyTests
 
+    ''' <summary>
+    ''' The nearby part of the device panel lists a copy that starts after it, and a computer that
+    ''' only answers (it says no HELLO of its own) once the rescan link is clicked.
+    ''' </summary>
     <Test>
-    Public Sub AComputerThatSaysHelloIsListedAndByeRemovesIt()
-        Dim form As New SoldeLia.frmNearbyDeviceListview(New AirUser())
-        Dim peer As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, 0))
+    Public Sub TheDevicePanelListsANewcomerAndARescanFindsAQuietComputer()
+        Dim panel As New SoldeLia.AirDeviceControl()
+        Dim other As New SoldeLia.AirNearbyDevices() With {.LocalName = "Other copy"}
+        Dim quiet As New UdpClient()
         Try
-            form.Show()
-            Application.DoEvents()
-            Assert.IsTrue(SoldeLia.NearbyHelper.Nearby.IsRunning, "the nearby list starts no discovery")
-            Say(peer, "HELLO")
-            Dim list As ListView = All(form).OfType(Of ListView)().First()
-            Assert.IsTrue(WaitFor(Function() list.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = "Other PC")),
-                          "the computer that said HELLO is not listed")
-            Assert.AreEqual("127.0.0.1", SoldeLia.NearbyHelper.Devices.Single(Function(d) d.ID = "peer-1").Address)
+            panel.ShowNearby = True
+            panel.CreateControl()
+            Dim list As ListView = All(panel).OfType(Of ListView)().First()
+            Assert.IsTrue(other.Start())
+            Assert.IsTrue(WaitFor(Function() Names(list).Contains("Other copy")), "a copy that starts later is not listed")
+            Assert.IsTrue(WaitFor(Function() other.Devices.Any(Function(d) d.DeviceID = SoldeLia.NearbyHelper.Nearby.LocalID)),
+                          "the answer does not reach the copy that asked")
 
-            Say(peer, "BYE")
-            Assert.IsTrue(WaitFor(Function() Not SoldeLia.NearbyHelper.Devices.Any(Function(d) d.ID = "peer-1")),
-                          "a computer that said BYE is still known")
+            quiet.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+            quiet.Client.Bind(New IPEndPoint(IPAddress.Any, SoldeLia.NearbyHelper.Nearby.Port))
+            Dim answered = Threading.Tasks.Task.Run(Sub()
+                                                         Dim from As New IPEndPoint(IPAddress.Any, 0)
+                                                         Do
+                                                             Dim parts = Text.Encoding.UTF8.GetString(quiet.Receive(from)).Split(CChar(vbTab))
+                                                             If parts(1) = "HELLO" AndAlso parts(2) = SoldeLia.NearbyHelper.Nearby.LocalID Then Exit Do
+                                                         Loop
+                                                         Dim data = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, "NEARBY1", "HERE", "quiet-1", "Quiet PC"))
+                                                         quiet.Send(data, data.Length, from)
+                                                     End Sub)
+            Dim link As LinkLabel = All(panel).OfType(Of LinkLabel)().First()
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+            Assert.IsTrue(WaitFor(Function() Names(list).Contains("Quiet PC")), "the rescan does not find the computer")
         Finally
-            peer.Close()
-            form.Close()
+            quiet.Close()
+            other.Stop()
             SoldeLia.NearbyHelper.Nearby.Stop()
+            panel.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A file another copy sends to this one is accepted in the nearby transfer list and written to
+    ''' the receive folder byte for byte.
+    ''' </summary>
+    <Test>
+    Public Sub AFileSentByANearbyCopyArrivesInTheTransferList()
+        Dim other As New SoldeLia.AirNearbyDevices()
+        Dim transfers As New SoldeLia.frmNearbyTransferList()
+        Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "nearby-" & Guid.NewGuid().ToString("N") & ".bin")
+        Dim bytes(300000) As Byte
+        Call New Random(17).NextBytes(bytes)
+        IO.File.WriteAllBytes(source, bytes)
+        Try
+            transfers.Show()
+            Assert.IsTrue(SoldeLia.NearbyHelper.HadPermission)
+            Assert.IsTrue(other.Start())
+            Assert.IsTrue(WaitFor(Function() other.Devices.Any(Function(d) d.DeviceID = SoldeLia.NearbyHelper.Nearby.LocalID)))
+            Assert.IsTrue(other.SendFiles(other.Devices.First(Function(d) d.DeviceID = SoldeLia.NearbyHelper.Nearby.LocalID), {source}))
+
+            Dim target As String = IO.Path.Combine(AirSetting.ReceiveFileFolder, IO.Path.GetFileName(source))
+            Assert.IsTrue(WaitFor(Function() IO.File.Exists(target)), "the file is not written on the receiving side")
+            CollectionAssert.AreEqual(bytes, IO.File.ReadAllBytes(target))
+            Dim grid As DataGridView = All(transfers).OfType(Of DataGridView)().First()
+            Assert.IsTrue(WaitFor(Function() grid.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = IO.Path.GetFileName(source) AndAlso CStr(r.Cells(2).Value) = "DownloadSucceed")),
+                          "the transfer list does not show the file received")
+        Finally
+            other.Stop()
+            SoldeLia.NearbyHelper.Nearby.Stop()
+            transfers.Close()
+            IO.File.Delete(source)
+        End Try
+    End Sub
+
+    Private Shared Function Names(list As ListView) As List(Of String)
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+    End Function
 
     Private Shared Function All(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(All(c)))
     End Function
-
-    Private Shared Sub Say(peer As Net.Sockets.UdpClient, kind As String)
-        Dim data As Byte() = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, "NEARBY1", kind, "peer-1", "Other PC"))
-        peer.Send(data, data.Length, New Net.IPEndPoint(Net.IPAddress.Loopback, SoldeLia.NearbyHelper.Nearby.Port))
-    End Sub
 
     Friend Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10) As Boolean
         Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
