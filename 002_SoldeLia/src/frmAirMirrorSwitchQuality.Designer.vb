@@ -260,13 +260,13 @@ Partial Class frmAirMirrorSwitchQuality
         Me.ResumeLayout(False)
 
     End Sub
-    Friend btnclose As quameVik.Components.tbButton
+    Friend WithEvents btnclose As quameVik.Components.tbButton
     Friend lblTitle As System.Windows.Forms.LinkLabel
-    Friend rdoLD As quameVik.Components.tbRadioButton
-    Friend rdoSD As quameVik.Components.tbRadioButton
-    Friend rdoHD As quameVik.Components.tbRadioButton
-    Friend btnOK As quameVik.Components.tbButton
-    Friend btnCancel As quameVik.Components.tbButton
+    Friend WithEvents rdoLD As quameVik.Components.tbRadioButton
+    Friend WithEvents rdoSD As quameVik.Components.tbRadioButton
+    Friend WithEvents rdoHD As quameVik.Components.tbRadioButton
+    Friend WithEvents btnOK As quameVik.Components.tbButton
+    Friend WithEvents btnCancel As quameVik.Components.tbButton
     Friend tbLabel1 As quameVik.Components.tbLabel
     Friend tbLabel2 As quameVik.Components.tbLabel
     Friend tbLabel3 As quameVik.Components.tbLabel

@@ -80,27 +80,37 @@ Public Class frmAirMirrorSwitchQuality
 
 
 
-    Private Sub rdo_Click(sender As Object, e As EventArgs)
-
+    Private Sub rdo_Click(sender As Object, e As EventArgs) Handles rdoLD.Click, rdoSD.Click, rdoHD.Click
+        CType(sender, RadioButton).Checked = True
     End Sub
 
-    Private Sub btnclose_Click(sender As Object, e As EventArgs)
+    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
+        ApplyQuality()
+    End Sub
+
+    Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
         btnCancel_Click(sender, e)
     End Sub
 
     ''' <summary>
-    ''' Returns to the management form only for a main-line form. SwitchManage and Close always run.
+    ''' Returns to the management form only for a main-line form. SwitchManage runs whenever the main window is open; Close always runs.
     ''' </summary>
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         If Me.IsMainLineForm Then
             MainForm.Instance.ShowForm(GetType(frmManagement))
         End If
-        MainForm.Instance.SwitchManage()
+        MainForm.Instance?.SwitchManage()
+        Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
 
 
-    Private Sub frm_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            ApplyQuality()
+        ElseIf e.KeyCode = Keys.Escape Then
+            btnCancel_Click(sender, e)
+        End If
     End Sub
 
     ''' <summary>
@@ -112,7 +122,13 @@ Public Class frmAirMirrorSwitchQuality
         End Get
     End Property
 
+    ''' <summary>
+    ''' Closes with OK; the caller reads Quality and applies it to the mirror.
+    ''' </summary>
     Private Sub ApplyQuality()
+        _type = Me.Quality
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
     End Sub
 
     Public ReadOnly Property Quality As ScreenshotDefinition

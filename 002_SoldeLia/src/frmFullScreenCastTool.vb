@@ -98,18 +98,21 @@ Public Class frmFullScreenCastTool
     End Sub
 
     Private Sub OnRotationClick(ByVal a As Object, ByVal c As EventArgs) Handles btnRotation.Click
+        RaiseEvent RotateClick(Me, c)
     End Sub
 
 
     Private Sub OnFitClick(ByVal a As Object, ByVal c As EventArgs) Handles btnFit.Click
-
+        RaiseEvent FitClick(Me, c)
     End Sub
 
     Private Sub OnCloseScreenClick(ByVal a As Object, ByVal c As EventArgs) Handles btnCloseScreen.Click
+        RaiseEvent CloseScreenClick(Me, c)
     End Sub
 
 
     Private Sub OnExitClick(ByVal a As Object, ByVal c As EventArgs) Handles btnExit.Click
+        RaiseEvent CloseClick(Me, c)
     End Sub
 
 
@@ -142,14 +145,15 @@ Public Class frmFullScreenCastTool
     End Sub
 
     Private Sub OnHomeClick(ByVal a As Object, ByVal c As EventArgs) Handles btnHome.Click
-
+        RaiseEvent HomeClick(Me, c)
     End Sub
 
     Private Sub OnTaskClick(ByVal a As Object, ByVal c As EventArgs) Handles btnTask.Click
-
+        RaiseEvent TaskListClick(Me, c)
     End Sub
 
     Private Sub OnControlCenterClick(ByVal a As Object, ByVal c As EventArgs) Handles btnControlCenter.Click
+        RaiseEvent ControlCenterClick(Me, c)
     End Sub
 
 
@@ -163,14 +167,17 @@ Public Class frmFullScreenCastTool
     End Sub
 
     Private Sub OnBackClick(ByVal a As Object, ByVal c As EventArgs) Handles btnBack.Click
+        RaiseEvent BackClick(Me, c)
     End Sub
 
     Public Sub ShowTool()
-
+        blnToolShown = True
+        Me.Show()
     End Sub
 
     Public Sub HideTool()
-
+        blnToolShown = False
+        Me.Hide()
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean

@@ -18,7 +18,7 @@ Partial Public Class frmVNC
 
     Shared ReadOnly Property ConnectedCount As Integer
         Get
-            Return 0
+            Return DictPlayingVNC.Values.Where(Function(vnc) vnc.ConnectSucced).Count()
         End Get
     End Property
 
@@ -49,7 +49,7 @@ Partial Public Class frmVNC
         ' The window is owned by the host's parent form, so it stays in front of it and is
         ' minimized and closed with it. sosParent must not be Nothing; if it has no parent form,
         ' the window has no owner.
-        Me.Owner = sosParent.ParentForm
+        If sosParent IsNot Nothing Then Me.Owner = sosParent.ParentForm
         m_Socket = sck
 
 
@@ -181,7 +181,7 @@ Partial Public Class frmVNC
         End Get
         Set(value As AirDevice)
             ' mDevice is stored before the checks below, so they read the new device; a Nothing
-            ' value throws on the next line.
+            ' value throws on the next line. A device without a product name has no cached apps.
             mDevice = value
 
             ' CloseParent is only ever set to True here and never cleared, so assigning a device
@@ -200,7 +200,7 @@ Partial Public Class frmVNC
                 Dim dictInstalledApps = parser.LoadFromString(objInstalledApps)
                 ' A device whose product name has no cached entry keeps its current InstalledApps
                 ' unchanged.
-                If dictInstalledApps.ContainsKey(Me.Device.ProductName) Then
+                If Me.Device.ProductName IsNot Nothing AndAlso dictInstalledApps.ContainsKey(Me.Device.ProductName) Then
 
                     Dim lst = dictInstalledApps(Me.Device.ProductName)
                     ' Each assignment of Device subscribes again in whichever branch runs, so
@@ -229,7 +229,8 @@ Partial Public Class frmVNC
     End Sub
 
     Private Sub frmVNC_Load(sender As Object, e As EventArgs) Handles Me.Load
-
+        InitPhoneView()
+        StartMirror()
     End Sub
 
     Private Sub frmVNC_Paint(sender As Object, e As PaintEventArgs)
@@ -238,6 +239,7 @@ Partial Public Class frmVNC
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         MyBase.OnFormClosing(e)
+        If Not e.Cancel Then ReleaseResources()
     End Sub
 
     Private Sub frmVNC_FormClosing(sender As Object, e As FormClosingEventArgs)
@@ -245,7 +247,10 @@ Partial Public Class frmVNC
     End Sub
 
     Private Sub frmVNC_KeyDown(sender As Object, e As KeyEventArgs)
-
+        ' Every key goes to the phone as its key code; the phone types the character it stands for.
+        Dim args As New scEventKeyArgs(e)
+        SendInput(Sub() mDevice.MobileData.SendKeyboard(EventKeyboard.KeyDownAndUp, args))
+        e.SuppressKeyPress = True
     End Sub
 
     Protected Overrides Sub InitControls()
@@ -265,15 +270,24 @@ Partial Public Class frmVNC
     End Sub
 
     Public Shared Function IsContains(dev As AirDevice) As Boolean
-
-        Return True
-
+        Return dev IsNot Nothing AndAlso DictPlayingVNC.ContainsKey(dev.ID)
     End Function
 
+    ''' <summary>
+    ''' Opens the mirror of dev, or brings its open mirror to the front.
+    ''' </summary>
     Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice, blnIsInline As Boolean, app As quameVik.Components.IApplication, sosParent As Form) As frmVNC
-
-        Return Nothing
-
+        If dev Is Nothing Then Return Nothing
+        If IsContains(dev) AndAlso Not DictPlayingVNC(dev.ID).IsDisposed Then
+            BringVNCToFront(dev)
+            Return DictPlayingVNC(dev.ID)
+        End If
+        Dim vnc As New frmVNC(app, If(sck, AirSocket.Instance), sosParent)
+        vnc.IsInline = blnIsInline
+        vnc.Device = dev
+        AddPlayingVNC(vnc)
+        vnc.Show()
+        Return vnc
     End Function
 
     Public Shared Sub ResizeVNC(dev As AirDevice, sizeNew As Size, Optional bIsDpiRotate As Boolean = False)
@@ -281,13 +295,15 @@ Partial Public Class frmVNC
     End Sub
 
     Public Shared Function ShowVNC(sck As AirSocket, dev As AirDevice) As Boolean
-
-        Return True
+        Return ShowVNC(sck, dev, False, Nothing, Nothing) IsNot Nothing
     End Function
 
     Public Shared Sub BringVNCToFront(dev As AirDevice)
-
-
+        If Not IsContains(dev) Then Return
+        Dim vnc As frmVNC = DictPlayingVNC(dev.ID)
+        If vnc.WindowState = FormWindowState.Minimized Then vnc.WindowState = FormWindowState.Normal
+        vnc.BringToFront()
+        vnc.Activate()
     End Sub
 
     Public Sub ShowInitPhone()
@@ -300,7 +316,26 @@ Partial Public Class frmVNC
     End Sub
 
     Private Sub InitPhoneView()
-
+        _AirMirrorControl = New ucAirMirrorControl() With {.Dock = DockStyle.Fill}
+        Me.Controls.Add(_AirMirrorControl)
+        Me.FormBorderStyle = FormBorderStyle.Sizable
+        Me.ClientSize = New Size(380, 720)
+        SetTitle(mDevice.DeviceName)
+        AddHandler _AirMirrorControl.ScreenImageMouseDown, Sub(s, e) SendMouse(e, MouseEventType.Press)
+        AddHandler _AirMirrorControl.ScreenImageMouseMove, Sub(s, e) SendMouse(e, MouseEventType.Update)
+        AddHandler _AirMirrorControl.ScreenImageMouseUp, Sub(s, e) SendMouse(e, MouseEventType.Release)
+        AddHandler _AirMirrorControl.FormKeyDown, AddressOf frmVNC_KeyDown
+        AddHandler _AirMirrorControl.BackClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Esc)
+        AddHandler _AirMirrorControl.HomeClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Homepage)
+        AddHandler _AirMirrorControl.TaskListClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.TaskList)
+        AddHandler _AirMirrorControl.InputClick, Sub() frmKeyboardInput.ShowKeyboardInput(New AirSocket(mDevice), mDevice)
+        AddHandler _AirMirrorControl.ShowQuality, AddressOf ShowQuality
+        AddHandler _AirMirrorControl.FullClick, AddressOf fullScreenVNCForm_FullClick
+        AddHandler _AirMirrorControl.ScreenshotClick, Sub() _AirMirrorControl.BeginAnnotation()
+        AddHandler _AirMirrorControl.StartAnnotation, Sub() RaiseEvent OnStartAnnotation(Me, EventArgs.Empty)
+        AddHandler _AirMirrorControl.AnnotationFinished, AddressOf OnAnnotationFinished
+        AddHandler _AirMirrorControl.TranscribeClick, AddressOf OnTranscribeClick
+        AddHandler Me.Resize, AddressOf OnFormResize
     End Sub
 
     Private Sub ReleasePhoneView()
@@ -323,14 +358,17 @@ Partial Public Class frmVNC
 
     Private Sub ReleaseResources()
         Try
-
+            StopRecording()
+            StopMirror()
+            If mFullForm IsNot Nothing Then SwitchoverFullNormal(False)
+            RemovePlayingVNC(Me)
         Catch ex As Exception
-
+            AirLog.Log(AirModelKey.Android, AirLogLevel.Error, ex.ToString())
         End Try
     End Sub
 
     Public Sub CloseVNC(type As CloseVNCType)
-
+        Me.Close()
     End Sub
 
 
@@ -384,7 +422,7 @@ Partial Public Class frmVNC
     Private Sub SetTitle(strTitle As String)
         Select Case True
             Case Not Device.IsIOS
-
+                Me.Text = strTitle
         End Select
     End Sub
 
@@ -462,7 +500,8 @@ Partial Public Class frmVNC
 
     End Sub
     Private Sub ShowConnected()
-
+        ConnectSucced = True
+        RaiseEvent OnDeviceConnected(Me, EventArgs.Empty)
     End Sub
 
     Private Sub ShowDisconnected()
@@ -470,6 +509,8 @@ Partial Public Class frmVNC
     End Sub
 
     Private Sub ShowConnectFailed()
+        ConnectSucced = False
+        SetTitle(mDevice.DeviceName & " - " & LanguageManager.Instance.Remote_AirMirror_Tips)
     End Sub
 
     Private Sub ShowWaiting()
@@ -675,7 +716,30 @@ Partial Public Class frmVNC
 
     End Sub
     Private Sub OnScreenshotReceived(sender As Object, e As AirScreenshotArgs)
-
+        ' Each region is drawn into the screen at its place; a region at the origin with another
+        ' size starts a new screen (first frame, rotation, quality).
+        Dim frame As Bitmap
+        SyncLock mFrameLock
+            For Each shot In e.Screenshots
+                If mScreenImage Is Nothing OrElse (shot.Rectangle.Location = Point.Empty AndAlso shot.Rectangle.Size <> mScreenImage.Size) Then
+                    mScreenImage?.Dispose()
+                    mScreenImage = New Bitmap(shot.Rectangle.Width, shot.Rectangle.Height)
+                End If
+                Using g As Graphics = Graphics.FromImage(mScreenImage)
+                    g.DrawImage(shot.Image, shot.Rectangle)
+                End Using
+                mPhoneRotation = shot.RotateAngle
+                shot.Dispose()
+            Next
+            If mScreenImage Is Nothing Then Return
+            frame = New Bitmap(mScreenImage)
+            If mRecordStream IsNot Nothing Then frame.Save(mRecordStream, Imaging.ImageFormat.Jpeg)
+        End SyncLock
+        Me.BeginInvoke(New Action(Sub()
+                                      If Not ConnectSucced Then ShowConnected()
+                                      mRecordTip?.SetText((DateTime.Now - mRecordStart).ToString("mm\:ss"))
+                                      _AirMirrorControl.RefreshImage(frame)
+                                  End Sub))
     End Sub
 
     Private Sub OnConnectError(code As AirErrorCode)
@@ -748,10 +812,23 @@ Partial Public Class frmVNC
 
     End Sub
     Private Sub StartMirror()
-
+        If mMirrorThread IsNot Nothing Then Return
+        mIsMirrorStopped = False
+        mMirrorThread = New Thread(AddressOf MirrorThread) With {.IsBackground = True}
+        mMirrorThread.Start()
+        Dim threadInput As New Thread(Sub()
+                                          For Each act In mInputQueue.GetConsumingEnumerable()
+                                              act()
+                                          Next
+                                      End Sub) With {.IsBackground = True}
+        threadInput.Start()
     End Sub
     Private Sub StopMirror()
-
+        If mMirrorThread Is Nothing Then Return
+        mIsMirrorStopped = True
+        mMirrorThread = Nothing
+        SendInput(Sub() m_Socket.GetDataFromPhone(mDevice, AirSocket.URL_STOP_WEB_AIRMIRROR))
+        mInputQueue.CompleteAdding()
     End Sub
     Private Sub RestartMirror()
 
@@ -980,7 +1057,7 @@ Partial Public Class frmVNC
 #End Region
     Public ReadOnly Property IsFullScreen As Boolean
         Get
-            Return True
+            Return mFullForm IsNot Nothing
         End Get
     End Property
 
@@ -1025,16 +1102,45 @@ Partial Public Class frmVNC
     End Sub
 
     Public Sub SwitchoverFullNormal(blnFull As Boolean, Optional isSwitchDevicesInFullScreen As Boolean = False)
-
+        If blnFull Then
+            SwitchToFull()
+        Else
+            SwitchToNormal()
+        End If
+        RaiseEvent OnFullScreen(Me, EventArgs.Empty)
     End Sub
 
     Private Sub SwitchToFull()
-
+        If mFullForm IsNot Nothing Then Return
+        mFullForm = New frmFullScreenAirMirrorControl() With {.Text = Me.Text, .KeyPreview = True}
+        mFullForm.Controls.Add(_AirMirrorControl)
+        AddHandler mFullForm.KeyDown, Sub(s, e)
+                                          If e.KeyCode = Keys.Escape Then SwitchoverFullNormal(False)
+                                      End Sub
+        AddHandler mFullForm.FormClosed, AddressOf OnFullFormClosed
+        mFullTool = New frmFullScreenCastTool(mDevice)
+        AddHandler mFullTool.BackClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Esc)
+        AddHandler mFullTool.HomeClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Homepage)
+        AddHandler mFullTool.TaskListClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.TaskList)
+        AddHandler mFullTool.CloseScreenClick, AddressOf fullScreenVNCForm_NormalClick
+        AddHandler mFullTool.CloseClick, AddressOf fullScreenVNCForm_NormalClick
+        mFullForm.Show()
+        mFullTool.Location = New Point(mFullForm.Left + (mFullForm.Width - mFullTool.Width) \ 2, mFullForm.Top)
+        mFullTool.ShowTool()
+        mFullTool.Owner = mFullForm
+        Me.Hide()
     End Sub
 
 
     Private Sub SwitchToNormal()
-
+        If mFullForm Is Nothing Then Return
+        Dim frm As frmFullScreenAirMirrorControl = mFullForm
+        mFullForm = Nothing
+        Me.Controls.Add(_AirMirrorControl)
+        mFullTool.Close()
+        mFullTool = Nothing
+        frm.Close()
+        If Not Me.IsDisposed Then Me.Show()
     End Sub
 
     Private Sub OnMirrorSizeChanged(sender As Object, e As EventArgs)
@@ -1139,7 +1245,7 @@ Partial Public Class frmVNC
     End Sub
 
     Public Sub fullScreenVNCForm_NormalClick(sender As Object, e As EventArgs)
-
+        SwitchoverFullNormal(False)
     End Sub
 
     Private Sub ShowNormal()
@@ -1166,10 +1272,11 @@ Partial Public Class frmVNC
     End Sub
 
     Public Sub fullScreenVNCForm_FullClick(sender As Object, e As EventArgs)
+        SwitchoverFullNormal(mFullForm Is Nothing)
     End Sub
 
     Private Sub OnFullFormClosed(sender As Object, e As EventArgs)
-
+        If mFullForm IsNot Nothing Then SwitchoverFullNormal(False)
     End Sub
 
     Private Sub OnFullFormResize(sender As Object, e As EventArgs)
@@ -1321,7 +1428,8 @@ Partial Public Class frmVNC
     End Sub
 
     Private Sub ApplyQuality()
-
+        _AirMirrorControl.ChangeQuality(mDevice.AirMirror.Definition)
+        frmActionMenu.GetActionMenu(mDevice)?.Definition(mDevice.AirMirror.Definition)
     End Sub
 
 
@@ -1340,7 +1448,12 @@ Partial Public Class frmVNC
     End Sub
 
     Public Sub ShowQuality(sender As Object, e As EventArgs)
-
+        Using frm As New frmAirMirrorSwitchQuality(mDevice.AirMirror.Definition, ScreenshotDefinition.LD, ScreenshotDefinition.SD, ScreenshotDefinition.HD)
+            If frm.ShowDialog(Me) = DialogResult.OK Then
+                mDevice.AirMirror.Definition = frm.Quality
+                ApplyQuality()
+            End If
+        End Using
     End Sub
 
     Public Sub Rotate()
@@ -1368,5 +1481,134 @@ Partial Public Class frmVNC
     Public Sub OnDoDriverDownloadInstall(e As UsbDriverEventArgs)
     End Sub
 
+
+#Region "Mirror"
+    Private mMirrorThread As Thread
+    Private mIsMirrorStopped As Boolean
+    Private mIsPaused As Boolean
+    Private ReadOnly mFrameLock As New Object()
+    Private mScreenImage As Bitmap
+    Private mPhoneSize As Size
+    Private mPhoneRotation As RotateFlipType
+    Private ReadOnly mInputQueue As New System.Collections.Concurrent.BlockingCollection(Of Action)()
+    Private mFullForm As frmFullScreenAirMirrorControl
+    Private mFullTool As frmFullScreenCastTool
+    Private mRecordStream As IO.FileStream
+    Private mRecordFile As String
+    Private mRecordTip As frmScreenRecordingTime
+    Private mRecordStart As DateTime
+
+    ''' <summary>
+    ''' Starts the phone's screen stream, then asks for frames at the chosen quality until the
+    ''' mirror stops; none are asked for while it is paused.
+    ''' </summary>
+    Private Sub MirrorThread()
+        Dim strStart As String = m_Socket.GetDataFromPhone(mDevice, AirSocket.URL_START_WEB_AIRMIRROR & "?quality=" & CInt(mDevice.AirMirror.Definition))
+        If String.IsNullOrEmpty(strStart) Then
+            Me.BeginInvoke(New Action(AddressOf ShowConnectFailed))
+            Return
+        End If
+        Dim dictStart = New System.Web.Script.Serialization.JavaScriptSerializer().Deserialize(Of Dictionary(Of String, Object))(strStart)
+        mPhoneSize = New Size(CInt(dictStart("width")), CInt(dictStart("height")))
+        While Not mIsMirrorStopped
+            If Not mIsPaused Then
+                Dim strFrame As String = m_Socket.GetDataFromPhone(mDevice, "/sdctl/airmirror/screenshot/?quality=" & CInt(mDevice.AirMirror.Definition))
+                Dim args As New AirScreenshotArgs() With {.Device = mDevice, .Screenshots = New List(Of VncScreenshot)}
+                Dim lines() As String = If(strFrame, String.Empty).Split(ControlChars.Lf)
+                For i As Integer = 0 To lines.Length - 2 Step 2
+                    Dim shot As VncScreenshot = Nothing
+                    If VncScreenshot.Convert(mDevice, lines(i) & ControlChars.Lf & lines(i + 1), shot) Then args.Screenshots.Add(shot)
+                Next
+                If args.Screenshots.Count > 0 AndAlso Not mIsMirrorStopped Then OnScreenshotReceived(m_Socket, args)
+            End If
+            Thread.Sleep(200)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Input goes to the phone in order, on one thread, so the window never waits for the phone.
+    ''' </summary>
+    Private Sub SendInput(act As Action)
+        If Not mInputQueue.IsAddingCompleted Then mInputQueue.Add(act)
+    End Sub
+
+    Private Sub SendFunctionKey(key As WebRTCMouseFunctionKey)
+        SendInput(Sub() mDevice.MobileData.SendFunctionKey(mDevice, key))
+    End Sub
+
+    ''' <summary>
+    ''' A point of the frame as a point of the phone's screen (its size turns with the phone).
+    ''' </summary>
+    Private Sub SendMouse(e As MouseEventArgs, type As MouseEventType)
+        If mScreenImage Is Nothing OrElse mPhoneSize.IsEmpty Then Return
+        Dim blnTurned As Boolean = mPhoneRotation = RotateFlipType.Rotate90FlipNone OrElse mPhoneRotation = RotateFlipType.Rotate270FlipNone
+        Dim sizePhone As Size = If(blnTurned, New Size(mPhoneSize.Height, mPhoneSize.Width), mPhoneSize)
+        Dim args As New MouseEvent() With {.Button = e.Button, .Type = type,
+            .Location = New Point(e.X * sizePhone.Width \ mScreenImage.Width, e.Y * sizePhone.Height \ mScreenImage.Height)}
+        SendInput(Sub() mDevice.MobileData.SendMouse(args))
+    End Sub
+
+    ''' <summary>
+    ''' The mirror pauses while its window is minimized and resumes when it is shown again.
+    ''' </summary>
+    Private Sub OnFormResize(sender As Object, e As EventArgs)
+        Dim blnPause As Boolean = Me.WindowState = FormWindowState.Minimized
+        If blnPause = mIsPaused Then Return
+        mIsPaused = blnPause
+        SendInput(Sub()
+                      If blnPause Then mDevice.AirMirror.MirrorIntentPause() Else mDevice.AirMirror.MirrorIntentResume()
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the annotated screenshot as a PNG in the screenshot folder.
+    ''' </summary>
+    Private Sub OnAnnotationFinished(sender As Object, e As AirEventArgs(Of Image))
+        Dim strFile As String = IO.Path.Combine(quameVik.CoreFoundation.Folder.ScreenShotFolder, "Screenshot_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".png")
+        e.Value.Save(strFile, Imaging.ImageFormat.Png)
+        e.Value.Dispose()
+        SetTitle(mDevice.DeviceName & " - " & strFile)
+        RaiseEvent OnEndAnnotation(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub OnTranscribeClick(sender As Object, e As EventArgs)
+        If mRecordStream Is Nothing Then
+            StartRecording()
+        Else
+            StopRecording()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Records the frames as they come, one JPEG after another; ffmpeg turns them into an MP4.
+    ''' </summary>
+    Private Sub StartRecording()
+        mRecordFile = IO.Path.Combine(quameVik.CoreFoundation.Folder.ScreenShotFolder, "Record_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".mjpeg")
+        SyncLock mFrameLock
+            mRecordStream = IO.File.Create(mRecordFile)
+        End SyncLock
+        mRecordStart = DateTime.Now
+        _AirMirrorControl.UserTranscribe(True)
+        mRecordTip = New frmScreenRecordingTime()
+        mRecordTip.Show(Me)
+    End Sub
+
+    Private Sub StopRecording()
+        If mRecordStream Is Nothing Then Return
+        SyncLock mFrameLock
+            mRecordStream.Close()
+            mRecordStream = Nothing
+        End SyncLock
+        _AirMirrorControl.UserTranscribe(False)
+        mRecordTip.Close()
+        mRecordTip = Nothing
+        Dim strFile As String = mRecordFile
+        ThreadPool.QueueUserWorkItem(Sub()
+                                         quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2("{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
+                                         IO.File.Delete(strFile)
+                                         Me.BeginInvoke(New Action(Sub() SetTitle(mDevice.DeviceName & " - " & IO.Path.ChangeExtension(strFile, ".mp4"))))
+                                     End Sub)
+    End Sub
+#End Region
 
 End Class

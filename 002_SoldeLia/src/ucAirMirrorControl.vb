@@ -56,7 +56,20 @@ Public Class ucAirMirrorControl
     ''' </summary>
     Public Declare Function BitBlt Lib "Gdi32.dll" (ByVal hDC As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As IntPtr, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
 
+    ''' <summary>
+    ''' Sizes the screen picture to drawSize, centred in the space above the function bar; the
+    ''' scales turn a point on the picture into a pixel of the frame.
+    ''' </summary>
     Public Sub SetDrawSize(ByVal drawSize As Size)
+        mDrawSize = drawSize
+        Dim intTop As Integer = If(pnlAnnotation.Visible, pnlAnnotation.Height, 0)
+        Dim intHeight As Integer = Me.ClientSize.Height - intTop - If(pnlFunction.Visible, pnlFunction.Height, 0)
+        pbScreenImage.Bounds = New Rectangle((Me.ClientSize.Width - drawSize.Width) \ 2, intTop + (intHeight - drawSize.Height) \ 2, drawSize.Width, drawSize.Height)
+        If mImageSize.Width > 0 AndAlso drawSize.Width > 0 Then
+            mScaleX = mImageSize.Width / drawSize.Width
+            mScaleY = mImageSize.Height / drawSize.Height
+        End If
+        RaiseEvent RefreshSize(Me, New AirEventArgs(Of Size)(drawSize))
     End Sub
     Public Event RefreshSize As EventHandler(Of AirEventArgs(Of Size))
 
@@ -149,7 +162,7 @@ Public Class ucAirMirrorControl
     Private mGraphicsPath As GraphicsPath
     Private mCurrentElement As IAnnotationElement
     Private mMouseType As RemoteSupportMouseType
-    Private mTextBox As AlphaBlendTextBox
+    Private WithEvents mTextBox As AlphaBlendTextBox
     Private mCursorImage As Image
     Private mIsCursorVisible As Boolean
     Private mLoadingImages As List(Of Image)
@@ -170,13 +183,26 @@ Public Class ucAirMirrorControl
 
         Me.mImgRefresh = imNewScreenImage
         Me.mIsRefresh = True
-
+        ' While annotating, the picture stays on the frame the annotation started from.
+        If mIsAnnotating OrElse imNewScreenImage Is Nothing Then Return
+        mImageSize = imNewScreenImage.Size
+        UpdateViewState(True)
+        Dim old As Image = pbScreenImage.Image
+        pbScreenImage.Image = New Bitmap(imNewScreenImage, mDrawSize)
+        If old IsNot Nothing Then old.Dispose()
+        Me.mIsRefresh = False
     End Sub
 
+    ''' <summary>
+    ''' While recording, screenshots and a second recording are off.
+    ''' </summary>
     Public Sub UserTranscribe(ByVal blnUserTranscribe As Boolean)
+        btnScreenshot.Enabled = Not blnUserTranscribe
+        btnVideo.Tag = blnUserTranscribe
     End Sub
 
     Public Sub EnabledTranscribe(ByVal blnEnabled As Boolean)
+        btnVideo.Enabled = blnEnabled
     End Sub
 
     ''' <summary>
@@ -216,17 +242,292 @@ Public Class ucAirMirrorControl
         End If
     End Sub
 
+    ''' <summary>
+    ''' Fits the frame into the control, keeping its proportions.
+    ''' </summary>
     Private Sub UpdateViewState(ByVal blnValue As Boolean)
-
+        If Not blnValue OrElse mImageSize.Width = 0 Then Return
+        Dim intHeight As Integer = Me.ClientSize.Height - If(pnlAnnotation.Visible, pnlAnnotation.Height, 0) - If(pnlFunction.Visible, pnlFunction.Height, 0)
+        mZoom = Math.Min(Me.ClientSize.Width / mImageSize.Width, intHeight / mImageSize.Height)
+        If mZoom <= 0 Then Return
+        Dim sizeDraw As New Size(Math.Max(1, CInt(mImageSize.Width * mZoom)), Math.Max(1, CInt(mImageSize.Height * mZoom)))
+        If sizeDraw <> mDrawSize OrElse pbScreenImage.Size <> sizeDraw Then SetDrawSize(sizeDraw)
     End Sub
 
+    ''' <summary>
+    ''' Shows the quality the mirror now runs at; the next frames come at that quality.
+    ''' </summary>
     Public Sub ChangeQuality(ByVal quality As ScreenshotDefinition)
-
+        Definition(quality)
+        RaiseEvent SwitchDefinition(Me, New ScreenshotDefinitionEventArgs(quality))
     End Sub
 
     Public Sub Definition(ByVal quality As ScreenshotDefinition)
-
+        btnQuality.Tag = quality
     End Sub
+
+    Private Sub ucAirMirrorControl_Load(sender As Object, e As EventArgs) Handles Me.Load
+        mAnnotationElements = New List(Of IAnnotationElement)
+        mAnnotationButtons = New List(Of quameVik.Components.tbRadioButton) From {rdbRectangle, rdbCircle, rdbArrow, rdbPen, rdbText}
+        mPen = New Pen(Color.Red, 3)
+        Me.BackColor = Color.Black
+        ' The function bar under the screen: screenshot, input, back, home, recent apps, video,
+        ' quality, full screen, from left to right.
+        Me.Controls.Add(pnlFunction)
+        pnlFunction.Dock = DockStyle.Bottom
+        pnlFunction.Height = HeightTitleBarNew
+        pnlFunction.BackColor = Color.FromArgb(40, 40, 40)
+        Dim intLeft As Integer = 0
+        For Each btn As Control In New Control() {btnScreenshot, btnInput, btnBack, btnHome, btnTask, btnVideo, btnQuality, btnFull}
+            pnlFunction.Controls.Add(btn)
+            btn.Bounds = New Rectangle(intLeft, 0, WidthToolBarNew, HeightTitleBarNew)
+            btn.Text = btn.Name.Substring(3)
+            btn.Visible = True
+            intLeft += WidthToolBarNew
+        Next
+        pnlFunction.Visible = True
+        ' The annotation bar over the screen, shown while a screenshot is annotated.
+        Me.Controls.Add(pnlAnnotation)
+        pnlAnnotation.Dock = DockStyle.Top
+        pnlAnnotation.Height = HeightTitleBarNew
+        intLeft = 0
+        For Each ctl As Control In New Control() {rdbRectangle, rdbCircle, rdbArrow, rdbPen, rdbText, btnUndo, btnDiscard, btnDone}
+            pnlAnnotation.Controls.Add(ctl)
+            ctl.Bounds = New Rectangle(intLeft, 0, If(TypeOf ctl Is quameVik.Components.tbButton, 64, WidthToolBarNew), HeightTitleBarNew)
+            ctl.Visible = True
+            intLeft += ctl.Width
+        Next
+        pnlAnnotation.Visible = False
+        txtInputBox.Bounds = New Rectangle(0, -40, 10, 20)
+        mTextBox = New AlphaBlendTextBox() With {.Visible = False, .BorderStyle = BorderStyle.FixedSingle}
+        pbScreenImage.Controls.Add(mTextBox)
+        mIsLoaded = True
+    End Sub
+
+    Private Sub ucAirMirrorControl_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+        If mIsLoaded Then UpdateViewState(True)
+    End Sub
+
+#Region "Function bar"
+    Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
+        RaiseEvent BackClick(Me, e)
+    End Sub
+
+    Private Sub btnHome_Click(sender As Object, e As EventArgs) Handles btnHome.Click
+        RaiseEvent HomeClick(Me, e)
+    End Sub
+
+    Private Sub btnTask_Click(sender As Object, e As EventArgs) Handles btnTask.Click
+        RaiseEvent TaskListClick(Me, e)
+    End Sub
+
+    Private Sub btnMenu_Click(sender As Object, e As EventArgs) Handles btnMenu.Click
+        RaiseEvent MenuClick(Me, e)
+    End Sub
+
+    Private Sub btnInput_Click(sender As Object, e As EventArgs) Handles btnInput.Click
+        RaiseEvent InputClick(Me, e)
+    End Sub
+
+    Private Sub btnScreenshot_Click(sender As Object, e As EventArgs) Handles btnScreenshot.Click
+        RaiseEvent ScreenshotClick(Me, e)
+    End Sub
+
+    Private Sub btnVideo_Click(sender As Object, e As EventArgs) Handles btnVideo.Click
+        RaiseEvent TranscribeClick(Me, e)
+    End Sub
+
+    Private Sub btnQuality_Click(sender As Object, e As EventArgs) Handles btnQuality.Click
+        RaiseEvent ShowQuality(Me, e)
+    End Sub
+
+    Private Sub btnFull_Click(sender As Object, e As EventArgs) Handles btnFull.Click
+        RaiseEvent FullClick(Me, e)
+    End Sub
+
+    Private Sub btnRotate_Click(sender As Object, e As EventArgs) Handles btnRotate.Click
+        RaiseEvent AmendRotate(Me, e)
+    End Sub
+
+    Private Sub smiSaveAs_Click(sender As Object, e As EventArgs) Handles smiSaveAs.Click
+        RaiseEvent SaveAsClick(Me, e)
+    End Sub
+
+    Private Sub smiOpenFolder_Click(sender As Object, e As EventArgs) Handles smiOpenFolder.Click
+        RaiseEvent OpenFolder(Me, e)
+    End Sub
+
+    Private Sub smiSaveToClip_Click(sender As Object, e As EventArgs) Handles smiSaveToClip.Click
+        RaiseEvent SaveToClip(Me, e)
+    End Sub
+#End Region
+
+#Region "Screen input"
+    ''' <summary>
+    ''' The point of the picture as a pixel of the frame.
+    ''' </summary>
+    Private Function ToFrameArgs(e As MouseEventArgs) As MouseEventArgs
+        Return New MouseEventArgs(e.Button, e.Clicks, CInt(e.X * mScaleX), CInt(e.Y * mScaleY), e.Delta)
+    End Function
+
+    Private Sub pbScreenImage_MouseDown(sender As Object, e As MouseEventArgs) Handles pbScreenImage.MouseDown
+        mIsMouseDown = True
+        mMouseDownPoint = e.Location
+        If mIsAnnotating Then
+            CommitText()
+            If rdbPen.Checked Then
+                mGraphicsPath = New GraphicsPath()
+                mLastPoint = e.Location
+            End If
+            Return
+        End If
+        RaiseEvent ScreenImageMouseDown(Me, ToFrameArgs(e))
+    End Sub
+
+    Private Sub pbScreenImage_MouseMove(sender As Object, e As MouseEventArgs) Handles pbScreenImage.MouseMove
+        If Not mIsMouseDown Then Return
+        If mIsAnnotating Then
+            mCurrentElement = NewElement(mMouseDownPoint, e.Location)
+            pbScreenImage.Invalidate()
+            Return
+        End If
+        RaiseEvent ScreenImageMouseMove(Me, ToFrameArgs(e))
+    End Sub
+
+    Private Sub pbScreenImage_MouseUp(sender As Object, e As MouseEventArgs) Handles pbScreenImage.MouseUp
+        If Not mIsMouseDown Then Return
+        mIsMouseDown = False
+        If mIsAnnotating Then
+            If rdbText.Checked Then
+                mTextLocation = e.Location
+                mTextBox.Bounds = New Rectangle(e.Location, New Size(160, 24))
+                mTextBox.Text = String.Empty
+                mTextBox.Visible = True
+                mTextBox.Focus()
+                Return
+            End If
+            Dim element = NewElement(mMouseDownPoint, e.Location)
+            mCurrentElement = Nothing
+            If element IsNot Nothing Then mAnnotationElements.Add(element)
+            pbScreenImage.Invalidate()
+            Return
+        End If
+        RaiseEvent ScreenImageMouseUp(Me, ToFrameArgs(e))
+        txtInputBox.Focus()
+    End Sub
+
+    Private Sub txtInputBox_KeyDown(sender As Object, e As KeyEventArgs) Handles txtInputBox.KeyDown
+        RaiseEvent FormKeyDown(Me, e)
+    End Sub
+
+    Private Sub txtInputBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtInputBox.KeyPress
+        RaiseEvent FormKeyPress(Me, e)
+        e.Handled = True
+    End Sub
+#End Region
+
+#Region "Annotation"
+    ''' <summary>
+    ''' Freezes the current frame and shows the annotation tools over it.
+    ''' </summary>
+    Public Sub BeginAnnotation()
+        If mImgRefresh Is Nothing Then Return
+        mAnnotationBackground = New Bitmap(mImgRefresh)
+        mAnnotationElements.Clear()
+        mIsAnnotating = True
+        pnlAnnotation.Visible = True
+        rdbRectangle.Checked = True
+        UpdateViewState(True)
+        RaiseEvent StartAnnotation(Me, EventArgs.Empty)
+    End Sub
+
+    Private Function NewElement(ptStart As Point, ptEnd As Point) As IAnnotationElement
+        Dim rect As New Rectangle(Math.Min(ptStart.X, ptEnd.X), Math.Min(ptStart.Y, ptEnd.Y), Math.Abs(ptEnd.X - ptStart.X), Math.Abs(ptEnd.Y - ptStart.Y))
+        If rdbRectangle.Checked Then Return New RectangleElement(rect, mPen.Color, CInt(mPen.Width))
+        If rdbCircle.Checked Then Return New CircleElement(rect, mPen.Color, CInt(mPen.Width))
+        If rdbArrow.Checked Then Return New ArrowElement(New Rectangle(ptStart.X, ptStart.Y, ptEnd.X - ptStart.X, ptEnd.Y - ptStart.Y), mPen.Color, CInt(mPen.Width))
+        If rdbPen.Checked AndAlso mGraphicsPath IsNot Nothing Then
+            mGraphicsPath.AddLine(mLastPoint, ptEnd)
+            mLastPoint = ptEnd
+            Return New PathElement(mGraphicsPath, mPen.Color, CInt(mPen.Width))
+        End If
+        Return Nothing
+    End Function
+
+    Private Sub mTextBox_KeyDown(sender As Object, e As KeyEventArgs) Handles mTextBox.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            CommitText()
+            e.SuppressKeyPress = True
+        End If
+    End Sub
+
+    Private Sub CommitText()
+        If mTextBox Is Nothing OrElse Not mTextBox.Visible Then Return
+        mTextBox.Visible = False
+        If mTextBox.Text.Length > 0 Then
+            mTextSize = TextRenderer.MeasureText(mTextBox.Text, New Font(Me.Font.FontFamily, 8 + mPen.Width * 2))
+            mAnnotationElements.Add(New TextElement(mTextBox.Text, New Rectangle(mTextLocation, mTextSize), mPen.Color, CInt(mPen.Width)))
+        End If
+        pbScreenImage.Invalidate()
+    End Sub
+
+    Private Sub pbScreenImage_PaintCompleted(sender As Object, e As EventArgs) Handles pbScreenImage.PaintCompleted
+        If Not mIsAnnotating Then Return
+        Using g As Graphics = pbScreenImage.CreateGraphics()
+            DrawAnnotation(g)
+        End Using
+    End Sub
+
+    Private Sub DrawAnnotation(g As Graphics)
+        g.SmoothingMode = SmoothingMode.AntiAlias
+        For Each element In mAnnotationElements
+            element.Draw(g)
+        Next
+        If mCurrentElement IsNot Nothing Then mCurrentElement.Draw(g)
+    End Sub
+
+    ''' <summary>
+    ''' The pen's colour and width, from the colour and width setting.
+    ''' </summary>
+    Public Sub SetPen(clr As Color, intWidth As Integer)
+        mPen = New Pen(clr, intWidth)
+    End Sub
+
+    Private Sub btnUndo_Click(sender As Object, e As EventArgs) Handles btnUndo.Click
+        If mAnnotationElements.Count > 0 Then mAnnotationElements.RemoveAt(mAnnotationElements.Count - 1)
+        pbScreenImage.Invalidate()
+    End Sub
+
+    Private Sub btnDone_Click(sender As Object, e As EventArgs) Handles btnDone.Click
+        CommitText()
+        ' The elements were drawn on the picture, so the frame is drawn at the picture's size.
+        Dim img As New Bitmap(mAnnotationBackground, pbScreenImage.Size)
+        Using g As Graphics = Graphics.FromImage(img)
+            DrawAnnotation(g)
+        End Using
+        EndAnnotation()
+        RaiseEvent AnnotationFinished(Me, New AirEventArgs(Of Image)(img))
+    End Sub
+
+    Private Sub btnDiscard_Click(sender As Object, e As EventArgs) Handles btnDiscard.Click
+        EndAnnotation()
+        RaiseEvent AnnotationCanceled(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub EndAnnotation()
+        mIsAnnotating = False
+        mCurrentElement = Nothing
+        mTextBox.Visible = False
+        pnlAnnotation.Visible = False
+        RefreshImage(mImgRefresh)
+    End Sub
+
+    Public ReadOnly Property IsAnnotating As Boolean
+        Get
+            Return mIsAnnotating
+        End Get
+    End Property
+#End Region
 
     Public Sub StopCamera(ByVal blnIsStopped As Boolean)
 

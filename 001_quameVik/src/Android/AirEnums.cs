@@ -186,6 +186,9 @@ namespace quameVik.Android
 
     public enum MouseEventType
     {
+        Press,
+        Update,
+        Release
     }
 
     public enum PermissionType

@@ -8,6 +8,7 @@ using System.Threading;
 using System.Net.Sockets;
 using System.Windows.Forms;
 using System.Collections.Generic;
+using System.Collections.Specialized;
 using System.Drawing;
 using Thread = System.Threading.Thread;
 using System.ServiceProcess;
@@ -1670,7 +1671,9 @@ namespace quameVik.Android
 
         public virtual bool SendText(string strText)
         {
-            return true;
+            NameValueCollection postData = new NameValueCollection();
+            postData["text"] = strText ?? string.Empty;
+            return this.mSocket != null && !string.IsNullOrEmpty(this.mSocket.GetDataFromPhone(this.mDevice, "/sdctl/airmirror/text/", postData));
         }
 
         public virtual bool SendTip(AirFileArgs args)
@@ -1716,7 +1719,7 @@ namespace quameVik.Android
 
         public virtual void SetRemoteControlEnable(bool blnEnabled)
         {
-            
+            SendMirrorCommand("/sdctl/airmirror/remote_control/?enable=" + (blnEnabled ? 1 : 0));
         }
 
         /// <summary>Asks the phone to show or hide its wallpaper while its screen is shared.</summary>
@@ -1798,42 +1801,47 @@ namespace quameVik.Android
         /// <param name="args"></param>
         public virtual ExecuteResult SendMouse(MouseEvent args)
         {
-            return null;
+            return ToResult(SendMirrorCommand("/sdctl/airmirror/mouse/?event=" + Uri.EscapeDataString(args.ToJsonObject().ToString())));
+        }
+
+        private static ExecuteResult ToResult(bool blnSent)
+        {
+            return blnSent ? ExecuteResult.Success : ExecuteResult.Fail;
         }
 
         #region SendFunctionKey
+        /// <summary>Sends one of the phone's own keys (its key code: home 3, back 4, recent apps 187 ...).</summary>
         public virtual void SendFunctionKey(AirDevice dev, WebRTCMouseFunctionKey fkKey)
         {
-            
+            SendMirrorCommand("/sdctl/airmirror/function_key/?key=" + (int)fkKey);
         }
 
         public virtual ExecuteResult SendFunctionKey(AirDevice dev, AccessibilityFunctionKey fkKey)
         {
-            return null;
+            return ToResult(SendMirrorCommand("/sdctl/airmirror/function_key/?gesture=" + fkKey));
         }
         #endregion
 
         #region SendKeyboard
         public virtual void SendKeyboard(EventKeyboard typeKeyboard, scEventKeyArgs e)
         {
-            
-
+            SendMirrorCommand(string.Format("/sdctl/airmirror/key/?type={0}&code={1}&shift={2}&ctrl={3}&alt={4}", typeKeyboard, (int)e.KeyCode,
+                e.Shift ? 1 : 0, e.Control ? 1 : 0, e.Alt ? 1 : 0));
         }
         #endregion
 
         #region SendUp
+        /// <summary>Volume up (key code 24).</summary>
         public virtual void SendUp()
         {
-            
-
+            SendFunctionKey(this.mDevice, (WebRTCMouseFunctionKey)24);
         }
         #endregion
 
         #region SendDown
         public virtual void SendDown()
         {
-            
-
+            SendFunctionKey(this.mDevice, WebRTCMouseFunctionKey.VoiceVolumnDown);
         }
         #endregion
         #endregion
@@ -1844,7 +1852,7 @@ namespace quameVik.Android
         /// <param name="blnEnable"></param>
         public virtual ExecuteResult SwitchIME(bool blnEnable)
         {
-            return null;
+            return ToResult(SendMirrorCommand("/sdctl/airmirror/ime/?enable=" + (blnEnable ? 1 : 0)));
         }
 
         #region 停止WebRTC信息的传输

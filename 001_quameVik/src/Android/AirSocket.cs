@@ -240,15 +240,15 @@ namespace quameVik.Android
         /// </summary>
         public const int VERY_SHORT_TIMEOUT_SECONDS = -1;
 
-        public static string URL_START_WEB_AIRMIRROR;
+        public static string URL_START_WEB_AIRMIRROR = "/sdctl/airmirror/start/";
 
-        public static string URL_STOP_WEB_AIRMIRROR;
+        public static string URL_STOP_WEB_AIRMIRROR = "/sdctl/airmirror/stop/";
 
         public static string URL_STOP_WEBRTC;
 
-        public static string URL_PAUSE_WEB_AIRMIRROR;
+        public static string URL_PAUSE_WEB_AIRMIRROR = "/sdctl/airmirror/pause/";
 
-        public static string URL_RESUME_WEB_AIRMIRROR;
+        public static string URL_RESUME_WEB_AIRMIRROR = "/sdctl/airmirror/resume/";
 
         public static string URL_GET_SERIAL_NUMBER;
 
