@@ -336,6 +336,7 @@ Partial Public Class frmVNC
         AddHandler _AirMirrorControl.AnnotationFinished, AddressOf OnAnnotationFinished
         AddHandler _AirMirrorControl.TranscribeClick, AddressOf OnTranscribeClick
         AddHandler Me.Resize, AddressOf OnFormResize
+        AddHandler Me.VisibleChanged, AddressOf OnFormResize
     End Sub
 
     Private Sub ReleasePhoneView()
@@ -1128,7 +1129,6 @@ Partial Public Class frmVNC
         mFullTool.Location = New Point(mFullForm.Left + (mFullForm.Width - mFullTool.Width) \ 2, mFullForm.Top)
         mFullTool.ShowTool()
         mFullTool.Owner = mFullForm
-        Me.Hide()
     End Sub
 
 
@@ -1140,7 +1140,6 @@ Partial Public Class frmVNC
         mFullTool.Close()
         mFullTool = Nothing
         frm.Close()
-        If Not Me.IsDisposed Then Me.Show()
     End Sub
 
     Private Sub OnMirrorSizeChanged(sender As Object, e As EventArgs)
@@ -1549,10 +1548,10 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' The mirror pauses while its window is minimized and resumes when it is shown again.
+    ''' The mirror pauses while its window is minimized or hidden and resumes when it is shown again.
     ''' </summary>
     Private Sub OnFormResize(sender As Object, e As EventArgs)
-        Dim blnPause As Boolean = Me.WindowState = FormWindowState.Minimized
+        Dim blnPause As Boolean = Me.WindowState = FormWindowState.Minimized OrElse Not Me.Visible
         If blnPause = mIsPaused Then Return
         mIsPaused = blnPause
         SendInput(Sub()

@@ -486,13 +486,6 @@ Public Class ucAirMirrorControl
         If mCurrentElement IsNot Nothing Then mCurrentElement.Draw(g)
     End Sub
 
-    ''' <summary>
-    ''' The pen's colour and width, from the colour and width setting.
-    ''' </summary>
-    Public Sub SetPen(clr As Color, intWidth As Integer)
-        mPen = New Pen(clr, intWidth)
-    End Sub
-
     Private Sub btnUndo_Click(sender As Object, e As EventArgs) Handles btnUndo.Click
         If mAnnotationElements.Count > 0 Then mAnnotationElements.RemoveAt(mAnnotationElements.Count - 1)
         pbScreenImage.Invalidate()
@@ -522,11 +515,6 @@ Public Class ucAirMirrorControl
         RefreshImage(mImgRefresh)
     End Sub
 
-    Public ReadOnly Property IsAnnotating As Boolean
-        Get
-            Return mIsAnnotating
-        End Get
-    End Property
 #End Region
 
     Public Sub StopCamera(ByVal blnIsStopped As Boolean)

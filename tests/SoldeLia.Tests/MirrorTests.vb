@@ -1,23 +1,135 @@
 ''' <summary>
-''' Job 9, screen mirroring: the quality switch preselects the mirror's present quality and gives
-''' back the one the user picks.
+''' Job 9, screen mirroring, through the mirror window (frmVNC) linked to the stand-in phone: frames
+''' drawn, taps and keys applied, the phone's keys, quality, pause while hidden, full screen, an annotated
+''' screenshot and a recording.
 ''' </summary>
 <TestFixture>
 Public Class MirrorTests
 
-    <Test>
-    Public Sub QualitySwitchGivesThePickedQuality()
-        Using f As New SoldeLia.frmAirMirrorSwitchQuality(ScreenshotDefinition.Itself,
-                ScreenshotDefinition.Compress, ScreenshotDefinition.Itself, ScreenshotDefinition.HD)
-            f.Show()
-            Application.DoEvents()
-            Assert.IsTrue(CType(f.Controls.Find("rdoSD", True)(0), RadioButton).Checked, "the present quality is not preselected")
-            Assert.AreEqual(ScreenshotDefinition.Itself, f.Quality)
+    Private mPhone As Phone.PhoneServer
+    Private mDevice As AirDevice
+    Private mVnc As SoldeLia.frmVNC
+    Private mPicture As Control
 
+    <SetUp>
+    Public Sub OpenMirror()
+        Dim folder As String = Nothing
+        mPhone = ConnectTests.StartPhone(folder)
+        mDevice = ConnectTests.DeviceOf(mPhone)
+        Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(mDevice, AirLinkDeviceType.Manual))
+        mVnc = SoldeLia.frmVNC.ShowVNC(AirSocket.Instance, mDevice, False, Nothing, Nothing)
+        mPicture = Find("pbScreenImage")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mVnc.AirMirrorControl.mImgRefresh IsNot Nothing), "no frame drawn")
+    End Sub
+
+    <TearDown>
+    Public Sub CloseMirror()
+        mVnc.Close()
+        AirDeviceWebSocket.GetAirDeviceWebSocket(mDevice).CloseWebSocket(False)
+        mPhone.Dispose()
+    End Sub
+
+    Private Function Find(name As String) As Control
+        Return mVnc.AirMirrorControl.Controls.Find(name, True)(0)
+    End Function
+
+    Private Shared Sub Raise(ctl As Control, method As String, args As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {args})
+    End Sub
+
+    ''' <summary>Presses, moves and releases the mouse on the picture, at points of the phone's screen.</summary>
+    Private Sub Drag(ptFrom As Point, ptTo As Point)
+        Dim toPicture = Function(pt As Point) New MouseEventArgs(MouseButtons.Left, 1, pt.X * mPicture.Width \ Phone.PhoneServer.ScreenWidth, pt.Y * mPicture.Height \ Phone.PhoneServer.ScreenHeight, 0)
+        Raise(mPicture, "OnMouseDown", toPicture(ptFrom))
+        Raise(mPicture, "OnMouseMove", toPicture(ptTo))
+        Raise(mPicture, "OnMouseUp", toPicture(ptTo))
+    End Sub
+
+    Private Function Frame() As Bitmap
+        Return CType(mVnc.AirMirrorControl.mImgRefresh, Bitmap)
+    End Function
+
+    <Test>
+    Public Sub TapAndKeysChangeThePhoneAndTheNextFrameShowsIt()
+        Dim before As Color = Frame().GetPixel(30, 100)
+        Drag(New Point(100, 190), New Point(100, 190))
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "Notes"), "the tap did not open the app")
+        For Each key In {Keys.H, Keys.I}
+            Raise(Find("txtInputBox"), "OnKeyDown", New KeyEventArgs(key))
+        Next
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.NoteText = "hi"), "the keys were not typed: " & mPhone.NoteText)
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().GetPixel(30, 100) <> before), "the frame does not show the open app")
+
+        Raise(Find("btnHome"), "OnClick", EventArgs.Empty)
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "home"), "home was not pressed")
+    End Sub
+
+    <Test>
+    Public Sub QualityAndPauseReachThePhone()
+        Using f As New SoldeLia.frmAirMirrorSwitchQuality(mDevice.AirMirror.Definition, ScreenshotDefinition.LD, ScreenshotDefinition.SD, ScreenshotDefinition.HD)
+            f.Show()
             CType(f.Controls.Find("rdoLD", True)(0), RadioButton).PerformClick()
-            Assert.AreEqual(ScreenshotDefinition.Compress, f.Quality)
-            f.Close()
+            Raise(f.Controls.Find("btnOK", True)(0), "OnClick", EventArgs.Empty)
+            Assert.AreEqual(DialogResult.OK, f.DialogResult)
+            mDevice.AirMirror.Definition = f.Quality
         End Using
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width = Phone.PhoneServer.ScreenWidth \ 2), "the frames are not at low quality")
+
+        Dim log As New System.Collections.Concurrent.ConcurrentQueue(Of String)
+        AddHandler mPhone.Logged, Sub(line) log.Enqueue(line)
+        mVnc.Hide()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() log.Any(Function(l) l.Contains("mirror paused"))), "the mirror did not pause")
+        mVnc.Show()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() log.Any(Function(l) l.Contains("mirror resumed"))), "the mirror did not resume")
+    End Sub
+
+    <Test>
+    Public Sub FullScreenCarriesTheMirrorAndItsTools()
+        Raise(Find("btnFull"), "OnClick", EventArgs.Empty)
+        Assert.IsTrue(mVnc.IsFullScreen)
+        Assert.IsInstanceOf(Of SoldeLia.frmFullScreenAirMirrorControl)(mVnc.AirMirrorControl.Parent)
+        Drag(New Point(100, 190), New Point(100, 190))
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "Notes"))
+        Dim tool = Application.OpenForms.OfType(Of SoldeLia.frmFullScreenCastTool)().Single()
+        Dim button = Function(name As String) CType(tool.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tool), Control)
+        Raise(button("btnBack"), "OnClick", EventArgs.Empty)
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "home"), "the full screen's back did not reach the phone")
+        Raise(button("btnExit"), "OnClick", EventArgs.Empty)
+        Assert.IsFalse(mVnc.IsFullScreen)
+        Assert.AreSame(mVnc, mVnc.AirMirrorControl.Parent)
+    End Sub
+
+    <Test>
+    Public Sub ScreenshotIsAnnotatedAndSavedAsPng()
+        Dim folder As String = quameVik.CoreFoundation.Folder.ScreenShotFolder
+        Dim known = IO.Directory.GetFiles(folder, "*.png")
+        Raise(Find("btnScreenshot"), "OnClick", EventArgs.Empty)
+        Drag(New Point(40, 300), New Point(200, 400))
+        CType(Find("rdbText"), RadioButton).Checked = True
+        Drag(New Point(50, 500), New Point(50, 500))
+        Dim box = mPicture.Controls.OfType(Of TextBox)().Single(Function(t) t.Visible)
+        box.Text = "look"
+        Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Raise(Find("btnDone"), "OnClick", EventArgs.Empty)
+
+        Dim saved = IO.Directory.GetFiles(folder, "*.png").Except(known).Single()
+        Using png As New Bitmap(saved)
+            Dim edge As Color = png.GetPixel(40 * png.Width \ Phone.PhoneServer.ScreenWidth + 1, 350 * png.Height \ Phone.PhoneServer.ScreenHeight)
+            Assert.IsTrue(edge.R > 200 AndAlso edge.G < 80, "no rectangle drawn: " & edge.ToString())
+        End Using
+        IO.File.Delete(saved)
+    End Sub
+
+    <Test>
+    Public Sub RecordingGivesAPlayableVideo()
+        Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
+        NearbyTests.WaitFor(Function() False, 2)
+        Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mVnc.Text.EndsWith(".mp4"), 30), "no video made")
+        Dim video As String = mVnc.Text.Substring(mVnc.Text.IndexOf(" - ") + 3)
+        Dim probe = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("ffprobe", "-v error -count_frames -show_entries stream=nb_read_frames -of csv=p=0 """ & video & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Greater(CInt(probe.StandardOutput.ReadToEnd().Trim()), 2, "the video holds too few frames")
+        IO.File.Delete(video)
     End Sub
 
 End Class
