@@ -198,6 +198,8 @@ Public Class AirDeviceControl
     ''' </summary>
     Public Sub InitNew(user As AirUser, strModelName As String, blnIsAirMirror As Boolean)
         Me.isMirroring = blnIsAirMirror
+        Me.mUser = user
+        If pnlNoDevice Is Nothing Then pnlNoDevice = New ucNoBindingDevice() With {.Visible = False}
         ' Dropping files is allowed only outside mirroring and only with a user. A Nothing user
         ' turns it off in either mode.
         m_allowDragFile = Not blnIsAirMirror AndAlso user IsNot Nothing
@@ -206,6 +208,8 @@ Public Class AirDeviceControl
         m_bIsConnected = user IsNot Nothing
 
         Me.Controls.Add(pnlNoDevice)
+        If Not String.IsNullOrEmpty(strModelName) Then btnModelName.Text = strModelName
+        Me.InitDeviceList()
 
         ' In mirroring mode the empty panel's cancel is wired to HideEmptyGuide and the
         ' drag-and-drop timer is not started. Outside mirroring the timer starts and no cancel
@@ -235,7 +239,19 @@ Public Class AirDeviceControl
         dgv.Rows.Add(r)
     End Sub
 
+    Private mUser As AirUser
+
+    ''' <summary>
+    ''' The account's devices as rows; the grid's clicks and the account's device changes are
+    ''' followed from here on.
+    ''' </summary>
     Private Sub InitDeviceList()
+        btnRefresh.Text = GetMultiLanguage("btnRefresh", "Refresh")
+        colState.DefaultCellStyle.ForeColor = Color.Gray
+        AddHandler dgvDevices.CellClick, AddressOf Dgv_CellClick
+        AddHandler btnRefresh.Click, AddressOf OnRefreshClick
+        If mUser IsNot Nothing Then AddHandler mUser.OnDeviceChange, AddressOf Device_OnDeviceChanged
+        Me.RefreshDeviceList()
     End Sub
 
     Private Sub InitFriendList()
@@ -264,7 +280,7 @@ Public Class AirDeviceControl
 
     End Sub
     Private Function FindDgv(devtype As String) As tbDataGridViewEx
-        Return Nothing
+        Return If(devtype = AirDeviceControlState.MyDevice.ToString(), dgvDevices, Nothing)
     End Function
 
     Private Sub HideEmptyGuide()
@@ -372,6 +388,7 @@ Public Class AirDeviceControl
     End Sub
 
     Public Sub SelectDevice(index As Integer)
+        If index >= 0 AndAlso index < dgvDevices.Rows.Count Then Me.SelectDevice(TryCast(dgvDevices.Rows(index).Tag, AirDevice))
     End Sub
 
     Public Sub SelectDeviceInFileTransfer(index As Integer)
@@ -397,10 +414,33 @@ Public Class AirDeviceControl
     End Sub
 
     Public Function GetSelectedDevice() As AirDevice
-        Return Nothing
+        If dgvDevices.SelectedRows.Count = 0 Then Return Nothing
+        Return TryCast(dgvDevices.SelectedRows(0).Tag, AirDevice)
     End Function
 
+    ''' <summary>
+    ''' Selects the device's row and tells the owner; a device that is not linked now is connected
+    ''' (frmConnectingDevice: LAN, else the relay, else USB), its row following the outcome.
+    ''' </summary>
     Public Sub SelectDevice(device As AirDevice)
+        If device Is Nothing OrElse Not EnableSelectDevice Then Return
+        For Each r As DataGridViewRow In dgvDevices.Rows
+            r.Selected = r.Tag Is device
+        Next
+        Me.deviceState = AirDeviceControlState.MyDevice
+        RaiseEvent OnDeviceChange(Me, New AirEventArgs(device))
+        If device.IsDeviceOnline() AndAlso AirDeviceWebSocket.WebSocketIsAlive(device) Then Return
+        Dim frm As New frmConnectingDevice(frmMain.MsgCenter, device, True)
+        AddHandler frm.OnConnectSuccess, Sub(e)
+                                             Me.UpdateDeviceRow(device)
+                                             frm.Close()
+                                             RaiseEvent OnDeviceChange(Me, New AirEventArgs(device))
+                                         End Sub
+        AddHandler frm.OnConnectFailed, Sub(s, e) Me.UpdateDeviceRow(device)
+        AddHandler frm.OnConnecting, Sub(s, e) Me.UpdateDeviceRow(device)
+        frm.StartPosition = FormStartPosition.CenterScreen
+        frm.Show(Me.FindForm())
+        frm.ConnectDevice(Nothing, EventArgs.Empty)
     End Sub
 
     Public Sub UpdateFileTransferProgress(dev As AirDevice, intProgress As Integer, strSpeed As String, intTotalCount As Integer, intCurrentIndex As Integer, blnHasFileTransfering As Boolean, deviceType As AirDeviceStatus)
@@ -431,48 +471,124 @@ Public Class AirDeviceControl
     End Sub
 
     Public Sub SelectNoDeviceRow()
+        Me.ClearSelection()
     End Sub
 
     Public Sub EnsureHomePageVisible()
     End Sub
 
     Private Sub AddDeviceRow(dgv As tbDataGridViewEx, dev As AirDevice, index As Integer)
+        Me.InsertDeviceRow(dgv, dev, dgv.Rows.Count)
     End Sub
 
     Private Sub InsertDeviceRow(dgv As tbDataGridViewEx, dev As AirDevice, index As Integer)
+        Dim r As New tbDataGridViewDeviceRow()
+        r.CreateCells(dgv)
+        r.Tag = dev
+        r.Height = dgv.RowTemplate.Height
+        dgv.Rows.Insert(Math.Min(index, dgv.Rows.Count), r)
+        Me.UpdateDeviceRow(dgv, dev, r.Index)
     End Sub
 
+    ''' <summary>The row shows the device's name, its model and whether it is linked (LAN, remote) or not.</summary>
     Private Sub UpdateDeviceRow(dgv As tbDataGridViewEx, dev As AirDevice, index As Integer)
+        Dim r As tbDataGridViewDeviceRow = TryCast(dgv.Rows(index), tbDataGridViewDeviceRow)
+        If r Is Nothing Then Return
+        r.tbTitle = If(String.IsNullOrEmpty(dev.Name), dev.DeviceID, dev.Name)
+        r.tbRemark = dev.model
+        r.tbDeviceStatues = dev.DeviceStatus
+        r.tbUseWifi = dev.DeviceStatus
+        r.Cells(0).Value = r.tbTitle & If(String.IsNullOrEmpty(r.tbRemark), "", vbCrLf & r.tbRemark)
+        r.Cells(1).Value = DeviceStateText(dev)
+        dgv.InvalidateRow(index)
+    End Sub
+
+    Private Shared Function DeviceStateText(dev As AirDevice) As String
+        Select Case dev.DeviceStatus
+            Case AirDeviceStatus.LAN, AirDeviceStatus.Connected, AirDeviceStatus.STATUS_ONLINE
+                Return GetMultiLanguage("device_connected", "Connected")
+            Case AirDeviceStatus.WAN
+                Return GetMultiLanguage("device_remote", "Connected (remote)")
+            Case AirDeviceStatus.Connecting
+                Return GetMultiLanguage("device_connecting", "Connecting...")
+            Case AirDeviceStatus.OFFLINE, AirDeviceStatus.DeviceOffline
+                Return GetMultiLanguage("device_offline", "Offline")
+            Case Else
+                Return GetMultiLanguage("device_not_connected", "Not connected")
+        End Select
+    End Function
+
+    Private Sub UpdateDeviceRow(dev As AirDevice)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of AirDevice)(AddressOf UpdateDeviceRow), dev)
+            Return
+        End If
+        For Each r As DataGridViewRow In dgvDevices.Rows
+            If r.Tag Is dev Then Me.UpdateDeviceRow(dgvDevices, dev, r.Index)
+        Next
     End Sub
 
     Private Sub Dgv_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex >= 0 Then Me.SelectDevice(e.RowIndex)
     End Sub
 
     Private Sub Device_OnDeviceChanged(sender As Object, e As AirEventArgs)
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.RefreshDeviceList))
     End Sub
 
     Private Sub Device_OnStatusChanged(sender As Object, e As AirDeviceStatusArgs)
+        Me.UpdateDeviceRow(TryCast(sender, AirDevice))
     End Sub
 
     Public Sub SetDeviceBadgeNumber(dev As AirDevice, intNumber As Integer)
+        For Each r As DataGridViewRow In dgvDevices.Rows
+            If r.Tag Is dev Then CType(r, tbDataGridViewDeviceRow).tbBadgeNumber = intNumber
+        Next
     End Sub
 
     Public Sub SetAirMirrorConnectStatus(dev As AirDevice, blnIsConnected As Boolean)
     End Sub
 
     Private Sub Device_OnDeviceAdded(sender As Object, e As AirEventArgs)
+        Me.Device_OnDeviceChanged(sender, e)
     End Sub
 
     Private Sub Device_OnDeviceRemoved(sender As Object, e As AirEventArgs)
+        Me.Device_OnDeviceChanged(sender, e)
     End Sub
 
     Private Sub Device_OnDeviceUpdated(sender As Object, e As AirEventArgs)
+        Me.Device_OnDeviceChanged(sender, e)
     End Sub
 
     Private Sub DevicesOnUnreadMsgRefresh(sender As Object, e As AirUnreadMsgArgs)
     End Sub
 
+    ''' <summary>
+    ''' Lists the account's devices again (the selected one stays selected); with none the
+    ''' no-device guide shows instead.
+    ''' </summary>
     Private Sub RefreshDeviceList()
+        Dim selected As AirDevice = Me.GetSelectedDevice()
+        dgvDevices.Rows.Clear()
+        Dim devices As New List(Of AirDevice)
+        If mUser IsNot Nothing AndAlso mUser.Devices IsNot Nothing Then
+            SyncLock mUser.Devices
+                devices.AddRange(mUser.Devices.Values)
+            End SyncLock
+        End If
+        For Each dev As AirDevice In devices
+            Me.AddDeviceRow(dgvDevices, dev, dgvDevices.Rows.Count)
+        Next
+        Me.ClearSelection()
+        For Each r As DataGridViewRow In dgvDevices.Rows
+            If selected IsNot Nothing AndAlso TryCast(r.Tag, AirDevice).DeviceID = selected.DeviceID Then r.Selected = True
+        Next
+        If pnlNoDevice IsNot Nothing Then
+            pnlNoDevice.Visible = devices.Count = 0 AndAlso Not isMirroring
+            If pnlNoDevice.Visible Then pnlNoDevice.BringToFront()
+        End If
     End Sub
 
     Private Sub UpdateDeviceListHeight()
@@ -524,6 +640,13 @@ Public Class AirDeviceControl
     End Sub
 
     Public Sub TopRow(dev As AirDevice)
+        For Each r As DataGridViewRow In dgvDevices.Rows
+            If r.Tag Is dev AndAlso r.Index > 0 Then
+                dgvDevices.Rows.Remove(r)
+                dgvDevices.Rows.Insert(0, r)
+                Exit For
+            End If
+        Next
     End Sub
 
     Private Sub OnRenameClick(sender As Object, e As EventArgs)
@@ -533,6 +656,7 @@ Public Class AirDeviceControl
     End Sub
 
     Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+        Me.RefreshDeviceList()
     End Sub
 
     Private Sub OnViewNameClick(sender As Object, e As EventArgs)
@@ -555,6 +679,7 @@ Public Class AirDeviceControl
     End Sub
 
     Public Sub ClearSelection()
+        dgvDevices.ClearSelection()
     End Sub
 
     Private Sub SelectedBackColor(ByVal isSelect As Boolean)

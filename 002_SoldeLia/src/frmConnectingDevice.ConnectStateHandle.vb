@@ -63,25 +63,41 @@ Partial Public Class frmConnectingDevice
             mState = state
             Select Case state
                 Case ConnectState.State_Connecting_Device
+                    ' The link runs on a worker thread; its outcome comes back on this thread.
                     mBusy = True
-                    Try
-                        Dim socket As AirSocket = If(mDevice IsNot Nothing AndAlso mDevice.Client IsNot Nothing, mDevice.Client, Master.Socket)
-                        Dim linked As Boolean = mDevice IsNot Nothing AndAlso socket IsNot Nothing AndAlso socket.LinkDeviceEx(mDevice, mDevice.PTAirLink)
-                        mForm.StopLoop()
-                        If linked Then
-                            mDevice.DeviceStatus = AirDeviceStatus.Connected
-                            mForm.RaiseConnectSuccess()
-                        Else
-                            mForm.RaiseConnectFailed()
-                        End If
-                    Catch ex As Exception
-                        mForm.StopLoop()
-                        mForm.TitleText = ex.Message
-                        mForm.RaiseConnectFailed()
-                    Finally
-                        mBusy = False
-                    End Try
+                    mForm.StopLoop()
+                    Dim ctx As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+                    Dim socket As AirSocket = If(mDevice IsNot Nothing AndAlso mDevice.Client IsNot Nothing, mDevice.Client, Master.Socket)
+                    Dim t As New Threading.Thread(
+                        Sub()
+                            Dim linked As Boolean = False
+                            Dim err As Exception = Nothing
+                            Try
+                                linked = mDevice IsNot Nothing AndAlso socket IsNot Nothing AndAlso socket.LinkDeviceEx(mDevice, mDevice.PTAirLink)
+                            Catch ex As Exception
+                                err = ex
+                            End Try
+                            If ctx Is Nothing Then
+                                Me.EndConnect(linked, err)
+                            Else
+                                ctx.Post(Sub(o) Me.EndConnect(linked, err), Nothing)
+                            End If
+                        End Sub)
+                    t.IsBackground = True
+                    t.Start()
             End Select
+        End Sub
+
+        Private Sub EndConnect(linked As Boolean, err As Exception)
+            mBusy = False
+            If mForm.IsDisposed Then Return
+            If linked Then
+                mForm.RaiseConnectSuccess()
+                Return
+            End If
+            If err IsNot Nothing Then mForm.TitleText = err.Message
+            mForm.RaiseConnectFailed()
+            If mForm.Visible Then Me.ShowAutoAuthenticationGuide()
         End Sub
 
         Public Sub ShowNeedManualAuthMsg()

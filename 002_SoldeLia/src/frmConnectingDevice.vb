@@ -55,7 +55,25 @@ Partial Public Class frmConnectingDevice
         SetManagedControls(pnlMain)
         SetManagedControls(btnMini)
         SetManagedControls(btnclose)
+        ucConnecting = New ucConnectingDevice(device) With {.Dock = DockStyle.Fill}
+        ucFailure = New ucConnectDeviceFailure() With {.Dock = DockStyle.Fill, .Visible = False}
+        pnlMain.Controls.Add(ucConnecting)
+        pnlMain.Controls.Add(ucFailure)
+        AddHandler ucConnecting.lblSubText.LinkClicked, AddressOf GuideText_Click
+        AddHandler ucConnecting.OnCancel, AddressOf Skip_Click
+        AddHandler ucFailure.lblConnectedFailure.LinkClicked, AddressOf GuideLink_Click
+        AddHandler ucFailure.Retry, AddressOf ConnectDevice
         connectHandle = New ConnectStateHandle(device, Me, application, blnShowCancel)
+    End Sub
+
+    ''' <summary>The connecting step (with its timer) and the failure step (retry, the guide link) of pnlMain.</summary>
+    Private ucConnecting As ucConnectingDevice
+    Private ucFailure As ucConnectDeviceFailure
+
+    Private Sub ShowStep(blnFailed As Boolean)
+        ucFailure.Visible = blnFailed
+        ucConnecting.Visible = Not blnFailed
+        If blnFailed Then ucConnecting.StopTimer() Else ucConnecting.ResetTimer()
     End Sub
 
     Private Sub StopLoop()
@@ -81,6 +99,7 @@ Partial Public Class frmConnectingDevice
         connectHandle.Push()
     End Sub
     Private Sub RaiseConnectFailed()
+        ShowStep(True)
         RaiseEvent OnConnectFailed(Me, New EventArgs)
     End Sub
     Private Sub RaiseConnectSuccess()
@@ -92,6 +111,8 @@ Partial Public Class frmConnectingDevice
     End Sub
 
     Private Sub RaiseConnecting()
+        ucConnecting.LoadingText = LNG("正在连接设备", "Connecting to the device")
+        ShowStep(False)
         RaiseEvent OnConnecting(Me, New EventArgs)
     End Sub
 
@@ -140,9 +161,10 @@ Partial Public Class frmConnectingDevice
         Me.CloseForm()
     End Sub
     ''' <summary>
-    ''' Only notifies; the form stays open.
+    ''' The connecting step's button: notifies, and the connection goes on without this window.
     ''' </summary>
     Private Sub Skip_Click(ByVal sender As Object, ByVal e As EventArgs)
         RaiseEvent OnSkip(New EventArgs)
+        Me.Hide()
     End Sub
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The home page of the main window: the device list (frmMainLayoutCentral) on the left and,
+''' The home page of the main window: the device panel (AirDeviceControl) on the left and,
 ''' beside it, a content panel without padding that other views dock into. The panel holds the
 ''' message center (frmMsgCenter, the IApplication of the signed-in session).
 ''' </summary>
@@ -12,6 +12,8 @@ Public Class frmMain
     Public Sub New()
         Me.InitializeComponent()
         mCurrent = Me
+        Me.ucDevices.setAirSocket(Master.Socket)
+        Me.ucDevices.InitNew(Master.User, GetMultiLanguage("main_my_devices", "My devices"), False)
 
         mMsgCenter = New frmMsgCenter(Master.Socket)
         mMsgCenter.TopLevel = False
@@ -28,6 +30,16 @@ Public Class frmMain
         Get
             If mCurrent Is Nothing OrElse mCurrent.IsDisposed Then Return Nothing
             Return mCurrent.pnlContents
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The device panel of the home page shown now (Nothing before the main window opens).
+    ''' </summary>
+    Public Shared ReadOnly Property DeviceControl As AirDeviceControl
+        Get
+            If mCurrent Is Nothing OrElse mCurrent.IsDisposed Then Return Nothing
+            Return mCurrent.ucDevices
         End Get
     End Property
 
@@ -49,16 +61,16 @@ Public Class frmMain
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.pnlContents = New System.Windows.Forms.Panel()
-        Me.layoutCentral = New frmMainLayoutCentral()
+        Me.ucDevices = New AirDeviceControl()
         Me.SuspendLayout()
         '
-        'layoutCentral
+        'ucDevices
         '
-        Me.layoutCentral.Dock = System.Windows.Forms.DockStyle.Left
-        Me.layoutCentral.Location = New System.Drawing.Point(0, 0)
-        Me.layoutCentral.Name = "layoutCentral"
-        Me.layoutCentral.Size = New System.Drawing.Size(260, 600)
-        Me.layoutCentral.TabIndex = 0
+        Me.ucDevices.Dock = System.Windows.Forms.DockStyle.Left
+        Me.ucDevices.Location = New System.Drawing.Point(0, 0)
+        Me.ucDevices.Name = "ucDevices"
+        Me.ucDevices.Size = New System.Drawing.Size(260, 600)
+        Me.ucDevices.TabIndex = 0
         '
         'pnlContents
         '
@@ -77,7 +89,7 @@ Public Class frmMain
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Controls.Add(Me.pnlContents)
-        Me.Controls.Add(Me.layoutCentral)
+        Me.Controls.Add(Me.ucDevices)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmMain"
         Me.Text = "frmMain"
@@ -85,6 +97,6 @@ Public Class frmMain
     End Sub
 
     Friend WithEvents pnlContents As System.Windows.Forms.Panel
-    Friend WithEvents layoutCentral As frmMainLayoutCentral
+    Friend WithEvents ucDevices As AirDeviceControl
 
 End Class

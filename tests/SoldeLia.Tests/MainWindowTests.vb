@@ -19,7 +19,7 @@ Public Class MainWindowTests
             main.Show()
             Application.DoEvents()
             Assert.AreSame(main, SoldeLia.MainForm.Instance)
-            Dim list As ListView = CType(main.Controls.Find("lvwDevice", True)(0), ListView)
+            Dim list As DataGridView = CType(main.Controls.Find("dgvDevices", True)(0), DataGridView)
             Assert.That(Names(list), Has.Member("Phone A"))
 
             Dim tablet As New AirDevice With {.Address = "127.0.0.2", .Port = 8888, .Name = "Tablet B"}
@@ -32,8 +32,8 @@ Public Class MainWindowTests
         End Try
     End Sub
 
-    Private Shared Function Names(list As ListView) As List(Of String)
-        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+    Private Shared Function Names(list As DataGridView) As List(Of String)
+        Return list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r, SoldeLia.tbDataGridViewDeviceRow).tbTitle).ToList()
     End Function
 
 End Class
