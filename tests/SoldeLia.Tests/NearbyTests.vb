@@ -38,7 +38,7 @@ Public Class NearbyTests
                                                          Dim data = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, "NEARBY1", "HERE", "quiet-1", "Quiet PC"))
                                                          quiet.Send(data, data.Length, from)
                                                      End Sub)
-            Dim link As LinkLabel = All(panel).OfType(Of LinkLabel)().First()
+            Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
             GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                 Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
             Assert.IsTrue(WaitFor(Function() Names(list).Contains("Quiet PC")), "the rescan does not find the computer")
