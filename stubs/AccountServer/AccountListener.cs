@@ -1,7 +1,8 @@
 // Stand-in for the account server's sign-in interface, an outside host that can't be had here. It
 // answers POST /api/login (the form of AirHelper.GetLoginReq): when the form's account (an) and
 // password (ap) match an account of the accounts file, the reply that AirSignIn.Convert reads, with
-// the account's fields as its user; else the error reply (result 0, msg). Other routes are added by
+// the account's fields as its user (and a session's tokens, see AccountRoutes.cs); else the error
+// reply (result 0, msg). Other routes are added by
 // the partial files beside this one, each to the route table in its own Add*Routes.
 using System;
 using System.Collections.Generic;
@@ -25,6 +26,7 @@ namespace AccountServer
             new Dictionary<string, Func<HttpListenerRequest, NameValueCollection, string>>();
 
         partial void AddAccountRoutes();
+        partial void AddSession(Dictionary<string, object> user);
         partial void AddUpdateRoutes();
         partial void AddCastRoutes();
         partial void AddDeviceRoutes();
@@ -98,6 +100,7 @@ namespace AccountServer
                 if (string.Equals(acct["name"] as string, account, StringComparison.OrdinalIgnoreCase) && acct["password"] as string == password)
                 {
                     Dictionary<string, object> user = acct.Where(kv => kv.Key != "password").ToDictionary(kv => kv.Key, kv => kv.Value);
+                    AddSession(user);
                     return json.Serialize(new Dictionary<string, object> { { "result", 1 }, { "code", "1" }, { "msg", "ok" }, { "user", user } });
                 }
             }

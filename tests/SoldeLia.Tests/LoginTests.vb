@@ -75,4 +75,77 @@ Public Class LoginTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An account server's stand-in on a free port with the accounts given (JSON), the settings
+    ''' pointed at it; undo with StopAccountServer.
+    ''' </summary>
+    Friend Shared Function StartAccountServer(accounts As String) As AccountServer.AccountListener
+        Dim dir As String = TestContext.CurrentContext.TestDirectory
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim cfg As String = IO.Path.Combine(dir, "xy2Cfg.xml")
+        IO.File.Copy(cfg, cfg & ".shipped", True)
+        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:18080", "127.0.0.1:" & port))
+        AirSetting.LoadDomainName(True)
+        IO.File.WriteAllText(AccountsFile(port), accounts)
+        Dim server As New AccountServer.AccountListener(port, AccountsFile(port))
+        server.Start()
+        Return server
+    End Function
+
+    Friend Shared Function AccountsFile(port As Integer) As String
+        Return IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "accounts-" & port & ".json")
+    End Function
+
+    Friend Shared Sub StopAccountServer(server As AccountServer.AccountListener)
+        server.Dispose()
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
+        IO.File.Copy(cfg & ".shipped", cfg, True)
+        AirSetting.LoadDomainName(True)
+        AirSocket.Instance.User = Nothing
+    End Sub
+
+    Friend Const Amy As String = "{""accounts"": [{""id"": ""10001"", ""name"": ""amy@example.com"", ""password"": ""amy-secret"", ""nickname"": ""Amy"", ""deviceid"": ""pc-1"", ""devices"": [DEVICES]}]}"
+
+    Friend Shared Function DeviceRecord(id As String, port As Integer) As String
+        Return "{""device_id"": """ & id & """, ""device_name"": """ & id & """, ""model"": ""SP-1"", ""ip"": ""127.0.0.1"", ""port"": " & port & "}"
+    End Function
+
+    <Test>
+    Public Sub SignedInAccountListsItsDevicesAndFollowsTheServersList()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim gone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        gone.Dispose()
+        Dim server = StartAccountServer(Amy.Replace("DEVICES", DeviceRecord("on", phone.LanPort) & "," & DeviceRecord("off", gone.LanPort)))
+        Try
+            Dim socket As AirSocket = AirSocket.Instance
+            socket.Login("amy@example.com", "amy-secret")
+            Dim user As AirUser = socket.User
+            Assert.AreEqual("10001", user.ID)
+            Assert.AreEqual("Amy", user.NickName)
+            Assert.AreEqual("pc-1", socket.DeviceID)
+            Assert.AreEqual("10001", AirSetting.AccountID)
+            Assert.AreEqual(2, user.Devices.Count)
+            Assert.AreEqual(phone.LanPort, user.Devices("on").Port)
+            Assert.AreEqual("127.0.0.1", user.Devices("on").IPForLan)
+            Assert.AreEqual(AirDeviceStatus.STATUS_ONLINE, user.Devices("on").DeviceStatus, "the phone that answers is not online")
+            Assert.AreEqual(AirDeviceStatus.OFFLINE, user.Devices("off").DeviceStatus)
+            Assert.AreEqual(2, AirSocket.Devices.Count)
+
+            Dim changed As New List(Of String)
+            AddHandler user.OnDeviceChange, Sub(s, e) changed.Add(e.Device.DeviceID)
+            IO.File.WriteAllText(AccountsFile(New Uri(AirSetting.UrlUpdateDevice).Port),
+                                 Amy.Replace("DEVICES", DeviceRecord("on", phone.LanPort) & "," & DeviceRecord("new", phone.LanPort)))
+            Assert.IsTrue(socket.RefreshDevices())
+            CollectionAssert.AreEquivalent({"on", "new"}, user.Devices.Keys)
+            CollectionAssert.AreEquivalent({"new", "off"}, changed, "the listeners did not hear of the device that came and the one that went")
+        Finally
+            StopAccountServer(server)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class

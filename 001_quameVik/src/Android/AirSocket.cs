@@ -22,6 +22,8 @@ using quameVik.Device;
 using SuperSocket.ClientEngine;
 using quameVik.Shared;
 using System.Collections.Specialized;
+using System.Linq;
+using System.Text;
 using System.Web;
 
 namespace quameVik.Android
@@ -551,6 +553,7 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private AirSocket()
         {
+            mDeviceLock = new object();
         }
 
 
@@ -670,14 +673,87 @@ namespace quameVik.Android
         {
         }
 
+        /// <summary>
+        /// The account's device list (the "devices" of dictData, each as UpdateDevice reads it)
+        /// becomes the user's: known devices are updated, new ones added, the account's devices
+        /// that are no longer listed removed. Listeners of the user's OnDeviceChange hear of each.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RecvDeviceList(JsonObject dictData)
         {
+            AirUser user = mUser;
+            JsonArray list = dictData == null ? null : dictData.Get(AirUser.AirModelKey.DEVICES) as JsonArray;
+            if (user == null || list == null)
+                return;
+            List<AirDevice> added = new List<AirDevice>();
+            List<AirDevice> removed = new List<AirDevice>();
+            lock (mDeviceLock)
+            {
+                // A new dictionary, so that code going through the old one is not disturbed.
+                Dictionary<string, AirDevice> devices = new Dictionary<string, AirDevice>(user.Devices);
+                HashSet<string> listed = new HashSet<string>();
+                foreach (JsonContainer item in list)
+                {
+                    JsonObject dict = item as JsonObject;
+                    string strID = dict == null ? null : dict.getString(KEY_DEVICE_ID);
+                    if (string.IsNullOrEmpty(strID))
+                        continue;
+                    listed.Add(strID);
+                    AirDevice dev;
+                    if (devices.TryGetValue(strID, out dev))
+                    {
+                        UpdateDevice(dev, dict, true);
+                        continue;
+                    }
+                    dev = new AirDevice();
+                    UpdateDevice(dev, dict, false);
+                    devices[strID] = dev;
+                    added.Add(dev);
+                }
+                foreach (KeyValuePair<string, AirDevice> pair in devices.Where(p => p.Value.IsGlobalDevice() && p.Key == p.Value.DeviceID && !listed.Contains(p.Key)).ToList())
+                {
+                    devices.Remove(pair.Key);
+                    removed.Add(pair.Value);
+                }
+                user.Devices = devices;
+                user.HasDevice = devices.Count > 0;
+                AllDevices = devices;
+            }
+            foreach (AirDevice dev in added.Concat(removed))
+                user.RaiseDeviceChange(dev);
         }
 
+        /// <summary>The members of a device record of the account server.</summary>
+        private const string KEY_DEVICE_ID = "device_id";
+
+        /// <summary>
+        /// Fills dev from a device record of the account server: id, name, model, maker, versions,
+        /// its address and port on the LAN and its state. With blnNotify, a change of its state is
+        /// told to the listeners of the user's OnDeviceChange.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void UpdateDevice(AirDevice dev, JsonObject dictData, bool blnNotify)
+        internal void UpdateDevice(AirDevice dev, JsonObject dictData, bool blnNotify)
         {
+            if (dev == null || dictData == null)
+                return;
+            dev.DeviceID = dictData.getString(KEY_DEVICE_ID) ?? dev.DeviceID;
+            dev.device_name = dictData.getString("device_name") ?? dev.device_name;
+            dev.model = dictData.getString("model") ?? dev.model;
+            dev.manu = dictData.getString("manu") ?? dev.manu;
+            dev.os_version = dictData.getString("os_version") ?? dev.os_version;
+            dev.app_version = dictData.getString("app_version") ?? dev.app_version;
+            dev.account_id = dictData.getString("account_id") ?? dev.account_id;
+            if (dictData.ContainsKey("ip"))
+                dev.UpdateMonitorAddress(dictData.getString("ip"), dictData.getInt("port"));
+            bool blnOnline, blnChanged;
+            string strState;
+            ParseDeviceState(dictData, dev, out blnOnline, out blnChanged, out strState);
+            if (!blnChanged)
+                return;
+            dev.DeviceStatus = blnOnline ? AirDeviceStatus.STATUS_ONLINE : AirDeviceStatus.OFFLINE;
+            AirUser user = mUser;
+            if (blnNotify && user != null)
+                user.RaiseDeviceChange(dev);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -688,16 +764,11 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void ParseDeviceState(JsonObject dictData, AirDevice dev, out bool blnOnline, out bool blnChanged, out string strState)
         {
-            // The language requires every out parameter to be assigned on every return path, so
-            // all three are set before the method ends. Callers get offline, unchanged and a null
-            // state string unless these values are replaced.
-            blnOnline = false;
-            // This false value means "no change", so a caller that raises a notification only on
-            // change stays silent by default.
-            blnChanged = false;
-            // A null state differs from an empty string here. Callers comparing states should test
-            // for null first.
-            strState = null;
+            // The state the server knows ("online" or "offline"; null when the record names none).
+            // It is a change when it differs from what this PC knows of the device.
+            strState = dictData.getString("status");
+            blnOnline = strState == "online";
+            blnChanged = strState != null && (blnOnline ? !dev.IsDeviceOnline() : dev.DeviceStatus != AirDeviceStatus.OFFLINE);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -709,6 +780,7 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void ThreadRefreshDevices(object state)
         {
+            RefreshDevices(state);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -723,7 +795,7 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool RefreshDevices(object objParas)
         {
-            return true;
+            return RefreshDevices(objParas is bool && (bool)objParas);
         }
 
         /// <summary>
@@ -732,21 +804,72 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool RefreshDevices()
         {
-            return true;
+            return RefreshDevices(false);
         }
 
         /// <summary>
         /// 通知服务器刷新设备列表，服务器再通过PUSH推送。
         /// </summary>
+        /// <remarks>
+        /// The server's answer carries the list as well; it is read at once. With
+        /// blnCanLinkDevice the devices the server knows online are linked, each on a pool thread.
+        /// False when no one is signed in or the server refused.
+        /// </remarks>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool RefreshDevices(bool blnCanLinkDevice)
         {
+            AirUser user = mUser;
+            if (user == null)
+                return false;
+            JsonObject reply = PostAccount(AirSetting.UrlUpdateDevice, "account_id", user.ID, "deviceid", mDeviceID, "utoken", user.JwtToken);
+            if (reply == null)
+                return false;
+            RecvDeviceList(reply);
+            if (blnCanLinkDevice)
+            {
+                foreach (AirDevice dev in mUser.Devices.Values.Where(d => d.DeviceStatus == AirDeviceStatus.STATUS_ONLINE).ToList())
+                    ThreadPool.QueueUserWorkItem(o => LinkDeviceEx(dev, AirLinkDeviceType.Startup));
+            }
             return true;
+        }
+
+        /// <summary>
+        /// Posts the form of name/value pairs to an address of the account server; its answer, or
+        /// null when it could not be reached or answered with an error (kept in mLastError).
+        /// </summary>
+        private JsonObject PostAccount(string strUrl, params string[] arrNameValues)
+        {
+            StringBuilder sb = new StringBuilder();
+            for (int i = 0; i + 1 < arrNameValues.Length; i += 2)
+                sb.Append(i == 0 ? "" : "&").Append(arrNameValues[i]).Append('=').Append(HttpUtility.UrlEncode(arrNameValues[i + 1] ?? string.Empty));
+            string strRet;
+            AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
+            Dictionary<string, string> cookies = new Dictionary<string, string>();
+            JsonObject reply = AirHelper.GetData(strUrl, ref cookies, Encoding.UTF8.GetBytes(sb.ToString()), out strRet, err);
+            if (!err.IsError)
+                return reply;
+            mLastError = reply.getString("msg") ?? err.ErrCode.ToString();
+            return null;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RemoveDevice(string strDeviceID)
         {
+            AirUser user = mUser;
+            AirDevice dev;
+            if (user == null || strDeviceID == null)
+                return;
+            lock (mDeviceLock)
+            {
+                Dictionary<string, AirDevice> devices = new Dictionary<string, AirDevice>(user.Devices);
+                if (!devices.TryGetValue(strDeviceID, out dev))
+                    return;
+                devices.Remove(strDeviceID);
+                user.Devices = devices;
+                user.HasDevice = devices.Count > 0;
+                AllDevices = devices;
+            }
+            user.RaiseDeviceChange(dev);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -966,7 +1089,21 @@ namespace quameVik.Android
             AirSignIn sign = AirSignIn.Convert(AirHelper.Login(acct, pwd, out strRet, err));
             if (err.IsError || sign.User == null)
                 throw new Exception(string.IsNullOrEmpty(sign.Msg) ? err.ErrCode.ToString() : sign.Msg);
-            mUser = sign.User;
+            SetUser(sign.User);
+        }
+
+        /// <summary>
+        /// The signed-in user becomes the socket's: its devices, and its ids under the names the
+        /// settings, the update check and the token code read them.
+        /// </summary>
+        private void SetUser(AirUser user)
+        {
+            mUser = user;
+            mDeviceID = user.DeviceID;
+            AllDevices = user.Devices;
+            mIsLogin = true;
+            AirSetting.AccountID = user.ID;
+            UserBase.SetUser(user.Account, user.ID, user.Session, user.DeviceID, user.NickName, user.AccountType);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -84,6 +84,12 @@ namespace quameVik.Android
             OnStorenfoRefresh?.Invoke();
         }
 
+        /// <summary>Tells the listeners of OnDeviceChange that dev came, changed or went.</summary>
+        internal void RaiseDeviceChange(AirDevice dev)
+        {
+            OnDeviceChange?.Invoke(this, new AirEventArgs(dev));
+        }
+
         /// <summary>Tells the listeners of UnreadCountChange that count messages of a kind are unread.</summary>
         private void OnUnreadCountChage(int count, AirUnreadMsgType type, object sender)
         {
@@ -98,6 +104,8 @@ namespace quameVik.Android
         {
             public const string RESULT = "result";
             public const string SUBRESULT = "subresult";
+            public const string USER_ID = "id";
+            public const string DEVICES = "devices";
             public const string USER_NICKNAME = "nickname";
             public const string USER_NAME = "name";
             public const string DEVICEID = "deviceid";

@@ -355,6 +355,11 @@ namespace quameVik.Android
         public static AirUser Convert(JsonObject dict)
         {
             AirUser user = new AirUser();
+            // ID first: setting it also sets NickName, which the nickname below then replaces.
+            if (dict.ContainsKey(AirModelKey.USER_ID))
+            {
+                user.ID = dict.getString(AirModelKey.USER_ID);
+            }
             if (dict.ContainsKey(AirModelKey.USER_NICKNAME))
             {
                 user.NickName = dict.getString(AirModelKey.USER_NICKNAME);
@@ -379,7 +384,20 @@ namespace quameVik.Android
             {
                 user.isPreminu = dict.getInt("IsPreminu");
             }
+            JsonArray devices = dict.Get(AirModelKey.DEVICES) as JsonArray;
+            if (devices != null)
+            {
+                foreach (JsonContainer item in devices)
+                {
+                    AirDevice dev = new AirDevice();
+                    AirSocket.Instance.UpdateDevice(dev, item as JsonObject, false);
+                    if (dev.IsGlobalDevice())
+                        user.Devices[dev.DeviceID] = dev;
+                }
+                user.HasDevice = user.Devices.Count > 0;
+            }
             user.UpdateCommonUserInfo(dict);
+            user.UpdateJwtTokens(dict);
             return user;
         }
 
