@@ -16,6 +16,9 @@ Public Class CtrlFaceItem
         Me.Text_ = faceString
         ' The font is taken at construction; later changes to Font are not used when painting.
         Me.fFont = Me.Font
+        ' A cell big enough to show and click the face; the picker's rows and columns size to it.
+        Me.MinimumSize = TextRenderer.MeasureText(faceString, Me.fFont) + New Size(16, 12)
+        Me.Size = Me.MinimumSize
     End Sub
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)

@@ -12,6 +12,12 @@ Public Class EmojiGroup
     ''' <summary>
     ''' Code must be set before indexing. Items are the comma-split text, untrimmed.
     ''' </summary>
+    Public ReadOnly Property Count As Integer
+        Get
+            Return Me.m_items.Length
+        End Get
+    End Property
+
     Public Default ReadOnly Property Items(i As Integer) As String
         Get
             Return Me.m_items(i)

@@ -48,6 +48,41 @@ Public Class EmojiGroupManager
         Return ""
     End Function
 
+    ''' <summary>
+    ''' The group of egtType, built afresh.
+    ''' </summary>
+    Public Function GetEmojiGroup(egtType As EmojiGroupType) As EmojiGroup
+        Me.SetEmojiGroup(egtType)
+        Select Case egtType
+            Case EmojiGroupType.Person : Return Me.m_nlPerson
+            Case EmojiGroupType.Food : Return Me.m_nlFood
+            Case EmojiGroupType.Sport : Return Me.m_nlSport
+            Case EmojiGroupType.Sun : Return Me.m_nlSun
+            Case EmojiGroupType.Snow : Return Me.m_nlSnow
+            Case EmojiGroupType.Lantern : Return Me.m_nlLantern
+        End Select
+        Me.SetEmojiGroup(EmojiGroupType.Norm)
+        Return Me.m_nlDefault
+    End Function
+
+    ''' <summary>
+    ''' The table group that fills a category of the picker: faces for People, the person and
+    ''' animal table for Nature, food, sport for Activity, the lantern for Celebration, sun and
+    ''' snow for Travel and Objects.
+    ''' </summary>
+    Public Shared Function TableGroupOf(egtType As EmojiGroupType) As EmojiGroupType
+        Select Case egtType
+            Case EmojiGroupType.Nature : Return EmojiGroupType.Person
+            Case EmojiGroupType.FoodAndDrink : Return EmojiGroupType.Food
+            Case EmojiGroupType.Activity : Return EmojiGroupType.Sport
+            Case EmojiGroupType.Celebration : Return EmojiGroupType.Lantern
+            Case EmojiGroupType.TravelAndPlaces : Return EmojiGroupType.Sun
+            Case EmojiGroupType.ObjectsSymbols : Return EmojiGroupType.Snow
+            Case EmojiGroupType.People : Return EmojiGroupType.Norm
+        End Select
+        Return egtType
+    End Function
+
     Private Sub _init_Normal()
         Me.m_nlDefault = New EmojiGroup()
         Me.m_nlDefault.Type = EmojiGroupType.Norm

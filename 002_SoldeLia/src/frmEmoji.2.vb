@@ -1,25 +1,19 @@
 Imports quameVik.Android
 
-Public Class frmEmoji
-
-#Region "Event"
-
-    Public Event EmojiSelected As EventHandler(Of AirEventArgs(Of String))
-
-#End Region
+Partial Public Class frmEmoji
 
 #Region "Initialization"
-    Sub New()
-
-        ' This call is required by the Windows Form Designer.
-        InitializeComponent()
-
-        ' Add any initialization after the InitializeComponent() call.
-        InitControl()
-
-    End Sub
+    ''' <summary>
+    ''' The category buttons show their names beside their icons.
+    ''' </summary>
     Private Sub InitControl()
-
+        btnPeople.tbText = LblPeople
+        btnNature.tbText = LblNature
+        btnFood.tbText = LblFood
+        btnCelebration.tbText = LblCelebration
+        btnActivity.tbText = LblActivity
+        btnTravel.tbText = LblTravel
+        btnObjects.tbText = LblObjects
     End Sub
 #End Region
 
@@ -33,11 +27,11 @@ Public Class frmEmoji
         ' result of the comparison.
         btnPeople.Selection = egtType = EmojiGroupType.People
         btnNature.Selection = egtType = EmojiGroupType.Nature
-        btnFood.Selection = egtType = EmojiGroupType.Food
+        btnFood.Selection = egtType = EmojiGroupType.FoodAndDrink
         btnCelebration.Selection = egtType = EmojiGroupType.Celebration
         btnActivity.Selection = egtType = EmojiGroupType.Activity
-        btnTravel.Selection = egtType = EmojiGroupType.Travel
-        btnObjects.Selection = egtType = EmojiGroupType.Objects
+        btnTravel.Selection = egtType = EmojiGroupType.TravelAndPlaces
+        btnObjects.Selection = egtType = EmojiGroupType.ObjectsSymbols
 
     End Sub
 #End Region
@@ -61,33 +55,6 @@ Public Class frmEmoji
 #End Region
 
 #Region "Handle Click"
-    Private Sub btnPeople_Click(sender As Object, e As EventArgs) Handles btnPeople.Click
-
-    End Sub
-
-    Private Sub btnNature_Click(sender As Object, e As EventArgs) Handles btnNature.Click
-
-    End Sub
-
-    Private Sub btnFood_Click(sender As Object, e As EventArgs) Handles btnFood.Click
-
-    End Sub
-    Private Sub btnCelebration_Click(sender As Object, e As EventArgs) Handles btnCelebration.Click
-
-    End Sub
-
-    Private Sub btnActivity_Click(sender As Object, e As EventArgs) Handles btnActivity.Click
-
-    End Sub
-
-    Private Sub btnTravel_Click(sender As Object, e As EventArgs) Handles btnTravel.Click
-
-    End Sub
-
-    Private Sub btnObjects_Click(sender As Object, e As EventArgs) Handles btnObjects.Click
-
-    End Sub
-
     Private Sub cbAutoClose_CheckedChanged(sender As Object, e As EventArgs)
 
     End Sub

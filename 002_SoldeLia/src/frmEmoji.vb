@@ -5,7 +5,7 @@ Imports quameVik.Components
 ''' Category picker window. The Load handler wires seven category buttons, one for each
 ''' EmojiGroupType member except None.
 ''' </summary>
-Public Class frmEmoji
+Partial Public Class frmEmoji
     Inherits frmPngBase
 
     Private _currentAreaContain As Integer = 0
@@ -35,6 +35,8 @@ Public Class frmEmoji
         InitializeComponent()
         ctlEmoji = New EmojiGroupControl(EmojiGroupType.People) With {.Dock = DockStyle.Fill}
         pnlEmojiGroup.Controls.Add(ctlEmoji)
+        ctlEmoji.BringToFront()
+        InitControl()
         '防止内存泄漏
         JavaScriptExecuter.DisposeSelfWeb(Me)
         ' 在 InitializeComponent() 调用之后添加任何初始化。
@@ -68,33 +70,51 @@ Public Class frmEmoji
 
 
     Private Sub LoadEmoji(groupType As EmojiGroupType)
+        ctlEmoji.LoadGroup(groupType)
     End Sub
 
+    ''' <summary>
+    ''' The grid reports the clicked cell; the emoji's code point in that cell is handed on.
+    ''' </summary>
     Private Sub Onclick(sender As Object, args As AirEventArgs(Of Integer))
+        EmojiGroupControl_EmojiSelected(sender, New AirEventArgs(Of Integer)(ctlEmoji.GetCodePoint(args.Value)))
     End Sub
 
     Private Sub ShiftButtonBackGround(groupType As EmojiGroupType)
+        RefreshButton(groupType)
+    End Sub
+
+    Private Sub ShowGroup(groupType As EmojiGroupType)
+        LoadEmoji(groupType)
+        ShiftButtonBackGround(groupType)
     End Sub
 
     Private Sub Onbtnpeopleclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.People)
     End Sub
 
     Private Sub Onbtnnatureclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.Nature)
     End Sub
 
     Private Sub Onbtnfoodclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.FoodAndDrink)
     End Sub
 
     Private Sub Onbtncelebrationclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.Celebration)
     End Sub
 
     Private Sub Onbtnactivityclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.Activity)
     End Sub
 
     Private Sub Onbtntravelclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.TravelAndPlaces)
     End Sub
 
     Private Sub Onbtnobjectsclick(sender As Object, e As EventArgs)
+        ShowGroup(EmojiGroupType.ObjectsSymbols)
     End Sub
 
 

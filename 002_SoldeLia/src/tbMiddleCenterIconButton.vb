@@ -264,5 +264,7 @@ Public Class tbMiddleCenterIconButton
     Public Property RoundStart As quameVik.Components.RoundStyle
     Public Property RoundEnd As quameVik.Components.RoundStyle
     Public Property HasShowInInterface As Boolean
+    ' The category button of frmEmoji that is shown.
+    Public Property Selection As Boolean
 
 End Class

@@ -23,6 +23,24 @@ Public Class MessagesTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub EmojiPickerHandsOnTheClickedEmoji()
+        Using f As New SoldeLia.frmEmoji()
+            f.Show()
+            Application.DoEvents()
+            Dim grid As SoldeLia.EmojiGroupControl = All(f).OfType(Of SoldeLia.EmojiGroupControl)().Single()
+            Dim picked As String = Nothing
+            AddHandler f.EmojiSelected, Sub(s, e) picked = e.Value
+            ' The second cell of the first line of the faces.
+            Dim w As Integer = 26 + SoldeLia.EmojiConsts.MARGIN_BETWEEN_ITEM
+            Dim x As Integer = (grid.ClientSize.Width - w * SoldeLia.EmojiConsts.COUNT_PER_LINE + SoldeLia.EmojiConsts.MARGIN_BETWEEN_ITEM) \ 2 + w + 5
+            Dim y As Integer = (grid.ClientSize.Height - w * SoldeLia.EmojiConsts.MAX_LINE + SoldeLia.EmojiConsts.MARGIN_BETWEEN_ITEM) \ 2 + 5
+            grid.Refresh()
+            GetType(SoldeLia.EmojiGroupControl).GetMethod("_OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {x, y})
+            Assert.AreEqual(Char.ConvertFromUtf32(128577), picked)
+        End Using
+    End Sub
+
     Private Shared Function All(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(All(c)))
     End Function
