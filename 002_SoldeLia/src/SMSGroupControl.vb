@@ -14,23 +14,24 @@ Partial Public Class SMSGroupControl
 
     Private Shared mLanguage As LanguageInterface = Nothing
 
-    ''' <summary>
-    ''' The constructor is private, so code outside this class gets an instance only through
-    ''' GetSMSGroupControl.
-    ''' </summary>
     Private Sub New(dev As AirDevice)
-
-
-
+        Me.Device = dev
+        Me.mListSMSGroup = New List(Of AirSMSGroup)
     End Sub
 
     ''' <summary>
     ''' Entry point for the controller of one device; the list view should call this, never New.
     ''' </summary>
     Public Shared Function GetSMSGroupControl(dev As AirDevice) As SMSGroupControl
-
-
-
+        Dim control As SMSGroupControl = Nothing
+        SyncLock _Dic
+            SMSGroupControl.Socket = dev.Socket
+            If Not _Dic.TryGetValue(dev.DeviceID, control) Then
+                control = New SMSGroupControl(dev)
+                _Dic.Add(dev.DeviceID, control)
+            End If
+        End SyncLock
+        Return control
     End Function
 
     ''' <summary>
@@ -65,25 +66,28 @@ Partial Public Class SMSGroupControl
 
     Public Property GroupTotal As Integer
         Get
-            Return 0
+            Return mGroupTotal
         End Get
         Set(value As Integer)
+            mGroupTotal = value
         End Set
     End Property
 
     Public Property MinTimestamp As Long
         Get
-            Return 0L
+            Return mMinTimestamp
         End Get
         Set(value As Long)
+            mMinTimestamp = value
         End Set
     End Property
 
     Public Property ListSMSGroup As List(Of AirSMSGroup)
         Get
-            Return Nothing
+            Return mListSMSGroup
         End Get
         Set(value As List(Of AirSMSGroup))
+            mListSMSGroup = value
         End Set
     End Property
 
@@ -162,9 +166,31 @@ Partial Public Class SMSGroupControl
 
 #Region " Control  - GetAllSMSGroup "
 
+    ''' <summary>
+    ''' Fetches the phone's threads (newest first) into ListSMSGroup; raises InsertRowEvent with
+    ''' each thread (sender) and EndGetSMSGroupEvent, or GetSMSGroupFailureEvent when the phone
+    ''' gives no list.
+    ''' </summary>
     Public Sub GetAllSMSGroup()
-
-
+        RaiseEvent StartGetSMSGroupEvent(Me, EventArgs.Empty)
+        Dim strReply As String = Socket.GetDataFromPhone(Me.Device, AirSocket.URL_SMS_THREADS)
+        Dim result As AirSMSGroupResult = If(String.IsNullOrEmpty(strReply), Nothing, AirSMSGroupResult.ParseSMSGroupResult(strReply))
+        If result Is Nothing Then
+            RaiseEvent GetSMSGroupFailureEvent(Me, EventArgs.Empty)
+            Return
+        End If
+        Me.GroupTotal = result.Total
+        Me.MinTimestamp = result.MinTimestamp
+        ' The list's items carry the thread's summary beside its id, title and recipients.
+        Dim listGroup As New List(Of AirSMSGroup)
+        For Each jo As JsonObject In JsonParser.ParseString(strReply).GetValue("recipients")
+            listGroup.Add(AirSMSGroup.ParseSMSGroup(jo))
+        Next
+        Me.ListSMSGroup = listGroup
+        For Each smsGroup As AirSMSGroup In listGroup
+            RaiseEvent InsertRowEvent(smsGroup, EventArgs.Empty)
+        Next
+        RaiseEvent EndGetSMSGroupEvent(Me, EventArgs.Empty)
     End Sub
 
 

@@ -129,9 +129,10 @@ Partial Public Class SMSMessageControl
 
     Public Property Group As AirSMSGroup
         Set(value As AirSMSGroup)
+            smsGroup = value
         End Set
         Get
-            Return Nothing
+            Return smsGroup
         End Get
     End Property
 
@@ -155,22 +156,19 @@ Partial Public Class SMSMessageControl
             Return 0
         End Get
     End Property
-    Public Property ListSMSMessage As List(Of quameVik.CoreFoundation.SMSMessage)
-        Set(value As List(Of quameVik.CoreFoundation.SMSMessage))
-
-        End Set
-        Get
-            Return Nothing
-        End Get
-    End Property
+    ''' <summary>
+    ''' The thread's messages, oldest first, as the phone last listed them.
+    ''' </summary>
+    Public Property ListSMSMessage As List(Of quameVik.CoreFoundation.SMSMessage) = New List(Of quameVik.CoreFoundation.SMSMessage)
     ''' <summary>
     ''' 是否获取到末尾
     ''' </summary>
     Public Property BlnHaveGetToEnd As Boolean
         Set(ByVal value As Boolean)
+            _blnHaveGetToEnd = value
         End Set
         Get
-            Return True
+            Return _blnHaveGetToEnd
         End Get
     End Property
     Public Property IsNewMessage As Boolean
@@ -183,10 +181,10 @@ Partial Public Class SMSMessageControl
 
     Public Property ListNewMessageContact As List(Of NewMessageContact)
         Set(value As List(Of NewMessageContact))
-
+            mListNewMessageContact = value
         End Set
         Get
-            Return Nothing
+            Return mListNewMessageContact
         End Get
     End Property
 
@@ -233,10 +231,32 @@ Partial Public Class SMSMessageControl
     End Sub
     Public Sub GetSMSMessageBefore(lnSelectMinTimestamp As Long)
     End Sub
+    ''' <summary>
+    ''' Loads the thread's messages from the phone (AddAfterMessageEvent when done).
+    ''' </summary>
     Public Sub GetShowSMSMessage()
+        LoadSMSMessage(Me)
     End Sub
 
+    ''' <summary>
+    ''' Sends strContent to the thread's number (or the picked contacts of a new message).
+    ''' </summary>
     Public Function SendNewMessage(strContent As String) As Boolean
+        Dim listPhone As New List(Of String)
+        If ListNewMessageContact IsNot Nothing AndAlso ListNewMessageContact.Count > 0 Then
+            listPhone.AddRange(ListNewMessageContact.Select(Function(c) c.mPhone))
+        ElseIf smsGroup IsNot Nothing AndAlso Not String.IsNullOrEmpty(smsGroup.ContactPhoneNumber) Then
+            listPhone.Add(smsGroup.ContactPhoneNumber)
+        End If
+        If listPhone.Count = 0 Then
+            RaiseEvent NoSelectedContactEvent(Me, EventArgs.Empty)
+            Return False
+        End If
+        For Each strPhone As String In listPhone
+            Dim smsSend As New CoreFoundation.SMSMessage With {.PhoneNumber = strPhone, .Content = strContent, .IsSend = True, .CreateDate = Now,
+                .GroupID = If(smsGroup IsNot Nothing AndAlso smsGroup.GroupId > 0, smsGroup.GroupId.ToString(), "")}
+            SendSMS(Me, smsSend)
+        Next
         Return True
     End Function
 
@@ -271,18 +291,18 @@ Partial Public Class SMSMessageControl
 
 
     Private Sub AddNewSMSMessage(newSMSMessage As CoreFoundation.SMSMessage)
-
+        ListSMSMessage.Add(newSMSMessage)
     End Sub
 
     Private Sub theadReloadShowSMS_DoWork()
     End Sub
 
     Private Sub CommonOnUpdateMessageStatusEvent()
-
+        RaiseEvent UpdateMessageStatusEvent(Me, EventArgs.Empty)
     End Sub
 
     Private Sub CommonOnAddAfterMessageEvent()
-
+        RaiseEvent AddAfterMessageEvent(Me, EventArgs.Empty)
     End Sub
 
     Private Sub CommonOnAddBeforeMessageEvent()
@@ -298,7 +318,23 @@ Partial Public Class SMSMessageControl
     Private Shared Sub ThreadGetSMS_DoWork()
     End Sub
 
+    ''' <summary>
+    ''' Asks the phone for the messages of the controller's thread and keeps them in
+    ''' ListSMSMessage (AddAfterMessageEvent).
+    ''' </summary>
     Private Shared Sub LoadSMSMessage(conSMSMessage As SMSMessageControl)
+        Dim strReply As String = Socket.GetDataFromPhone(conSMSMessage.Device, AirSocket.URL_SMS_MESSAGES & "?threadId=" & conSMSMessage.Group.GroupId)
+        If String.IsNullOrEmpty(strReply) Then Return
+        Dim result As AirSMSMessageResult = AirSMSMessageResult.ParseSMSMessageResult(strReply)
+        Dim listSMS As New List(Of CoreFoundation.SMSMessage)
+        For Each sms As quameVik.Android.SMSMessage In If(result.ListSMSMessage, New List(Of quameVik.Android.SMSMessage))
+            listSMS.Add(New CoreFoundation.SMSMessage With {.MessageROWID = sms.SmsId, .GroupID = sms.SmsThreadId, .PhoneNumber = sms.SmsAddress,
+                        .Content = sms.SmsBody, .IsSend = sms.SmsType <> SMSType.Inbox, .Read = sms.SmsIsRead = "1",
+                        .CreateDate = DateTimeOffset.FromUnixTimeMilliseconds(CLng(sms.SmsDate)).LocalDateTime})
+        Next
+        conSMSMessage.ListSMSMessage = listSMS
+        conSMSMessage.BlnHaveGetToEnd = listSMS.Count >= result.Total
+        conSMSMessage.CommonOnAddAfterMessageEvent()
     End Sub
 
     Private Shared Sub ThreadCommon_DoWork()
@@ -323,7 +359,19 @@ Partial Public Class SMSMessageControl
     Private Sub SendSMS_DoWork(ByVal state As Object)
     End Sub
 
+    ''' <summary>
+    ''' Sends one message through the phone; the sent message (as the phone keeps it) joins the
+    ''' thread's list, and UpdateMessageStatusEvent tells the outcome.
+    ''' </summary>
     Public Shared Sub SendSMS(conSMSMessage As SMSMessageControl, sendSMS As CoreFoundation.SMSMessage)
+        Socket.SendSms(conSMSMessage.Device, sendSMS.PhoneNumber, sendSMS.Content, sendSMS.GroupID)
+        Dim sent As AirSMS = Socket.LastSentSms
+        If sent IsNot Nothing Then
+            sendSMS.MessageROWID = sent.MessageROWID
+            sendSMS.GroupID = sent.GroupID
+        End If
+        conSMSMessage.AddNewSMSMessage(sendSMS)
+        conSMSMessage.CommonOnUpdateMessageStatusEvent()
     End Sub
 
 

@@ -64,14 +64,34 @@ namespace quameVik.Android
 
 
         /// <summary>
-        /// Returns null for any input, so callers must handle a missing result.
+        /// A call's state pushed by the phone: name, number, state (ringing, hookoff, endcall,
+        /// misscall ...), missedCount and the matching contacts; null for a null object.
         /// </summary>
         public static AirCallState Convert(JsonObject dict)
         {
-            return null;
+            if (dict == null)
+                return null;
+            AirCallState a = new AirCallState();
+            a.Name = dict.get("name");
+            a.PhoneNumber = dict.get("number");
+            AirCallStateType type;
+            if (Enum.TryParse(dict.get("state"), true, out type))
+                a.CallStateType = type;
+            a.MissedCallCount = dict.getInt("missedCount");
+            AddContacts(a, dict);
+            return a;
         }
         private static void AddContacts(AirCallState a, JsonObject b)
         {
+            JsonArray contacts = b.Get("contacts") as JsonArray;
+            if (contacts == null)
+                return;
+            foreach (JsonContainer c in contacts)
+            {
+                PhoneContact contact = new PhoneContact { Name = c["name"] == null ? null : c["name"].AsString, PhoneNumber = c["number"] == null ? a.PhoneNumber : c["number"].AsString };
+                a.Contacts.Add(contact);
+                a.Dict[contact.PhoneNumber ?? ""] = contact;
+            }
         }
 
         /// <summary>

@@ -54,11 +54,25 @@ namespace quameVik.Android
             set { _SMSType = value; }
         }
         /// <summary>
-        /// Returns null for any input, so callers must check the result.
+        /// A message of the phone (keys of a thread's messages: id, threadId, address, body, date in
+        /// milliseconds, type, read, pid); null for a null object.
         /// </summary>
         public static AirSMS Convert(JsonObject dict)
         {
-            return null;
+            if (dict == null)
+                return null;
+            AirSMS sms = new AirSMS();
+            sms.MessageROWID = dict.get("id") ?? "";
+            sms.GroupID = dict.get("threadId") ?? "";
+            sms.PhoneNumber = dict.get("address") ?? "";
+            sms.Name = dict.get("name") ?? "";
+            sms.Content = dict.get("body") ?? "";
+            sms.CreateDate = DateTimeOffset.FromUnixTimeMilliseconds(dict.getLong("date")).LocalDateTime;
+            sms.SMSType = dict.getInt("type");
+            sms.IsSend = sms.SMSType != (int)quameVik.Android.SMSType.Inbox;
+            sms.Read = dict.get("read") == "1" || dict.getBool("read");
+            sms.PID = dict.get("pid");
+            return sms;
         }
         /// <summary>
         /// Always reports success without changing the given message.

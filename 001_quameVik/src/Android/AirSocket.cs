@@ -759,6 +759,13 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RecvSmsMsg(JsonObject dictData, string strType, AirDevice dev, AirMsgBase msgBase)
         {
+            AirSMS sms = AirSMS.Convert(dictData);
+            if (sms == null)
+                return;
+            sms.Device = dev;
+            sms.PType = strType;
+            // A message the phone received: raised as CallBack with the message (AirEventArgs.Msg).
+            OnCallBack(AirMsgType.None, sms, dev);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -889,19 +896,52 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>The phone's message requests: threads, one thread's messages, send, delete, mark read, search.</summary>
+        public const string URL_SMS_THREADS = "/sdctl/sms/threads/";
+        public const string URL_SMS_MESSAGES = "/sdctl/sms/messages/";
+        public const string URL_SMS_SEND = "/sdctl/sms/send/";
+        public const string URL_SMS_DELETE = "/sdctl/sms/delete/";
+        public const string URL_SMS_READ = "/sdctl/sms/read/";
+        public const string URL_SMS_SEARCH = "/sdctl/sms/search/";
+        /// <summary>The phone's contacts and call log.</summary>
+        public const string URL_CONTACTS = "/sdctl/contact/list/";
+        public const string URL_CALL_LOG = "/sdctl/calllog/list/";
+
+        /// <summary>The message the phone sent for the last SendSms (null when it failed).</summary>
+        public AirSMS LastSentSms { get; private set; }
+
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID)
         {
+            SendSms(dev, phoneNumber, strContent, groupID, null);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID, string lngPidSrc)
         {
+            SendSms(dev, phoneNumber, strContent, groupID, lngPidSrc, AirSMS.CreatePid());
         }
 
+        /// <summary>
+        /// Sends strContent to phoneNumber (in the thread groupID, empty for a new one) through
+        /// the phone; the phone's answer, the message as stored, is in LastSentSms.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID, string lngPidSrc, string strPid)
         {
+            System.Collections.Specialized.NameValueCollection post = new System.Collections.Specialized.NameValueCollection();
+            post["address"] = phoneNumber;
+            post["body"] = strContent;
+            post["threadId"] = groupID ?? "";
+            post["pid"] = strPid;
+            string strReply = GetDataFromPhone(dev, URL_SMS_SEND, post);
+            AirSMS sms = string.IsNullOrEmpty(strReply) ? null : AirSMS.Convert(JsonParser.ParseString(strReply));
+            if (sms != null)
+            {
+                sms.Device = dev;
+                sms.PIDSrc = lngPidSrc;
+            }
+            LastSentSms = sms;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -913,6 +953,10 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void DeleteSms(AirDevice dev, AirSMS sms)
         {
+            System.Collections.Specialized.NameValueCollection post = new System.Collections.Specialized.NameValueCollection();
+            post["id"] = sms.MessageROWID;
+            post["threadId"] = sms.GroupID;
+            GetDataFromPhone(dev, URL_SMS_DELETE, post);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -9,8 +9,8 @@ using quameVik.CoreFoundation;
 namespace quameVik.Android
 {
     /// <summary>
-    /// One manager per device is intended through the static cache and private constructor, but
-    /// every member here returns a fixed default, so callers get null lists and zero counts.
+    /// The contacts of one phone, one manager per device through the static cache and private
+    /// constructor; Load fetches them through the phone link.
     /// </summary>
     public class AirdroidContact : IDeviceContact
     {
@@ -63,29 +63,37 @@ namespace quameVik.Android
         // 加载所有头像完成事件
         public event EventHandler<AirEventArgs> OnLoadPhotoComplete;
 
+        /// <summary>The number without a leading country code (+NN or 00NN) and without spaces.</summary>
         public static string RemoveNationCode(string strPhoneNumber)
         {
-            // Always returns null, so callers that chain string calls on the result will throw
-            // NullReferenceException.
-            return null;
+            string strNumber = RemoveWhiteSpace(strPhoneNumber);
+            return System.Text.RegularExpressions.Regex.Replace(strNumber, @"^(\+|00)\d{1,2}(?=\d{6,})", "");
         }
 
         public static string RemoveWhiteSpace(string strName)
         {
-            return null;
+            return System.Text.RegularExpressions.Regex.Replace(strName ?? "", @"[\s\-()]", "");
         }
 
-        /// <summary>
-        /// Always returns null and never touches objInstanceCache, so every caller must null-check
-        /// before use.
-        /// </summary>
         public static AirdroidContact Instance(AirDevice dev, AirSocket socket)
         {
-            return null;
+            lock (objInstanceCache)
+            {
+                AirdroidContact contact;
+                if (!objInstanceCache.TryGetValue(dev.DeviceID, out contact))
+                {
+                    contact = new AirdroidContact(dev, socket);
+                    objInstanceCache[dev.DeviceID] = contact;
+                }
+                contact.objAirSocket = socket;
+                return contact;
+            }
         }
 
         public static void RemoveDevice(string strDeviceID)
         {
+            lock (objInstanceCache)
+                objInstanceCache.Remove(strDeviceID);
         }
 
         /// <summary>
@@ -110,16 +118,13 @@ namespace quameVik.Android
 
         public List<Contact> Contacts
         {
-            get { return null; }
-            set { }
+            get { return listContacts; }
+            set { listContacts = value; }
         }
 
-        /// <summary>
-        /// Always zero whatever was loaded, so a loop bounded by this count never runs.
-        /// </summary>
         public int ContactCount
         {
-            get { return 0; }
+            get { return intContactCount; }
         }
 
         public int NoPhoneContactCount
@@ -150,7 +155,10 @@ namespace quameVik.Android
 
         public Contact GetContact(string identifier)
         {
-            return null;
+            Contact contact = null;
+            if (contacts_by_identifier != null && identifier != null)
+                contacts_by_identifier.TryGetValue(identifier, out contact);
+            return contact;
         }
 
         public ContactGroup GetGroup(string key)
@@ -163,21 +171,20 @@ namespace quameVik.Android
             return null;
         }
 
-        /// <summary>
-        /// Returns true without loading anything and without raising OnLoadComplete, so a caller
-        /// that waits for that event never receives it.
-        /// </summary>
         public bool Load()
         {
-            return true;
+            return Load(false);
         }
 
-        /// <summary>
-        /// Reports success for both a first load and a refresh while performing neither.
-        /// </summary>
+        /// <summary>Fetches the phone's contacts (again when isRefresh), then raises OnLoadComplete.</summary>
         public bool Load(bool isRefresh)
         {
-            return true;
+            if (!isRefresh && listContacts != null)
+                return true;
+            ExecuteResult result = FetchAllContact();
+            ParseLoadResult(result);
+            OnLoadComplete?.Invoke(this, new AirEventArgs { Msg = result, Device = objAirDevice });
+            return result.Result;
         }
 
         private void LoadThread(object state)
@@ -186,6 +193,13 @@ namespace quameVik.Android
 
         private void ParseLoadResult(ExecuteResult objExecuteResult)
         {
+            if (!objExecuteResult.Result)
+                return;
+            Dictionary<string, Contact> dictContact = new Dictionary<string, Contact>();
+            RemoteResultToContactList(objExecuteResult.Data as JsonArray, dictContact, new Dictionary<string, ContactGroup>());
+            contacts_by_identifier = dictContact;
+            listContacts = new List<Contact>(dictContact.Values);
+            intContactCount = listContacts.Count;
         }
 
         private void ClearCache()
@@ -200,9 +214,16 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>The phone's contacts: {"code":200,"contacts":[{"id","name","phones":[{"number","label"}]}]}.</summary>
         private ExecuteResult FetchAllContact()
         {
-            return null;
+            ExecuteResult result = new ExecuteResult();
+            string strReply = objAirSocket.GetDataFromPhone(objAirDevice, AirSocket.URL_CONTACTS);
+            JsonObject jo = string.IsNullOrEmpty(strReply) ? null : JsonParser.ParseString(strReply);
+            result.Code = jo == null ? 0 : jo.getInt("code");
+            result.Result = result.Code == 200;
+            result.Data = jo == null ? null : jo.Get("contacts");
+            return result;
         }
 
         private ExecuteResult FetchOneContact(string strName, ref bool isResultOk)
@@ -212,6 +233,10 @@ namespace quameVik.Android
 
         private void RemoteResultToContactList(JsonArray parsedResult, Dictionary<string, Contact> dictContact, Dictionary<string, ContactGroup> dictGroup)
         {
+            if (parsedResult == null)
+                return;
+            foreach (KeyValuePair<string, Contact> pair in ParseContacts(parsedResult))
+                dictContact[pair.Key] = pair.Value;
         }
 
         /// <summary>
@@ -233,12 +258,11 @@ namespace quameVik.Android
         {
         }
 
-        /// <summary>
-        /// Returns null for every input, including well-formed numbers.
-        /// </summary>
+        /// <summary>The number as it can be dialled (digits, a leading +, * and #); null when none is left.</summary>
         public static string CheckPhoneNumber(string strPhoneNumber)
         {
-            return null;
+            string strNumber = System.Text.RegularExpressions.Regex.Replace(strPhoneNumber ?? "", @"[^\d+*#]", "");
+            return strNumber.Length == 0 ? null : strNumber;
         }
 
         public void LoadPicture(Contact person)
@@ -261,12 +285,25 @@ namespace quameVik.Android
 
         private Dictionary<string, Contact> ParseContacts(JsonArray parsedResult)
         {
-            return null;
+            Dictionary<string, Contact> dict = new Dictionary<string, Contact>();
+            foreach (JsonContainer jc in parsedResult)
+            {
+                JsonObject jo = jc as JsonObject;
+                if (jo == null)
+                    continue;
+                Contact contact = new Contact { Identifier = jo.get("id"), FirstName = jo.get("name"), PhoneNumbers = new List<ContactItem>() };
+                JsonArray phones = jo.Get("phones") as JsonArray;
+                if (phones != null)
+                    foreach (JsonContainer ph in phones)
+                        contact.PhoneNumbers.Add(CreatePhoneItem(contact.FirstName, ph["number"].AsString, "phone", ph["label"] == null ? null : ph["label"].AsString, ph["number"].AsString, LabelType.Mobile));
+                dict[contact.Identifier ?? dict.Count.ToString()] = contact;
+            }
+            return dict;
         }
 
         private ContactItem CreatePhoneItem(string name, string value, string mime, string label, string data, LabelType type)
         {
-            return null;
+            return new ContactItem { Value = value, LabelType = type };
         }
 
         private ContactItem CreateEmailItem(string name, string value, string mime, string label, string data, LabelType type, ContactItem title)
@@ -343,11 +380,14 @@ namespace quameVik.Android
             return true;
         }
 
-        /// <summary>
-        /// Lookup by phone number always misses and returns null.
-        /// </summary>
         public Contact GetContactByPhoneNumber(string strPhoneNumber)
         {
+            string strKey = RemoveNationCode(strPhoneNumber);
+            if (listContacts == null || strKey.Length == 0)
+                return null;
+            foreach (Contact contact in listContacts)
+                if (contact.PhoneNumbers != null && contact.PhoneNumbers.Exists(p => RemoveNationCode(p.Value) == strKey))
+                    return contact;
             return null;
         }
 
