@@ -180,7 +180,7 @@ Public Class TableSelectContact
     End Function
     Public ReadOnly Property SelectedContacts() As List(Of ContactSelectInfo)
         Get
-            Return Nothing
+            Return m_Items.Select(Function(i) CType(i.Tag, ContactSelectInfo)).ToList()
         End Get
     End Property
 
@@ -198,6 +198,7 @@ Public Class TableSelectContact
         item.Dispose()
     End Sub
     Private Sub Item_RemoveClick(ByVal sender As Object, ByVal e As MouseEventArgs)
+        RemoveItem(CType(sender, CtrlSelectContactItem))
     End Sub
     Private Sub Item_KeyDown(ByVal sender As Object, ByVal e As EventArgs)
     End Sub

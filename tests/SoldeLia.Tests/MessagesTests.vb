@@ -41,6 +41,32 @@ Public Class MessagesTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub ThreadsContactsAndASentMessageGoThroughThePhone()
+        Dim folder As String = Nothing
+        Using phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+            IO.File.WriteAllText(IO.Path.Combine(folder, "sms.json"), "[{""id"":1,""threadId"":7,""address"":""+1 555 0100"",""name"":""Amy"",""body"":""Lunch?"",""date"":5,""type"":1,""read"":1}]")
+            IO.File.WriteAllText(IO.Path.Combine(folder, "contacts.json"), "[{""id"":""1"",""name"":""Amy"",""phones"":[{""number"":""+1 555 0100""}]}]")
+            Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+            dev.Socket = New AirSocket(dev)
+
+            Dim groups As SoldeLia.SMSGroupControl = SoldeLia.SMSGroupControl.GetSMSGroupControl(dev)
+            groups.GetAllSMSGroup()
+            Assert.AreEqual("Amy", groups.ListSMSGroup.Single().ContactName)
+            Dim contacts As AirdroidContact = AirdroidContact.Instance(dev, dev.Socket)
+            Assert.IsTrue(contacts.Load(True))
+            Assert.AreEqual("Amy", contacts.GetContactByPhoneNumber("0015550100").FirstName, "the same number without the country code")
+
+            Dim thread As SoldeLia.SMSMessageControl = SoldeLia.SMSMessageControl.GetSMSMessageControl(dev, groups.ListSMSGroup(0))
+            thread.GetShowSMSMessage()
+            Assert.AreEqual("Lunch?", thread.ListSMSMessage.Single().Content)
+            Dim text As String = "Yes " & Char.ConvertFromUtf32(&H1F603)
+            Assert.IsTrue(thread.SendNewMessage(text))
+            thread.GetShowSMSMessage()
+            Assert.AreEqual({"Lunch?", text}, thread.ListSMSMessage.Select(Function(m) m.Content).ToArray(), "the phone keeps the sent message in the thread")
+        End Using
+    End Sub
+
     Private Shared Function All(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(All(c)))
     End Function
