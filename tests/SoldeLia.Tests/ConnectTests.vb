@@ -76,4 +76,39 @@ Public Class ConnectTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub WhatThePhonePushesReachesTheSocketsEvents()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = StartPhone(folder)
+        Dim dev As AirDevice = DeviceOf(phone)
+        Dim socket As AirSocket = AirSocket.Instance
+        Dim notified As AirNotify = Nothing
+        Dim removed As Object = Nothing
+        Dim command As AirEventArgs = Nothing
+        Dim onNotify As Action(Of AirNotify) = Sub(n) notified = n
+        Dim onRemove As EventHandler(Of AirEventArgs) = Sub(s, e) removed = e.Msg
+        Dim onCommand As EventHandler(Of AirEventArgs) = Sub(s, e) command = e
+        AddHandler socket.onNotify, onNotify
+        AddHandler socket.onRemoveNotify, onRemove
+        AddHandler socket.CallBack, onCommand
+        Try
+            Assert.IsTrue(socket.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            Assert.AreEqual(AirDeviceStatus.LAN, dev.DeviceStatus)
+            phone.RunCommand("push {""type"":""notify"",""id"":""7"",""name"":""Chat"",""sku"":""com.chat""}")
+            phone.RunCommand("push {""type"":""remove_notify"",""id"":""7""}")
+            phone.RunCommand("push {""type"":""MirrorStopped""}")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() command IsNot Nothing, 5), "the command did not arrive")
+            Assert.AreEqual("Chat", notified.Name)
+            Assert.AreEqual("7", removed)
+            Assert.AreEqual(AirMsgType.MirrorStopped, command.Type)
+            Assert.AreSame(dev, command.Device)
+        Finally
+            RemoveHandler socket.onNotify, onNotify
+            RemoveHandler socket.onRemoveNotify, onRemove
+            RemoveHandler socket.CallBack, onCommand
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -35,8 +35,20 @@ namespace quameVik.Android
         public AirPhoneInfo phone { get; set; }
 
         #region Events the program subscribes to
-        public event Action<AirNotify> onNotify;
+        public event Action<AirNotify> onNotify
+        {
+            add { onNotifyHandler += value; }
+            remove { onNotifyHandler -= value; }
+        }
+        private Action<AirNotify> onNotifyHandler;
         public event EventHandler<AirEventArgs> onRemoveNotify;
+
+        private void RaiseRemoveNotify(AirEventArgs e)
+        {
+            EventHandler<AirEventArgs> handler = onRemoveNotify;
+            if (handler != null)
+                handler(this, e);
+        }
         public event EventHandler<AirImageArgs> onImage;
         public event EventHandler PushFramePreviewEvent;
         public event EventHandler onDisconnected;

@@ -409,10 +409,12 @@ namespace quameVik.Android
             [MethodImpl(MethodImplOptions.NoInlining)]
             add
             {
+                mCallBack += value;
             }
             [MethodImpl(MethodImplOptions.NoInlining)]
             remove
             {
+                mCallBack -= value;
             }
         }
 
@@ -421,10 +423,12 @@ namespace quameVik.Android
             [MethodImpl(MethodImplOptions.NoInlining)]
             add
             {
+                mFileMsg += value;
             }
             [MethodImpl(MethodImplOptions.NoInlining)]
             remove
             {
+                mFileMsg -= value;
             }
         }
 
@@ -589,6 +593,9 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void OnFileMsg(AirFileArgs args)
         {
+            EventHandler<AirFileArgs> handler = mFileMsg;
+            if (handler != null)
+                handler(this, args);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -621,21 +628,27 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void OnCallBack(AirMsgType t)
         {
+            RaiseCallBack(t, null);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RaiseCallBack(AirMsgType type, object msg)
         {
+            RaiseCallBack(type, msg, null, null);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void OnCallBack(AirMsgType t, object msg, AirDevice dev)
         {
+            RaiseCallBack(t, msg, dev, null);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RaiseCallBack(AirMsgType type, object msg, AirDevice dev, string strKey)
         {
+            EventHandler<AirEventArgs> handler = mCallBack;
+            if (handler != null)
+                handler(this, new AirEventArgs(type, msg, dev) { Error = strKey });
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -644,13 +657,32 @@ namespace quameVik.Android
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
+        // A command or state of the phone: raised as CallBack, with the AirMsgType of its name
+        // (else AIR_MSG_TYPE_REQUEST) and the message as Msg.
         private void RecvCommand(JsonObject dictData, string strType, AirDevice dev, AirMsgBase msgBase, string strEncryType)
         {
+            AirMsgType t;
+            if (!Enum.TryParse(strType, true, out t))
+                t = AirMsgType.AIR_MSG_TYPE_REQUEST;
+            RaiseCallBack(t, msgBase, dev, strType);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
+        // A notification posted on the phone (id, sku, name, icon, size, nodisturb, sound).
         private void RecvNotify(JsonObject dictData)
         {
+            Action<AirNotify> handler = onNotifyHandler;
+            if (handler != null)
+                handler(new AirNotify
+                {
+                    ID = dictData.getString("id"),
+                    Sku = dictData.getString("sku"),
+                    Name = dictData.getString("name"),
+                    IconPath = dictData.getString("icon"),
+                    Size = dictData.getString("size"),
+                    NoDisturb = dictData.getBool("nodisturb"),
+                    Sound = dictData.getString("sound")
+                });
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -659,8 +691,31 @@ namespace quameVik.Android
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
+        // What the phone sent, by its "type": a notification, its removal, a message, a file
+        // message; anything else is a command.
         public void RecvComm(AirDevice dev, JsonObject dictData, AirMsgBase msgBase, string strEncryType)
         {
+            string strType = dictData.getString("type") ?? dictData.getString("$type") ?? string.Empty;
+            if (msgBase == null)
+                msgBase = new AirMsgBase(dev) { PType = strType, Content = dictData.ToString(), Date = DateTime.Now };
+            switch (strType)
+            {
+                case "notify":
+                    RecvNotify(dictData);
+                    break;
+                case "remove_notify":
+                    RaiseRemoveNotify(new AirEventArgs(AirMsgType.None, dictData.getString("id"), dev));
+                    break;
+                case "sms":
+                    RecvSmsMsg(dictData, strType, dev, msgBase);
+                    break;
+                case "file":
+                    RecvFileMsg(dictData, strType, dev, msgBase);
+                    break;
+                default:
+                    RecvCommand(dictData, strType, dev, msgBase, strEncryType);
+                    break;
+            }
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

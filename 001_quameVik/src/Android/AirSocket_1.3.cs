@@ -776,7 +776,7 @@ namespace quameVik.Android
         private readonly Dictionary<string, EventHandler<WebSocket4Net.DataReceivedEventArgs>> mDataHandlers = new Dictionary<string, EventHandler<WebSocket4Net.DataReceivedEventArgs>>();
 
         // Opens the device's WebSocket (the OpenWebsocket request, over the LAN or the relay) and
-        // hands what the phone sends on it to Recv; true once it is open, within the connect timeout.
+        // hands what the phone sends on it to Recv of the program's socket (Instance); true once it is open, within the connect timeout.
         public bool LinkDataService(AirDevice dev)
         {
             if (dev == null)
@@ -786,7 +786,7 @@ namespace quameVik.Android
             {
                 if (!mDataHandlers.ContainsKey(dev.DeviceID))
                 {
-                    mDataHandlers[dev.DeviceID] = (s, e) => Recv(dev, System.Text.Encoding.UTF8.GetString(e.Data));
+                    mDataHandlers[dev.DeviceID] = (s, e) => Instance.Recv(dev, System.Text.Encoding.UTF8.GetString(e.Data));
                     wsket.websocket_DataReceived += mDataHandlers[dev.DeviceID];
                 }
             }
