@@ -132,6 +132,11 @@ Public Class AirDeviceControl
         End Set
     End Property
 
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        MyBase.OnLoad(e)
+        If ShowNearby Then InitNearbyDevices()
+    End Sub
+
     ''' <summary>
     ''' A call with one Boolean after the three list flags binds here and sets blnIsAirMirror. Only
     ''' the seven-argument form binds to the overload that takes blnIsInFloating. The constructor
