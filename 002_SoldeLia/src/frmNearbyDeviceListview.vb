@@ -41,6 +41,7 @@ Public Class frmNearbyDeviceListview
         HadNearby = NearbyHelper.HadPermission
         AddHandler NearbyHelper.OnNearbyItemsAdded, AddressOf OnNearbyItemAdded
         AddHandler lvwDev.DoubleClick, AddressOf picMessaging_Click
+        AddHandler NearbyHelper.Nearby.OnNearbyDevicesChanged, AddressOf OnNearbyDevicesChanged
     End Sub
     Dim mblnStop As Boolean
     Dim mblnWarnedNearby As Boolean
@@ -59,6 +60,7 @@ Public Class frmNearbyDeviceListview
         ' Pairs with the AddHandler in IntiData so the helper's event no longer calls into a
         ' closed form.
         RemoveHandler NearbyHelper.OnNearbyItemsAdded, AddressOf OnNearbyItemAdded
+        RemoveHandler NearbyHelper.Nearby.OnNearbyDevicesChanged, AddressOf OnNearbyDevicesChanged
     End Sub
 
     Dim mblnSetedInterFace As Boolean
@@ -190,7 +192,11 @@ Public Class frmNearbyDeviceListview
         OnGotNearbyDevice(sender, e)
     End Sub
 
+    ''' <summary>
+    ''' A computer that said goodbye leaves the list (arrivals come through OnNearbyItemAdded).
+    ''' </summary>
     Private Sub OnNearbyDevicesChanged(sender As Object, e As AirNearbyDevicesChangedEventArgs)
+        If e.Removed Then OnGotNearbyDevice(sender, e)
     End Sub
     Private Sub mDevice_OnNotifyUserUnreadMsgCount(sender As Object, e As AirUnreadMsgArgs)
         If mblnSetedInterFace Then
