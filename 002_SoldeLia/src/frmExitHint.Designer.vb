@@ -24,6 +24,8 @@ Partial Class frmExitHint
     Private Sub InitializeComponent()
         Me.lblHint = New System.Windows.Forms.Label()
         Me.btnClose = New quameVik.Components.tbButton()
+        Me.btnExit = New quameVik.Components.tbButton()
+        Me.btnMinimize = New quameVik.Components.tbButton()
         Me.SuspendLayout()
         '
         'lblHint
@@ -33,7 +35,7 @@ Partial Class frmExitHint
         Me.lblHint.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
         Me.lblHint.Location = New System.Drawing.Point(23, 20)
         Me.lblHint.Name = "lblHint"
-        Me.lblHint.Size = New System.Drawing.Size(330, 71)
+        Me.lblHint.Size = New System.Drawing.Size(300, 50)
         Me.lblHint.TabIndex = 0
         Me.lblHint.Text = "Are you sure you want to exit now?"
         Me.lblHint.UseMnemonic = False
@@ -50,16 +52,32 @@ Partial Class frmExitHint
         Me.btnClose.Tag = "hover_notstr"
         Me.btnClose.TooltipText = Nothing
         '
+        'btnExit, btnMinimize
+        '
+        Me.btnExit.Location = New System.Drawing.Point(224, 78)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(96, 26)
+        Me.btnExit.TabIndex = 3
+        Me.btnExit.Text = "Exit"
+        Me.btnMinimize.Location = New System.Drawing.Point(120, 78)
+        Me.btnMinimize.Name = "btnMinimize"
+        Me.btnMinimize.Size = New System.Drawing.Size(96, 26)
+        Me.btnMinimize.TabIndex = 4
+        Me.btnMinimize.Text = "Minimize"
+        '
         'frmExitHint
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = System.Drawing.Color.WhiteSmoke
         Me.ClientSize = New System.Drawing.Size(334, 112)
+        Me.Controls.Add(Me.btnExit)
+        Me.Controls.Add(Me.btnMinimize)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.lblHint)
         Me.Margin = New System.Windows.Forms.Padding(2)
         Me.Name = "frmExitHint"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Form1"
         Me.ResumeLayout(False)
 
@@ -67,4 +85,6 @@ Partial Class frmExitHint
 
     Friend WithEvents lblHint As System.Windows.Forms.Label
     Friend WithEvents btnClose As quameVik.Components.tbButton
+    Friend WithEvents btnExit As quameVik.Components.tbButton
+    Friend WithEvents btnMinimize As quameVik.Components.tbButton
 End Class

@@ -230,6 +230,7 @@ Public Class frmFloatingButton
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        MyBase.OnLoad(e)
     End Sub
 
     Public Sub ShowFloatingTransferGuide()
@@ -245,6 +246,7 @@ Public Class frmFloatingButton
     End Sub
 
     Private Sub OnFrmLoad(ByVal sender As Object, ByVal e As EventArgs)
+        Me.DrawWindow()
     End Sub
 
     Private Sub InitSize()
@@ -256,7 +258,12 @@ Public Class frmFloatingButton
     Private Sub ReDrawWindow()
     End Sub
 
+    ''' <summary>
+    ''' The button's picture: its background image.
+    ''' </summary>
     Private Sub DrawWindow()
+        Me.BackgroundImage = Me.mBmpShowWindow
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
     End Sub
 
     ''' <summary>
@@ -267,11 +274,13 @@ Public Class frmFloatingButton
     ''' <remarks></remarks>
     Public Shared ReadOnly Property Instance() As frmFloatingButton
         Get
-            Return Nothing
+            Return mFLButton
         End Get
     End Property
 
     Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
+        MyBase.OnClosing(e)
+        If Not e.Cancel AndAlso mFLButton Is Me Then mFLButton = Nothing
     End Sub
 
     Private Sub OnFrmFBStateChange(ByVal sender As Object, ByVal e As FormClosingEventArgs)
@@ -292,9 +301,14 @@ Public Class frmFloatingButton
     End Property
 
     Public Shared Sub ShowFlatingButton()
+        If mFLButton Is Nothing OrElse mFLButton.IsDisposed Then mFLButton = New frmFloatingButton(Master.Socket)
+        mFLButton.Show()
     End Sub
 
     Public Shared Sub CloseFlatingButton()
+        If mFLButton Is Nothing Then Return
+        mFLButton.Close()
+        mFLButton = Nothing
     End Sub
 
     Public Shared Sub RefreshFlatingButtonView()
@@ -329,6 +343,7 @@ Public Class frmFloatingButton
     End Sub
 
     Private Sub StartMainForm()
+        Me.ShowMainForm("")
     End Sub
 
     Private Sub ReStart()
@@ -386,12 +401,15 @@ Public Class frmFloatingButton
     End Sub
 
     Private Sub smiOpenMainForm_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Me.StartMainForm()
     End Sub
 
     Private Sub smiOpenSetting_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Me.ShowMainForm("Settings")
     End Sub
 
     Private Sub smiHideFlatingButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+        CloseFlatingButton()
     End Sub
 
     Private Sub smiHideFlatingButtonAlways_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -415,7 +433,14 @@ Public Class frmFloatingButton
     Private Sub OnFLBtnConnectStateChanged()
     End Sub
 
+    ''' <summary>
+    ''' Brings the main window forward, with the settings window over it when page is "Settings".
+    ''' </summary>
     Private Sub ShowMainForm(ByVal page As String)
+        Dim center As frmMsgCenter = frmMain.MsgCenter
+        If center Is Nothing Then Return
+        center.ShowMsgCenter()
+        If page = "Settings" Then center.GotoSettings()
     End Sub
 
     Private Sub smiTransparencyNo_Click(ByVal sender As Object, ByVal e As EventArgs)

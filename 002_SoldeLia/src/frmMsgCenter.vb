@@ -12,11 +12,11 @@ Public Class frmMsgCenter
     Implements SoldeLia.IApplication, quameVik.Components.IApplication, Interface_MC2App_Core.IApp
 #Region "IApplication"
     ''' <summary>
-    ''' Always Nothing here, so callers of FILE_TRANSFER need a null check.
+    ''' The file-transfer item of the main tool items.
     ''' </summary>
     Public ReadOnly Property FILE_TRANSFER As Object
         Get
-            Return Nothing
+            Return mFileTransferItem
         End Get
     End Property
     Public Event OnMiniToNormal As EventHandler(Of EventArgs) Implements IApplication.OnMiniToNormal
@@ -30,6 +30,10 @@ Public Class frmMsgCenter
     Private ReverseInvite As Boolean
     Private mUI As ApplicationUI
     Private ReadOnly mDeviceTracker As New DeviceTracker()
+    Private ReadOnly mToolItems As New List(Of tbRadioButton)
+    Private mFileTransferItem As tbRadioButton
+    Private mClosingForm As Form
+    Private mExiting As Boolean
 
 #End Region
 
@@ -42,6 +46,7 @@ Public Class frmMsgCenter
         ' InitializeComponent so designer setup cannot overwrite it.
         ReverseInvite = False
         ' 在 InitializeComponent() 调用之后添加任何初始化。
+        Me.InitForm()
     End Sub
 #End Region
 
@@ -59,11 +64,11 @@ Public Class frmMsgCenter
     End Function
 
     ''' <summary>
-    ''' Always Nothing here, so text lookups through Language need a null check.
+    ''' The program's display language.
     ''' </summary>
     Public ReadOnly Property Language As LanguageInterface Implements IApplication.Language, quameVik.Components.IApplication.Language
         Get
-            Return Nothing
+            Return LanguageInterface.Instance()
         End Get
     End Property
 
@@ -96,63 +101,141 @@ Public Class frmMsgCenter
     End Property
 
     Protected Overrides Sub SetInterface()
-
+        MyBase.SetInterface()
+        Me.OnUserInfoRefresh()
+        Me.tsmFloating.Checked = AirSetting.FloatingButtonAutoShow
+        Me.tsmNoDisturb.Checked = AirSetting.IsSilentMode
+        Me.RefreshConnectFailureGuideVisible()
     End Sub
 
     Protected Overrides Sub BeforeFormShow()
-
+        Me.UpdateToolButtonLocation()
     End Sub
 
+    ''' <summary>
+    ''' The session ends with this window: its handlers on the library's shared events go.
+    ''' </summary>
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
-
+        If pblnCancelClose Then Return
+        RemoveHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
+        RemoveHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
+        RemoveHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
+        If mClosingForm IsNot Nothing Then RemoveHandler mClosingForm.FormClosing, AddressOf MainForm_FormClosing
     End Sub
 
     Private Sub InitForm()
-
+        AddHandler Me.tsmSetting.Click, AddressOf btn_Setting_Click
+        AddHandler Me.tsmFloating.CheckedChanged, AddressOf tsmiFloatingForm_CheckedChanged
+        AddHandler Me.tsmNoDisturb.Click, AddressOf tsmiSilent_Click
+        AddHandler Me.tsmUpdate.Click, AddressOf tsmUpdate_Click
+        AddHandler Me.tsmHelper.Click, AddressOf tsmHelper_Click
+        AddHandler Me.tsmAbout.Click, AddressOf tsmiAbout_Click
+        AddHandler Me.tsmFeedback.Click, AddressOf btnFeedback_Click
+        AddHandler Me.tsmLogout.Click, AddressOf tsmLogout_Click
+        AddHandler Me.tsmExit.Click, AddressOf tsmExit_Click
+        AddHandler Me.btnFeedBackLeft.Click, AddressOf btnFeedback_Click
+        AddHandler Me.btnConnectFailureGuide.Click, AddressOf btnConnectFailureGuide_Click
+        AddHandler Me.rdbUserCenter.CheckedChanged, AddressOf rdbUserCenter_CheckedChanged
+        AddHandler Me.lblTestMode.Click, AddressOf lblTestMode_Click
+        AddHandler Me.VisibleChanged, AddressOf frmMsgCenter_VisibleChaged
+        AddHandler Me.Resize, AddressOf frmMsgCenter_Resize
+        AddHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
+        AddHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
+        AddHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
+        Me.AddStoreBtns()
+        Me.SetAvatar()
     End Sub
 
+    ''' <summary>
+    ''' The main tool items: the message center and the file transfer of the selected phone.
+    ''' </summary>
     Private Sub AddStoreBtns()
-
+        If mToolItems.Count > 0 Then Return
+        Dim fnt As New Font(Me.Font.FontFamily, 9)
+        Me.CreateMainToolItem("MsgCenter", GetMultiLanguage("main_msg_center", "Messages"), fnt, Nothing, New Type() {GetType(frmMsgCenter)}, New Size(110, 26), Nothing, AirModelKey.MessageCenter, menuClick:=Sub(s, e) Me.ShowMsgCenter())
+        mFileTransferItem = Me.CreateMainToolItem("FileTransfer", GetMultiLanguage("main_file_transfer", "File transfer"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.FileTransfer, menuClick:=Sub(s, e) Me.GotoFileTransfer(Me.DeviceTracker.Device))
+        mToolItems(0).Checked = True
     End Sub
 
+    ''' <summary>
+    ''' Shows the signed-in account's avatar and nickname on the user-center button.
+    ''' </summary>
     Private Sub SetAvatar()
-
+        Dim usr As AirUser = Me.User
+        If usr Is Nothing Then Return
+        Dim img As Image = usr.Avatar
+        If img IsNot Nothing Then
+            Me.rdbUserCenter.CheckedImage = img
+            Me.rdbUserCenter.UnCheckedImage = img
+        End If
+        Me.rdbUserCenter.Text = If(String.IsNullOrEmpty(usr.NickName), usr.Account, usr.NickName)
     End Sub
 
     Private Function CreateMainToolItem(strName As String, strText As String, fntText As Font, icon As Image, arrType As Type(), defaultSize As Size, iconUncheck As Image, modelKey As AirModelKey, Optional iconReadOnly As Image = Nothing, Optional menuClick As EventHandler = Nothing, Optional args As Object = Nothing, Optional blnIsMainItem As Boolean = True, Optional blnAutoCheck As Boolean = True) As tbRadioButton
-        ' Always returns Nothing, so callers get no button back to add or position.
-        Return Nothing
+        Dim item As New tbRadioButton()
+        item.Name = strName
+        item.Text = strText
+        item.Font = fntText
+        item.Size = defaultSize
+        item.Appearance = Appearance.Button
+        item.AutoCheck = blnAutoCheck
+        item.CheckedImage = icon
+        item.UnCheckedImage = If(iconUncheck, icon)
+        ' The item keeps what its click hands on: the page types, the statistics key, the menu handler.
+        item.Tag = New Object() {arrType, modelKey, menuClick, args, blnIsMainItem}
+        AddHandler item.Click, AddressOf ToolItem_ClickEx
+        mToolItems.Add(item)
+        Me.Controls.Add(item)
+        item.BringToFront()
+        Return item
     End Function
 
     Private Sub ToolItem_ClickEx(sender As Object, e As EventArgs)
-
+        Dim item As tbRadioButton = TryCast(sender, tbRadioButton)
+        If item Is Nothing Then Return
+        For Each one As tbRadioButton In mToolItems
+            If one IsNot item Then one.Checked = False
+        Next
+        Dim parts As Object() = CType(item.Tag, Object())
+        AirActionCollectHelper.ClickDeviceHomePageChild(CType(parts(1), AirModelKey), item.Name)
+        Dim click As EventHandler = TryCast(parts(2), EventHandler)
+        If click IsNot Nothing Then click(item, e)
     End Sub
 
+    ''' <summary>
+    ''' Lines the tool items up in the title bar, after the user-center button.
+    ''' </summary>
     Private Sub UpdateToolButtonLocation()
-
+        Dim x As Integer = Me.rdbUserCenter.Right + 8
+        For Each item As tbRadioButton In mToolItems
+            item.Location = New Point(x, Me.rdbUserCenter.Top + (Me.rdbUserCenter.Height - item.Height) \ 2)
+            x = item.Right + 4
+        Next
+        Me.lblTestMode.Left = x + 8
     End Sub
 
 #Region "Function"
 
     ''' <summary>
-    ''' Always Nothing. Code that reads the clicked item must handle the absent case.
+    ''' The main tool item checked now; Nothing when none is.
     ''' </summary>
     Function GetClickedItem() As tbRadioButton Implements IApplication.GetClickedItem, quameVik.Components.IApplication.GetClickedItem
-        Return Nothing
+        Return mToolItems.FirstOrDefault(Function(item) item.Checked)
     End Function
 
     ''' <summary>
-    ''' Always an empty string, matching GetClickedItem returning Nothing.
+    ''' The name of GetClickedItem; an empty string when none is checked.
     ''' </summary>
     Function GetClickedItemName() As String Implements IApplication.GetClickedItemName
-        Return ""
+        Dim item As tbRadioButton = Me.GetClickedItem()
+        Return If(item Is Nothing, "", item.Name)
     End Function
 #End Region
 
 #Region "Control Event Handler"
 
     Sub GotoSettings() Implements IApplication.GotoSettings
-
+        frmSettings.ShowSettings(Me, TryCast(Me.TopLevelControl, Form))
     End Sub
 
 #End Region
@@ -209,8 +292,13 @@ Public Class frmMsgCenter
     Sub GotoSystemNotification()
 
     End Sub
+    ''' <summary>
+    ''' Opens the files of the phone in the file window (nothing without a phone).
+    ''' </summary>
     Sub GotoFileTransfer(device As AirDevice)
-
+        If device Is Nothing Then Return
+        Dim frm As New frmAndroidFileBase(Me, device)
+        frm.Show(TryCast(Me.TopLevelControl, Form))
     End Sub
     Sub GotoCallHistory(device As AirDevice)
 
@@ -221,10 +309,19 @@ Public Class frmMsgCenter
 
 
     Sub GotoAirMirror(device As AirDevice) Implements IApplication.GotoAirMirror
-
+        If device Is Nothing Then Return
+        frmVNC.ShowVNC(Me.Socket, device)
     End Sub
-    Sub ExitApp() Implements IApplication.ExitApp
 
+    ''' <summary>
+    ''' Ends the program: the session's windows close and the process ends.
+    ''' </summary>
+    Sub ExitApp() Implements IApplication.ExitApp
+        mExiting = True
+        SendExitHomePage(AirModelKey.ExitHomePageExit)
+        RaiseEvent OnCloseMainForm(Me, EventArgs.Empty)
+        frmFloatingButton.CloseFlatingButton()
+        Application.Exit()
     End Sub
     ''' <summary>
     ''' Socket and User read through Master on every call rather than keeping a copy. They always
@@ -284,69 +381,162 @@ Public Class frmMsgCenter
 
 #Region "Event Handler"
     ''' <summary>
-    ''' Hides instead of closing, so the form and its state stay alive and it can be shown again.
-    ''' GetShowModule reports an empty string while hidden.
+    ''' Asks whether to end the program or keep it running minimized (frmExitHint).
     ''' </summary>
     Private Sub btn_close_Click(sender As Object, e As EventArgs) Handles btnclose.Click
-        Me.Hide()
+        SendExitHomePage(AirModelKey.ExitHomePageInMsgCenter)
+        Me.AskExit()
+    End Sub
+
+    Private Sub tsmExit_Click(sender As Object, e As EventArgs)
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.Exit, "")
+        Me.AskExit()
+    End Sub
+
+    Private Sub AskExit()
+        Using hint As New frmExitHint()
+            Select Case hint.ShowDialog(TryCast(Me.TopLevelControl, Form))
+                Case DialogResult.Yes
+                    SendExitHomePage(AirModelKey.ExitHomePageCloseMsgCenter)
+                    Me.ExitApp()
+                Case DialogResult.No
+                    SendExitHomePage(AirModelKey.ExitHomePageMinimizeMsgCenter)
+                    Me.btnmini_Click(Me.btnmini, EventArgs.Empty)
+            End Select
+        End Using
     End Sub
 
     ''' <summary>
-    ''' Shared, so it can be called without a window instance.
+    ''' The main window asks too when it is closed by the user instead of the close button.
+    ''' </summary>
+    Private Sub MainForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+        If mExiting OrElse e.CloseReason <> CloseReason.UserClosing Then Return
+        e.Cancel = True
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.AskExit))
+    End Sub
+
+    ''' <summary>
+    ''' Records the choice made in the exit window. Shared, so it can be called without a window
+    ''' instance.
     ''' </summary>
     Shared Sub SendExitHomePage(key As AirModelKey)
-
+        AirActionCollectHelper.ClickDeviceHomePageChild(key, "")
     End Sub
 
+    ''' <summary>
+    ''' Signs out (AirSocket.Logout) and goes back to the sign-in window; the program keeps running.
+    ''' </summary>
+    Private Sub tsmLogout_Click(sender As Object, e As EventArgs)
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.Logout, "")
+        SendExitHomePage(AirModelKey.ExitHomePageLogout)
+        frmFloatingButton.CloseFlatingButton()
+        If Me.Socket IsNot Nothing Then Me.Socket.Logout()
+        Master.User = Nothing
+        Dim main As Form = TryCast(Me.TopLevelControl, Form)
+        If main IsNot Nothing Then main.Hide()
+        ' The home page goes with the session; the next sign-in builds a new one.
+        If Me.ParentForm IsNot Nothing Then Me.ParentForm.Close()
+        AirServer.Login.ShowLoginForm()
+    End Sub
 
     Private Sub btnmini_Click(sender As Object, e As EventArgs) Handles btnmini.Click
-
+        Dim main As Form = TryCast(Me.TopLevelControl, Form)
+        If main IsNot Nothing Then main.WindowState = FormWindowState.Minimized
     End Sub
 
-
+    ''' <summary>
+    ''' Shares the program: the official website in the browser.
+    ''' </summary>
     Private Sub btnSNS_Click(sender As Object, e As EventArgs) Handles btnSNS.Click
-
+        WebHelper.OpenUrlByBrowser(AirSetting.UrlOfficialWebsite)
     End Sub
 
     Private Sub ShowAirMirror()
-
+        Me.GotoAirMirror(Me.DeviceTracker.Device)
     End Sub
 
+    ''' <summary>
+    ''' Opens the main menu below the button, its check marks showing the settings of now.
+    ''' </summary>
     Private Sub btnSetting_Click(sender As Object, e As EventArgs) Handles btnSetting.Click
-
+        Me.tsmFloating.Checked = frmFloatingButton.Instance IsNot Nothing AndAlso frmFloatingButton.Instance.Visible
+        Me.tsmNoDisturb.Checked = AirSetting.IsSilentMode
+        Me.menuMain.Show(Me.btnSetting, New Point(0, Me.btnSetting.Height))
     End Sub
 
     Private Sub btn_Setting_Click(sender As Object, e As EventArgs) Handles btn_Setting.Click
-
+        Me.GotoSettings()
     End Sub
 
     Private Sub tsmiFloatingForm_CheckedChanged(sender As Object, e As EventArgs)
-
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.TopMenuShowFloatingForm, Me.tsmFloating.Checked.ToString())
+        AirSetting.FloatingButtonAutoShow = Me.tsmFloating.Checked
+        If Me.tsmFloating.Checked Then
+            frmFloatingButton.ShowFlatingButton()
+        Else
+            frmFloatingButton.CloseFlatingButton()
+        End If
     End Sub
 
-
+    ''' <summary>
+    ''' The account's page on the website, through the browser control.
+    ''' </summary>
     Private Sub btn_web_Click(sender As Object, e As EventArgs) Handles btnWeb.Click
-
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.GoToWeb, "")
+        Me.AutoLoginWeb(Me.User)
     End Sub
 
+    ''' <summary>
+    ''' Do-not-disturb: switches the silent mode, which is kept in the settings.
+    ''' </summary>
     Private Sub tsmiSilent_Click(sender As Object, e As EventArgs)
-
+        AirSetting.IsSilentMode = Not AirSetting.IsSilentMode
+        Me.tsmNoDisturb.Checked = AirSetting.IsSilentMode
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.TopMenuSilentMode, AirSetting.IsSilentMode.ToString())
     End Sub
 
     Private Sub AutoLoginWeb(objObject As Object)
-
+        Dim usr As AirUser = TryCast(objObject, AirUser)
+        Dim url As String = AirSetting.UrlOfficialWebsite
+        If usr IsNot Nothing Then url = ServerTool.CreateUrl(url, New Dictionary(Of Object, Object) From {{"account", usr.Account}})
+        Dim frm As New Form() With {.Text = url, .Size = New Size(900, 640), .StartPosition = FormStartPosition.CenterScreen}
+        Dim browser As New CefSharp.CefSharpWinFormsBrowser(url) With {.Dock = DockStyle.Fill}
+        frm.Controls.Add(browser)
+        frm.Show(TryCast(Me.TopLevelControl, Form))
     End Sub
 
     Private Sub tsmUpdate_Click(sender As Object, e As EventArgs)
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.CheckForUpdate, "")
+        MyUpdate.CheckUpdate(True)
+    End Sub
 
+    ''' <summary>
+    ''' A newer version is served: the new-version window shows its page.
+    ''' </summary>
+    Private Sub OnUpdateFound(sender As Object, e As UpdateEventArgs)
+        Dim reply As ServerArgs(Of UpdateDetailPhp) = TryCast(sender, ServerArgs(Of UpdateDetailPhp))
+        If reply Is Nothing OrElse Me.IsDisposed Then Return
+        Dim url As String = If(String.IsNullOrEmpty(reply.Data.url_updatelog), reply.Data.url_download, reply.Data.url_updatelog)
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                              Dim frm As New frmNewVersionInfoWebPage(url)
+                                              frm.Show()
+                                          End Sub))
+    End Sub
+
+    Private Sub OnNewestVersion(sender As Object, e As EventArgs)
+        If Me.IsDisposed Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                              Dim frm As New frmToNewest(frmToNewestType.VersionNot, Nothing)
+                                              frm.Show()
+                                          End Sub))
     End Sub
 
     Private Sub tsmHelper_Click(sender As Object, e As EventArgs)
-
+        WebHelper.OpenUrlByBrowser(AirSetting.UrlHelp)
     End Sub
 
     Private Sub tsmiAbout_Click(sender As Object, e As EventArgs)
-
+        frmAbout.ShowAbout(Me)
     End Sub
 
     Private Sub OnUnreadChanged(sender As Object, e As AirUnreadMsgArgs)
@@ -369,32 +559,56 @@ Public Class frmMsgCenter
 #Region "UserCenter"
 
     Private Sub picAvantor_Click(sender As Object, e As EventArgs)
-
-
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.EditAvatar, "")
+        Me.GotoAvantor()
     End Sub
 
+    ''' <summary>
+    ''' The user center: the account's nickname is changed on the server and shown.
+    ''' </summary>
     Public Sub GotoAvantor()
-
-
+        If Me.User Is Nothing Then Return
+        Using frm As New frmAlterNickname()
+            frm.txtAlterNickname.Text = Me.User.NickName
+            AddHandler frm.Skip, Sub(s, e) frm.Close()
+            AddHandler frm.Save, Sub(s, e)
+                                     Dim name As String = frm.txtAlterNickname.Text.Trim()
+                                     Dim result As ExecuteResult = Me.Socket.ChangeNickname(name)
+                                     If result Is Nothing OrElse Not result.Result Then
+                                         frm.ShowAlertFailure()
+                                         Return
+                                     End If
+                                     AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.ChangeNickNameInUserCenter, "")
+                                     Me.User.NickName = name
+                                     Me.OnUserInfoRefresh()
+                                     frm.DialogResult = DialogResult.OK
+                                 End Sub
+            frm.ShowDialog(TryCast(Me.TopLevelControl, Form))
+        End Using
     End Sub
 
     Private Sub rdbUserCenter_CheckedChanged(sender As Object, e As EventArgs)
-
+        If Not Me.rdbUserCenter.Checked Then Return
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.UserCenter, "")
+        Me.GotoAvantor()
+        Me.rdbUserCenter.Checked = False
     End Sub
 
     Private Sub OnAvatarChange(sender As Object, e As AirEventArgs)
-
+        If Me.IsDisposed Then Return
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.SetAvatar))
     End Sub
 #End Region
 
 
     Private Sub btnFeedback_Click(sender As Object, e As EventArgs)
-
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.ShowFeedBackFromMenu, "")
+        frmFeedback.ShowFeedback(If(Me.User Is Nothing, "", Me.User.Account))
     End Sub
 
 
     Private Sub OnUserInfoRefresh()
-
+        Me.SetAvatar()
     End Sub
 
     Private Sub OnStoreInfoRefresh()
@@ -408,8 +622,12 @@ Public Class frmMsgCenter
 #End Region
 
 #Region "Connect Failure Guide"
+    ''' <summary>
+    ''' The guide is offered while a phone is selected that is not connected.
+    ''' </summary>
     Private Sub RefreshConnectFailureGuideVisible()
-
+        Dim dev As AirDevice = Me.DeviceTracker.Device
+        Me.btnConnectFailureGuide.Visible = dev IsNot Nothing AndAlso Not dev.Connected
     End Sub
 #End Region
 
@@ -417,9 +635,7 @@ Public Class frmMsgCenter
     ''' 检测设备是否进入文件传输模式
     ''' </summary>
     Public Function IsInFileTransfer(dev As AirDevice) As Boolean
-        ' Returns True for any device, including Nothing, so callers cannot use it to tell devices
-        ' apart.
-        Return True
+        Return dev IsNot Nothing AndAlso dev Is Me.DeviceTracker.Device AndAlso Me.GetClickedItem() Is mFileTransferItem
     End Function
 
 
@@ -450,8 +666,15 @@ Public Class frmMsgCenter
 
     End Sub
 
+    ''' <summary>
+    ''' Once the window stands in the main window, closing that window asks first too.
+    ''' </summary>
     Private Sub frmMsgCenter_VisibleChaged(sender As Object, e As EventArgs)
-
+        Dim main As Form = TryCast(Me.TopLevelControl, Form)
+        If main Is Nothing OrElse main Is Me OrElse main Is mClosingForm Then Return
+        If mClosingForm IsNot Nothing Then RemoveHandler mClosingForm.FormClosing, AddressOf MainForm_FormClosing
+        mClosingForm = main
+        AddHandler main.FormClosing, AddressOf MainForm_FormClosing
     End Sub
 
     Private Sub frmMsgCenter_KeyDown_1(sender As Object, e As KeyEventArgs)
@@ -462,11 +685,21 @@ Public Class frmMsgCenter
     ''' Show MsgCenter WebFrm
     ''' </summary>
     Sub ShowMsgCenter()
-
+        Dim main As Form = TryCast(Me.TopLevelControl, Form)
+        If main IsNot Nothing Then
+            If main.WindowState = FormWindowState.Minimized Then main.WindowState = FormWindowState.Normal
+            main.Show()
+            main.Activate()
+        End If
+        Me.Show()
+        Me.BringToFront()
     End Sub
 
     Private Sub btnConnectFailureGuide_Click(sender As Object, e As EventArgs)
-
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.PhoneConnectFailureGuide, "")
+        Dim guide As New frmConnectFailedGuide(Me, ModuleType.None)
+        guide.Device = Me.DeviceTracker.Device
+        guide.Show(TryCast(Me.TopLevelControl, Form))
     End Sub
 
     ''' <summary>

@@ -41,6 +41,7 @@ Public Class frmNewVersionInfoWebPage
         Me.pnlContainer.ForeColor = Color.WhiteSmoke
 
         Me.btnclose.Location = New Point(Me.Width - Me.btnclose.Width, 1)
+        Me.LoadNewVersionPage()
     End Sub
 
     ''' <summary>

@@ -8,7 +8,9 @@ Public Class TransparentPanel
     Inherits Panel
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            Return Nothing
+            Dim cp As CreateParams = MyBase.CreateParams
+            cp.ExStyle = cp.ExStyle Or &H20 ' WS_EX_TRANSPARENT: what lies below shows through
+            Return cp
         End Get
     End Property
     ''' <summary>

@@ -17,6 +17,9 @@ namespace quameVik.Android
 	{
 		public static event EventHandler<UpdateEventArgs> UpdateCallback;
 
+		/// <summary>Raised when a check asked to be told finds this version the newest; the sender is the text to show.</summary>
+		public static event EventHandler NewestVersionCallback;
+
 		private static DateTime _lastCheckUpdateTime = DateTime.MinValue;
 
 		private static Timer _timerUpdate = null;
@@ -69,7 +72,9 @@ namespace quameVik.Android
 
 		private static void ShowIsNewestVersionWindow()
 		{
-			CoreFoundation.LanguageInterface.Instance().GetString("airdroid_is_newest_version");
+			var handler = NewestVersionCallback;
+			if (handler != null)
+				handler(CoreFoundation.LanguageInterface.Instance().GetString("airdroid_is_newest_version"), EventArgs.Empty);
 		}
 
 		private static string AddParamBasicInfo(string url)
@@ -158,6 +163,12 @@ namespace quameVik.Android
 			if (!string.IsNullOrEmpty(info.FileDescription))
 			{
 				p = info.FileDescription;
+			}
+			// Without the live-update helper beside the program, the check runs here.
+			if (!File.Exists(PathHelper))
+			{
+				System.Threading.ThreadPool.QueueUserWorkItem(CheckUpdateThread, showIsNewestVersionWindow);
+				return;
 			}
 			CheckUpdateTimingMode(showIsNewestVersionWindow, true, p, Application.ExecutablePath, autoUpdate);
 		}

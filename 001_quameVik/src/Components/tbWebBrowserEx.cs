@@ -13,8 +13,12 @@ namespace quameVik.Components
 	/// Exposed to COM so page script can reach this object.
 	/// </summary>
 	[ComVisible(true)]
-	public class tbWebBrowserEx : tbWebBrowser
+	public class tbWebBrowserEx : tbWebBrowser, System.ComponentModel.ISupportInitialize
 	{
+        /// <summary>The windows bracket the browser's settings with these; nothing waits for them.</summary>
+        public void BeginInit() { }
+        public void EndInit() { }
+
 		public bool ShowLoadingWait { get; set; }
         public bool ShowNavigateErrorPage { get; set; }
 

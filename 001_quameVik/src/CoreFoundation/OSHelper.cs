@@ -132,10 +132,11 @@ namespace quameVik.CoreFoundation
             {
                 _type = OSType.Win2K;
             }
-            else
+            else if (osInfo.Platform == PlatformID.Win32NT)
             {
                 // Environment.OSVersion can report 6.2 on later systems depending on the
-                // application manifest, so the real numbers are read from ntdll here instead.
+                // application manifest, so the real numbers are read from ntdll here instead
+                // (only Windows has it; elsewhere the type stays Other).
                 ulong major = 0, minor = 0, buildNumber = 0;
                 RtlGetNtVersionNumbers(ref major, ref minor, ref buildNumber);
 
