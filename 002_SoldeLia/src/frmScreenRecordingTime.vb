@@ -66,20 +66,21 @@ Public Class frmScreenRecordingTime
     Private Sub SetBackground(ByVal image As Image)
     End Sub
 
-    Private Sub SwitchItem_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub SwitchItem_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        e.Graphics.FillEllipse(Brushes.Red, 8, 8, 10, 10)
+        TextRenderer.DrawText(e.Graphics, _curText, Me.Font, New Point(24, 6), Color.White)
     End Sub
 
     Private Sub BackItemEx_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
     End Sub
 
-    ''' <summary>
-    ''' Nothing on a Point gives Point.Empty (0, 0), and the setter ignores the value.
-    ''' </summary>
     Public Property TipLocation As Point Implements IAirMirrorTip.TipLocation
         Get
-            Return Nothing
+            Return Me.Location
         End Get
         Set(ByVal value As Point)
+            Me.Location = value
         End Set
     End Property
 
@@ -95,28 +96,24 @@ Public Class frmScreenRecordingTime
     End Property
 
     Public Sub SetText(ByVal strText As String) Implements IAirMirrorTip.SetText
-
+        _curText = strText
+        Me.Invalidate()
     End Sub
 
-    ''' <summary>
-    ''' Always True, so callers that check this before using the tip treat it as already disposed.
-    ''' </summary>
     Public ReadOnly Property IsTipDisposed As Boolean Implements IAirMirrorTip.IsTipDisposed
         Get
-            Return True
+            Return Me.IsDisposed
         End Get
     End Property
 
-    ''' <summary>
-    ''' Null rather than an empty string, whatever SetText was given.
-    ''' </summary>
     Public ReadOnly Property TipText As String Implements IAirMirrorTip.TipText
         Get
-            Return Nothing
+            Return _curText
         End Get
     End Property
 
     Public Sub CloseTip() Implements IAirMirrorTip.CloseTip
+        Me.Close()
     End Sub
 
     Public Sub BringTipToFront() Implements IAirMirrorTip.BringTipToFront

@@ -47,10 +47,11 @@ Partial Public Class frmVNC
 
         Me.TopMost = False
         ' The window is owned by the host's parent form, so it stays in front of it and is
-        ' minimized and closed with it. sosParent must not be Nothing; if it has no parent form,
+        ' minimized and closed with it. Without sosParent, or when it has no parent form,
         ' the window has no owner.
         If sosParent IsNot Nothing Then Me.Owner = sosParent.ParentForm
         m_Socket = sck
+        Me.ResumeLayout(False)
 
 
 
@@ -1125,7 +1126,10 @@ Partial Public Class frmVNC
         AddHandler mFullTool.TaskListClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.TaskList)
         AddHandler mFullTool.CloseScreenClick, AddressOf fullScreenVNCForm_NormalClick
         AddHandler mFullTool.CloseClick, AddressOf fullScreenVNCForm_NormalClick
+        mFullForm.StartPosition = FormStartPosition.Manual
+        mFullForm.Bounds = Screen.FromControl(Me).Bounds
         mFullForm.Show()
+        mFullTool.StartPosition = FormStartPosition.Manual
         mFullTool.Location = New Point(mFullForm.Left + (mFullForm.Width - mFullTool.Width) \ 2, mFullForm.Top)
         mFullTool.ShowTool()
         mFullTool.Owner = mFullForm
@@ -1589,6 +1593,7 @@ Partial Public Class frmVNC
         mRecordStart = DateTime.Now
         _AirMirrorControl.UserTranscribe(True)
         mRecordTip = New frmScreenRecordingTime()
+        mRecordTip.TipLocation = Me.PointToScreen(New Point(Me.ClientSize.Width - mRecordTip.Width - 8, 8))
         mRecordTip.Show(Me)
     End Sub
 
@@ -1599,7 +1604,7 @@ Partial Public Class frmVNC
             mRecordStream = Nothing
         End SyncLock
         _AirMirrorControl.UserTranscribe(False)
-        mRecordTip.Close()
+        mRecordTip.CloseTip()
         mRecordTip = Nothing
         Dim strFile As String = mRecordFile
         ThreadPool.QueueUserWorkItem(Sub()

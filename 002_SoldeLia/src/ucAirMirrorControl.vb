@@ -281,7 +281,6 @@ Public Class ucAirMirrorControl
         For Each btn As Control In New Control() {btnScreenshot, btnInput, btnBack, btnHome, btnTask, btnVideo, btnQuality, btnFull}
             pnlFunction.Controls.Add(btn)
             btn.Bounds = New Rectangle(intLeft, 0, WidthToolBarNew, HeightTitleBarNew)
-            btn.Text = btn.Name.Substring(3)
             btn.Visible = True
             intLeft += WidthToolBarNew
         Next
@@ -293,7 +292,7 @@ Public Class ucAirMirrorControl
         intLeft = 0
         For Each ctl As Control In New Control() {rdbRectangle, rdbCircle, rdbArrow, rdbPen, rdbText, btnUndo, btnDiscard, btnDone}
             pnlAnnotation.Controls.Add(ctl)
-            ctl.Bounds = New Rectangle(intLeft, 0, If(TypeOf ctl Is quameVik.Components.tbButton, 64, WidthToolBarNew), HeightTitleBarNew)
+            ctl.Bounds = New Rectangle(intLeft, 0, If(TypeOf ctl Is quameVik.Components.tbButton, 50, WidthToolBarNew), HeightTitleBarNew)
             ctl.Visible = True
             intLeft += ctl.Width
         Next
@@ -388,7 +387,7 @@ Public Class ucAirMirrorControl
         If Not mIsMouseDown Then Return
         If mIsAnnotating Then
             mCurrentElement = NewElement(mMouseDownPoint, e.Location)
-            pbScreenImage.Invalidate()
+            RedrawAnnotation()
             Return
         End If
         RaiseEvent ScreenImageMouseMove(Me, ToFrameArgs(e))
@@ -409,7 +408,7 @@ Public Class ucAirMirrorControl
             Dim element = NewElement(mMouseDownPoint, e.Location)
             mCurrentElement = Nothing
             If element IsNot Nothing Then mAnnotationElements.Add(element)
-            pbScreenImage.Invalidate()
+            RedrawAnnotation()
             Return
         End If
         RaiseEvent ScreenImageMouseUp(Me, ToFrameArgs(e))
@@ -438,6 +437,7 @@ Public Class ucAirMirrorControl
         pnlAnnotation.Visible = True
         rdbRectangle.Checked = True
         UpdateViewState(True)
+        RedrawAnnotation()
         RaiseEvent StartAnnotation(Me, EventArgs.Empty)
     End Sub
 
@@ -468,14 +468,20 @@ Public Class ucAirMirrorControl
             mTextSize = TextRenderer.MeasureText(mTextBox.Text, New Font(Me.Font.FontFamily, 8 + mPen.Width * 2))
             mAnnotationElements.Add(New TextElement(mTextBox.Text, New Rectangle(mTextLocation, mTextSize), mPen.Color, CInt(mPen.Width)))
         End If
-        pbScreenImage.Invalidate()
+        RedrawAnnotation()
     End Sub
 
-    Private Sub pbScreenImage_PaintCompleted(sender As Object, e As EventArgs) Handles pbScreenImage.PaintCompleted
-        If Not mIsAnnotating Then Return
-        Using g As Graphics = pbScreenImage.CreateGraphics()
+    ''' <summary>
+    ''' Shows the frozen frame with the elements drawn so far.
+    ''' </summary>
+    Private Sub RedrawAnnotation()
+        Dim img As New Bitmap(mAnnotationBackground, pbScreenImage.Size)
+        Using g As Graphics = Graphics.FromImage(img)
             DrawAnnotation(g)
         End Using
+        Dim old As Image = pbScreenImage.Image
+        pbScreenImage.Image = img
+        If old IsNot Nothing Then old.Dispose()
     End Sub
 
     Private Sub DrawAnnotation(g As Graphics)
@@ -488,16 +494,13 @@ Public Class ucAirMirrorControl
 
     Private Sub btnUndo_Click(sender As Object, e As EventArgs) Handles btnUndo.Click
         If mAnnotationElements.Count > 0 Then mAnnotationElements.RemoveAt(mAnnotationElements.Count - 1)
-        pbScreenImage.Invalidate()
+        RedrawAnnotation()
     End Sub
 
     Private Sub btnDone_Click(sender As Object, e As EventArgs) Handles btnDone.Click
         CommitText()
-        ' The elements were drawn on the picture, so the frame is drawn at the picture's size.
-        Dim img As New Bitmap(mAnnotationBackground, pbScreenImage.Size)
-        Using g As Graphics = Graphics.FromImage(img)
-            DrawAnnotation(g)
-        End Using
+        ' The elements were drawn on the picture, so the frame is saved at the picture's size.
+        Dim img As New Bitmap(pbScreenImage.Image)
         EndAnnotation()
         RaiseEvent AnnotationFinished(Me, New AirEventArgs(Of Image)(img))
     End Sub

@@ -211,8 +211,8 @@ namespace Phone
                 }
                 else
                 {
-                    g.Clear(Color.WhiteSmoke);
-                    g.FillRectangle(Brushes.DarkOrange, 0, 0, ScreenWidth, 70);
+                    g.FillRectangle(Brushes.WhiteSmoke, 0, 28, ScreenWidth, ScreenHeight - 28);
+                    g.FillRectangle(Brushes.DarkOrange, 0, 28, ScreenWidth, 42);
                     g.DrawString(mPage, big, Brushes.White, 20, 30);
                     if (mPage == "Notes")
                     {
