@@ -1,6 +1,6 @@
 #!/bin/bash
 # Builds everything and runs all tests under Mono (under xvfb-run where no display is set).
-# Ends with one line: "N passed, N failed".
+# Ends with one line: "N passed, N failed". A test that hangs (a window left waiting) fails after two minutes.
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
@@ -9,7 +9,7 @@ runner=$(ls ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.ex
 run=(mono "$runner")
 [ -z "${DISPLAY:-}" ] && run=(xvfb-run -a "${run[@]}")
 "${run[@]}" tests/quameVik.Tests/bin/Debug/net48/quameVik.Tests.dll tests/SoldeLia.Tests/bin/Debug/net48/SoldeLia.Tests.dll \
-  --inprocess --noheader --result=tests/TestResult.xml > tests/last-run.log 2>&1
+  --inprocess --timeout=120000 --noheader --result=tests/TestResult.xml > tests/last-run.log 2>&1
 rc=$?
 [ $rc -eq 0 ] || sed -n '/Errors, Failures and Warnings/,/Run Settings/p' tests/last-run.log | head -80
 python3 - <<'PY'
