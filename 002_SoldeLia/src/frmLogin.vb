@@ -152,6 +152,7 @@ Public Class frmLogin
             If main.WindowState = FormWindowState.Minimized Then main.WindowState = FormWindowState.Normal
             main.Show()
             main.Activate()
+            main.BringToFront()
         Else
             Me.ShowLoginWithoutSound()
         End If
@@ -179,6 +180,8 @@ Public Class frmLogin
             Me.ShowInTaskbar = False
             Me.FormBorderStyle = FormBorderStyle.None
             Me.CreateHandle()
+            ' Without window messages (Mono) the text comes through Common.ListenMessage.
+            quameVik.CoreFoundation.Common.ListenMessage(caption, Sub(text) mOwner.BeginInvoke(New MethodInvoker(AddressOf mOwner.ShowToUser)))
         End Sub
 
         Protected Overrides Sub WndProc(ByRef m As Message)

@@ -116,7 +116,10 @@ Public Class frmMsgCenter
     ''' The session ends with this window: its handlers on the library's shared events go.
     ''' </summary>
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
-        If pblnCancelClose Then Return
+        If Not pblnCancelClose Then Me.DetachSession()
+    End Sub
+
+    Private Sub DetachSession()
         RemoveHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
         RemoveHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
         RemoveHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
@@ -432,10 +435,11 @@ Public Class frmMsgCenter
         frmFloatingButton.CloseFlatingButton()
         If Me.Socket IsNot Nothing Then Me.Socket.Logout()
         Master.User = Nothing
+        Me.DetachSession()
+        ' The main window goes with the session (disposed, not closed: closing it ends the
+        ' program); the next sign-in builds a new one.
         Dim main As Form = TryCast(Me.TopLevelControl, Form)
-        If main IsNot Nothing Then main.Hide()
-        ' The home page goes with the session; the next sign-in builds a new one.
-        If Me.ParentForm IsNot Nothing Then Me.ParentForm.Close()
+        If main IsNot Nothing Then main.Dispose()
         AirServer.Login.ShowLoginForm()
     End Sub
 

@@ -3,7 +3,13 @@
 // app_ver_id): when update.json beside the accounts file serves a version newer than that one, the
 // reply that MyUpdate reads as a new version (code 1, data with app_ver, url_download,
 // url_updatelog); else code 1 without data, which MyUpdate reads as "newest".
+// It also updates the signed-in account: POST /api/account?action=change_nickname (the
+// url_account_service setting) renames the account of the session in the accounts file.
+using System;
 using System.Collections.Generic;
+using System.Collections.Specialized;
+using System.Linq;
+using System.Net;
 using System.IO;
 using System.Web.Script.Serialization;
 
@@ -14,6 +20,25 @@ namespace AccountServer
         partial void AddUpdateRoutes()
         {
             mRoutes["/desktop_version_v2.yaws"] = (req, form) => CheckUpdate(form["app_ver_id"]);
+            Func<HttpListenerRequest, NameValueCollection, string> other;
+            mRoutes.TryGetValue("/api/account", out other);
+            mRoutes["/api/account"] = (req, form) => form["action"] == "change_nickname" ? WithSession(form, (acct, s) => ChangeNickname(acct, form["nickname"]))
+                : other == null ? null : other(req, form);
+        }
+
+        /// <summary>Renames the account in the accounts file; an empty name is refused.</summary>
+        private string ChangeNickname(Dictionary<string, object> acct, string nickname)
+        {
+            if (string.IsNullOrWhiteSpace(nickname))
+                return Reply(0, "empty nickname");
+            lock (mRoutes)
+            {
+                Dictionary<string, object> data = (Dictionary<string, object>)Json.DeserializeObject(File.ReadAllText(mAccountsFile));
+                foreach (Dictionary<string, object> one in ((object[])data["accounts"]).Cast<Dictionary<string, object>>().Where(a => a["id"] as string == acct["id"] as string))
+                    one["nickname"] = nickname.Trim();
+                File.WriteAllText(mAccountsFile, Json.Serialize(data));
+            }
+            return Reply(1, "ok", "nickname", nickname.Trim());
         }
 
         /// <summary>The reply to an update check from the version whose number is given.</summary>

@@ -1004,8 +1004,15 @@ namespace quameVik.Android
         /// </summary>
         public ExecuteResult ChangeNickname(String strNickname)
         {
-            // Always returns null, so callers cannot read a result from this rename.
-            return null;
+            // The account server renames the signed-in account; the user takes the name once it did.
+            ExecuteResult result = new ExecuteResult();
+            AirUser user = mUser;
+            if (user == null)
+                return result;
+            result.Result = PostAccount(AirSetting.UrlChangeNickname, "account_id", user.ID, "utoken", user.JwtToken, "nickname", strNickname) != null;
+            if (result.Result)
+                user.NickName = strNickname;
+            return result;
         }
 
         public bool GetAvatarUrlFromDevice(object objDev)

@@ -400,12 +400,18 @@ namespace quameVik.CoreFoundation
         /// <summary>
         /// Sends the text to the window with that title (WM_COPYDATA); the sender is hWnd (may be null).
         /// A second copy of the program uses it to wake the first. Returns false when no such window
-        /// is found or the platform has no window messages.
+        /// is found. Where the platform has no window messages, the text is left for the window's
+        /// ListenMessage instead.
         /// </summary>
         public static bool DoSendMessage(object hWnd, string windowName, string message)
         {
             try
             {
+                if (Environment.OSVersion.Platform != PlatformID.Win32NT)
+                {
+                    File.WriteAllText(MessageDropFile(windowName), message ?? string.Empty);
+                    return true;
+                }
                 IntPtr target = FindWindow(null, windowName);
                 if (target == IntPtr.Zero)
                     return false;
@@ -429,6 +435,43 @@ namespace quameVik.CoreFoundation
                 LogException(ex.Message, "DoSendMessage");
                 return false;
             }
+        }
+
+        /// <summary>Where a text for the window of that title waits on a platform without window messages.</summary>
+        private static string MessageDropFile(string windowName)
+        {
+            return Path.Combine(Path.GetTempPath(), windowName + "_" + Environment.UserName + ".msg");
+        }
+
+        /// <summary>
+        /// Hands each text DoSendMessage leaves for the window of that title to onMessage (on a
+        /// worker thread) until the returned watcher is disposed; null on Windows, where the
+        /// window's WM_COPYDATA brings the text.
+        /// </summary>
+        public static IDisposable ListenMessage(string windowName, Action<string> onMessage)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT)
+                return null;
+            string file = MessageDropFile(windowName);
+            FileSystemWatcher watcher = new FileSystemWatcher(Path.GetDirectoryName(file), Path.GetFileName(file));
+            FileSystemEventHandler handler = (s, e) =>
+            {
+                string text;
+                try
+                {
+                    text = File.ReadAllText(file);
+                    File.Delete(file);
+                }
+                catch (IOException)
+                {
+                    return;
+                }
+                onMessage(text);
+            };
+            watcher.Created += handler;
+            watcher.Changed += handler;
+            watcher.EnableRaisingEvents = true;
+            return watcher;
         }
         #endregion
     }
