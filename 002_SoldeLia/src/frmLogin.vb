@@ -181,7 +181,7 @@ Public Class frmLogin
             Me.FormBorderStyle = FormBorderStyle.None
             Me.CreateHandle()
             ' Without window messages (Mono) the text comes through Common.ListenMessage.
-            quameVik.CoreFoundation.Common.ListenMessage(caption, Sub(text) mOwner.BeginInvoke(New MethodInvoker(AddressOf mOwner.ShowToUser)))
+            quameVik.CoreFoundation.Common.ListenMessage(caption, Sub(text) If mOwner.IsHandleCreated AndAlso Not mOwner.IsDisposed Then mOwner.BeginInvoke(New MethodInvoker(AddressOf mOwner.ShowToUser)))
         End Sub
 
         Protected Overrides Sub WndProc(ByRef m As Message)

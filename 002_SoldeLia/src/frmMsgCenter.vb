@@ -32,8 +32,6 @@ Public Class frmMsgCenter
     Private ReadOnly mDeviceTracker As New DeviceTracker()
     Private ReadOnly mToolItems As New List(Of tbRadioButton)
     Private mFileTransferItem As tbRadioButton
-    Private mClosingForm As Form
-    Private mExiting As Boolean
 
 #End Region
 
@@ -123,7 +121,6 @@ Public Class frmMsgCenter
         RemoveHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
         RemoveHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
         RemoveHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
-        If mClosingForm IsNot Nothing Then RemoveHandler mClosingForm.FormClosing, AddressOf MainForm_FormClosing
     End Sub
 
     Private Sub InitForm()
@@ -140,7 +137,6 @@ Public Class frmMsgCenter
         AddHandler Me.btnConnectFailureGuide.Click, AddressOf btnConnectFailureGuide_Click
         AddHandler Me.rdbUserCenter.CheckedChanged, AddressOf rdbUserCenter_CheckedChanged
         AddHandler Me.lblTestMode.Click, AddressOf lblTestMode_Click
-        AddHandler Me.VisibleChanged, AddressOf frmMsgCenter_VisibleChaged
         AddHandler Me.Resize, AddressOf frmMsgCenter_Resize
         AddHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
         AddHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
@@ -320,7 +316,6 @@ Public Class frmMsgCenter
     ''' Ends the program: the session's windows close and the process ends.
     ''' </summary>
     Sub ExitApp() Implements IApplication.ExitApp
-        mExiting = True
         SendExitHomePage(AirModelKey.ExitHomePageExit)
         RaiseEvent OnCloseMainForm(Me, EventArgs.Empty)
         frmFloatingButton.CloseFlatingButton()
@@ -407,15 +402,6 @@ Public Class frmMsgCenter
                     Me.btnmini_Click(Me.btnmini, EventArgs.Empty)
             End Select
         End Using
-    End Sub
-
-    ''' <summary>
-    ''' The main window asks too when it is closed by the user instead of the close button.
-    ''' </summary>
-    Private Sub MainForm_FormClosing(sender As Object, e As FormClosingEventArgs)
-        If mExiting OrElse e.CloseReason <> CloseReason.UserClosing Then Return
-        e.Cancel = True
-        Me.BeginInvoke(New MethodInvoker(AddressOf Me.AskExit))
     End Sub
 
     ''' <summary>
@@ -670,15 +656,8 @@ Public Class frmMsgCenter
 
     End Sub
 
-    ''' <summary>
-    ''' Once the window stands in the main window, closing that window asks first too.
-    ''' </summary>
     Private Sub frmMsgCenter_VisibleChaged(sender As Object, e As EventArgs)
-        Dim main As Form = TryCast(Me.TopLevelControl, Form)
-        If main Is Nothing OrElse main Is Me OrElse main Is mClosingForm Then Return
-        If mClosingForm IsNot Nothing Then RemoveHandler mClosingForm.FormClosing, AddressOf MainForm_FormClosing
-        mClosingForm = main
-        AddHandler main.FormClosing, AddressOf MainForm_FormClosing
+
     End Sub
 
     Private Sub frmMsgCenter_KeyDown_1(sender As Object, e As KeyEventArgs)

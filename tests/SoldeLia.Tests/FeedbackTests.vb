@@ -36,6 +36,19 @@ Public Class FeedbackTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub FeedbackButtonOfTheMainWindowOpensThePageForTheSignedInAccount()
+        SoldeLia.Master.User = New AirUser With {.Account = "amy@example.com"}
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            CType(center.Controls.Find("btnFeedBackLeft", True)(0), Button).PerformClick()
+            Dim browser As Object = Find(Application.OpenForms.OfType(Of SoldeLia.frmFeedback)().First(), "ChromiumWebBrowser")
+            StringAssert.Contains("&phone=amy%40example.com", browser.Address)
+        Finally
+            MainWindowTests.Done(center)
+        End Try
+    End Sub
+
     Private Shared Function FreePort() As Integer
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         l.Start()

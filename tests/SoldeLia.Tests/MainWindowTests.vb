@@ -36,4 +36,181 @@ Public Class MainWindowTests
         Return list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r, SoldeLia.tbDataGridViewDeviceRow).tbTitle).ToList()
     End Function
 
+    ' The main window's own frame (job 11): each of its jobs opened by a click on the message center.
+
+    ''' <summary>The message center of a new main window; close with Done.</summary>
+    Friend Shared Function OpenMain() As SoldeLia.frmMsgCenter
+        Dim main As New SoldeLia.MainForm()
+        main.ShowForm(GetType(SoldeLia.frmMain))
+        main.Show()
+        Application.DoEvents()
+        Return CType(main.Controls.Find("frmMsgCenter", True)(0), SoldeLia.frmMsgCenter)
+    End Function
+
+    Friend Shared Sub Done(center As SoldeLia.frmMsgCenter)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) TypeOf x IsNot SoldeLia.frmLogin).ToList()
+            f.Dispose()
+        Next
+        SoldeLia.Master.User = Nothing
+    End Sub
+
+    Private Shared Sub Click(center As SoldeLia.frmMsgCenter, name As String)
+        Dim item As Object = GetType(SoldeLia.frmMsgCenter).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center)
+        item.PerformClick()
+    End Sub
+
+    Private Shared Function Open(Of T As Form)() As T
+        NearbyTests.WaitFor(Function() Application.OpenForms.OfType(Of T)().Any(Function(f) f.Visible))
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    Private Shared mAnswered As Integer
+
+    ''' <summary>Answers the next dialog of type T by clicking its control of that name.</summary>
+    Private Shared Sub Answer(Of T As Form)(control As String, Optional text As String = Nothing)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim dlg As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                If dlg Is Nothing Then Return
+                                tm.Dispose()
+                                mAnswered += 1
+                                If text IsNot Nothing Then dlg.Controls.Find("txtAlterNickname", True)(0).Text = text
+                                CType(dlg.Controls.Find(control, True)(0), Object).PerformClick()
+                            End Sub
+        tm.Start()
+    End Sub
+
+    <Test>
+    Public Sub SettingChangedInTheSettingsWindowIsShownAgain()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            CType(center.Controls.Find("btn_Setting", True)(0), Button).PerformClick()
+            Dim chk As CheckBox = CType(Open(Of SoldeLia.frmSettings)().Controls.Find("chkMouseDirection", True)(0), CheckBox)
+            Dim value As Boolean = Not chk.Checked
+            chk.Checked = value
+            Open(Of SoldeLia.frmSettings)().Close()
+            StringAssert.Contains("iPhoneRotation=" & value.ToString(), IO.File.ReadAllText(quameVik.CoreFoundation.Folder.ConfigIniFile))
+            CType(center.Controls.Find("btn_Setting", True)(0), Button).PerformClick()
+            Assert.AreEqual(value, CType(Open(Of SoldeLia.frmSettings)().Controls.Find("chkMouseDirection", True)(0), CheckBox).Checked, "a new settings window does not show the saved value")
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub AboutShowsTheVersion()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Click(center, "tsmAbout")
+            StringAssert.Contains(quameVik.CoreFoundation.Common.GetSoftVersion(), Open(Of SoldeLia.frmAbout)().Controls.Find("lblVersion", True)(0).Text)
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub UpdateCheckAnswersNewestOrShowsTheNewVersion()
+        Dim server As AccountServer.AccountListener = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim served As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "update.json")
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Click(center, "tsmUpdate")
+            Assert.IsNotNull(Open(Of SoldeLia.frmToNewest)(), "no answer that this version is the newest")
+            IO.File.WriteAllText(served, "{""app_ver"": ""99.0.0.0"", ""url_download"": ""http://127.0.0.1:1/setup.exe""}")
+            Click(center, "tsmUpdate")
+            Assert.IsNotNull(Open(Of SoldeLia.frmNewVersionInfoWebPage)(), "a newer version served shows no new-version window")
+        Finally
+            IO.File.Delete(served)
+            Done(center)
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub FloatingButtonShowsAndHides()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Click(center, "tsmFloating")
+            Assert.IsTrue(SoldeLia.frmFloatingButton.Instance IsNot Nothing AndAlso SoldeLia.frmFloatingButton.Instance.Visible)
+            Click(center, "tsmFloating")
+            Assert.IsNull(SoldeLia.frmFloatingButton.Instance)
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub DoNotDisturbTogglesAndIsKept()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Dim before As Boolean = AirSetting.IsSilentMode
+        Try
+            Click(center, "tsmNoDisturb")
+            Assert.AreEqual(Not before, AirSetting.IsSilentMode)
+            StringAssert.Contains("IsSilentMode=" & (Not before).ToString(), IO.File.ReadAllText(quameVik.CoreFoundation.Folder.ConfigIniFile))
+        Finally
+            AirSetting.IsSilentMode = before
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub NicknameIsChangedOnTheAccountServer()
+        Dim server As AccountServer.AccountListener = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim center As SoldeLia.frmMsgCenter = Nothing
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            SoldeLia.Master.User = AirSocket.Instance.User
+            SoldeLia.Master.Socket = AirSocket.Instance
+            center = OpenMain()
+            Answer(Of SoldeLia.frmAlterNickname)("btnSave", "Amelia")
+            Click(center, "rdbUserCenter")
+            Assert.AreEqual("Amelia", SoldeLia.Master.User.NickName)
+            Assert.AreEqual("Amelia", center.Controls.Find("rdbUserCenter", True)(0).Text)
+            StringAssert.Contains("Amelia", IO.File.ReadAllText(LoginTests.AccountsFile(New Uri(AirSetting.UrlCheckForUpdate).Port)))
+        Finally
+            Done(center)
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub SignOutReturnsToTheSignInWindow()
+        Dim login As New SoldeLia.frmLogin()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            SoldeLia.Master.Socket = AirSocket.Instance
+            Click(center, "tsmLogout")
+            Assert.IsTrue(SoldeLia.MainForm.Instance.IsDisposed, "the main window stays")
+            Assert.IsTrue(login.Visible, "the sign-in window is not shown")
+        Finally
+            Done(center)
+            login.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub CloseAsksFirst()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Dim main As Form = CType(center.TopLevelControl, Form)
+        Dim asked As Integer = mAnswered
+        Try
+            Answer(Of SoldeLia.frmExitHint)("btnClose")
+            CType(center.Controls.Find("btnclose", True)(0), Button).PerformClick()
+            Assert.AreEqual(asked + 1, mAnswered, "closing did not ask")
+            Assert.IsTrue(main.Visible AndAlso Not main.IsDisposed, "the main window went though the question was cancelled")
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub SecondLaunchBringsTheRunningCopyForward()
+        Using login As New SoldeLia.frmLogin()
+            login.Show()
+            login.Hide()
+            quameVik.CoreFoundation.Common.DoSendMessage(Nothing, SoldeLia.frmLogin.BroadcastWindowName, "android.intent.action.SCREEN_ON")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() login.Visible), "the running copy did not come forward")
+        End Using
+    End Sub
+
 End Class

@@ -437,10 +437,15 @@ namespace quameVik.CoreFoundation
             }
         }
 
-        /// <summary>Where a text for the window of that title waits on a platform without window messages.</summary>
+        /// <summary>
+        /// Where a text for the window of that title waits on a platform without window messages:
+        /// a file named after the title and this program's path, as the instance lock is.
+        /// </summary>
         private static string MessageDropFile(string windowName)
         {
-            return Path.Combine(Path.GetTempPath(), windowName + "_" + Environment.UserName + ".msg");
+            Assembly entry = Assembly.GetEntryAssembly();
+            string app = entry == null ? string.Empty : entry.Location;
+            return Path.Combine(Path.GetTempPath(), windowName + "_" + ((uint)app.ToLowerInvariant().GetHashCode()).ToString("x") + ".msg");
         }
 
         /// <summary>
