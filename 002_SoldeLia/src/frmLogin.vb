@@ -126,6 +126,8 @@ Public Class frmLogin
         main.Show()
         main.Activate()
         Me.Hide()
+        ' The second program receives casts: its cast window opens with a new share code.
+        If quameVik.CoreFoundation.Folder.IsAirDroidCast Then Call New frmSOS(frmMain.MsgCenter, True).Show()
     End Sub
 
     Private Sub SetLoginEnable(enable As Boolean)

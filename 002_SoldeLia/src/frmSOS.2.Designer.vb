@@ -116,9 +116,77 @@ Partial Class frmSOS
         '
         Me.tsmiIME.Name = "tsmiIME"
         '
+        'pnlTop
+        '
+        Me.pnlTop.Controls.Add(Me.lblTitle)
+        Me.pnlTop.Controls.Add(Me.btnSettings)
+        Me.pnlTop.Controls.Add(Me.btnMini)
+        Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlTop.Name = "pnlTop"
+        Me.pnlTop.Size = New System.Drawing.Size(430, 36)
+        '
+        'lblTitle
+        '
+        Me.lblTitle.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btnSettings
+        '
+        Me.btnSettings.Dock = System.Windows.Forms.DockStyle.Right
+        Me.btnSettings.Name = "btnSettings"
+        Me.btnSettings.Size = New System.Drawing.Size(36, 36)
+        Me.btnSettings.Text = "..."
+        '
+        'btnMini
+        '
+        Me.btnMini.Dock = System.Windows.Forms.DockStyle.Right
+        Me.btnMini.Name = "btnMini"
+        Me.btnMini.Size = New System.Drawing.Size(36, 36)
+        Me.btnMini.Text = "_"
+        '
+        'btnclose
+        '
+        Me.btnclose.Name = "btnclose"
+        Me.btnclose.Size = New System.Drawing.Size(36, 36)
+        Me.btnclose.Text = "X"
+        '
+        'pnlMain
+        '
+        Me.pnlMain.Controls.Add(Me.lnkOpration)
+        Me.pnlMain.Controls.Add(Me.lblDeviceName)
+        Me.pnlMain.Controls.Add(Me.lblAirDroidCast)
+        Me.pnlMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlMain.Name = "pnlMain"
+        '
+        'lblAirDroidCast
+        '
+        Me.lblAirDroidCast.Dock = System.Windows.Forms.DockStyle.Top
+        Me.lblAirDroidCast.Font = New System.Drawing.Font("Arial", 28.0!, System.Drawing.FontStyle.Bold)
+        Me.lblAirDroidCast.Name = "lblAirDroidCast"
+        Me.lblAirDroidCast.Size = New System.Drawing.Size(430, 120)
+        Me.lblAirDroidCast.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblDeviceName
+        '
+        Me.lblDeviceName.Dock = System.Windows.Forms.DockStyle.Top
+        Me.lblDeviceName.Name = "lblDeviceName"
+        Me.lblDeviceName.Size = New System.Drawing.Size(430, 60)
+        Me.lblDeviceName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lnkOpration
+        '
+        Me.lnkOpration.Dock = System.Windows.Forms.DockStyle.Top
+        Me.lnkOpration.Name = "lnkOpration"
+        Me.lnkOpration.Size = New System.Drawing.Size(430, 30)
+        Me.lnkOpration.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
         'frmSOS
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(430, 660)
+        Me.Controls.Add(Me.pnlMain)
+        Me.Controls.Add(Me.pnlTop)
         Me.Name = "frmSOS"
         Me.ResumeLayout(False)
 

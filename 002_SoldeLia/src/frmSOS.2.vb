@@ -179,6 +179,7 @@ Partial Public Class frmSOS
         Me.SetDragControl(Me.pnlTop)
         Me.btnAddForm.Hide()
         Me.picConnectType.Hide()
+        mblnRefreshShareCode = blnRefreshShareCode
     End Sub
     ''' <summary>
     ''' The VIP button is hidden after every settings change, whatever the refreshed user info
@@ -224,8 +225,13 @@ Partial Public Class frmSOS
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the window's share code as two halves, "123456" as "123 456".
+    ''' </summary>
     Private Sub ShowShareCode()
-
+        Me.lblAirDroidCast.Text = mCode.Substring(0, 3) & " " & mCode.Substring(3)
+        Me.lblDeviceName.Text = GetMultiLanguage("cast_code_hint", "Enter this code on the phone to cast its screen here.")
+        Me.lnkOpration.Hide()
     End Sub
 
     Private Sub OnShowWeb(sender As Object, args As EventArgs)
@@ -240,8 +246,14 @@ Partial Public Class frmSOS
 
     End Sub
 
+    ''' <summary>
+    ''' Asks the server for a new share code on a worker thread; SetShareCode shows the answer.
+    ''' </summary>
     Private Sub RefreshCode()
-
+        Me.lblAirDroidCast.Text = ""
+        Dim th As New Thread(AddressOf ThreadGenerateCode)
+        th.IsBackground = True
+        th.Start()
     End Sub
 
 
@@ -287,7 +299,13 @@ Partial Public Class frmSOS
     End Sub
     Private Sub OnDisconnected(sender As Object, e As AirEventArgs)
     End Sub
+    ''' <summary>
+    ''' Takes this window out of the registry, under whatever key it stands.
+    ''' </summary>
     Private Sub RemoveForm()
+        For Each key As String In mShownForms.Where(Function(x) x.Value Is Me).Select(Function(x) x.Key).ToList()
+            mShownForms.Remove(key)
+        Next
     End Sub
     Private Sub ShowSOS()
     End Sub
@@ -307,6 +325,8 @@ Partial Public Class frmSOS
         Me.pnlTop.BringToFront()
         Me.pnlControlPanel.Width = 0
         Me.pnlControlPanel.Visible = False
+        Me.lblTitle.Text = Application.ProductName
+        If mblnRefreshShareCode Then Me.RefreshCode()
     End Sub
 
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
@@ -361,16 +381,48 @@ Partial Public Class frmSOS
     End Sub
     Private Sub ThreadGetDevice()
     End Sub
+    ''' <summary>
+    ''' The share code of this computer from the server (url_share_code), asked as the signed-in
+    ''' account; Nothing when there is no account or no answer.
+    ''' </summary>
     Private Sub ThreadGenerateCode()
+        Dim strCode As String = Nothing
+        Dim user As AirUser = AirSocket.Instance.User
+        If user IsNot Nothing Then
+            Dim strForm As String = "account_id=" & UrlEncode(user.ID) & "&utoken=" & UrlEncode(user.JwtToken) &
+                "&deviceid=" & UrlEncode(AirSocket.Instance.DeviceID) & "&device_name=" & UrlEncode(AirDevice.LocalDevice.device_name)
+            Dim strRet As String = Nothing
+            Dim err As New AirServerRequestErrorArgs()
+            Dim reply = AirHelper.GetData(AirSetting.UrlGetShareCode, New Dictionary(Of String, String), System.Text.Encoding.UTF8.GetBytes(strForm), strRet, err)
+            If Not err.IsError AndAlso reply IsNot Nothing Then strCode = reply.getString("share_code")
+        End If
+        If Me.IsDisposed Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.SetShareCode(strCode)))
     End Sub
+    ''' <summary>
+    ''' The window is registered under its new code, which becomes this computer's code; without a
+    ''' code the window offers to sign in.
+    ''' </summary>
     Private Sub SetShareCode(strShareCode As String)
+        If String.IsNullOrEmpty(strShareCode) Then
+            Me.lblDeviceName.Text = GetMultiLanguage("cast_code_failed", "No share code: sign in and try again.")
+            Me.lnkOpration.Text = GetMultiLanguage("login_button", "Sign in")
+            Me.lnkOpration.Show()
+            Return
+        End If
+        Me.RemoveForm()
+        mCode = strShareCode
+        mShownForms(mCode) = Me
+        AirDevice.LocalDevice.share_code = strShareCode
+        AirSocket.Instance.ShareCode = strShareCode
+        Me.ShowShareCode()
     End Sub
 
-    Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs) Handles btnclose.Click
         Me.Close()
     End Sub
 
-    Private Sub btnMini_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnMini_Click(sender As System.Object, e As System.EventArgs) Handles btnMini.Click
         Me.WindowState = FormWindowState.Minimized
     End Sub
 
@@ -400,6 +452,10 @@ Partial Public Class frmSOS
     End Sub
 
     Private Sub frmSOS_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Me.RemoveForm()
+        RemoveHandler AirSetting.SettingsChanged, AddressOf Me.OnSettingsChanged
+        RemoveHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
+        RemoveHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
     End Sub
 
     Private Sub lnkCastTrial_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
@@ -448,7 +504,7 @@ Partial Public Class frmSOS
     Private Sub OnAvatarChange(sender As Object, e As AirEventArgs)
     End Sub
 
-    Private Sub LnkLogin_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LnkLogin_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkOpration.LinkClicked
         AirServer.Login.ShowLoginForm()
     End Sub
 
@@ -504,7 +560,7 @@ Partial Public Class frmSOS
     End Sub
     Private Sub btnListening_Click(sender As Object, e As MouseEventArgs)
     End Sub
-    Private Sub btnSettings_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSettings_Click(sender As System.Object, e As System.EventArgs) Handles btnSettings.Click
         AirServer.Settings.ShowSetting()
     End Sub
     Private Sub ShowAirPlaySetting(sender As Object, e As EventArgs)

@@ -22,6 +22,7 @@ Partial Public Class frmSOS
     Private Shared mTotalFormCount As Integer
     Private Shared mDevice As Object = Nothing
     Private mblnManualResize As Boolean = False
+    Private mblnRefreshShareCode As Boolean
     Private mPad As Integer
     Private mCaptionHeight As Integer
     Friend WithEvents pnlTop As New quameVik.Components.tbPanel()

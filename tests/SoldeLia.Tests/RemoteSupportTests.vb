@@ -35,4 +35,28 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Casting: the cast window of a signed-in account shows the share code that the server issued
+    ''' for this computer, and is found under it.
+    ''' </summary>
+    <Test>
+    Public Sub CastWindowShowsTheShareCodeTheServerIssued()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim frm As SoldeLia.frmSOS = Nothing
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            frm = New SoldeLia.frmSOS(Nothing, True)
+            frm.Show()
+            Dim lbl As Control = frm.Controls.Find("lblAirDroidCast", True)(0)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Text <> ""), "no code shown")
+            Dim code As String = AirDevice.LocalDevice.share_code
+            StringAssert.IsMatch("^[0-9]{6}$", code)
+            Assert.AreEqual(code.Substring(0, 3) & " " & code.Substring(3), lbl.Text)
+            Assert.IsTrue(SoldeLia.frmSOS.HasForm(code), "the window is not found under its code")
+        Finally
+            If frm IsNot Nothing Then frm.Close()
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
 End Class
