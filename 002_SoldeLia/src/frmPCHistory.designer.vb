@@ -36,6 +36,7 @@ Partial Class frmPCHistory
         Me.pnlMain.Controls.Add(Me.lblNoData)
         Me.pnlMain.Location = New System.Drawing.Point(0, 0)
         Me.pnlMain.Name = "pnlMain"
+        Me.pnlMain.Padding = New System.Windows.Forms.Padding(0, 44, 0, 0)
         Me.pnlMain.Size = New System.Drawing.Size(450, 400)
         Me.pnlMain.TabIndex = 0
         '

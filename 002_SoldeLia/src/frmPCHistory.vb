@@ -75,15 +75,49 @@ Public Class frmPCHistory
         Return lstCtrls
     End Function
 
+    ''' <summary>
+    ''' One row per code of the saved history; the empty note when there is none.
+    ''' </summary>
+    Public Sub LoadHistory()
+        If lstHistory IsNot Nothing Then
+            For Each row As ucRemoteSupportHistory In lstHistory
+                Me.pnlMain.Controls.Remove(row)
+                row.Dispose()
+            Next
+        End If
+        lstHistory = New List(Of ucRemoteSupportHistory)
+        For Each history As AirRemoteSupportHistory In AirRemoteSupportHistory.GetRemoteSupportHistory()
+            If String.IsNullOrEmpty(history.Code) OrElse history.Code.Length < 3 Then Continue For
+            Dim row As New ucRemoteSupportHistory(history)
+            row.Dock = DockStyle.Top
+            AddHandler row.Selected, AddressOf ucRemoteSupportHistory_HistorySelected
+            lstHistory.Add(row)
+            Me.pnlMain.Controls.Add(row)
+        Next
+        Me.lblNoData.Visible = lstHistory.Count = 0
+        Me.lnkClear.Enabled = lstHistory.Count > 0
+        Me.lnkClear.BringToFront()
+    End Sub
+
+    Private Sub frmPCHistory_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.LoadHistory()
+    End Sub
+
     Private Sub ucRemoteSupportHistory_HistoryHide(sender As Object, e As EventArgs)
         RaiseEvent HistoryHide(Me, e)
     End Sub
 
+    ''' <summary>
+    ''' The clicked row's entry becomes SelectedHistory.
+    ''' </summary>
     Private Sub ucRemoteSupportHistory_HistorySelected(sender As Object, e As EventArgs)
+        Me.Tag = CType(sender, ucRemoteSupportHistory).History
         RaiseEvent HistorySelected(Me, e)
     End Sub
 
-    Private Sub lnkClear_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkClear_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkClear.LinkClicked
+        AirSetting.ClearPCCastShareCode()
+        Me.LoadHistory()
         ' The sender here is the link label, not the form as with the other two events.
         RaiseEvent HistoryClear(Me.lnkClear, e)
         Return

@@ -112,7 +112,20 @@ Partial Public Class frmPCSource
 
     Private Sub frmPCSource_HideDeviceInfo(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
-    Private Sub btnHistory_Click(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>
+    ''' Opens the history of the codes cast to; an entry picked there fills the code box.
+    ''' </summary>
+    Private Sub btnHistory_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHistory.Click
+        If mHistory Is Nothing OrElse mHistory.IsDisposed Then
+            mHistory = New frmHistory()
+        ElseIf mHistory.Visible Then
+            mHistory.LoadHistory()
+        End If
+        mHistory.Show(Me)
+    End Sub
+    Private Sub mHistory_HistorySelected(ByVal sender As Object, ByVal e As EventArgs) Handles mHistory.HistorySelected
+        Me.txtCode.Text = mHistory.SelectedHistory.Code
+        mHistory.Hide()
     End Sub
     Private Sub btnCreate_Click(ByVal sender As Object, ByVal e As EventArgs)
     End Sub

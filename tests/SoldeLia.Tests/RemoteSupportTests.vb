@@ -59,4 +59,40 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Sharing this PC's screen: the history button lists the codes kept in the history, a picked
+    ''' code fills the code box, and Clear empties the list.
+    ''' </summary>
+    <Test>
+    Public Sub HistoryWindowListsTheKeptCodesAndHandsOnThePickedOne()
+        Dim old As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "vb-history-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", dir)
+        Dim frm As New SoldeLia.frmPCSource(Nothing)
+        Try
+            AirSetting.AddPCCastShareCode(New AirRemoteSupportHistory("123456", "Office", ""))
+            AirSetting.AddPCCastShareCode(New AirRemoteSupportHistory("654321", "Home", ""))
+            frm.Show()
+            CType(frm.Controls.Find("btnHistory", True)(0), Button).PerformClick()
+            Dim history As Form = Application.OpenForms.OfType(Of SoldeLia.frmHistory)().First()
+            Dim rows = history.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.ucRemoteSupportHistory)().ToList()
+            CollectionAssert.AreEquivalent({"123456", "654321"}, rows.Select(Function(r) r.History.Code).ToList())
+            Assert.IsFalse(history.Controls.Find("lblNoData", True)(0).Visible)
+
+            Dim code As Control = rows.First(Function(r) r.History.Code = "654321").Controls.Find("lblCode", True)(0)
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(code, {EventArgs.Empty})
+            Assert.AreEqual("654321", frm.Controls.Find("txtCode", True)(0).Text)
+
+            history.Show()
+            Dim clear As LinkLabel = CType(history.Controls.Find("lnkClear", True)(0), LinkLabel)
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(clear, {New LinkLabelLinkClickedEventArgs(clear.Links(0))})
+            Assert.AreEqual(0, history.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.ucRemoteSupportHistory)().Count())
+            Assert.IsTrue(history.Controls.Find("lblNoData", True)(0).Visible)
+        Finally
+            frm.Close()
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", old)
+            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+
 End Class
