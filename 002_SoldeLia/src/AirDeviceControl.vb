@@ -215,6 +215,7 @@ Public Class AirDeviceControl
         Me.Controls.Add(pnlNoDevice)
         If Not String.IsNullOrEmpty(strModelName) Then btnModelName.Text = strModelName
         Me.InitDeviceList()
+        InitFileTransfer()
 
         ' In mirroring mode the empty panel's cancel is wired to HideEmptyGuide and the
         ' drag-and-drop timer is not started. Outside mirroring the timer starts and no cancel
@@ -448,19 +449,60 @@ Public Class AirDeviceControl
         frm.ConnectDevice(Nothing, EventArgs.Empty)
     End Sub
 
+    ''' <summary>
+    ''' Files dropped on the device list go to the device under the mouse (else the selected one),
+    ''' and the transfers' progress shows in the drag-and-drop line of the panel.
+    ''' </summary>
+    Private Sub InitFileTransfer()
+        RemoveHandler frmAndroidFileBase.FileTransferProgress, AddressOf OnFileTransferProgress
+        AddHandler frmAndroidFileBase.FileTransferProgress, AddressOf OnFileTransferProgress
+        If pnlDgv Is Nothing Then Return
+        pnlDgv.AllowDrop = m_allowDragFile
+        RemoveHandler pnlDgv.DragEnter, AddressOf Devices_DragEnter
+        RemoveHandler pnlDgv.DragDrop, AddressOf Devices_DragDrop
+        RemoveHandler pnlDgv.DragLeave, AddressOf Devices_DragLeave
+        AddHandler pnlDgv.DragEnter, AddressOf Devices_DragEnter
+        AddHandler pnlDgv.DragDrop, AddressOf Devices_DragDrop
+        AddHandler pnlDgv.DragLeave, AddressOf Devices_DragLeave
+    End Sub
+
+    Private Sub OnFileTransferProgress(dev As AirDevice, intProgress As Integer, strSpeed As String, intTotalCount As Integer, intCurrentIndex As Integer, blnEnded As Boolean, blnFailed As Boolean)
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                             If blnFailed Then
+                                                 TransferFileFailed(dev, deviceState)
+                                             ElseIf blnEnded AndAlso intCurrentIndex >= intTotalCount Then
+                                                 EndTransferFile(dev, deviceState)
+                                             Else
+                                                 UpdateFileTransferProgress(dev, intProgress, strSpeed, intTotalCount, intCurrentIndex, True, AirDeviceStatus.Connected)
+                                             End If
+                                         End Sub))
+    End Sub
+
+    Private Sub ShowTransferText(strText As String)
+        If lblDragAndDrop Is Nothing Then Return
+        lblDragAndDrop.Text = strText
+        If pnlDragAndDrop IsNot Nothing Then pnlDragAndDrop.Visible = True
+    End Sub
+
     Public Sub UpdateFileTransferProgress(dev As AirDevice, intProgress As Integer, strSpeed As String, intTotalCount As Integer, intCurrentIndex As Integer, blnHasFileTransfering As Boolean, deviceType As AirDeviceStatus)
+        ShowTransferText(String.Format("{0}: {1}/{2}  {3}%  {4}", dev.Name, intCurrentIndex, intTotalCount, intProgress, strSpeed))
     End Sub
 
     Public Sub UpdateFileTransferTaskCount(dev As AirDevice, intTotalCount As Integer, intCurrentIndex As Integer, blnHasFileTransfering As Boolean, deviceType As AirDeviceControlState)
+        ShowTransferText(String.Format("{0}: {1}/{2}", dev.Name, intCurrentIndex, intTotalCount))
     End Sub
 
     Public Sub EndTransferFile(dev As AirDevice, deviceType As AirDeviceControlState)
+        ShowTransferText(dev.Name & ": " & GetMultiLanguage("file_transfer_done", "files sent"))
     End Sub
 
     Public Sub TransferFileFailed(dev As AirDevice, deviceType As AirDeviceControlState)
+        ShowTransferText(dev.Name & ": " & GetMultiLanguage("file_transfer_failed", "a file was not sent"))
     End Sub
 
     Public Sub TransferFileConnecting(dev As AirDevice, deviceType As AirDeviceControlState)
+        ShowTransferText(dev.Name & ": " & GetMultiLanguage("file_transfer_connecting", "connecting"))
     End Sub
 
     Public Sub TransferFileFailed(dev As AirFriend)
@@ -600,21 +642,39 @@ Public Class AirDeviceControl
     End Sub
 
     Private Sub Devices_DragEnter(sender As Object, e As DragEventArgs)
+        If Not m_allowDragFile OrElse Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Return
+        e.Effect = DragDropEffects.Copy
+        m_bIsDragEnter = True
+        RaiseEvent OnDeviceDragEnter(Me, e)
     End Sub
 
+    ''' <summary>The files go to the device under the mouse, else the selected one, through its file window.</summary>
     Private Sub Devices_DragDrop(sender As Object, e As DragEventArgs)
+        m_bIsDragEnter = False
+        Dim strFiles() As String = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
+        If Not m_allowDragFile OrElse strFiles Is Nothing OrElse strFiles.Length = 0 Then Return
+        Dim dev As AirDevice = If(GetDeviceByMousePos(New Point(e.X, e.Y), deviceState), GetSelectedDevice())
+        RaiseEvent OnDeviceDragDrop(Me, e)
+        If dev Is Nothing Then Return
+        TransferFileConnecting(dev, deviceState)
+        frmAndroidFileBase.SendFiles(TryCast(Me.FindForm(), quameVik.Components.IApplication), dev, strFiles)
     End Sub
 
     Private Sub Devices_DragLeave(sender As Object, e As EventArgs)
+        m_bIsDragEnter = False
+        RaiseEvent OnDeviceDragLeave(Me, e)
     End Sub
 
     Private Sub Row_DragEnter(sender As Object, e As DragEventArgs)
+        Devices_DragEnter(sender, e)
     End Sub
 
     Private Sub Row_DragDrop(sender As Object, e As DragEventArgs)
+        Devices_DragDrop(sender, e)
     End Sub
 
     Private Sub Row_DragLeave(sender As Object, e As EventArgs)
+        Devices_DragLeave(sender, e)
     End Sub
 
     Public Function GetFriendByMousePos(pos As Point, deviceType As AirDeviceControlState) As AirFriend

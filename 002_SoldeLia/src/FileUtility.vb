@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Threading
 Imports System.Windows.Forms
 Imports quameVik.Android
@@ -34,8 +35,15 @@ Public Class FileUtility
         Return errArg.Result
     End Function
 
+    ''' <summary>The path with " (n)" added to its name, for the first n that no file or folder takes.</summary>
     Public Shared Function CreateNewPathOnPC(ByVal strPath As String) As String
-
+        Dim strNew As String = strPath
+        Dim i As Integer = 1
+        While File.Exists(strNew) OrElse Directory.Exists(strNew)
+            strNew = Path.Combine(Path.GetDirectoryName(strPath), String.Format("{0} ({1}){2}", Path.GetFileNameWithoutExtension(strPath), i, Path.GetExtension(strPath)))
+            i += 1
+        End While
+        Return strNew
     End Function
 
     Public Shared Function CreateNewPathOnPhone(ByVal strPath As String, ByVal device As AndroidDevice) As String

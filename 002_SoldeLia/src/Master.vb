@@ -7,7 +7,18 @@ Public NotInheritable Class Master
     Private Sub New()
     End Sub
 
+    Private Shared mSocket As AirSocket
+
+    ''' <summary>The account socket; files its phones send open the receive window (frmFileReceive.Watch).</summary>
     Public Shared Property Socket As AirSocket
+        Get
+            Return mSocket
+        End Get
+        Set(value As AirSocket)
+            mSocket = value
+            If value IsNot Nothing Then frmFileReceive.Watch(value)
+        End Set
+    End Property
 
     Public Shared Property User As AirUser
 

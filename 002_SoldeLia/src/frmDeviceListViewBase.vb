@@ -678,7 +678,13 @@ Public Class frmDeviceListViewBase
     Private Sub SendFilesThread(state As System.Object)
         Dim arr() As Object = CType(state, Object())
         Dim nearby As NearbyDevice = TryCast(arr(0), NearbyDevice)
-        If nearby IsNot Nothing Then NearbyHelper.Nearby.SendFiles(nearby, CType(arr(1), String()))
+        If nearby IsNot Nothing Then
+            NearbyHelper.Nearby.SendFiles(nearby, CType(arr(1), String()))
+            Return
+        End If
+        ' A phone: the files go through its file window, which shows them in its transfer list.
+        Dim dev As AirDevice = CType(arr(0), AirDevice)
+        Me.BeginInvoke(New MethodInvoker(Sub() frmAndroidFileBase.SendFiles(TryCast(Me.Owner, quameVik.Components.IApplication), dev, CType(arr(1), String()))))
     End Sub
 #End Region
 

@@ -9,22 +9,20 @@ Public Class frmFileExist
     Private mApplication As quameVik.Components.IApplication
     Private mblnHandled As Boolean = False
     ''' <summary>
-    ''' When overwriting is not allowed, the replace button is hidden and every remaining button
-    ''' moves up into the slot of the button below it.
+    ''' When overwriting is not allowed, the replace button is hidden and the rows below it move up
+    ''' by one row, so that the window loses the replace row.
     ''' </summary>
     Public Sub New(app As quameVik.Components.IApplication, ByVal blnCanShowOverwirte As Boolean)
         mApplication = app
         InitializeComponent()
         If Not blnCanShowOverwirte Then
             btnCopyAndReplace.Visible = False
-            ' Keep this order: each line reads the next button's Top before that button is moved.
-            btnCopyNew.Top = btnNoCopy.Top
-            btnNoCopy.Top = btnSkip.Top
-            btnSkip.Top = btnCancel.Top
-            btnCancel.Top = cbxUnPrompt.Top - 12
-            ' With the designer sizes, Cancel lands at 201 - 12 = 189, its Bottom is 216, and 216
-            ' + 16 + 14 gives a panel height of 246.
-            pnlMain.Height = btnCancel.Bottom + 16 + cbxUnPrompt.Height
+            Dim intRow As Integer = btnCopyNew.Top - btnCopyAndReplace.Top
+            For Each ctl As Control In New Control() {btnCopyNew, btnNoCopy, btnSkip, btnCancel, cbxUnPrompt}
+                ctl.Top -= intRow
+            Next
+            pnlMain.Height -= intRow
+            Me.ClientSize = New Size(Me.ClientSize.Width, Me.ClientSize.Height - intRow)
         End If
     End Sub
     Public Sub New()
@@ -71,26 +69,31 @@ Public Class frmFileExist
     End Property
 
     ''' <summary>
-    ''' These handlers only record the choice in Operate: replace is OK, keep both is Retry, do not
-    ''' copy is Ignore, skip is No, cancel is Cancel.
+    ''' These handlers record the choice in Operate and end the dialog with it: replace is OK, keep
+    ''' both is Retry, do not copy is Ignore, skip is No, cancel is Cancel.
     ''' </summary>
     Private Sub btnCopyAndReplace_Click(sender As Object, e As EventArgs) Handles btnCopyAndReplace.Click
-        Operate = DialogResult.OK
+        Choose(DialogResult.OK)
     End Sub
 
     Private Sub btnCopyNew_Click(sender As Object, e As EventArgs) Handles btnCopyNew.Click
-        Operate = DialogResult.Retry
+        Choose(DialogResult.Retry)
     End Sub
 
     Private Sub btnNoSelect_Click(sender As Object, e As EventArgs) Handles btnNoCopy.Click
-        Operate = DialogResult.Ignore
+        Choose(DialogResult.Ignore)
     End Sub
 
     Private Sub btnSkip_Click(sender As Object, e As EventArgs) Handles btnSkip.Click
-        Operate = DialogResult.No
+        Choose(DialogResult.No)
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Operate = DialogResult.Cancel
+        Choose(DialogResult.Cancel)
+    End Sub
+
+    Private Sub Choose(result As DialogResult)
+        Operate = result
+        If Me.Modal Then Me.DialogResult = result
     End Sub
 End Class

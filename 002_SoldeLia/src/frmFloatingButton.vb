@@ -397,7 +397,12 @@ Public Class frmFloatingButton
     Private Sub OnFrmDragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
     End Sub
 
+    ''' <summary>Files dropped on the button go to the phone that is connected, through its file window.</summary>
     Private Sub OnFrmDragDrop(ByVal sender As Object, ByVal e As DragEventArgs)
+        Dim strFiles() As String = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
+        Dim dev As AirDevice = AirSocket.Devices.FirstOrDefault(Function(d) d.Connected)
+        If strFiles Is Nothing OrElse strFiles.Length = 0 OrElse dev Is Nothing Then Return
+        frmAndroidFileBase.SendFiles(Nothing, dev, strFiles)
     End Sub
 
     Private Sub smiOpenMainForm_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -24,6 +24,7 @@ using NUnit.Framework;
 using quameVik.CoreFoundation;
 using QRCoder;
 using System.Collections.Concurrent;
+using System.Collections.Specialized;
 using quameVik.CoreModule;
 
 namespace quameVik.Android
@@ -673,7 +674,26 @@ namespace quameVik.Android
         /// <returns>文件实体</returns>
         public static AndroidFileEntry ParseOneFile(string strDir, IJsonType fileItem, Dictionary<string, AndroidFileEntry> dictEntry)
         {
-            return null;
+            JsonObject item = fileItem as JsonObject;
+            if (item == null || string.IsNullOrEmpty(item.get("name")))
+                return null;
+            string strPath = strDir.TrimEnd('/') + "/" + item.get("name");
+            AndroidFileEntry entry = new AndroidFileEntry(strPath, item.getInt("dir") == 1);
+            entry.Size = item.getLong("size");
+            entry.Date = new DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc).AddMilliseconds(item.getLong("time")).ToLocalTime();
+            if (dictEntry != null)
+                dictEntry[strPath] = entry;
+            return entry;
+        }
+
+        /// <summary>The path's listing from the phone: an object with result 1 and the files, or null.</summary>
+        private JsonObject GetFileJson(string strUrl, NameValueCollection postData, bool blnCanRetry)
+        {
+            string strRet = postData == null ? this.mSocket.GetDataFromPhone(this.mDevice, strUrl, blnCanRetry) : this.mSocket.GetDataFromPhone(this.mDevice, strUrl, postData);
+            if (string.IsNullOrEmpty(strRet) || !strRet.TrimStart().StartsWith("{"))
+                return null;
+            JsonObject jo = JsonObject.Parse(strRet);
+            return jo.getInt("result") == 1 ? jo : null;
         }
                
         public System.Collections.Generic.Dictionary<string, System.Collections.Generic.List<AndroidFileEntry>> FileEntriesDictionaries { get { return fileEntriesDictionaries; } } 
@@ -697,7 +717,22 @@ namespace quameVik.Android
         }
         public ExecuteResult GetFiles(string infoPath, bool isRefresh, bool blnCanRetry)
         {
-            return null;
+            string strPath = string.IsNullOrEmpty(infoPath) || infoPath == "/" ? "/" : infoPath.TrimEnd('/');
+            List<AndroidFileEntry> listEntries;
+            if (!isRefresh && this.fileEntriesDictionaries.TryGetValue(strPath, out listEntries) && listEntries != null)
+                return new ExecuteResult { Result = true, HasReturn = true, Value = listEntries };
+            JsonObject jo = GetFileJson("/sdctl/file/list/?path=" + Uri.EscapeDataString(strPath), null, blnCanRetry);
+            if (jo == null)
+                return ExecuteResult.Fail;
+            listEntries = new List<AndroidFileEntry>();
+            foreach (JsonContainer item in (IEnumerable<JsonContainer>)jo.Get("files") ?? new JsonArray())
+            {
+                AndroidFileEntry entry = ParseOneFile(strPath, item, this.fileEntryCache);
+                if (entry != null)
+                    listEntries.Add(entry);
+            }
+            this.fileEntriesDictionaries[strPath] = listEntries;
+            return new ExecuteResult { Result = true, HasReturn = true, Value = listEntries, Data = jo };
         }
 
         /// <summary>
@@ -1269,27 +1304,82 @@ namespace quameVik.Android
         /// <param name="fileOnPhone">手机上的文件</param>
         public bool CopyToPhone(string fileOnPC, string fileOnPhone)
         {
-            
-            return true;
+            return CopyToPhone(fileOnPC, ref fileOnPhone, null);
         }
 
         public bool CopyToPhone(string fileOnPC, ref string fileOnPhone, DataTransferEventHandler progressCallback)
         {
-            
-            return true;
+            List<string> succeedListFile = new List<string>();
+            return CopyToPhone(fileOnPC, ref fileOnPhone, progressCallback, ref succeedListFile);
         }
 
         public bool CopyToPhone(string fileOnPC, ref string fileOnPhone, DataTransferEventHandler progressCallback, ref List<string> succeedListFile)
         {
-            
+            bool blnCancel = false;
+            return CopyToPhone(fileOnPC, null, ref fileOnPhone, progressCallback, ref succeedListFile, ref blnCancel, null);
+        }
+
+        /// <summary>
+        /// Sends the file (or the folder, file by file) to fileOnPhone, or into strParentPathOnPhone
+        /// under its own name, in pieces, calling progressCallback after each piece.
+        /// </summary>
+        public bool CopyToPhone(string fileOnPC, string strParentPathOnPhone, ref string fileOnPhone, DataTransferEventHandler progressCallback, ref List<string> succeedListFile, ref bool blnCancel, DataTransferEventArgs args)
+        {
+            if (string.IsNullOrEmpty(fileOnPhone))
+                fileOnPhone = strParentPathOnPhone.TrimEnd('/') + "/" + Path.GetFileName(fileOnPC.TrimEnd('\\', '/'));
+            if (args == null)
+                args = new DataTransferEventArgs(fileOnPhone, fileOnPC) { IsUpload = true };
+            this.IsUploadCancel = false;
+            if (Directory.Exists(fileOnPC))
+            {
+                foreach (string strChild in Directory.GetFileSystemEntries(fileOnPC))
+                {
+                    string strChildOnPhone = null;
+                    if (!CopyToPhone(strChild, fileOnPhone, ref strChildOnPhone, progressCallback, ref succeedListFile, ref blnCancel, args))
+                        return false;
+                }
+                return true;
+            }
+            string strParent = fileOnPhone.Substring(0, Math.Max(fileOnPhone.LastIndexOf('/'), 1));
+            using (FileStream fs = File.OpenRead(fileOnPC))
+            {
+                long lngTotal = fs.Length, lngOffset = 0;
+                byte[] arrBuffer = new byte[TransferPieceSize];
+                args.FileSize = lngTotal;
+                args.TransSize = 0;
+                args.Status = TaskState.Downloading;
+                do
+                {
+                    if (blnCancel || args.Cancel || this.IsUploadCancel)
+                    {
+                        args.Cancel = true;
+                        args.Status = TaskState.Stopped;
+                        return false;
+                    }
+                    int intRead = fs.Read(arrBuffer, 0, arrBuffer.Length);
+                    NameValueCollection postData = new NameValueCollection();
+                    postData.Add("data", Convert.ToBase64String(arrBuffer, 0, intRead));
+                    if (GetFileJson(string.Format("/sdctl/file/upload/?path={0}&offset={1}&total={2}", Uri.EscapeDataString(fileOnPhone), lngOffset, lngTotal), postData, false) == null)
+                    {
+                        args.ErrorMsg = fileOnPhone;
+                        args.Status = TaskState.NetworkError;
+                        return false;
+                    }
+                    lngOffset += intRead;
+                    args.TransSize = lngOffset;
+                    progressCallback?.Invoke(this, args);
+                } while (lngOffset < lngTotal);
+            }
+            this.fileEntriesDictionaries.Remove(strParent);
+            if (succeedListFile != null)
+                succeedListFile.Add(fileOnPhone);
+            args.Success = true;
+            args.Status = TaskState.DownloadSucceed;
             return true;
         }
 
-        public bool CopyToPhone(string fileOnPC, string strParentPathOnPhone, ref string fileOnPhone, DataTransferEventHandler progressCallback, ref List<string> succeedListFile, ref bool blnCancel, DataTransferEventArgs args)
-        {
-            
-            return true;
-        }
+        /// <summary>The bytes of a file carried by one request, both ways.</summary>
+        private const int TransferPieceSize = 256 * 1024;
 
         /// <summary>
         /// 替换非法的文件名
@@ -1365,8 +1455,7 @@ namespace quameVik.Android
         /// <param name="fileOnPC">要下载保存在电脑上的路径</param>
         public bool DownFromPhone(string fileOnPhone, string fileOnPC)
         {
-            
-            return true;
+            return DownFromPhone(fileOnPhone, fileOnPC, null);
         }
 
         /// <summary>
@@ -1379,8 +1468,8 @@ namespace quameVik.Android
         /// <param name="args">传输参数</param>
         public bool DownFromPhone(AndroidFileEntry info, string fileOnPC, DataTransferEventHandler progressCallback, ref bool blnCancel, DataTransferEventArgs args)
         {
-            
-            return true;
+            List<string> succeedListFile = new List<string>();
+            return DownSingleFile(null, info, fileOnPC, progressCallback, ref succeedListFile, ref blnCancel, false, args);
         }
 
         /// <summary>
@@ -1392,8 +1481,8 @@ namespace quameVik.Android
         /// <returns></returns>
         public bool DownFromPhone(string fileOnPhone, string fileOnPC, DataTransferEventHandler progressCallback)
         {
-            
-            return true;
+            List<string> succeedListFile = new List<string>();
+            return DownFromPhone(fileOnPhone, fileOnPC, progressCallback, ref succeedListFile);
         }
 
         /// <summary>
@@ -1406,8 +1495,8 @@ namespace quameVik.Android
         /// <returns></returns>
         public bool DownFromPhone(string fileOnPhone, string fileOnPC, DataTransferEventHandler progressCallback, ref List<string> succeedListFile)
         {
-            
-            return true;
+            bool blnCancel = false;
+            return DownFromPhone(fileOnPhone, fileOnPC, progressCallback, ref succeedListFile, ref blnCancel);
         }
 
         /// <summary>
@@ -1420,15 +1509,13 @@ namespace quameVik.Android
         /// <param name="blnCancel"></param>
         public bool DownFromPhone(string fileOnPhone, string fileOnPC, DataTransferEventHandler progressCallback, ref List<string> succeedListFile, ref bool blnCancel)
         {
-            
-            return true;
+            return DownFromPhone(fileOnPhone, fileOnPC, progressCallback, ref succeedListFile, ref blnCancel, null);
         }
 
         public bool DownFromPhone(string fileOnPhone, string fileOnPC, DataTransferEventHandler progressCallback, ref List<string> succeedListFile,
             ref bool blnCancel, DataTransferEventArgs eArgs)
         {
-            
-            return true;
+            return DownFromPhone(fileOnPhone, fileOnPC, progressCallback, ref succeedListFile, ref blnCancel, false, eArgs);
         }
 
         /// <summary>
@@ -1443,8 +1530,13 @@ namespace quameVik.Android
         public bool DownFromPhone(string fileOnPhone, string fileOnPC, DataTransferEventHandler progressCallback, ref List<string> succeedListFile,
             ref bool blnCancel, bool blnCompressed, DataTransferEventArgs eArgs)
         {
-            
-            return true;
+            // The entry is looked up in its folder's listing; a path not listed there is taken as a file.
+            string strPath = fileOnPhone.TrimEnd('/');
+            AndroidFileEntry info = null;
+            ExecuteResult ret = GetFiles(strPath.Substring(0, Math.Max(strPath.LastIndexOf('/'), 1)));
+            if (ret != null && ret.Value is List<AndroidFileEntry>)
+                info = ((List<AndroidFileEntry>)ret.Value).Find(m => m.Path == strPath);
+            return DownSingleFile(null, info ?? new AndroidFileEntry(strPath, false), fileOnPC, progressCallback, ref succeedListFile, ref blnCancel, blnCompressed, eArgs);
         }
 
         /// <summary>
@@ -1461,6 +1553,21 @@ namespace quameVik.Android
         /// <returns>是否会话成功</returns>
         private bool DownSingleFile(Socket client, AndroidFileEntry info, string fileOnPC, DataTransferEventHandler progressCallback, ref List<string> succeedListFile, ref bool blnCancel, bool blnCompressed, DataTransferEventArgs eArgs)
         {
+            if (eArgs == null)
+                eArgs = new DataTransferEventArgs(info.Path, fileOnPC);
+            this.IsDownloadCancel = false;
+            if (!info.IsDirectory)
+                return DownFile(client, info, fileOnPC, progressCallback, ref succeedListFile, ref blnCancel, info.Size, null, false, eArgs);
+            // A folder is made on the PC and each of its entries fetched into it.
+            Directory.CreateDirectory(fileOnPC);
+            ExecuteResult ret = GetFiles(info.Path, true);
+            if (ret == null || !ret.Result)
+                return false;
+            foreach (AndroidFileEntry child in (List<AndroidFileEntry>)ret.Value)
+            {
+                if (!DownSingleFile(client, child, Path.Combine(fileOnPC, child.Name), progressCallback, ref succeedListFile, ref blnCancel, blnCompressed, eArgs))
+                    return false;
+            }
             return true;
         }
 
@@ -1480,6 +1587,49 @@ namespace quameVik.Android
         /// <returns>是否会话成功</returns>
         private bool DownFile(Socket client, AndroidFileEntry fileInfoFromPhone, string fileOnPC, DataTransferEventHandler progressCallback, ref List<string> succeedListFile, ref bool blnCancel, long longFileSize, AirFileArgs args, bool patch, DataTransferEventArgs eArgs)
         {
+            string strDir = Path.GetDirectoryName(fileOnPC);
+            if (!string.IsNullOrEmpty(strDir))
+                Directory.CreateDirectory(strDir);
+            long lngOffset = 0;
+            eArgs.FileSize = longFileSize;
+            eArgs.TransSize = 0;
+            eArgs.Status = TaskState.Downloading;
+            using (FileStream fs = new FileStream(fileOnPC, FileMode.Create, FileAccess.Write))
+            {
+                do
+                {
+                    if (blnCancel || eArgs.Cancel || this.IsDownloadCancel)
+                    {
+                        eArgs.Cancel = true;
+                        eArgs.Status = TaskState.Stopped;
+                        break;
+                    }
+                    JsonObject jo = GetFileJson(string.Format("/sdctl/file/download/?path={0}&offset={1}&len={2}", Uri.EscapeDataString(fileInfoFromPhone.Path), lngOffset, TransferPieceSize), null, true);
+                    if (jo == null)
+                    {
+                        eArgs.ErrorMsg = fileInfoFromPhone.Path;
+                        eArgs.Status = TaskState.NetworkError;
+                        break;
+                    }
+                    byte[] arrData = Convert.FromBase64String(jo.get("data") ?? string.Empty);
+                    fs.Write(arrData, 0, arrData.Length);
+                    lngOffset += arrData.Length;
+                    eArgs.FileSize = longFileSize = jo.getLong("size");
+                    eArgs.TransSize = lngOffset;
+                    progressCallback?.Invoke(this, eArgs);
+                    if (arrData.Length == 0)
+                        break;
+                } while (lngOffset < longFileSize);
+            }
+            if (lngOffset < longFileSize || eArgs.Status != TaskState.Downloading)
+            {
+                File.Delete(fileOnPC);
+                return false;
+            }
+            if (succeedListFile != null)
+                succeedListFile.Add(fileOnPC);
+            eArgs.Success = true;
+            eArgs.Status = TaskState.DownloadSucceed;
             return true;
         }
         #endregion

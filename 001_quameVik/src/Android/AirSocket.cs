@@ -1,3 +1,4 @@
+using System.IO;
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -598,10 +599,20 @@ namespace quameVik.Android
                 handler(this, args);
         }
 
+        /// <summary>Adds the file, or every file under the folder, to listFiles; their size in all.</summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private long GetFileList(string strPath, ref List<string> listFiles)
         {
-            return 0L;
+            if (File.Exists(strPath))
+            {
+                listFiles.Add(strPath);
+                return new FileInfo(strPath).Length;
+            }
+            long lngSize = 0L;
+            if (Directory.Exists(strPath))
+                foreach (string strChild in Directory.GetFileSystemEntries(strPath))
+                    lngSize += GetFileList(strChild, ref listFiles);
+            return lngSize;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -721,6 +732,31 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RecvFileMsg(JsonObject dictData, string strType, AirDevice dev, AirMsgBase msgBase)
         {
+            // The phone offers one of its files: it is fetched into the receive folder, reported
+            // through FileMsg as it arrives, and kept under a new name where one is taken.
+            string strOnPhone = dictData.get("path");
+            if (dev == null || string.IsNullOrEmpty(strOnPhone))
+                return;
+            string strName = dictData.get("name") ?? strOnPhone.Substring(strOnPhone.LastIndexOf('/') + 1);
+            string strFolder = AirSetting.ReceiveFileFolder;
+            string strFile = Path.Combine(strFolder, strName);
+            for (int i = 1; File.Exists(strFile); i++)
+                strFile = Path.Combine(strFolder, string.Format("{0} ({1}){2}", Path.GetFileNameWithoutExtension(strName), i, Path.GetExtension(strName)));
+            AirFileArgs args = new AirFileArgs(strFile) { Device = dev, MsgType = AirFileMsg.Transfer, IsSend = false, TotalSize = dictData.getLong("size"), StartTime = DateTime.Now };
+            List<string> listDone = new List<string>();
+            bool blnCancel = false;
+            AirMobileData data = dev.MobileData ?? new AirMobileData(dev);
+            bool blnOK = data.DownFromPhone(new AndroidFileEntry(strOnPhone, false) { Size = args.TotalSize }, strFile, (s, e) =>
+            {
+                args.TotalSize = e.FileSize;
+                args.RecieveSize = e.TransSize;
+                args.Status = e.Status;
+                OnFileMsg(args);
+            }, ref blnCancel, null);
+            args.IsFinal = true;
+            args.Status = blnOK ? TaskState.DownloadSucceed : TaskState.NetworkError;
+            args.ErrMsg = blnOK ? null : strOnPhone;
+            OnFileMsg(args);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -948,7 +984,33 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool SendFiles(AirDevice dev, string[] arrPath, AirFileArgs arg)
         {
-            return true;
+            // Each path (a file or a folder) goes into arg.TargetPhonePath (the phone's download
+            // folder when unset), under arg.Name when one file is sent, else under its own name.
+            bool blnOK = true;
+            foreach (string strPath in arrPath)
+            {
+                List<string> listFiles = new List<string>();
+                AirFileArgs args = arg ?? new AirFileArgs();
+                args.Device = dev;
+                args.MsgType = AirFileMsg.Transfer;
+                args.IsSend = true;
+                args.IsDirectory = Directory.Exists(strPath);
+                args.FilePath = strPath;
+                args.TotalSize = GetFileList(strPath, ref listFiles);
+                args.RecieveSize = 0;
+                args.StartTime = DateTime.Now;
+                args.IsFinal = false;
+                if (arg == null || arrPath.Length > 1 || string.IsNullOrEmpty(args.Name))
+                    args.Name = Path.GetFileName(strPath.TrimEnd('\\', '/'));
+                AirSocketResult ret = UploadFileBySocket(dev, strPath, args, null);
+                args.IsFinal = true;
+                args.Status = ret.Result ? TaskState.DownloadSucceed : args.Cancel ? TaskState.Stopped : TaskState.NetworkError;
+                OnFileMsg(args);
+                blnOK &= ret.Result;
+                if (args.Cancel)
+                    break;
+            }
+            return blnOK;
         }
 
         /// <summary>The phone's message requests: threads, one thread's messages, send, delete, mark read, search.</summary>
@@ -964,6 +1026,9 @@ namespace quameVik.Android
 
         /// <summary>The message the phone sent for the last SendSms (null when it failed).</summary>
         public AirSMS LastSentSms { get; private set; }
+
+        /// <summary>The phone's folder that files sent to it land in.</summary>
+        public const string PhoneDownloadFolder = "/sdcard/Download";
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void SendSms(AirDevice dev, string phoneNumber, string strContent, string groupID)
@@ -1002,7 +1067,11 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool SendText(AirDevice dev, AirFileArgs args)
         {
-            return true;
+            args.Device = dev;
+            args.MsgType = AirFileMsg.Text;
+            args.IsSend = true;
+            SendTextBySocket(args);
+            return args.Status == TaskState.DownloadSucceed;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -1243,13 +1312,20 @@ namespace quameVik.Android
         [MethodImpl(MethodImplOptions.NoInlining)]
         private AirSocketResult UploadFileBySocket(AirDevice dev, string strFileName, AirFileArgs args, int intRetry, Socket client)
         {
-            return null;
+            JsonObject package = new JsonObject();
+            package.set("path", (string.IsNullOrEmpty(args.TargetPhonePath) ? PhoneDownloadFolder : args.TargetPhonePath).TrimEnd('/') + "/" + args.Name);
+            package.set("size", args.TotalSize);
+            bool blnOK = SocketTransferFile(package, strFileName, args);
+            // A piece that did not arrive is sent again from the start, intRetry more times.
+            if (!blnOK && !args.Cancel && intRetry > 0)
+                return UploadFileBySocket(dev, strFileName, args, intRetry - 1, client);
+            return new AirSocketResult { Result = blnOK, HasReturn = true, Message = args.ErrMsg, Value = package.get("path") };
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         public AirSocketResult UploadFileBySocket(AirDevice dev, string strFileName, AirFileArgs args, Socket client)
         {
-            return null;
+            return UploadFileBySocket(dev, strFileName, args, 1, client);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System;
 using System.IO;
 using System.Collections.Generic;
@@ -44,11 +45,14 @@ namespace quameVik.Android
         }
 
         /// <summary>
-        /// Returns without sending anything and does not touch args, so callers get no sign of
-        /// success or failure from this call.
+        /// Sends the text args.Name to args.Device; args.Status tells whether it arrived.
         /// </summary>
         public void SendTextBySocket(AirFileArgs args)
         {
+            JsonObject package = new JsonObject();
+            package.set("type", "text");
+            args.Status = SocketTransferText(package, args.Name, args) ? TaskState.DownloadSucceed : TaskState.NetworkError;
+            OnFileMsg(args);
         }
 
         /// <summary>
@@ -92,9 +96,25 @@ namespace quameVik.Android
 
         private bool SocketTransferFile(JsonObject AirDroidPackage, String strFilePath, AirFileArgs args)
         {
-            // Reports true without reading the package or the file path, so true here does not
-            // mean the file reached the device.
-            return true;
+            // The file (or folder) goes to the package's path on the phone; args follows it, summed
+            // over the files of a folder, and each step is reported through FileMsg.
+            AirMobileData data = args.Device.MobileData ?? new AirMobileData(args.Device);
+            string strOnPhone = AirDroidPackage.get("path");
+            List<string> listDone = new List<string>();
+            bool blnCancel = false;
+            long lngDone = 0;
+            DataTransferEventArgs e = new DataTransferEventArgs(strOnPhone, strFilePath) { IsUpload = true };
+            bool blnOK = data.CopyToPhone(strFilePath, null, ref strOnPhone, (s, t) =>
+            {
+                args.RecieveSize = lngDone + t.TransSize;
+                args.Speed = (long)(args.RecieveSize / Math.Max((DateTime.Now - args.StartTime).TotalSeconds, 0.001));
+                if (t.TransSize >= t.FileSize)
+                    lngDone += t.FileSize;
+                OnFileMsg(args);
+                t.Cancel = args.Cancel;
+            }, ref listDone, ref blnCancel, e);
+            args.ErrMsg = e.ErrorMsg;
+            return blnOK;
         }
 
         private bool SocketTransferFileFromBFS(JsonObject AirDroidPackage, JsonObject fmd, String strFileKey, AirFileArgs args)
@@ -105,8 +125,10 @@ namespace quameVik.Android
 
         private bool SocketTransferText(JsonObject AirDroidPackage, string strTextContent, AirFileArgs args)
         {
-            // Reports true for any text, including null or empty text.
-            return true;
+            NameValueCollection postData = new NameValueCollection();
+            postData.Add("text", strTextContent);
+            string strRet = string.IsNullOrEmpty(strTextContent) ? null : GetDataFromPhone(args.Device, "/sdctl/file/text/", postData);
+            return strRet != null && JsonParser.ParseString(strRet).getInt("result") == 1;
         }
 
         private bool IsValidPath(string strPath)
