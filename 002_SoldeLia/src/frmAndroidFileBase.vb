@@ -131,10 +131,12 @@ Partial Public Class frmAndroidFileBase
         StartThread(Sub(o)
                         Dim result As ExecuteResult = Nothing
                         Dim files As List(Of AndroidFileEntry) = GetFiles(strPath, result, True)
+                        ' The ListView's own items (what it shows), not the item events of tbListView.
+                        Dim items As ListView.ListViewItemCollection = CType(mListView, ListView).Items
                         Me.BeginInvoke(New MethodInvoker(Sub()
-                                                             mListView.Items.Clear()
+                                                             items.Clear()
                                                              For Each f As AndroidFileEntry In files
-                                                                 mListView.Items.Add(CreateListviewItem(f.Path, f, False, bIsFolder:=f.IsDirectory))
+                                                                 items.Add(CreateListviewItem(f.Path, f, False, bIsFolder:=f.IsDirectory))
                                                              Next
                                                              UpdateMainLableText(If(result.Result, strPath, strPath & " (" & GetMultiLanguage("file_list_failed", "not reached") & ")"))
                                                          End Sub))
@@ -646,7 +648,7 @@ Partial Public Class frmAndroidFileBase
             End If
             args.HasEnded = True
             DataTransferProgress(args)
-            RaiseEvent FileTransferProgress(mDevice, args.Progress, "", mintUpLoadFileCount, intIndex, True, Not args.Success AndAlso args.ErrorMsg IsNot GetMultiLanguage("file_skipped", "skipped"))
+            RaiseEvent FileTransferProgress(mDevice, args.Progress, "", mintUpLoadFileCount, intIndex, True, Not args.Success AndAlso args.ErrorMsg <> GetMultiLanguage("file_skipped", "skipped"))
         Loop
         If Not Me.IsDisposed Then Me.BeginInvoke(New MethodInvoker(Sub() ShowFolder(mCurrentSelectPath)))
     End Sub

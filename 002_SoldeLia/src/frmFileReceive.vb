@@ -16,7 +16,7 @@ Public Class frmFileReceive
 
     ''' <summary>Opens the window for the files that the socket's phones send; called on the window thread.</summary>
     Public Shared Sub Watch(socket As AirSocket)
-        mContext = Threading.SynchronizationContext.Current
+        mContext = If(Threading.SynchronizationContext.Current, New WindowsFormsSynchronizationContext())
         RemoveHandler socket.FileMsg, AddressOf OnFileMsg
         AddHandler socket.FileMsg, AddressOf OnFileMsg
     End Sub

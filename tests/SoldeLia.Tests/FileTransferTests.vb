@@ -1,10 +1,138 @@
 ''' <summary>
-''' Job 5, file transfer: the file-exists dialog records the user's choice (replace is OK, keep
-''' both is Retry, do not copy is Ignore, skip is No, cancel is Cancel), and offers no replace
-''' where overwriting is not allowed.
+''' Job 5, file transfer, with the stand-in phone (stubs/Phone) on free ports: files sent to a
+''' device land in the phone's storage byte for byte with their rows in the transfer list; a text
+''' arrives; the phone's files are listed and one fetched; a file already on the phone is asked
+''' about and each answer applied; a file the phone offers is received and saved; the file-exists
+''' dialog records and ends with the choice.
 ''' </summary>
 <TestFixture>
 Public Class FileTransferTests
+
+    Private mFolder As String
+    Private mPhone As Phone.PhoneServer
+    Private mDevice As AirDevice
+    Private mReceived As String
+
+    <SetUp>
+    Public Sub StartPhone()
+        mPhone = ConnectTests.StartPhone(mFolder)
+        mDevice = ConnectTests.DeviceOf(mPhone)
+        mReceived = IO.Path.Combine(mFolder, "pc")
+        AirSetting.ReceiveFileFolder = mReceived
+    End Sub
+
+    <TearDown>
+    Public Sub StopPhone()
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf frm Is SoldeLia.frmAndroidFileBase OrElse TypeOf frm Is SoldeLia.frmFileReceive Then frm.Close()
+        Next
+        AirDeviceWebSocket.GetAirDeviceWebSocket(mDevice).CloseWebSocket(False)
+        mPhone.Dispose()
+    End Sub
+
+    Private Function PcFile(name As String, size As Integer) As String
+        Dim bytes(size - 1) As Byte
+        Dim rnd As New Random(size)
+        rnd.NextBytes(bytes)
+        Dim path As String = IO.Path.Combine(mFolder, name)
+        IO.File.WriteAllBytes(path, bytes)
+        Return path
+    End Function
+
+    Private Function OnPhone(name As String) As String
+        Return IO.Path.Combine(mPhone.StorageRoot, "Download", name)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    <Test>
+    Public Sub FilesSentToTheDeviceArriveWithTheirProgress()
+        Dim a As String = PcFile("a.bin", 700000), b As String = PcFile("b.txt", 10)
+        SoldeLia.frmAndroidFileBase.SendFiles(Nothing, mDevice, {a, b})
+        Dim frm As SoldeLia.frmAndroidFileBase = Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single()
+        Dim rows As ListView = Find(Of ListView)(frm, "lvwTransfer")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() rows.Items.Count = 2 AndAlso rows.Items.Cast(Of ListViewItem).All(Function(r) r.SubItems(2).Text = "100%"), 20), "the transfers did not end")
+        CollectionAssert.AreEqual(IO.File.ReadAllBytes(a), IO.File.ReadAllBytes(OnPhone("a.bin")))
+        CollectionAssert.AreEqual(IO.File.ReadAllBytes(b), IO.File.ReadAllBytes(OnPhone("b.txt")))
+    End Sub
+
+    <Test>
+    Public Sub TextSentArrives()
+        Dim frm As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice)
+        Find(Of TextBox)(frm, "txtText").Text = "hello phone"
+        Find(Of Button)(frm, "btnSendText").PerformClick()
+        Dim texts As String = IO.Path.Combine(mFolder, "texts.json")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() IO.File.Exists(texts)), "no text reached the phone")
+        StringAssert.Contains("hello phone", IO.File.ReadAllText(texts))
+    End Sub
+
+    <Test>
+    Public Sub PhoneFilesAreListedAndOneFetched()
+        IO.Directory.CreateDirectory(OnPhone(""))
+        IO.File.Copy(PcFile("photo.jpg", 300000), OnPhone("photo.jpg"))
+        Dim frm As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice)
+        Dim files As ListView = Find(Of ListView)(frm, "lvwFiles")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() files.Items.Count = 1), "the phone's folder is not listed")
+        files.Items(0).Selected = True
+        Find(Of Button)(frm, "btnDownload").PerformClick()
+        Dim saved As String = IO.Path.Combine(mReceived, "photo.jpg")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() IO.File.Exists(saved) AndAlso New IO.FileInfo(saved).Length = 300000, 20), "the file was not fetched")
+        CollectionAssert.AreEqual(IO.File.ReadAllBytes(OnPhone("photo.jpg")), IO.File.ReadAllBytes(saved))
+    End Sub
+
+    ''' <summary>Sends x.txt to the phone where one is already, answering the (modal) question with the button.</summary>
+    Private Sub SendAnswering(text As String, button As String)
+        Dim path As String = IO.Path.Combine(mFolder, "x.txt")
+        IO.File.WriteAllText(path, text)
+        Dim asked As Boolean = False
+        Using answer As New Timer With {.Interval = 100}
+            AddHandler answer.Tick, Sub()
+                                        Dim dlg As SoldeLia.frmFileExist = Application.OpenForms.OfType(Of SoldeLia.frmFileExist).FirstOrDefault()
+                                        If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                        answer.Stop()
+                                        asked = True
+                                        Find(Of Button)(dlg, button).PerformClick()
+                                    End Sub
+            answer.Start()
+            SoldeLia.frmAndroidFileBase.SendFiles(Nothing, mDevice, {path})
+            Dim rows As ListView = Find(Of ListView)(Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single(), "lvwTransfer")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() asked AndAlso rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text <> "waiting" AndAlso Not rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text.Contains("/")), "no question, or the send did not end: " & button)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub FileAlreadyOnThePhoneIsAskedAboutAndTheAnswerApplied()
+        IO.Directory.CreateDirectory(OnPhone(""))
+        IO.File.WriteAllText(OnPhone("x.txt"), "old")
+        SendAnswering("skipped", "btnSkip")
+        SendAnswering("second", "btnCopyNew")
+        SendAnswering("new", "btnCopyAndReplace")
+        Assert.AreEqual("new", IO.File.ReadAllText(OnPhone("x.txt")))
+        Assert.AreEqual("second", IO.File.ReadAllText(OnPhone("x (1).txt")))
+        SendAnswering("cancelled", "btnCancel")
+        Assert.AreEqual("new", IO.File.ReadAllText(OnPhone("x.txt")))
+        Assert.AreEqual(2, IO.Directory.GetFiles(OnPhone("")).Length)
+    End Sub
+
+    <Test>
+    Public Sub FileOfferedByThePhoneIsReceivedAndSaved()
+        IO.Directory.CreateDirectory(OnPhone(""))
+        IO.File.Copy(PcFile("song.mp3", 400000), OnPhone("song.mp3"))
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(mDevice, AirLinkDeviceType.Manual))
+            mPhone.RunCommand("offer /sdcard/Download/song.mp3")
+            Dim saved As String = IO.Path.Combine(mReceived, "song.mp3")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Application.OpenForms.OfType(Of SoldeLia.frmFileReceive).Any() AndAlso
+                                                  Find(Of ListView)(Application.OpenForms.OfType(Of SoldeLia.frmFileReceive).Single(), "lvwFiles").Items.Cast(Of ListViewItem).Any(Function(r) r.SubItems(3).Text = saved), 20),
+                          "the offered file was not received")
+            CollectionAssert.AreEqual(IO.File.ReadAllBytes(OnPhone("song.mp3")), IO.File.ReadAllBytes(saved))
+        Finally
+            SoldeLia.Master.Socket = Nothing
+        End Try
+    End Sub
 
     <Test>
     Public Sub FileExistsDialogRecordsTheChoice()
@@ -25,8 +153,11 @@ Public Class FileTransferTests
         Using f As New SoldeLia.frmFileExist(Nothing, False)
             f.Show()
             Application.DoEvents()
+            Dim copyNew As Control = f.Controls.Find("btnCopyNew", True)(0), noCopy As Control = f.Controls.Find("btnNoCopy", True)(0)
+            Dim skip As Control = f.Controls.Find("btnSkip", True)(0)
             Assert.IsFalse(f.Controls.Find("btnCopyAndReplace", True)(0).Visible, "replace is offered where overwriting is not allowed")
-            Assert.IsTrue(f.Controls.Find("btnCopyNew", True)(0).Visible)
+            Assert.IsTrue(copyNew.Visible)
+            Assert.IsFalse(noCopy.Bounds.IntersectsWith(skip.Bounds) OrElse noCopy.Bounds.IntersectsWith(copyNew.Bounds), "the rows overlap")
             f.Close()
         End Using
     End Sub

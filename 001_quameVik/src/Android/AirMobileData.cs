@@ -1378,8 +1378,8 @@ namespace quameVik.Android
             return true;
         }
 
-        /// <summary>The bytes of a file carried by one request, both ways.</summary>
-        private const int TransferPieceSize = 256 * 1024;
+        /// <summary>The bytes of a file carried by one request, both ways (as Base64 in a form field or a reply).</summary>
+        private const int TransferPieceSize = 32 * 1024;
 
         /// <summary>
         /// 替换非法的文件名

@@ -721,7 +721,8 @@ namespace quameVik.Android
                     RecvSmsMsg(dictData, strType, dev, msgBase);
                     break;
                 case "file":
-                    RecvFileMsg(dictData, strType, dev, msgBase);
+                    // A file the phone offers is fetched away from the thread that reads its WebSocket.
+                    ThreadPool.QueueUserWorkItem(o => RecvFileMsg(dictData, strType, dev, msgBase));
                     break;
                 default:
                     RecvCommand(dictData, strType, dev, msgBase, strEncryType);
