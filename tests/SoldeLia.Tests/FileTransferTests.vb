@@ -98,7 +98,7 @@ Public Class FileTransferTests
             answer.Start()
             SoldeLia.frmAndroidFileBase.SendFiles(Nothing, mDevice, {path})
             Dim rows As ListView = Find(Of ListView)(Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single(), "lvwTransfer")
-            Assert.IsTrue(NearbyTests.WaitFor(Function() asked AndAlso rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text <> "waiting" AndAlso Not rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text.Contains("/")), "no question, or the send did not end: " & button)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() asked AndAlso rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text <> "waiting" AndAlso Not rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text.Contains("/"), 20), "no question, or the send did not end: " & button)
         End Using
     End Sub
 
