@@ -218,11 +218,16 @@ Partial Public Class frmSOS
 
     End Sub
 
+    ''' <summary>
+    ''' On the first run the cast guide opens once; later runs skip it.
+    ''' </summary>
     Private Sub ShowGuide()
-
+        If Not AirSetting.IsFirstRunAirDroidCast Then Return
+        frmCastGuide.ShowGuide()
+        Me.OnSkipGuide()
     End Sub
     Private Sub OnSkipGuide()
-
+        AirSetting.IsFirstRunAirDroidCast = False
     End Sub
 
     ''' <summary>
@@ -327,6 +332,7 @@ Partial Public Class frmSOS
         Me.pnlControlPanel.Visible = False
         Me.lblTitle.Text = Application.ProductName
         If mblnRefreshShareCode Then Me.RefreshCode()
+        Me.ShowGuide()
     End Sub
 
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)

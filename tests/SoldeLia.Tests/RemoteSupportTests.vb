@@ -37,7 +37,7 @@ Public Class RemoteSupportTests
 
     ''' <summary>
     ''' Casting: the cast window of a signed-in account shows the share code that the server issued
-    ''' for this computer, and is found under it.
+    ''' for this computer, and is found under it; on the first run the cast guide opens once.
     ''' </summary>
     <Test>
     Public Sub CastWindowShowsTheShareCodeTheServerIssued()
@@ -45,8 +45,13 @@ Public Class RemoteSupportTests
         Dim frm As SoldeLia.frmSOS = Nothing
         Try
             AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            AirSetting.IsFirstRunAirDroidCast = True
             frm = New SoldeLia.frmSOS(Nothing, True)
             frm.Show()
+            Dim guide As Form = Application.OpenForms.OfType(Of SoldeLia.frmCastGuide)().FirstOrDefault()
+            Assert.IsTrue(guide IsNot Nothing AndAlso guide.Visible, "the first run shows no guide")
+            Assert.IsFalse(AirSetting.IsFirstRunAirDroidCast, "the guide would show again")
+            guide.Close()
             Dim lbl As Control = frm.Controls.Find("lblAirDroidCast", True)(0)
             Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Text <> ""), "no code shown")
             Dim code As String = AirDevice.LocalDevice.share_code
