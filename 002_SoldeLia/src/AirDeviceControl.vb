@@ -331,6 +331,13 @@ Public Class AirDeviceControl
 
         ' Receives what the nearby computers send: its transfer list opens in the main window.
         frmNearbyHome = New frmNearbyTransferListHome()
+        AddHandler Me.Disposed, Sub()
+                                    RemoveHandler currentNearbyDevices.OnNearbyDevicesChanged, AddressOf AirNearbyDevices_OnNearbyDevicesChanged
+                                    RemoveHandler currentNearbyDevices.OnNearbyDevicesCleared, AddressOf AirNearbyDevices_OnNearbyDevicesCleared
+                                    RemoveHandler currentNearbyDevices.OnNearbyDevicesRefreshed, AddressOf AirNearbyDevices_OnNearbyDevicesRefreshed
+                                    RemoveHandler currentNearbyDevices.OnNearbyDevicesError, AddressOf AirNearbyDevices_OnNearbyDevicesError
+                                    frmNearbyHome.Dispose()
+                                End Sub
 
         If Not NearbyHelper.HadPermission Then Return
         UpdateNearbyView()
@@ -383,7 +390,7 @@ Public Class AirDeviceControl
     ''' Lists the computers discovery knows, keeping the selected one.
     ''' </summary>
     Private Sub UpdateNearbyView()
-        If lvwNearby Is Nothing Then Return
+        If lvwNearby Is Nothing OrElse Me.IsDisposed Then Return
         If Me.InvokeRequired Then
             Me.BeginInvoke(New MethodInvoker(AddressOf UpdateNearbyView))
             Return

@@ -219,11 +219,14 @@ Public Class AirNearbyDevices
             data = Nothing
         End Try
 
-        If data IsNot Nothing Then Handle(Encoding.UTF8.GetString(data).Split(CChar(vbTab)), remote)
-
+        ' A listener's fault must not end discovery: the next datagram is awaited whatever happens.
         Try
-            If client Is mClient OrElse client Is mOwn Then client.BeginReceive(AddressOf OnReceive, client)
-        Catch ex As ObjectDisposedException
+            If data IsNot Nothing Then Handle(Encoding.UTF8.GetString(data).Split(CChar(vbTab)), remote)
+        Finally
+            Try
+                If client Is mClient OrElse client Is mOwn Then client.BeginReceive(AddressOf OnReceive, client)
+            Catch ex As ObjectDisposedException
+            End Try
         End Try
     End Sub
 

@@ -132,10 +132,21 @@ Public Class frmNearbyTransferList
     ''' Follows the download queue (once InitControls has it), starting with the tasks already queued.
     ''' </summary>
     Private Sub InitQueue()
-        AddHandler Me.mDownloadManager.TaskAdd, Sub(info) Me.InUIThread(Sub() Me.OnDownloadEnqueue(Me, TryCast(info.InformationExtend, MultiThreadDownloadItem)))
-        AddHandler Me.mDownloadManager.TaskStart, Sub(info) Me.InUIThread(Sub() Me.OnDownloadStart(Me, TryCast(info.InformationExtend, MultiThreadDownloadItem)))
-        AddHandler Me.mDownloadManager.DownloadItemCallBack, Sub(info) Me.InUIThread(AddressOf Me.RefreshAllRows)
-        AddHandler Me.mDownloadManager.DownloadItemCompleted, Sub(sender, e) Me.InUIThread(AddressOf Me.RefreshAllRows)
+        Dim added As TaskChangedHandler = Sub(info) Me.InUIThread(Sub() Me.OnDownloadEnqueue(Me, TryCast(info.InformationExtend, MultiThreadDownloadItem)))
+        Dim started As TaskChangedHandler = Sub(info) Me.InUIThread(Sub() Me.OnDownloadStart(Me, TryCast(info.InformationExtend, MultiThreadDownloadItem)))
+        Dim progress As MultiThreadDownloadHandler = Sub(info) Me.InUIThread(AddressOf Me.RefreshAllRows)
+        Dim completed As MultiThreadDownloadCompletedHandler = Sub(sender, e) Me.InUIThread(AddressOf Me.RefreshAllRows)
+        AddHandler Me.mDownloadManager.TaskAdd, added
+        AddHandler Me.mDownloadManager.TaskStart, started
+        AddHandler Me.mDownloadManager.DownloadItemCallBack, progress
+        AddHandler Me.mDownloadManager.DownloadItemCompleted, completed
+        ' The queue outlives the list: a list disposed of stops following it.
+        AddHandler Me.Disposed, Sub()
+                                    RemoveHandler Me.mDownloadManager.TaskAdd, added
+                                    RemoveHandler Me.mDownloadManager.TaskStart, started
+                                    RemoveHandler Me.mDownloadManager.DownloadItemCallBack, progress
+                                    RemoveHandler Me.mDownloadManager.DownloadItemCompleted, completed
+                                End Sub
 
         Me.LoadDownloadData()
     End Sub

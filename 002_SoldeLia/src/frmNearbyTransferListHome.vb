@@ -17,7 +17,9 @@ Partial Public Class frmNearbyTransferListHome
         Me.frmTransferList.FormBorderStyle = FormBorderStyle.None
         Me.frmTransferList.Dock = DockStyle.Fill
         ' A file a nearby computer sends shows in the list in the main window.
-        AddHandler NearbyHelper.OnNearbyFileAccepted, Sub(a, c) MainForm.Invoke(New MethodInvoker(Sub() If frmMain.NoPaddingDockContentsPanel IsNot Nothing Then ShowTransferList(a, c)))
+        Dim accepted As EventHandler(Of quameVik.Android.AirFileArgs) = Sub(a, c) MainForm.Invoke(New MethodInvoker(Sub() If frmMain.NoPaddingDockContentsPanel IsNot Nothing Then ShowTransferList(a, c)))
+        AddHandler NearbyHelper.OnNearbyFileAccepted, accepted
+        AddHandler Me.Disposed, Sub() RemoveHandler NearbyHelper.OnNearbyFileAccepted, accepted
     End Sub
 
     Private Sub lblGuide_LinkClicked(a As Object, c As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
