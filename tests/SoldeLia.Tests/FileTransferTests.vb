@@ -12,17 +12,20 @@ Public Class FileTransferTests
     Private mPhone As Phone.PhoneServer
     Private mDevice As AirDevice
     Private mReceived As String
+    Private mReceiveFolder As String
 
     <SetUp>
     Public Sub StartPhone()
         mPhone = ConnectTests.StartPhone(mFolder)
         mDevice = ConnectTests.DeviceOf(mPhone)
         mReceived = IO.Path.Combine(mFolder, "pc")
+        mReceiveFolder = AirSetting.ReceiveFileFolder
         AirSetting.ReceiveFileFolder = mReceived
     End Sub
 
     <TearDown>
     Public Sub StopPhone()
+        AirSetting.ReceiveFileFolder = mReceiveFolder
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             If TypeOf frm Is SoldeLia.frmAndroidFileBase OrElse TypeOf frm Is SoldeLia.frmFileReceive Then frm.Close()
         Next
@@ -87,19 +90,28 @@ Public Class FileTransferTests
         Dim path As String = IO.Path.Combine(mFolder, "x.txt")
         IO.File.WriteAllText(path, text)
         Dim asked As Boolean = False
-        Using answer As New Timer With {.Interval = 100}
-            AddHandler answer.Tick, Sub()
-                                        Dim dlg As SoldeLia.frmFileExist = Application.OpenForms.OfType(Of SoldeLia.frmFileExist).FirstOrDefault()
-                                        If dlg Is Nothing OrElse Not dlg.Visible Then Return
-                                        answer.Stop()
-                                        asked = True
-                                        Find(Of Button)(dlg, button).PerformClick()
-                                    End Sub
-            answer.Start()
-            SoldeLia.frmAndroidFileBase.SendFiles(Nothing, mDevice, {path})
-            Dim rows As ListView = Find(Of ListView)(Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single(), "lvwTransfer")
-            Assert.IsTrue(NearbyTests.WaitFor(Function() asked AndAlso rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text <> "waiting" AndAlso Not rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text.Contains("/"), 20), "no question, or the send did not end: " & button)
-        End Using
+        Dim answer As New Threading.Thread(
+            Sub()
+                Dim deadline As DateTime = DateTime.Now.AddSeconds(20)
+                While Not asked AndAlso DateTime.Now < deadline
+                    Threading.Thread.Sleep(100)
+                    Try
+                        Dim dlg As SoldeLia.frmFileExist = Application.OpenForms.OfType(Of SoldeLia.frmFileExist).FirstOrDefault()
+                        If dlg IsNot Nothing AndAlso dlg.IsHandleCreated Then dlg.Invoke(New MethodInvoker(
+                            Sub()
+                                If Not dlg.Visible Then Return
+                                asked = True
+                                Find(Of Button)(dlg, button).PerformClick()
+                            End Sub))
+                    Catch ex As InvalidOperationException
+                    End Try
+                End While
+            End Sub) With {.IsBackground = True}
+        answer.Start()
+        SoldeLia.frmAndroidFileBase.SendFiles(Nothing, mDevice, {path})
+        Dim rows As ListView = Find(Of ListView)(Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single(), "lvwTransfer")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() asked AndAlso rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text <> "waiting" AndAlso Not rows.Items.Cast(Of ListViewItem).Last().SubItems(3).Text.Contains("/"), 20),
+                      If(asked, "the send did not end: ", "no question: ") & button)
     End Sub
 
     <Test>
