@@ -118,6 +118,8 @@ Public Class FileTransferTests
     Public Sub FileAlreadyOnThePhoneIsAskedAboutAndTheAnswerApplied()
         IO.Directory.CreateDirectory(OnPhone(""))
         IO.File.WriteAllText(OnPhone("x.txt"), "old")
+        Dim files As ListView = Find(Of ListView)(SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice), "lvwFiles")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() files.Items.Count = 1), "the phone's folder is not listed")
         SendAnswering("skipped", "btnSkip")
         SendAnswering("second", "btnCopyNew")
         SendAnswering("new", "btnCopyAndReplace")
