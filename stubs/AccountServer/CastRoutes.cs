@@ -3,6 +3,9 @@
 // - POST /api/cast/sharecode (the url_share_code setting; account_id, utoken, deviceid, device_name):
 //   a new six-digit code for that computer, unused by any other; the computer's old code is dropped.
 //   Reply "share_code".
+// - POST /GetUrlGetDeviceByShareCode (remote_support_server; the body is the client's hidden-string tokens,
+//   the code following the token that names it): the computer that receives under the code, as "data"
+//   {device_id, unique_id, device_name, session_id (new for each look-up)}; result 0 for an unknown code.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -26,6 +29,25 @@ namespace AccountServer
         partial void AddCastRoutes()
         {
             mRoutes["/api/cast/sharecode"] = (req, form) => WithSession(form, (acct, s) => Reply(1, "ok", "share_code", NewShareCode(s.AccountID, form["deviceid"], form["device_name"])));
+            mRoutes["/GetUrlGetDeviceByShareCode"] = (req, form) => DeviceByShareCode(TokenValue(form[null], "AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode", "Langstrlang"));
+        }
+
+        /// <summary>The text between two tokens of a body (empty when either is missing).</summary>
+        private static string TokenValue(string body, string before, string after)
+        {
+            int start = (body ?? "").IndexOf(before, StringComparison.Ordinal);
+            int end = start < 0 ? -1 : body.IndexOf(after, start + before.Length, StringComparison.Ordinal);
+            return end < 0 ? "" : body.Substring(start + before.Length, end - start - before.Length);
+        }
+
+        private string DeviceByShareCode(string code)
+        {
+            ShareCode found;
+            lock (mShareCodes)
+                found = mShareCodes.FirstOrDefault(c => c.Code == code);
+            if (found == null)
+                return Reply(0, "share code not found");
+            return Reply(1, "ok", "data", new Dictionary<string, object> { { "device_id", found.DeviceID }, { "unique_id", found.DeviceID }, { "device_name", found.DeviceName }, { "session_id", Guid.NewGuid().ToString("N") } });
         }
 
         private string NewShareCode(string accountID, string deviceID, string deviceName)

@@ -37,7 +37,8 @@ Public Class RemoteSupportTests
 
     ''' <summary>
     ''' Casting: the cast window of a signed-in account shows the share code that the server issued
-    ''' for this computer, and is found under it; on the first run the cast guide opens once.
+    ''' for this computer, and is found under it, here and on the server (a wrong code finds nothing); on
+    ''' the first run the cast guide opens once.
     ''' </summary>
     <Test>
     Public Sub CastWindowShowsTheShareCodeTheServerIssued()
@@ -58,6 +59,10 @@ Public Class RemoteSupportTests
             StringAssert.IsMatch("^[0-9]{6}$", code)
             Assert.AreEqual(code.Substring(0, 3) & " " & code.Substring(3), lbl.Text)
             Assert.IsTrue(SoldeLia.frmSOS.HasForm(code), "the window is not found under its code")
+            Dim found As ExecuteResult = AirSocket.Instance.GetDeviceBySharecode(code)
+            Assert.IsTrue(found.Result, "the server finds no device under the code")
+            Assert.AreEqual(AirSocket.Instance.DeviceID, CType(found.Value, AirDevice).DeviceID)
+            Assert.IsFalse(AirSocket.Instance.GetDeviceBySharecode(If(code = "100000", "100001", "100000")).Result, "a wrong code finds a device")
         Finally
             If frm IsNot Nothing Then frm.Close()
             LoginTests.StopAccountServer(server)

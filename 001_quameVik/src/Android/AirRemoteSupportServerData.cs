@@ -1,5 +1,6 @@
 using System;
 using System.Text;
+using quameVik.CoreFoundation;
 
 namespace quameVik.Android
 {
@@ -107,25 +108,28 @@ namespace quameVik.Android
                 // same-named URL from MarketServer.
                 string strUrl = UrlGetDeviceByShareCode;
                 string strData = NLogRef.LogMsg.ApicodeCodelangStrLangD
-                    + NLogRef.LogMsg.AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode
+                    + NLogRef.LogMsg.AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode + strCode
                     + NLogRef.LogMsg.Langstrlang + strLang + NLogRef.LogMsg.D1 + NLogRef.LogMsg.As1
-                    + NLogRef.LogMsg.AIRSHARE_GETDEVICE_BYSHARECODEScodedevidstrDeviceIDd1
-                    + NLogRef.LogMsg.DevidstrUserIDs1D1sAIR + NLogRef.LogMsg.SRuAd1
+                    + NLogRef.LogMsg.AIRSHARE_GETDEVICE_BYSHARECODEScodedevidstrDeviceIDd1 + strDeviceID
+                    + NLogRef.LogMsg.DevidstrUserIDs1D1sAIR + strUserID + NLogRef.LogMsg.SRuAd1
                     + NLogRef.LogMsg.AIRSHARE_GETDEVICE_BYSHARECODEScoderegiondsdsAIRPh
-                    + NLogRef.LogMsg.RegionstrCountrys1D1
+                    + NLogRef.LogMsg.RegionstrCountrys1D1 + strCountry
                     + NLogRef.LogMsg.VersiondAirgetVersionD;
 
-                // A non-null stream means Success even when the body is empty or holds an error.
-                // The dev parameter is not filled in from the reply.
+                // The reply names the device that shares under the code (its record as the account
+                // server's device list gives it, and the session's id); dev is filled from it.
                 System.IO.MemoryStream strReturn = this._webHelper.GetData(strUrl, 10, Encoding.UTF8.GetBytes(strData));
-                if (strReturn != null)
+                JsonObject reply = new JsonObject();
+                DynamicJsonConverter.BuildJsonObject(Encoding.UTF8.GetString(strReturn.ToArray()), reply);
+                JsonObject data = reply.Get("data") as JsonObject;
+                if (reply.getInt("code") != 1 || data == null)
                 {
-                    return ExecuteResult.Success;
+                    return new ExecuteResult { Result = false, HasReturn = true, Code = reply.getInt("code"), Message = reply.getString("msg") };
                 }
-                else
-                {
-                    return ExecuteResult.Fail;
-                }
+                _AirSocket.UpdateDevice(dev, data, false);
+                dev.unique_id = data.getString("unique_id") ?? dev.DeviceID;
+                dev.SessionID = data.getString("session_id");
+                return new ExecuteResult { Result = true, HasReturn = true, Code = 1, Message = reply.getString("msg"), Data = data };
             }
             catch (Exception exp)
             {

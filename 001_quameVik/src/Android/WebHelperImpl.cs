@@ -205,10 +205,9 @@ namespace quameVik.Android
                                 {
                                     webMS.Write(buffer, 0, iread);
                                 }
-                                // DecompressGZipStream returns webMS itself when the body is not
-                                // gzip. The using block then disposes that stream before it is
-                                // returned.
-                                msReturn = DecompressGZipStream(webMS, webResponse);
+                                // A copy, since the using block disposes webMS, which
+                                // DecompressGZipStream returns when the body is not gzip.
+                                msReturn = DecompressGZipStream(new MemoryStream(webMS.ToArray()), webResponse);
                             }
                         }
                     }

@@ -1,5 +1,6 @@
 // Plain stand-in for a class of the obfuscator that hid the program's own strings. It decodes
-// nothing: each call returns an opaque token built from its argument ("S" + number) or member name.
+// nothing: each call returns an opaque token built from its argument ("S" + number) or member name
+// (a header line's name ends in the colon that HTTP needs before its value).
 public static class NLogRef
 {
     public const string Log3ff0922d0e20 = "Log3ff0922d0e20";
@@ -40,12 +41,12 @@ public static class NLogRef
         public const string Idd1 = "Idd1";
         public const string Idss = "Idss";
         public const string Langstrlang = "Langstrlang";
-        public const string Languagelsd = "Languagelsd";
+        public const string Languagelsd = "Languagelsd:";
         public const string Languages = "Languages";
         public const string Ld = "Ld";
         public const string Ldd1 = "Ldd1";
         public const string PagedtZd = "PagedtZd";
-        public const string Paramsd = "Paramsd";
+        public const string Paramsd = "Paramsd:";
         public const string Parentsdsdpressd1 = "Parentsdsdpressd1";
         public const string PasswordkEncode64StrData = "PasswordkEncode64StrData";
         public const string Planid1 = "Planid1";
@@ -60,8 +61,8 @@ public static class NLogRef
         public const string S_AndroidPasswordS1d0ec613b3 = "S_AndroidPasswordS1d0ec613b3";
         public const string SharecodeVerifypwd = "SharecodeVerifypwd";
         public const string Sharecodedssd = "Sharecodedssd";
-        public const string Signlsd = "Signlsd";
-        public const string Sourcelsd = "Sourcelsd";
+        public const string Signlsd = "Signlsd:";
+        public const string Sourcelsd = "Sourcelsd:";
         public const string SpOqs3D = "SpOqs3D";
         public const string StatusSdZd = "StatusSdZd";
         public const string TagSTR = "TagSTR";
