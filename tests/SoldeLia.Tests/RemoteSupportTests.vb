@@ -105,4 +105,45 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Casting's signalling through a real broker (Debian's mosquitto on a free port): a viewer registers
+    ''' with the sharing end under its id, the sharing end takes it as its client and answers, and the
+    ''' viewer, registered, asks it to start; the engine's stand-in then carries this display's screen
+    ''' to the viewer as frames of its size.
+    ''' </summary>
+    <Test>
+    Public Sub ViewerRegistersThroughTheBrokerAndSeesTheSharedScreen()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim broker As Process = Diagnostics.Process.Start(New ProcessStartInfo("mosquitto", "-p " & port) With {.UseShellExecute = False, .RedirectStandardError = True})
+        Dim source = MyRTC.GetClient(MqttDeviceType.Cast_Win, MqttFeatureType.VirtualDisplay, RTCMode.ScreenShare, "0a1b2c3d4e5f60718293a4b5c6d7e8f9", "")
+        Dim viewer = MyRTC.GetClient(MqttDeviceType.Cast_Win, MqttFeatureType.VirtualDisplay, RTCMode.ScreenViewer, "0a1b2c3d4e5f60718293a4b5c6d7e8f9", "f9e8d7c6b5a4938271605f4e3d2c1b0a")
+        Dim steps As New Concurrent.ConcurrentQueue(Of MqttMethodType)
+        AddHandler viewer.SignalCallback, Sub(s, e) steps.Enqueue(e.MethodType)
+        Dim frame As Bitmap = Nothing
+        AddHandler viewer.VideoCallback, Sub(s, e) If e.Image IsNot Nothing Then frame = e.Image
+        Try
+            Threading.Thread.Sleep(300)
+            source.MqttClientID = "source"
+            viewer.MqttClientID = "viewer"
+            For Each c In {source, viewer}
+                c.TargetDevice = New AirDevice()
+                c.MqttUrl = "127.0.0.1"
+                c.MqttPort = port
+            Next
+            source.StartShare(True)
+            viewer.StartView(True)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() steps.Contains(MqttMethodType.register_addClient)), "the viewer is not registered")
+            Assert.AreEqual(viewer.ClientID, source.ClientID, "the sharing end does not take the viewer as its client")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() frame IsNot Nothing, 20), "the viewer sees no frame of the shared screen")
+            Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, frame.Size)
+        Finally
+            source.Stop(False)
+            viewer.Stop(False)
+            broker.Kill()
+        End Try
+    End Sub
+
 End Class

@@ -1681,10 +1681,10 @@ namespace quameVik.Android
             bool bSuccess = false;
 
             object objResult = null;
-            if (jsonDict.ContainsKey("result"))
-                objResult = jsonDict["result"];
-            else if (jsonDict.ContainsKey("params"))
-                objResult = jsonDict["params"];
+            if (jsonDict.ContainsKey(MyDefine.CzbjdJsonKey_result))
+                objResult = jsonDict[MyDefine.CzbjdJsonKey_result];
+            else if (jsonDict.ContainsKey(MyDefine.CzbjdJsonKey_params))
+                objResult = jsonDict[MyDefine.CzbjdJsonKey_params];
             else
             {
                 Log("returnCode返回结果根本不存在", false);
@@ -1731,10 +1731,10 @@ namespace quameVik.Android
             bool bSuccess = false;
 
             object objResult = null;
-            if (jsonDict.ContainsKey("result"))
-                objResult = jsonDict["result"];
-            else if (jsonDict.ContainsKey("params"))
-                objResult = jsonDict["params"];
+            if (jsonDict.ContainsKey(MyDefine.CzbjdJsonKey_result))
+                objResult = jsonDict[MyDefine.CzbjdJsonKey_result];
+            else if (jsonDict.ContainsKey(MyDefine.CzbjdJsonKey_params))
+                objResult = jsonDict[MyDefine.CzbjdJsonKey_params];
             else
             {
                 Log("returnCode返回结果根本不存在", false);
@@ -2188,7 +2188,7 @@ namespace quameVik.Android
                             }
 
                             bool started = StartRTC(mMode, true);
-                            response.Add(MyDefine.CzbjdJsonKey_status, started ? MyDefine.CzbjdJsonKey_forbidden : "fail");
+                            response.Add(MyDefine.CzbjdJsonKey_status, started ? MyDefine.CzbjdJsonKey_ok : "fail");
                             response.Add("屏幕信息", GetResolution(true));
                             await SendResponseAsync(para.MsgID, response, para.Pid);
                         }

@@ -228,16 +228,17 @@ namespace quameVik.Android
         public event EventHandler<RTCDataArgs> DataCallback;
         public event EventHandler<LogEventArgs> PrintLog;
 
-        /// <summary>Raises a signalling step to the listeners after this class has handled it.</summary>
+        /// <summary>Raises a signalling step to the listeners.</summary>
         protected void OnSignalCallback(object sender, RTCEventArgs e)
         {
-            OnHandleSignalCallback(sender, e);
             SignalCallback?.Invoke(sender, e);
             StateChanged?.Invoke(sender, e);
         }
 
+        /// <summary>Handles a step of the engine or the signalling; a subclass that signals overrides it and raises what it does not keep.</summary>
         protected virtual void OnHandleSignalCallback(object sender, RTCEventArgs e)
         {
+            OnSignalCallback(sender, e);
         }
 
         protected virtual void OnHandleVideoCallback(object sender, RTCEventArgs e)
@@ -283,21 +284,21 @@ namespace quameVik.Android
                 case "sdp":
                     mLocalSdp = Convert.ToString(data);
                     Set(RTCStep.GetLocalSdp);
-                    OnSignalCallback(this, new RTCEventArgs { Step = IsSource ? RTCStep.SetLocalSdp : RTCStep.SetLocalAnswer, SignalBody = mLocalSdp });
+                    OnHandleSignalCallback(this, new RTCEventArgs { Step = IsSource ? RTCStep.SetLocalSdp : RTCStep.SetLocalAnswer, SignalBody = mLocalSdp });
                     break;
                 case "ice":
                     mLocalIce = Convert.ToString(data);
                     lock (mLocalIceList) mLocalIceList.Add(mLocalIce);
                     Set(RTCStep.GetLocalIce);
-                    OnSignalCallback(this, new RTCEventArgs { Step = RTCStep.SetLocalIce, SignalBody = mLocalIce });
+                    OnHandleSignalCallback(this, new RTCEventArgs { Step = RTCStep.SetLocalIce, SignalBody = mLocalIce });
                     break;
                 case "ice_state":
                     IceState = (RTCIceState)Convert.ToInt32(data);
-                    OnSignalCallback(this, new RTCEventArgs { Step = RTCStep.PeerConnectionState });
+                    OnHandleSignalCallback(this, new RTCEventArgs { Step = RTCStep.PeerConnectionState });
                     break;
                 case "fps":
                     RtcPara = new RTCEventArgs { Step = RTCStep.RtcStats, Fps = Convert.ToInt64(data) };
-                    OnSignalCallback(this, RtcPara);
+                    OnHandleSignalCallback(this, RtcPara);
                     break;
                 case "codec":
                     Dictionary<string, object> codec = data as Dictionary<string, object>;
