@@ -44,7 +44,7 @@ Partial Public Class frmFloatingButton
         '
         Me.cmsFlatingButton.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.smiOpenMainForm, Me.smiOpenSetting, Me.smiHideFlatingButton, Me.smiHideFlatingButtonAlways, Me.smiMarginConceal, Me.smiTopMost, Me.smiTransparency})
         Me.cmsFlatingButton.Name = "cmsFlatingButton"
-        Me.cmsFlatingButton.BGColor = System.Drawing.Color.White
+        Me.cmsFlatingButton.BGColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer))
         Me.smiTransparency.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.smiTransparencyNo, Me.smiTransparency90, Me.smiTransparency80, Me.smiTransparency70, Me.smiTransparency50, Me.smiTransparency25})
         Me.smiOpenMainForm.Name = "smiOpenMainForm"
         Me.smiOpenMainForm.Text = "Open main window"

@@ -27,6 +27,7 @@ Partial Class frmMsgCenter
         Me.btnmini = New quameVik.Components.tbButton()
         Me.btnSetting = New quameVik.Components.tbButton()
         Me.menuMain = New quameVik.Components.tbContextMenuStrip()
+        Me.niTray = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.tsmSetting = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmFloating = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmNoDisturb = New System.Windows.Forms.ToolStripMenuItem()
@@ -122,7 +123,7 @@ Partial Class frmMsgCenter
         '
         Me.menuMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmSetting, Me.tsmFloating, Me.tsmNoDisturb, Me.tsmUpdate, Me.tsmHelper, Me.tsmAbout, Me.tsmFeedback, Me.tsmLogout, Me.tsmExit})
         Me.menuMain.Name = "menuMain"
-        Me.menuMain.BGColor = System.Drawing.Color.White
+        Me.menuMain.BGColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer))
         Me.tsmSetting.Name = "tsmSetting"
         Me.tsmSetting.Text = "Settings"
         Me.tsmFloating.CheckOnClick = True
@@ -142,6 +143,11 @@ Partial Class frmMsgCenter
         Me.tsmLogout.Text = "Sign out"
         Me.tsmExit.Name = "tsmExit"
         Me.tsmExit.Text = "Exit"
+        '
+        'niTray: the icon in the notification area, with the main menu
+        '
+        Me.niTray.ContextMenuStrip = Me.menuMain
+        Me.niTray.Text = "SoldeLia"
         '
         'pnlContainer
         '
@@ -199,4 +205,5 @@ Partial Class frmMsgCenter
     Friend WithEvents tsmFeedback As ToolStripMenuItem
     Friend WithEvents tsmLogout As ToolStripMenuItem
     Friend WithEvents tsmExit As ToolStripMenuItem
+    Friend WithEvents niTray As NotifyIcon
 End Class

@@ -143,6 +143,8 @@ Public Class frmMsgCenter
         AddHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
         Me.AddStoreBtns()
         Me.SetAvatar()
+        Me.niTray.Icon = My.Resources.air_icon
+        Me.niTray.Visible = True
     End Sub
 
     ''' <summary>
@@ -271,16 +273,20 @@ Public Class frmMsgCenter
 
 #Region "IApp"
     Sub GotoSMSGroup(device As AirDevice, strPhone As String)
-
+        Me.GotoSMS(device, strPhone)
     End Sub
     Sub GotoSMS(device As AirDevice, cont As Contact, strPhone As String)
-
+        Me.GotoSMS(device, strPhone)
     End Sub
     Sub GotoSMS(device As AirDevice, strContactId As String, strPhone As String)
-
+        Me.GotoSMS(device, strPhone)
     End Sub
+    ''' <summary>
+    ''' The messages of the phone, at the thread of that number when one is given.
+    ''' </summary>
     Sub GotoSMS(device As AirDevice, strPhone As String)
-
+        If device Is Nothing Then Return
+        frmSMS.ShowSMS(device, strPhone)
     End Sub
     Sub GotoNotification(device As AirDevice)
 
@@ -427,6 +433,14 @@ Public Class frmMsgCenter
         Dim main As Form = TryCast(Me.TopLevelControl, Form)
         If main IsNot Nothing Then main.Dispose()
         AirServer.Login.ShowLoginForm()
+    End Sub
+
+    ''' <summary>
+    ''' The notification-area icon brings the main window back.
+    ''' </summary>
+    Private Sub niTray_DoubleClick(sender As Object, e As EventArgs) Handles niTray.DoubleClick
+        AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.ShowMainWindow, "")
+        Me.ShowMsgCenter()
     End Sub
 
     Private Sub btnmini_Click(sender As Object, e As EventArgs) Handles btnmini.Click

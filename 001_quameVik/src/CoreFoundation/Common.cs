@@ -464,8 +464,8 @@ namespace quameVik.CoreFoundation
                 string text;
                 try
                 {
+                    // The file stays: each later text rewrites it, and every window listening sees it.
                     text = File.ReadAllText(file);
-                    File.Delete(file);
                 }
                 catch (IOException)
                 {
