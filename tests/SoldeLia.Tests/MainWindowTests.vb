@@ -205,12 +205,16 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub SecondLaunchBringsTheRunningCopyForward()
+        ' A window name of its own, so that no other copy running on this machine answers.
+        Dim shipped As String = SoldeLia.frmLogin.BroadcastWindowName
+        SoldeLia.frmLogin.BroadcastWindowName = "wake-" & Guid.NewGuid().ToString("N")
         Using login As New SoldeLia.frmLogin()
             login.Show()
             login.Hide()
             quameVik.CoreFoundation.Common.DoSendMessage(Nothing, SoldeLia.frmLogin.BroadcastWindowName, "android.intent.action.SCREEN_ON")
             Assert.IsTrue(NearbyTests.WaitFor(Function() login.Visible), "the running copy did not come forward")
         End Using
+        SoldeLia.frmLogin.BroadcastWindowName = shipped
     End Sub
 
 End Class
