@@ -39,8 +39,9 @@ Public Class FeedbackTests
     <Test>
     Public Sub FeedbackButtonOfTheMainWindowOpensThePageForTheSignedInAccount()
         SoldeLia.Master.User = New AirUser With {.Account = "amy@example.com"}
-        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Dim center As SoldeLia.frmMsgCenter = Nothing
         Try
+            center = MainWindowTests.OpenMain()
             CType(center.Controls.Find("btnFeedBackLeft", True)(0), Button).PerformClick()
             Dim browser As Object = Find(Application.OpenForms.OfType(Of SoldeLia.frmFeedback)().First(), "ChromiumWebBrowser")
             StringAssert.Contains("&phone=amy%40example.com", browser.Address)

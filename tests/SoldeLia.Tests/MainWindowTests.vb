@@ -44,7 +44,7 @@ Public Class MainWindowTests
         main.ShowForm(GetType(SoldeLia.frmMain))
         main.Show()
         Application.DoEvents()
-        Return CType(main.Controls.Find("frmMsgCenter", True)(0), SoldeLia.frmMsgCenter)
+        Return SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
     End Function
 
     Friend Shared Sub Done(center As SoldeLia.frmMsgCenter)
