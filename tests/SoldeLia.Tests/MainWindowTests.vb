@@ -40,6 +40,7 @@ Public Class MainWindowTests
 
     ''' <summary>The message center of a new main window; close with Done.</summary>
     Friend Shared Function OpenMain() As SoldeLia.frmMsgCenter
+        Application.DoEvents() ' what earlier tests left for the main window goes first
         Dim main As New SoldeLia.MainForm()
         main.ShowForm(GetType(SoldeLia.frmMain))
         main.Show()
