@@ -258,6 +258,7 @@ Public Class AirDeviceControl
         AddHandler btnRefresh.Click, AddressOf OnRefreshClick
         If mUser IsNot Nothing Then AddHandler mUser.OnDeviceChange, AddressOf Device_OnDeviceChanged
         Me.RefreshDeviceList()
+        Me.OnRefreshClick(Me, EventArgs.Empty)
     End Sub
 
     Private Sub InitFriendList()
@@ -452,7 +453,7 @@ Public Class AirDeviceControl
         AddHandler frm.OnConnectFailed, Sub(s, e) Me.UpdateDeviceRow(device)
         AddHandler frm.OnConnecting, Sub(s, e) Me.UpdateDeviceRow(device)
         frm.StartPosition = FormStartPosition.CenterScreen
-        frm.Show(Me.FindForm())
+        frm.Show(TryCast(Me.TopLevelControl, Form))
         frm.ConnectDevice(Nothing, EventArgs.Empty)
     End Sub
 
@@ -559,8 +560,10 @@ Public Class AirDeviceControl
 
     Private Shared Function DeviceStateText(dev As AirDevice) As String
         Select Case dev.DeviceStatus
-            Case AirDeviceStatus.LAN, AirDeviceStatus.Connected, AirDeviceStatus.STATUS_ONLINE
+            Case AirDeviceStatus.LAN, AirDeviceStatus.Connected
                 Return GetMultiLanguage("device_connected", "Connected")
+            Case AirDeviceStatus.STATUS_ONLINE
+                Return GetMultiLanguage("device_online", "Online")
             Case AirDeviceStatus.WAN
                 Return GetMultiLanguage("device_remote", "Connected (remote)")
             Case AirDeviceStatus.Connecting
@@ -727,8 +730,25 @@ Public Class AirDeviceControl
     Private Sub OnDeleteClick(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+    Protected Overrides Sub OnHandleCreated(e As EventArgs)
+        MyBase.OnHandleCreated(e)
         Me.RefreshDeviceList()
+    End Sub
+
+    ''' <summary>Asks the account server for the account's devices (on a pool thread); the list follows.</summary>
+    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+        If mSocket Is Nothing OrElse m_bIsRefreshing Then Return
+        m_bIsRefreshing = True
+        picLoading.Visible = True
+        ThreadPool.QueueUserWorkItem(Sub(o)
+                                         mSocket.RefreshDevices()
+                                         m_bIsRefreshing = False
+                                         If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+                                         Me.BeginInvoke(New MethodInvoker(Sub()
+                                                                              picLoading.Visible = False
+                                                                              Me.RefreshDeviceList()
+                                                                          End Sub))
+                                     End Sub)
     End Sub
 
     Private Sub OnViewNameClick(sender As Object, e As EventArgs)

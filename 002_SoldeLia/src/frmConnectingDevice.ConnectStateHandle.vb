@@ -65,7 +65,6 @@ Partial Public Class frmConnectingDevice
                 Case ConnectState.State_Connecting_Device
                     ' The link runs on a worker thread; its outcome comes back on this thread.
                     mBusy = True
-                    mForm.StopLoop()
                     Dim ctx As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
                     Dim socket As AirSocket = If(mDevice IsNot Nothing AndAlso mDevice.Client IsNot Nothing, mDevice.Client, Master.Socket)
                     Dim t As New Threading.Thread(
@@ -90,6 +89,7 @@ Partial Public Class frmConnectingDevice
 
         Private Sub EndConnect(linked As Boolean, err As Exception)
             mBusy = False
+            mForm.StopLoop()
             If mForm.IsDisposed Then Return
             If linked Then
                 mForm.RaiseConnectSuccess()

@@ -24,18 +24,29 @@ Partial Class frmConnectingDevice
         '
         Me.pnlMain.Controls.Add(Me.btnclose)
         Me.pnlMain.Controls.Add(Me.btnMini)
+        Me.pnlMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlMain.Name = "pnlMain"
+        Me.pnlMain.Padding = New System.Windows.Forms.Padding(8, 32, 8, 8)
         '
         'btnclose
         '
+        Me.btnclose.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.btnclose.Location = New System.Drawing.Point(332, 4)
         Me.btnclose.Name = "btnclose"
+        Me.btnclose.Size = New System.Drawing.Size(24, 24)
+        Me.btnclose.Text = "X"
         '
         'btnMini
         '
+        Me.btnMini.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.btnMini.Location = New System.Drawing.Point(304, 4)
         Me.btnMini.Name = "btnMini"
+        Me.btnMini.Size = New System.Drawing.Size(24, 24)
+        Me.btnMini.Text = "_"
         '
         'frmConnectingDevice
         '
+        Me.ClientSize = New System.Drawing.Size(360, 260)
         Me.Controls.Add(Me.pnlMain)
         Me.Name = "frmConnectingDevice"
         Me.pnlMain.ResumeLayout(False)

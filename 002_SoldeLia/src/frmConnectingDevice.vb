@@ -99,6 +99,8 @@ Partial Public Class frmConnectingDevice
         connectHandle.Push()
     End Sub
     Private Sub RaiseConnectFailed()
+        ucFailure.LoadingText = LNG("连接失败，查看连接指南", "The device could not be connected. How to connect")
+        ucFailure.RetryText = LNG("重试", "Retry")
         ShowStep(True)
         RaiseEvent OnConnectFailed(Me, New EventArgs)
     End Sub

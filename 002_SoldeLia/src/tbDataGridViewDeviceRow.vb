@@ -111,8 +111,28 @@ Public Class tbDataGridViewDeviceRow
     ''' </summary>
     Protected Overrides Sub Paint(graphics As Graphics, clipBounds As Rectangle, rowBounds As Rectangle, rowIndex As Integer, rowState As DataGridViewElementStates, isFirstDisplayedRow As Boolean, isLastVisibleRow As Boolean)
 
+        ' The row's ground (a selected row is tinted), then the base row's transfer progress, then the
+        ' device: its picture, its name with its model under it, and its state on the right (green
+        ' while it is linked).
+        Dim selected As Boolean = (rowState And DataGridViewElementStates.Selected) <> 0
+        Using back As New SolidBrush(If(selected, Color.FromArgb(225, 238, 252), Color.White))
+            graphics.FillRectangle(back, rowBounds)
+        End Using
         ' 绘制基类内容
         MyBase.Paint(graphics, clipBounds, rowBounds, rowIndex, rowState, isFirstDisplayedRow, isLastVisibleRow)
+        Dim left As Integer = rowBounds.Left + 8
+        If tbIcon IsNot Nothing Then
+            graphics.DrawImage(tbIcon, New Rectangle(left, rowBounds.Top + (rowBounds.Height - 32) \ 2, 32, 32))
+            left += 40
+        End If
+        Dim font As Font = If(Me.DataGridView IsNot Nothing, Me.DataGridView.Font, Control.DefaultFont)
+        Dim linked As Boolean = tbDeviceStatues = AirDeviceStatus.LAN OrElse tbDeviceStatues = AirDeviceStatus.WAN OrElse tbDeviceStatues = AirDeviceStatus.Connected
+        Dim state As String = Convert.ToString(Me.Cells(Me.Cells.Count - 1).Value)
+        Dim stateWidth As Integer = CInt(graphics.MeasureString(state, font).Width) + 8
+        Dim textWidth As Integer = Math.Max(0, rowBounds.Right - stateWidth - left)
+        TextRenderer.DrawText(graphics, tbTitle, font, New Rectangle(left, rowBounds.Top + 6, textWidth, rowBounds.Height \ 2 - 4), Color.Black, TextFormatFlags.EndEllipsis)
+        TextRenderer.DrawText(graphics, tbRemark, font, New Rectangle(left, rowBounds.Top + rowBounds.Height \ 2, textWidth, rowBounds.Height \ 2 - 4), Color.Gray, TextFormatFlags.EndEllipsis)
+        TextRenderer.DrawText(graphics, state, font, New Rectangle(rowBounds.Right - stateWidth, rowBounds.Top, stateWidth - 4, rowBounds.Height), If(linked, Color.SeaGreen, Color.Gray), TextFormatFlags.VerticalCenter Or TextFormatFlags.Right)
 
     End Sub
 
