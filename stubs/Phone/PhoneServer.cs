@@ -429,6 +429,15 @@ namespace Phone
                 return "ok";
             };
             Handlers["/sdctl/comm/ping"] = req => new Dictionary<string, object> { { "result", 1 }, { "device_id", DeviceId } };
+            // A system property (what adb's getprop reads), from device.json.
+            Handlers["/sdctl/comm/getprop"] = req =>
+            {
+                Dictionary<string, string> names = new Dictionary<string, string> { { "ro.serialno", "id" }, { "ro.product.model", "model" }, { "ro.product.manufacturer", "manufacturer" }, { "ro.build.version.release", "os_version" } };
+                Dictionary<string, object> device = Load("device.json") as Dictionary<string, object> ?? new Dictionary<string, object>();
+                string name = req["name"] ?? string.Empty;
+                object value;
+                return device.TryGetValue(names.ContainsKey(name) ? names[name] : name, out value) ? Convert.ToString(value) : string.Empty;
+            };
             Commands["push"] = rest => Push(rest);
         }
 

@@ -77,6 +77,29 @@ Public Class ConnectTests
     End Sub
 
     <Test>
+    Public Sub PhoneOnlyOnUsbLinksThroughTheAdbForward()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = StartPhone(folder)
+        Dim adbDir As String = IO.Path.GetFullPath(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "stubs", "adb"))
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", adbDir & IO.Path.PathSeparator & path)
+        Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:" & phone.LanPort)
+        Dim dev As New AirDevice With {.DeviceID = phone.DeviceId, .Name = "Phone C"}
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            Assert.AreEqual(AirDeviceStatus.LAN, dev.DeviceStatus)
+            Assert.AreNotEqual(phone.LanPort, dev.Port, "the link did not go through the forwarded port")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() phone.LinkCount = 1, 5))
+        Finally
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            Process.Start("adb", "forward --remove-all").WaitForExit()
+            Environment.SetEnvironmentVariable("PATH", path)
+            Environment.SetEnvironmentVariable("ADB_PHONE", Nothing)
+            phone.Dispose()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub WhatThePhonePushesReachesTheSocketsEvents()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)

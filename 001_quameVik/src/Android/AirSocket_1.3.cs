@@ -306,6 +306,8 @@ namespace quameVik.Android
             info.HasPing = dev.DeviceStatus == AirDeviceStatus.LAN;
             if (!info.HasPing)
                 ThreadLinkWAN(info);
+            if (!dev.IsDeviceOnline())
+                ThreadLinkUSB(dev);
             info.Status = dev.IsDeviceOnline() && LinkDataService(dev);
             info.IsRemote = dev.DeviceStatus == AirDeviceStatus.WAN;
             info.Result = !info.Status ? AirLinkDeviceResult.OffLine : info.IsRemote ? AirLinkDeviceResult.WANSuccess : AirLinkDeviceResult.LANSuccess;
@@ -349,6 +351,25 @@ namespace quameVik.Android
                 return;
             if (GetDataFromLANPhone(dev, URL_PING, LAN_PING_TIMEOUT_SECONDS > 0 ? LAN_PING_TIMEOUT_SECONDS : 3, null) != null)
                 dev.DeviceStatus = AirDeviceStatus.LAN;
+        }
+
+        /// <summary>
+        /// Over USB: when adb lists the phone under the device's id, its LAN port is forwarded to a
+        /// free local port and the phone is reached there as on the LAN.
+        /// </summary>
+        public void ThreadLinkUSB(AirDevice dev)
+        {
+            UsbDevice usb = UsbDeviceControl.UsbDeviceManager.GetSharedInstance().RefreshAttachedDevices().FirstOrDefault(u => u.Serial == dev.DeviceID);
+            if (usb == null)
+                return;
+            System.Net.Sockets.TcpListener l = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
+            l.Start();
+            int intPort = ((System.Net.IPEndPoint)l.LocalEndpoint).Port;
+            l.Stop();
+            if (!usb.AndroidDevice.Forward(intPort, int.Parse(AirDeviceHelper.BB_LAN_PORT)))
+                return;
+            dev.UpdateMonitorAddress("127.0.0.1", intPort);
+            ThreadLinkLAN(dev, true);
         }
 
         /// <summary>The phone's answer to a ping of the data requests.</summary>

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
+using System.Linq;
 
 namespace quameVik.Android
 {
@@ -109,9 +110,29 @@ namespace quameVik.Android
         /// <summary>As Shell(command), but stops the command after the given seconds (-1: no limit) and returns what it printed so far.</summary>
         public string Shell(string strCommand, int intTimeoutSeconds)
         {
+            return RunAdb((string.IsNullOrEmpty(m_Serial) ? "" : "-s " + m_Serial + " ") + "shell " + strCommand, intTimeoutSeconds) ?? string.Empty;
+        }
+
+        /// <summary>Forwards the local TCP port to the phone's port (adb forward); false when adb refused.</summary>
+        public bool Forward(int intLocalPort, int intPhonePort)
+        {
+            string strArgs = (string.IsNullOrEmpty(m_Serial) ? "" : "-s " + m_Serial + " ") + "forward tcp:" + intLocalPort + " tcp:" + intPhonePort;
+            return RunAdb(strArgs, 10) != null;
+        }
+
+        /// <summary>The serial numbers of the phones adb reaches now (adb devices, state "device").</summary>
+        public static List<string> AttachedSerials()
+        {
+            string strOut = RunAdb("devices", 10) ?? string.Empty;
+            return strOut.Split('\n').Select(l => l.Trim().Split('\t')).Where(p => p.Length == 2 && p[1] == "device").Select(p => p[0]).ToList();
+        }
+
+        /// <summary>Runs adb with the arguments; what it printed, or null when it failed or could not be run.</summary>
+        private static string RunAdb(string strArgs, int intTimeoutSeconds)
+        {
             try
             {
-                ProcessStartInfo info = new ProcessStartInfo("adb", (string.IsNullOrEmpty(m_Serial) ? "" : "-s " + m_Serial + " ") + "shell " + strCommand);
+                ProcessStartInfo info = new ProcessStartInfo("adb", strArgs);
                 info.UseShellExecute = false;
                 info.RedirectStandardOutput = true;
                 info.RedirectStandardError = true;
@@ -121,12 +142,12 @@ namespace quameVik.Android
                     System.Threading.Tasks.Task<string> output = p.StandardOutput.ReadToEndAsync();
                     if (!p.WaitForExit(intTimeoutSeconds < 0 ? -1 : intTimeoutSeconds * 1000))
                         p.Kill();
-                    return output.Result;
+                    return p.HasExited && p.ExitCode != 0 ? null : output.Result;
                 }
             }
             catch (Exception)
             {
-                return string.Empty;
+                return null;
             }
         }
     }

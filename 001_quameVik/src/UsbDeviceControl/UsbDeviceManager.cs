@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using System.Linq;
 using System.Diagnostics;
 using System.Threading;
 using quameVik.Android;
@@ -73,6 +74,31 @@ namespace UsbDeviceControl
         public int GetRetryCount()
         {
             return this.retryCount;
+        }
+
+        /// <summary>
+        /// Asks adb which phones are attached now: each is registered and kept as attached, those
+        /// gone are marked disconnected and dropped. The attached phones.
+        /// </summary>
+        public List<UsbDevice> RefreshAttachedDevices()
+        {
+            List<string> serials = AndroidDevice.AttachedSerials();
+            lock (syncRoot)
+            {
+                foreach (string strSerial in this.attachedDevices.Keys.Where(s => !serials.Contains(s)).ToList())
+                {
+                    this.attachedDevices[strSerial].IsConnected = false;
+                    this.removedDevices[strSerial] = this.attachedDevices[strSerial];
+                    this.attachedDevices.Remove(strSerial);
+                }
+                foreach (string strSerial in serials.Where(s => !this.attachedDevices.ContainsKey(s)))
+                {
+                    UsbDevice device = new UsbDevice() { DeviceID = strSerial, IsConnected = true };
+                    this.attachedDevices[strSerial] = device;
+                    this.RegisterDevice(device);
+                }
+            }
+            return this.GetConnectedDevices();
         }
 
         public List<UsbDevice> GetConnectedDevices()
