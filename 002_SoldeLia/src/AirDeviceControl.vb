@@ -256,6 +256,10 @@ Public Class AirDeviceControl
         colState.DefaultCellStyle.ForeColor = Color.Gray
         AddHandler dgvDevices.CellClick, AddressOf Dgv_CellClick
         AddHandler btnRefresh.Click, AddressOf OnRefreshClick
+        ' A right click selects a row without connecting it; its menu unbinds the device.
+        dgvDevices.ContextMenuStrip = New ContextMenuStrip()
+        dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_unbind", "Unbind..."), Nothing, AddressOf OnDeleteClick)
+        AddHandler dgvDevices.CellMouseDown, Sub(s, e) If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then dgvDevices.Rows(e.RowIndex).Selected = True
         If mUser IsNot Nothing Then AddHandler mUser.OnDeviceChange, AddressOf Device_OnDeviceChanged
         Me.RefreshDeviceList()
         Me.OnRefreshClick(Me, EventArgs.Empty)
@@ -727,7 +731,15 @@ Public Class AirDeviceControl
     Private Sub OnRenameClick(sender As Object, e As EventArgs)
     End Sub
 
+    ''' <summary>Unbinds the selected device once the account's password is given again (frmCheckUser).</summary>
     Private Sub OnDeleteClick(sender As Object, e As EventArgs)
+        Dim dev As AirDevice = Me.GetSelectedDevice()
+        If dev Is Nothing OrElse mUser Is Nothing Then Return
+        Using frm As New frmCheckUser(mUser, dev)
+            frm.StartPosition = FormStartPosition.CenterScreen
+            frm.ShowDialog(TryCast(Me.TopLevelControl, Form))
+        End Using
+        Me.RefreshDeviceList()
     End Sub
 
     Protected Overrides Sub OnHandleCreated(e As EventArgs)

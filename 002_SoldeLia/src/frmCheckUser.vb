@@ -74,8 +74,10 @@ Public Class frmCheckUser
             If ar.IsAsyncProcessException Then
                 Me.BeginInvoke(New MethodInvoker(Sub() Me.DisplayResult(ar)))
             Else
-                ' A correct password takes no action here.
+                ' A correct password goes on: the device asked about is unbound, then the window closes.
                 If ar.Result Then
+                    Dim done As Boolean = mDevice Is Nothing OrElse (Master.Socket IsNot Nothing AndAlso Master.Socket.UnbindDevice(mDevice))
+                    Me.BeginInvoke(New MethodInvoker(Sub() Me.EndCheck(done)))
                 Else
                     '验证用户结果不正确
 
@@ -86,6 +88,16 @@ Public Class frmCheckUser
         End If
     End Sub
 
+
+    Private Sub EndCheck(ByVal done As Boolean)
+        If Not done Then
+            Me.SetButtonStatus(True)
+            Me.lblErrInfo.Text = LanguageTextHelper.GetText("checkuser_err_exception")
+            Return
+        End If
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
 
     ''' <summary>
     '''  检查用户情况完成后，设置控件状态，初始化加载图片

@@ -100,6 +100,36 @@ Public Class ConnectTests
     End Sub
 
     <Test>
+    Public Sub UnbindingAfterThePasswordTakesTheDeviceOffTheAccount()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", LoginTests.DeviceRecord("phone-x", 1) & "," & LoginTests.DeviceRecord("phone-y", 2)))
+        Dim port As Integer = New Uri(AirHelper.HostUrlLB).Port
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            SoldeLia.Master.Socket = AirSocket.Instance
+            SoldeLia.Master.User = AirSocket.Instance.User
+            Assert.IsTrue(AirSocket.Instance.RefreshDevices())
+            Using f As New SoldeLia.frmCheckUser(SoldeLia.Master.User, SoldeLia.Master.User.Devices("phone-x"))
+                f.Show()
+                Dim ok As Button = CType(f.Controls.Find("btnOK", True)(0), Button)
+                f.Controls.Find("txtpwd", True)(0).Text = "wrong"
+                ok.PerformClick()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() ok.Enabled), "no answer to a wrong password")
+                Assert.IsTrue(SoldeLia.Master.User.Devices.ContainsKey("phone-x"), "a wrong password unbound the device")
+                f.Controls.Find("txtpwd", True)(0).Text = "amy-secret"
+                ok.PerformClick()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() f.DialogResult = DialogResult.OK), "the right password did not unbind")
+            End Using
+            Assert.IsFalse(SoldeLia.Master.User.Devices.ContainsKey("phone-x"))
+            Assert.IsTrue(SoldeLia.Master.User.Devices.ContainsKey("phone-y"))
+            StringAssert.DoesNotContain("phone-x", IO.File.ReadAllText(LoginTests.AccountsFile(port)))
+        Finally
+            SoldeLia.Master.User = Nothing
+            SoldeLia.Master.Socket = Nothing
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub WhatThePhonePushesReachesTheSocketsEvents()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)

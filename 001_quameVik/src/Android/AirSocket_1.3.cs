@@ -372,6 +372,21 @@ namespace quameVik.Android
             ThreadLinkLAN(dev, true);
         }
 
+        /// <summary>
+        /// Takes the device off the signed-in account (the account server's unbind), closes its
+        /// link and reads the account's devices again; false when the server refused.
+        /// </summary>
+        public bool UnbindDevice(AirDevice dev)
+        {
+            AirUser user = User;
+            if (dev == null || user == null || PostAccount(AirHelper.HostUrlLB + "/api/device/unbind", "account_id", user.ID, "utoken", user.JwtToken, "did", dev.DeviceID) == null)
+                return false;
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(false);
+            AirDeviceWebSocket.RemoveAirDeviceWebSocket(dev.DeviceID);
+            RefreshDevices();
+            return true;
+        }
+
         /// <summary>The phone's answer to a ping of the data requests.</summary>
         public const string URL_PING = "/sdctl/comm/ping/";
 
