@@ -259,7 +259,10 @@ Public Class AirDeviceControl
         ' A right click selects a row without connecting it; its menu unbinds the device.
         dgvDevices.ContextMenuStrip = New ContextMenuStrip()
         dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_unbind", "Unbind..."), Nothing, AddressOf OnDeleteClick)
-        AddHandler dgvDevices.CellMouseDown, Sub(s, e) If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then dgvDevices.Rows(e.RowIndex).Selected = True
+        AddHandler dgvDevices.CellMouseDown, Sub(s, e)
+                                                 mRightClick = e.Button = MouseButtons.Right
+                                                 If mRightClick AndAlso e.RowIndex >= 0 Then dgvDevices.Rows(e.RowIndex).Selected = True
+                                             End Sub
         If mUser IsNot Nothing Then AddHandler mUser.OnDeviceChange, AddressOf Device_OnDeviceChanged
         Me.RefreshDeviceList()
         Me.OnRefreshClick(Me, EventArgs.Empty)
@@ -589,8 +592,11 @@ Public Class AirDeviceControl
         Next
     End Sub
 
+    Private mRightClick As Boolean
+
+    ''' <summary>A click on a row (not the right button, which opens its menu) selects and connects its device.</summary>
     Private Sub Dgv_CellClick(sender As Object, e As DataGridViewCellEventArgs)
-        If e.RowIndex >= 0 Then Me.SelectDevice(e.RowIndex)
+        If e.RowIndex >= 0 AndAlso Not mRightClick Then Me.SelectDevice(e.RowIndex)
     End Sub
 
     Private Sub Device_OnDeviceChanged(sender As Object, e As AirEventArgs)

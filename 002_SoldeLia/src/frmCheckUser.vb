@@ -20,6 +20,8 @@ Public Class frmCheckUser
 
         '初始化各个控件的语言显示
         Me.lblUserName.Text = Me.UsrInfo.Account
+        Me.btnOK.Text = GetMultiLanguage("btnOK", "OK")
+        Me.btnCancel.Text = GetMultiLanguage("btnCancel", "Cancel")
         Me.Text = LanguageTextHelper.GetText("checkuser_caption")
         ' Only the first 23 characters of the instruction text act as the link, and its data is
         ' the user's reset URL.
