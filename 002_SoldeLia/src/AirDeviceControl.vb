@@ -753,6 +753,33 @@ Public Class AirDeviceControl
         Me.RefreshDeviceList()
     End Sub
 
+    ''' <summary>Phones on USB whose binding was declined: not asked about again.</summary>
+    Private ReadOnly mDeclined As New HashSet(Of String)
+
+    ''' <summary>
+    ''' A phone on USB that is not the account's: asked whether to bind it (frmBindingDevice); past the
+    ''' account's device limit the unbind window (frmMaxDeviceUnbind) opens, and the bind is tried again
+    ''' once devices were unbound.
+    ''' </summary>
+    Private Sub BindUsbDevice(usb As UsbDevice)
+        Dim owner As Form = TryCast(Me.TopLevelControl, Form)
+        Using ask As New frmBindingDevice()
+            ask.StartPosition = FormStartPosition.CenterScreen
+            If ask.ShowDialog(owner) <> DialogResult.OK Then
+                mDeclined.Add(usb.Serial)
+                Return
+            End If
+        End Using
+        Dim dev As New AirDevice With {.DeviceID = usb.Serial, .Name = usb.AndroidDevice.Shell("getprop ro.product.model", 10).Trim(), .model = usb.AndroidDevice.Shell("getprop ro.product.model", 10).Trim()}
+        Dim overLimit As Boolean
+        While Not mSocket.BindDevice(dev, overLimit) AndAlso overLimit
+            Using frm As New frmMaxDeviceUnbind(frmMain.MsgCenter)
+                If frm.ShowDialog(owner) <> DialogResult.OK Then Exit While
+            End Using
+        End While
+        Me.RefreshDeviceList()
+    End Sub
+
     ''' <summary>Asks the account server for the account's devices (on a pool thread); the list follows.</summary>
     Private Sub OnRefreshClick(sender As Object, e As EventArgs)
         If mSocket Is Nothing OrElse m_bIsRefreshing Then Return
@@ -760,11 +787,14 @@ Public Class AirDeviceControl
         picLoading.Visible = True
         ThreadPool.QueueUserWorkItem(Sub(o)
                                          mSocket.RefreshDevices()
+                                         Dim unbound As UsbDevice = Nothing
+                                         If mUser IsNot Nothing Then unbound = UsbDeviceControl.UsbDeviceManager.GetSharedInstance().RefreshAttachedDevices().FirstOrDefault(Function(u) Not mUser.Devices.ContainsKey(u.Serial) AndAlso Not mDeclined.Contains(u.Serial))
                                          m_bIsRefreshing = False
                                          If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
                                          Me.BeginInvoke(New MethodInvoker(Sub()
                                                                               picLoading.Visible = False
                                                                               Me.RefreshDeviceList()
+                                                                              If unbound IsNot Nothing Then Me.BindUsbDevice(unbound)
                                                                           End Sub))
                                      End Sub)
     End Sub

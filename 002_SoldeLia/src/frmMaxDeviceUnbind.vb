@@ -28,7 +28,54 @@ Public Class frmMaxDeviceUnbind
         Me.btnGoPremium.Text = TranslateResource.DeviceBind_BindWithOtherLogin4
         Me.btnUnbind.Text = TranslateResource.DeviceBind_Unbind
     End Sub
+    ''' <summary>The list of the account's devices (several may be chosen) in pnlDgv, and the unbind button.</summary>
     Private Sub LoadData()
+        If Me.DataGridViewMultpleSelection1 IsNot Nothing Then Return
+        Me.DataGridViewMultpleSelection1 = New tbDataGridViewMultpleSelection() With {.Name = "dgvDevices", .Dock = DockStyle.Fill,
+            .AllowUserToAddRows = False, .ReadOnly = True, .RowHeadersVisible = False, .ColumnHeadersVisible = False, .MultiSelect = True,
+            .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill, .BackgroundColor = Color.White}
+        Me.DataGridViewMultpleSelection1.Columns.Add("colName", "")
+        Me.DataGridViewMultpleSelection1.Columns.Add("colModel", "")
+        Me.pnlDgv.Controls.Add(Me.DataGridViewMultpleSelection1)
+        AddHandler Me.DataGridViewMultpleSelection1.MouseUp, AddressOf OnDgvSelectedChanged
+        AddHandler Me.DataGridViewMultpleSelection1.SelectionChanged, Sub(s, e) DgvOK()
+        AddHandler Me.btnUnbind.Click, AddressOf btnUnbind_Click
+    End Sub
+
+    ''' <summary>The account's devices as rows, once GettingDeviceList has read them.</summary>
+    Private Sub ShowDevices()
+        picLoading.Visible = False
+        lblErrInfo.Text = errInfo
+        lblErrInfo.Visible = errInfo <> ""
+        Me.DataGridViewMultpleSelection1.Rows.Clear()
+        If Master.User IsNot Nothing Then
+            For Each dev As AirDevice In Master.User.Devices.Values
+                Dim i As Integer = Me.DataGridViewMultpleSelection1.Rows.Add(If(String.IsNullOrEmpty(dev.Name), dev.DeviceID, dev.Name), dev.model)
+                Me.DataGridViewMultpleSelection1.Rows(i).Tag = dev
+            Next
+        End If
+        Me.DataGridViewMultpleSelection1.ClearSelection()
+        DgvOK()
+    End Sub
+
+    ''' <summary>Takes the chosen devices off the account; the window closes with OK once they are gone.</summary>
+    Private Sub btnUnbind_Click(sender As Object, e As EventArgs)
+        Dim devices As List(Of AirDevice) = Me.DataGridViewMultpleSelection1.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.Tag, AirDevice)).ToList()
+        btnUnbind.Enabled = False
+        Threading.ThreadPool.QueueUserWorkItem(
+            Sub(o)
+                Dim ok As Boolean = Master.Socket IsNot Nothing AndAlso devices.All(Function(d) Master.Socket.UnbindDevice(d))
+                Me.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        If ok Then
+                            Me.DialogResult = DialogResult.OK
+                            Me.Close()
+                        Else
+                            errInfo = LNG("解绑失败", "The device could not be unbound")
+                            GetDevice()
+                        End If
+                    End Sub))
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -102,10 +149,19 @@ Public Class frmMaxDeviceUnbind
         picWarning.Visible = Not lblErrInfo.Visible
     End Sub
 
+    ''' <summary>Reads the account's devices from the account server; done once it answered.</summary>
     Private Sub GettingDeviceList(ByVal state As Object)
+        If Master.Socket Is Nothing OrElse Not Master.Socket.RefreshDevices() Then errInfo = LNG("无法获取设备列表", "The devices could not be read")
+        done = True
     End Sub
 
+    ''' <summary>The loading picture shows until the list is read; then the devices.</summary>
     Private Sub DeviceListLoadingUICtr(ByVal state As Object)
+        Me.BeginInvoke(New MethodInvoker(Sub() picLoading.Visible = True))
+        While Not done
+            Threading.Thread.Sleep(100)
+        End While
+        Me.BeginInvoke(New MethodInvoker(AddressOf ShowDevices))
     End Sub
 
 

@@ -130,6 +130,38 @@ Public Class ConnectTests
     End Sub
 
     <Test>
+    Public Sub BindingPastTheDeviceLimitOpensTheUnbindWindow()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", String.Join(",", {"phone-x", "phone-y", "phone-z"}.Select(Function(id, i) LoginTests.DeviceRecord(id, i + 1)))))
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            SoldeLia.Master.Socket = AirSocket.Instance
+            SoldeLia.Master.User = AirSocket.Instance.User
+            Dim newcomer As New AirDevice With {.DeviceID = "phone-new", .Name = "New Phone"}
+            Dim overLimit As Boolean
+            Assert.IsFalse(AirSocket.Instance.BindDevice(newcomer, overLimit), "a fourth device was bound")
+            Assert.IsTrue(overLimit)
+            Using f As New SoldeLia.frmMaxDeviceUnbind(Nothing)
+                f.Show()
+                Dim grid As DataGridView = Nothing
+                Assert.IsTrue(NearbyTests.WaitFor(Function()
+                                                      grid = f.Controls.Find("dgvDevices", True).OfType(Of DataGridView)().FirstOrDefault()
+                                                      Return grid IsNot Nothing AndAlso grid.Rows.Count = 3
+                                                  End Function), "the account's devices are not listed")
+                grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(r.Tag, AirDevice).DeviceID = "phone-x").Selected = True
+                CType(f.Controls.Find("btnUnbind", True)(0), Button).PerformClick()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() f.DialogResult = DialogResult.OK), "the unbind did not end")
+            End Using
+            Assert.IsTrue(AirSocket.Instance.BindDevice(newcomer, overLimit))
+            Assert.IsTrue(SoldeLia.Master.User.Devices.ContainsKey("phone-new"))
+            Assert.IsFalse(SoldeLia.Master.User.Devices.ContainsKey("phone-x"))
+        Finally
+            SoldeLia.Master.User = Nothing
+            SoldeLia.Master.Socket = Nothing
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub WhatThePhonePushesReachesTheSocketsEvents()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)

@@ -387,6 +387,31 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>
+        /// Binds the phone to the signed-in account (the account server's bind) and reads the
+        /// account's devices again; blnOverLimit is set when the account has its most devices.
+        /// </summary>
+        public bool BindDevice(AirDevice dev, out bool blnOverLimit)
+        {
+            blnOverLimit = false;
+            AirUser user = User;
+            if (dev == null || user == null)
+                return false;
+            string[] arrForm = { "account_id", user.ID, "utoken", user.JwtToken, "did", dev.DeviceID, "name", dev.Name, "model", dev.model, "ip", dev.IPForLan, "port", dev.Port.ToString() };
+            string strBody = string.Join("&", Enumerable.Range(0, arrForm.Length / 2).Select(i => arrForm[2 * i] + "=" + HttpUtility.UrlEncode(arrForm[2 * i + 1] ?? string.Empty)).ToArray());
+            Dictionary<string, string> cookies = new Dictionary<string, string>();
+            string strRet;
+            AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
+            JsonObject reply = AirHelper.GetData(AirHelper.HostUrlLB + "/api/device/bind", ref cookies, System.Text.Encoding.UTF8.GetBytes(strBody), out strRet, err);
+            if (err.IsError)
+            {
+                blnOverLimit = reply != null && reply.getInt("code") == 40301;
+                return false;
+            }
+            RefreshDevices();
+            return true;
+        }
+
         /// <summary>The phone's answer to a ping of the data requests.</summary>
         public const string URL_PING = "/sdctl/comm/ping/";
 
