@@ -51,7 +51,7 @@ Partial Public Class frmBindingDevice
 
     Private Sub btnBinding_MouseDown(sender As Object, e As MouseEventArgs)
         If Me.DialogResult = System.Windows.Forms.DialogResult.None Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If
     End Sub
 
