@@ -404,8 +404,12 @@ Public Class AirDeviceControl
             Return
         End If
         Dim devices = NearbyHelper.Devices
-        lvwNearby.SetObjects(devices)
-        lvwNearby.SelectedObject = devices.FirstOrDefault(Function(o) o.Selected)
+        ' Before the handle exists a discovery thread gets here too (InvokeRequired is False then),
+        ' so the list is filled by one thread at a time.
+        SyncLock lvwNearby
+            lvwNearby.SetObjects(devices)
+            lvwNearby.SelectedObject = devices.FirstOrDefault(Function(o) o.Selected)
+        End SyncLock
     End Sub
 
     Public Sub SelectDevice(index As Integer)
