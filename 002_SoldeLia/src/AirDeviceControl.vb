@@ -475,14 +475,16 @@ Public Class AirDeviceControl
     Private Sub InitFileTransfer()
         RemoveHandler frmAndroidFileBase.FileTransferProgress, AddressOf OnFileTransferProgress
         AddHandler frmAndroidFileBase.FileTransferProgress, AddressOf OnFileTransferProgress
-        If pnlDgv Is Nothing Then Return
-        pnlDgv.AllowDrop = m_allowDragFile
-        RemoveHandler pnlDgv.DragEnter, AddressOf Devices_DragEnter
-        RemoveHandler pnlDgv.DragDrop, AddressOf Devices_DragDrop
-        RemoveHandler pnlDgv.DragLeave, AddressOf Devices_DragLeave
-        AddHandler pnlDgv.DragEnter, AddressOf Devices_DragEnter
-        AddHandler pnlDgv.DragDrop, AddressOf Devices_DragDrop
-        AddHandler pnlDgv.DragLeave, AddressOf Devices_DragLeave
+        For Each ctl As Control In New Control() {pnlDgv, dgvDevices}
+            If ctl Is Nothing Then Continue For
+            ctl.AllowDrop = m_allowDragFile
+            RemoveHandler ctl.DragEnter, AddressOf Devices_DragEnter
+            RemoveHandler ctl.DragDrop, AddressOf Devices_DragDrop
+            RemoveHandler ctl.DragLeave, AddressOf Devices_DragLeave
+            AddHandler ctl.DragEnter, AddressOf Devices_DragEnter
+            AddHandler ctl.DragDrop, AddressOf Devices_DragDrop
+            AddHandler ctl.DragLeave, AddressOf Devices_DragLeave
+        Next
     End Sub
 
     Private Sub OnFileTransferProgress(dev As AirDevice, intProgress As Integer, strSpeed As String, intTotalCount As Integer, intCurrentIndex As Integer, blnEnded As Boolean, blnFailed As Boolean)
@@ -705,8 +707,11 @@ Public Class AirDeviceControl
         Return Nothing
     End Function
 
+    ''' <summary>The device of the row under the screen point pos, else Nothing.</summary>
     Public Function GetDeviceByMousePos(pos As Point, deviceType As AirDeviceControlState) As AirDevice
-        Return Nothing
+        Dim pnt As Point = dgvDevices.PointToClient(pos)
+        Dim hit As DataGridView.HitTestInfo = dgvDevices.HitTest(pnt.X, pnt.Y)
+        Return If(hit.RowIndex < 0, Nothing, TryCast(dgvDevices.Rows(hit.RowIndex).Tag, AirDevice))
     End Function
 
     Private Sub Dgv_MouseMove(sender As Object, e As MouseEventArgs)

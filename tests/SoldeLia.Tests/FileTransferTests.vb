@@ -50,15 +50,33 @@ Public Class FileTransferTests
         Return CType(parent.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Two files dropped on the phone's row of the main window's device panel (the drop raised as a real one is).</summary>
     <Test>
-    Public Sub FilesSentToTheDeviceArriveWithTheirProgress()
+    Public Sub FilesDroppedOnTheDeviceArriveWithTheirProgress()
         Dim a As String = PcFile("a.bin", 700000), b As String = PcFile("b.txt", 10)
-        SoldeLia.frmAndroidFileBase.SendFiles(Nothing, mDevice, {a, b})
-        Dim frm As SoldeLia.frmAndroidFileBase = Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single()
-        Dim rows As ListView = Find(Of ListView)(frm, "lvwTransfer")
-        Assert.IsTrue(NearbyTests.WaitFor(Function() rows.Items.Count = 2 AndAlso rows.Items.Cast(Of ListViewItem).All(Function(r) r.SubItems(2).Text = "100%"), 20), "the transfers did not end")
-        CollectionAssert.AreEqual(IO.File.ReadAllBytes(a), IO.File.ReadAllBytes(OnPhone("a.bin")))
-        CollectionAssert.AreEqual(IO.File.ReadAllBytes(b), IO.File.ReadAllBytes(OnPhone("b.txt")))
+        Dim user As New AirUser()
+        user.RefreshDeviceList(New Dictionary(Of String, AirDevice) From {{mDevice.IPForLan, mDevice}}, True)
+        SoldeLia.Master.User = user
+        Dim main As New SoldeLia.MainForm()
+        Try
+            main.ShowForm(GetType(SoldeLia.frmMain))
+            main.Show()
+            Application.DoEvents()
+            Dim list As DataGridView = Find(Of DataGridView)(main, "dgvDevices")
+            Dim cell As Rectangle = list.GetRowDisplayRectangle(0, True)
+            Dim at As Point = list.PointToScreen(New Point(cell.X + 10, cell.Y + cell.Height \ 2))
+            Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, {a, b}), 0, at.X, at.Y, DragDropEffects.Copy, DragDropEffects.Copy)
+            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {drop})
+            Dim frm As SoldeLia.frmAndroidFileBase = Application.OpenForms.OfType(Of SoldeLia.frmAndroidFileBase).Single()
+            Dim rows As ListView = Find(Of ListView)(frm, "lvwTransfer")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() rows.Items.Count = 2 AndAlso rows.Items.Cast(Of ListViewItem).All(Function(r) r.SubItems(2).Text = "100%"), 20), "the transfers did not end")
+            CollectionAssert.AreEqual(IO.File.ReadAllBytes(a), IO.File.ReadAllBytes(OnPhone("a.bin")))
+            CollectionAssert.AreEqual(IO.File.ReadAllBytes(b), IO.File.ReadAllBytes(OnPhone("b.txt")))
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Find(Of Control)(main, "lblDragAndDrop").Text.StartsWith(mDevice.Name)), "the device panel shows no transfer")
+        Finally
+            main.Close()
+            SoldeLia.Master.User = Nothing
+        End Try
     End Sub
 
     <Test>
