@@ -213,12 +213,12 @@ Public Class frmFullScreenCastTool
     End Sub
 
     Private Sub OnUpClick(ByVal a As Object, ByVal c As EventArgs) Handles btnUp.Click
-
+        RaiseEvent SendUp(Me, c)
     End Sub
 
 
     Private Sub OnDownClick(ByVal a As Object, ByVal c As EventArgs) Handles btnDown.Click
-
+        RaiseEvent SendDown(Me, c)
     End Sub
 
     Private Sub OnToolEvent(ByVal a As Object, ByVal c As EventArgs)

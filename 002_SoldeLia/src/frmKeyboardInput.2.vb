@@ -110,11 +110,13 @@ Public Class frmKeyboardInput
     End Sub
 
     ''' <summary>
-    ''' Enter is sent as a device key in either mode.
+    ''' Enter is sent as a device key in either mode; the phone keeps the text sent so far, and the
+    ''' box starts again empty (the line feed that follows is cleared in CanInputChanged).
     ''' </summary>
     Private Sub frmKeyboardInput_KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Enter Then
             _AirDevice.MobileData.SendKeyboard(quameVik.CoreModule.EventKeyboard.KeyDownAndUp, New quameVik.CoreModule.scEventKeyArgs() With {.KeyCode = Keys.Enter, .KeyData = Keys.Enter, .KeyValue = Keys.Enter})
+            txtInputBox.Text = Nothing
         End If
     End Sub
 

@@ -326,10 +326,10 @@ Partial Public Class frmVNC
         AddHandler _AirMirrorControl.ScreenImageMouseMove, Sub(s, e) SendMouse(e, MouseEventType.Update)
         AddHandler _AirMirrorControl.ScreenImageMouseUp, Sub(s, e) SendMouse(e, MouseEventType.Release)
         AddHandler _AirMirrorControl.FormKeyDown, AddressOf frmVNC_KeyDown
-        AddHandler _AirMirrorControl.BackClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Esc)
-        AddHandler _AirMirrorControl.HomeClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Homepage)
-        AddHandler _AirMirrorControl.TaskListClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.TaskList)
-        AddHandler _AirMirrorControl.InputClick, Sub() frmKeyboardInput.ShowKeyboardInput(New AirSocket(mDevice), mDevice)
+        AddHandler _AirMirrorControl.BackClick, AddressOf BackClick
+        AddHandler _AirMirrorControl.HomeClick, AddressOf HomeClick
+        AddHandler _AirMirrorControl.TaskListClick, AddressOf TaskListClick
+        AddHandler _AirMirrorControl.InputClick, AddressOf OnInputClick
         AddHandler _AirMirrorControl.ShowQuality, AddressOf ShowQuality
         AddHandler _AirMirrorControl.FullClick, AddressOf fullScreenVNCForm_FullClick
         AddHandler _AirMirrorControl.ScreenshotClick, Sub() _AirMirrorControl.BeginAnnotation()
@@ -338,6 +338,7 @@ Partial Public Class frmVNC
         AddHandler _AirMirrorControl.TranscribeClick, AddressOf OnTranscribeClick
         AddHandler Me.Resize, AddressOf OnFormResize
         AddHandler Me.VisibleChanged, AddressOf OnFormResize
+        InitActionMenu()
     End Sub
 
     Private Sub ReleasePhoneView()
@@ -363,6 +364,8 @@ Partial Public Class frmVNC
             StopRecording()
             StopMirror()
             If mFullForm IsNot Nothing Then SwitchoverFullNormal(False)
+            frmActionMenu.GetActionMenu(mDevice)?.Close()
+            frmActionMenu.RemoveActionMenu(mDevice)
             RemovePlayingVNC(Me)
         Catch ex As Exception
             AirLog.Log(AirModelKey.Android, AirLogLevel.Error, ex.ToString())
@@ -1121,10 +1124,13 @@ Partial Public Class frmVNC
                                       End Sub
         AddHandler mFullForm.FormClosed, AddressOf OnFullFormClosed
         mFullTool = New frmFullScreenCastTool(mDevice)
-        AddHandler mFullTool.BackClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Esc)
-        AddHandler mFullTool.HomeClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Homepage)
-        AddHandler mFullTool.TaskListClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.TaskList)
-        AddHandler mFullTool.CloseScreenClick, AddressOf fullScreenVNCForm_NormalClick
+        AddHandler mFullTool.BackClick, AddressOf BackClick
+        AddHandler mFullTool.HomeClick, AddressOf HomeClick
+        AddHandler mFullTool.TaskListClick, AddressOf TaskListClick
+        AddHandler mFullTool.ControlCenterClick, AddressOf ControlCenterClick
+        AddHandler mFullTool.SendUp, AddressOf UpClick
+        AddHandler mFullTool.SendDown, AddressOf DownClick
+        AddHandler mFullTool.CloseScreenClick, AddressOf ScreenOnAndOffClick
         AddHandler mFullTool.CloseClick, AddressOf fullScreenVNCForm_NormalClick
         mFullForm.StartPosition = FormStartPosition.Manual
         mFullForm.Bounds = Screen.FromControl(Me).Bounds
@@ -1537,6 +1543,59 @@ Partial Public Class frmVNC
 
     Private Sub SendFunctionKey(key As WebRTCMouseFunctionKey)
         SendInput(Sub() mDevice.MobileData.SendFunctionKey(mDevice, key))
+    End Sub
+
+    Public Sub HomeClick(sender As Object, e As EventArgs)
+        SendFunctionKey(WebRTCMouseFunctionKey.Homepage)
+    End Sub
+
+    Public Sub BackClick(sender As Object, e As EventArgs)
+        SendFunctionKey(WebRTCMouseFunctionKey.Esc)
+    End Sub
+
+    Public Sub TaskListClick(sender As Object, e As EventArgs)
+        SendFunctionKey(WebRTCMouseFunctionKey.TaskList)
+    End Sub
+
+    Public Sub ControlCenterClick(sender As Object, e As EventArgs)
+        SendFunctionKey(WebRTCMouseFunctionKey.ControlCenter)
+    End Sub
+
+    Public Sub ScreenOnAndOffClick(sender As Object, e As EventArgs)
+        SendFunctionKey(WebRTCMouseFunctionKey.ScreenOnAndOff)
+    End Sub
+
+    Public Sub UpClick(sender As Object, e As EventArgs)
+        SendInput(Sub() mDevice.MobileData.SendUp())
+    End Sub
+
+    Public Sub DownClick(sender As Object, e As EventArgs)
+        SendInput(Sub() mDevice.MobileData.SendDown())
+    End Sub
+
+    Private Sub OnInputClick(sender As Object, e As EventArgs)
+        frmKeyboardInput.ShowKeyboardInput(New AirSocket(mDevice), mDevice)
+    End Sub
+
+    ''' <summary>
+    ''' The action menu of the device, under the mirror window: screenshot, recording, quality,
+    ''' the phone's volume and lock keys, input, full screen.
+    ''' </summary>
+    Private Sub InitActionMenu()
+        Dim actionMenu As frmActionMenu = frmActionMenu.NewActionMenu(mDevice)
+        AddHandler actionMenu.ScreenshotClick, Sub() _AirMirrorControl.BeginAnnotation()
+        AddHandler actionMenu.TranscribeClice, AddressOf OnTranscribeClick
+        AddHandler actionMenu.ShowQuality, AddressOf ShowQuality
+        AddHandler actionMenu.SwitchDefinition, Sub(s, e) ApplyQuality()
+        AddHandler actionMenu.FullClick, AddressOf fullScreenVNCForm_FullClick
+        AddHandler actionMenu.InputClick, AddressOf OnInputClick
+        AddHandler actionMenu.LockScreen, AddressOf ScreenOnAndOffClick
+        AddHandler actionMenu.BottomUp, AddressOf UpClick
+        AddHandler actionMenu.TopDown, AddressOf DownClick
+        AddHandler actionMenu.VolumnDown, AddressOf DownClick
+        actionMenu.StartPosition = FormStartPosition.Manual
+        actionMenu.Location = New Point(Me.Left, Me.Bottom)
+        actionMenu.Show(Me)
     End Sub
 
     ''' <summary>

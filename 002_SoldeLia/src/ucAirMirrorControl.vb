@@ -163,6 +163,7 @@ Public Class ucAirMirrorControl
     Private mCurrentElement As IAnnotationElement
     Private mMouseType As RemoteSupportMouseType
     Private WithEvents mTextBox As AlphaBlendTextBox
+    Private WithEvents mColorSetting As frmColorAndWidthSetting
     Private mCursorImage As Image
     Private mIsCursorVisible As Boolean
     Private mLoadingImages As List(Of Image)
@@ -454,6 +455,24 @@ Public Class ucAirMirrorControl
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' A click on a tool opens the colour and width of the pen under it (the text tool has no width).
+    ''' </summary>
+    Private Sub rdbTool_MouseClick(sender As Object, e As MouseEventArgs) Handles rdbRectangle.MouseClick, rdbCircle.MouseClick, rdbArrow.MouseClick, rdbPen.MouseClick, rdbText.MouseClick
+        If mColorSetting Is Nothing OrElse mColorSetting.IsDisposed Then
+            mColorSetting = New frmColorAndWidthSetting() With {.StartPosition = FormStartPosition.Manual}
+        End If
+        Dim tool As Control = CType(sender, Control)
+        mColorSetting.WidthType = If(sender Is rdbText, SettingType.None, SettingType.BrushSetting)
+        mColorSetting.Location = tool.PointToScreen(New Point(0, tool.Height))
+        mColorSetting.Show(Me.FindForm())
+    End Sub
+
+    Private Sub mColorSetting_SettingChanged(sender As Object, e As EventArgs) Handles mColorSetting.SettingChanged
+        Dim clr As Color = mColorSetting.AnnotationColor
+        mPen = New Pen(If(clr.IsEmpty, mPen.Color, clr), If(mColorSetting.AnnotationWidth > 0, mColorSetting.AnnotationWidth, mPen.Width))
+    End Sub
+
     Private Sub mTextBox_KeyDown(sender As Object, e As KeyEventArgs) Handles mTextBox.KeyDown
         If e.KeyCode = Keys.Enter Then
             CommitText()
@@ -514,6 +533,7 @@ Public Class ucAirMirrorControl
         mIsAnnotating = False
         mCurrentElement = Nothing
         mTextBox.Visible = False
+        mColorSetting?.Hide()
         pnlAnnotation.Visible = False
         RefreshImage(mImgRefresh)
     End Sub

@@ -97,7 +97,7 @@ namespace Phone
                 else if (key == 187 || gesture == "TaskList") Open(mPage == "recent" ? "home" : "recent");
                 else if (key == 24) mVolume = Math.Min(15, mVolume + 1);
                 else if (key == 25) mVolume = Math.Max(0, mVolume - 1);
-                else if (key == 26) mLocked = !mLocked;
+                else if (key == 26 || key == -3) mLocked = !mLocked;
             });
         }
 

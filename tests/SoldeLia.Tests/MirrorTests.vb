@@ -65,6 +65,24 @@ Public Class MirrorTests
     End Sub
 
     <Test>
+    Public Sub KeyboardWindowSendsTheTextOnEnter()
+        Drag(New Point(100, 190), New Point(100, 190))
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "Notes"))
+        Raise(Find("btnInput"), "OnClick", EventArgs.Empty)
+        Dim keyboard = Application.OpenForms.OfType(Of SoldeLia.frmKeyboardInput)().Single()
+        Try
+            CType(keyboard.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
+            Dim box = keyboard.Controls.Find("txtInputBox", True)(0)
+            box.Text = "on my way"
+            Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.AreEqual("on my way" & vbLf, mPhone.NoteText)
+            Assert.AreEqual("", box.Text)
+        Finally
+            keyboard.Close()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub QualityAndPauseReachThePhone()
         Using f As New SoldeLia.frmAirMirrorSwitchQuality(mDevice.AirMirror.Definition, ScreenshotDefinition.LD, ScreenshotDefinition.SD, ScreenshotDefinition.HD)
             f.Show()
