@@ -1630,6 +1630,7 @@ Partial Public Class frmVNC
         e.Value.Save(strFile, Imaging.ImageFormat.Png)
         e.Value.Dispose()
         SetTitle(mDevice.DeviceName & " - " & strFile)
+        _AirMirrorControl.ShowTip(strFile)
         RaiseEvent OnEndAnnotation(Me, EventArgs.Empty)
     End Sub
 
@@ -1669,7 +1670,10 @@ Partial Public Class frmVNC
         ThreadPool.QueueUserWorkItem(Sub()
                                          quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2("{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
                                          IO.File.Delete(strFile)
-                                         Me.BeginInvoke(New Action(Sub() SetTitle(mDevice.DeviceName & " - " & IO.Path.ChangeExtension(strFile, ".mp4"))))
+                                         Me.BeginInvoke(New Action(Sub()
+                                                                       SetTitle(mDevice.DeviceName & " - " & IO.Path.ChangeExtension(strFile, ".mp4"))
+                                                                       _AirMirrorControl.ShowTip(IO.Path.ChangeExtension(strFile, ".mp4"))
+                                                                   End Sub))
                                      End Sub)
     End Sub
 #End Region

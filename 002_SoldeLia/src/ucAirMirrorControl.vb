@@ -375,6 +375,7 @@ Public Class ucAirMirrorControl
         mMouseDownPoint = e.Location
         If mIsAnnotating Then
             CommitText()
+            mColorSetting?.Hide()
             If rdbPen.Checked Then
                 mGraphicsPath = New GraphicsPath()
                 mLastPoint = e.Location
@@ -425,6 +426,22 @@ Public Class ucAirMirrorControl
         e.Handled = True
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' A banner over the top of the screen (a saved screenshot or video); a click hides it.
+    ''' </summary>
+    Public Sub ShowTip(strText As String)
+        Dim tip As ucAirMirrorTipOnScreen = TryCast(mTipControl, ucAirMirrorTipOnScreen)
+        If tip Is Nothing OrElse tip.IsTipDisposed Then
+            tip = New ucAirMirrorTipOnScreen()
+            mTipControl = tip
+            Me.Controls.Add(tip)
+            tip.TipDock = DockStyle.Top
+        End If
+        tip.SetText(strText)
+        tip.TipVisible = True
+        tip.BringTipToFront()
+    End Sub
 
 #Region "Annotation"
     ''' <summary>

@@ -14,28 +14,26 @@ Public Class ucAirMirrorTipOnScreen
     Public Property TipLocation As [Point] Implements IAirMirrorTip.TipLocation
     Public Property TipDock As DockStyle Implements IAirMirrorTip.TipDock
         Get
-            ' Nothing for DockStyle is DockStyle.None, and the setter discards its value.
-            Return Nothing
+            Return Me.Dock
         End Get
         Set(value As DockStyle)
+            Me.Dock = value
         End Set
     End Property
 
-    ''' <summary>
-    ''' This reads True whether or not the control has been disposed.
-    ''' </summary>
     Public ReadOnly Property IsTipDisposed As Boolean Implements IAirMirrorTip.IsTipDisposed
         Get
-            Return True
+            Return Me.IsDisposed
         End Get
     End Property
     Public ReadOnly Property TipText As String Implements IAirMirrorTip.TipText
         Get
-            Return Nothing
+            Return lblText.Text
         End Get
     End Property
 
     Public Sub BringTipToFront() Implements IAirMirrorTip.BringTipToFront
+        Me.BringToFront()
     End Sub
 
     ''' <summary>
@@ -70,26 +68,29 @@ Public Class ucAirMirrorTipOnScreen
         Set(value As Cursor)
         End Set
     End Property
-    ''' <summary>
-    ''' Setting this has no effect, and reading it always gives True.
-    ''' </summary>
     Public Property TipVisible As Boolean Implements IAirMirrorTip.TipVisible
         Get
-            Return True
+            Return Me.Visible
         End Get
         Set(value As Boolean)
+            Me.Visible = value
         End Set
     End Property
     Public Sub RefreshTip() Implements IAirMirrorTip.RefreshTip
     End Sub
     Public Sub SetText(strText As String) Implements IAirMirrorTip.SetText
+        lblText.Text = strText
     End Sub
 
     Public Sub CloseTip() Implements IAirMirrorTip.CloseTip
+        Me.Dispose()
     End Sub
 
     Public Event OnTipClicked As EventHandler Implements IAirMirrorTip.OnTipClicked
-    Private Sub _Hide(sender As Object, e As EventArgs)
+    ''' <summary>
+    ''' A click on a banner docked at the top hides it.
+    ''' </summary>
+    Private Sub _Hide(sender As Object, e As EventArgs) Handles lblText.Click
         If TipDock = DockStyle.Top Then
             Visible = False
             RaiseEvent OnTipClicked(Nothing, Nothing)
