@@ -336,6 +336,9 @@ Partial Public Class frmVNC
         AddHandler _AirMirrorControl.StartAnnotation, Sub() RaiseEvent OnStartAnnotation(Me, EventArgs.Empty)
         AddHandler _AirMirrorControl.AnnotationFinished, AddressOf OnAnnotationFinished
         AddHandler _AirMirrorControl.TranscribeClick, AddressOf OnTranscribeClick
+        AddHandler _AirMirrorControl.SaveAsClick, AddressOf OnSaveAsClick
+        AddHandler _AirMirrorControl.SaveToClip, Sub() Clipboard.SetImage(_AirMirrorControl.mImgRefresh)
+        AddHandler _AirMirrorControl.OpenFolder, Sub() Process.Start(quameVik.CoreFoundation.Folder.ScreenShotFolder)
         AddHandler Me.Resize, AddressOf OnFormResize
         AddHandler Me.VisibleChanged, AddressOf OnFormResize
         InitActionMenu()
@@ -1626,12 +1629,23 @@ Partial Public Class frmVNC
     ''' Saves the annotated screenshot as a PNG in the screenshot folder.
     ''' </summary>
     Private Sub OnAnnotationFinished(sender As Object, e As AirEventArgs(Of Image))
+        SaveScreenshot(e.Value)
+        RaiseEvent OnEndAnnotation(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub SaveScreenshot(img As Image)
         Dim strFile As String = IO.Path.Combine(quameVik.CoreFoundation.Folder.ScreenShotFolder, "Screenshot_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".png")
-        e.Value.Save(strFile, Imaging.ImageFormat.Png)
-        e.Value.Dispose()
+        img.Save(strFile, Imaging.ImageFormat.Png)
+        img.Dispose()
         SetTitle(mDevice.DeviceName & " - " & strFile)
         _AirMirrorControl.ShowTip(strFile)
-        RaiseEvent OnEndAnnotation(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the screen as it is now, without annotation.
+    ''' </summary>
+    Private Sub OnSaveAsClick(sender As Object, e As EventArgs)
+        SaveScreenshot(New Bitmap(_AirMirrorControl.mImgRefresh))
     End Sub
 
     Private Sub OnTranscribeClick(sender As Object, e As EventArgs)

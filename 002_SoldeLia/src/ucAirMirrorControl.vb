@@ -371,6 +371,9 @@ Public Class ucAirMirrorControl
     End Function
 
     Private Sub pbScreenImage_MouseDown(sender As Object, e As MouseEventArgs) Handles pbScreenImage.MouseDown
+        ' The right button opens the picture's menu (save as, open folder); only the left one
+        ' touches the phone or draws.
+        If e.Button <> MouseButtons.Left Then Return
         mIsMouseDown = True
         mMouseDownPoint = e.Location
         If mIsAnnotating Then
