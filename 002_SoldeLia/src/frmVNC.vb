@@ -1684,6 +1684,7 @@ Partial Public Class frmVNC
         ThreadPool.QueueUserWorkItem(Sub()
                                          quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2("{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
                                          IO.File.Delete(strFile)
+                                         If Not IO.File.Exists(IO.Path.ChangeExtension(strFile, ".mp4")) Then Return
                                          Me.BeginInvoke(New Action(Sub()
                                                                        SetTitle(mDevice.DeviceName & " - " & IO.Path.ChangeExtension(strFile, ".mp4"))
                                                                        _AirMirrorControl.ShowTip(IO.Path.ChangeExtension(strFile, ".mp4"))

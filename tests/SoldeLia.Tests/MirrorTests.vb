@@ -141,7 +141,8 @@ Public Class MirrorTests
     <Test>
     Public Sub RecordingGivesAPlayableVideo()
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
-        NearbyTests.WaitFor(Function() False, 2)
+        Dim frames As New HashSet(Of Image)
+        NearbyTests.WaitFor(Function() frames.Add(mVnc.AirMirrorControl.mImgRefresh) AndAlso frames.Count > 4, 30)
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
         Assert.IsTrue(NearbyTests.WaitFor(Function() mVnc.Text.EndsWith(".mp4"), 30), "no video made")
         Dim video As String = mVnc.Text.Substring(mVnc.Text.IndexOf(" - ") + 3)
