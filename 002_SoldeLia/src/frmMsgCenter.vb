@@ -121,6 +121,7 @@ Public Class frmMsgCenter
         RemoveHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
         RemoveHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
         RemoveHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
+        If Me.User IsNot Nothing Then RemoveHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
     End Sub
 
     Private Sub InitForm()
@@ -141,6 +142,7 @@ Public Class frmMsgCenter
         AddHandler AirUser.OnAvatarChanged, AddressOf OnAvatarChange
         AddHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
         AddHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
+        If Me.User IsNot Nothing Then AddHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
         Me.AddStoreBtns()
         Me.SetAvatar()
         Me.niTray.Icon = My.Resources.air_icon
@@ -426,8 +428,8 @@ Public Class frmMsgCenter
         SendExitHomePage(AirModelKey.ExitHomePageLogout)
         frmFloatingButton.CloseFlatingButton()
         If Me.Socket IsNot Nothing Then Me.Socket.Logout()
-        Master.User = Nothing
         Me.DetachSession()
+        Master.User = Nothing
         ' The main window goes with the session (disposed, not closed: closing it ends the
         ' program); the next sign-in builds a new one.
         Dim main As Form = TryCast(Me.TopLevelControl, Form)
@@ -620,8 +622,12 @@ Public Class frmMsgCenter
 
     End Sub
 
+    ''' <summary>
+    ''' A device of the account changed: the connection-failure guide follows its state.
+    ''' </summary>
     Private Sub User_OnDeviceChange(sender As Object, e As AirEventArgs)
-
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.RefreshConnectFailureGuideVisible))
     End Sub
 #End Region
 
