@@ -226,6 +226,10 @@ Public Class frmFloatingButton
         ' The Load handler is attached here rather than in the designer, so it only runs for
         ' forms built by this constructor.
         AddHandler Me.Load, AddressOf Me.OnFrmLoad
+        ' Files dropped on the button are sent to the connected phone.
+        Me.AllowDrop = True
+        AddHandler Me.DragEnter, AddressOf Me.OnFrmDragEnter
+        AddHandler Me.DragDrop, AddressOf Me.OnFrmDragDrop
 
     End Sub
 
@@ -395,6 +399,7 @@ Public Class frmFloatingButton
     End Sub
 
     Private Sub OnFrmDragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
 
     ''' <summary>Files dropped on the button go to the phone that is connected, through its file window.</summary>

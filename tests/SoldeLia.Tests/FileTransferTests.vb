@@ -80,6 +80,24 @@ Public Class FileTransferTests
     End Sub
 
     <Test>
+    Public Sub FloatingButtonSendsADroppedFileToTheConnectedPhone()
+        Dim c As String = PcFile("c.bin", 50000)
+        Dim known As Dictionary(Of String, AirDevice) = AirSocket.Instance.AllDevices
+        AirSocket.Instance.AllDevices = New Dictionary(Of String, AirDevice) From {{mDevice.DeviceID, mDevice}}
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(mDevice, AirLinkDeviceType.Manual))
+            SoldeLia.frmFloatingButton.ShowFlatingButton()
+            Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, {c}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+            GetType(Form).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(SoldeLia.frmFloatingButton.Instance, {drop})
+            Assert.IsTrue(NearbyTests.WaitFor(Function() IO.File.Exists(OnPhone("c.bin")) AndAlso New IO.FileInfo(OnPhone("c.bin")).Length = 50000, 20), "the dropped file did not reach the phone")
+            CollectionAssert.AreEqual(IO.File.ReadAllBytes(c), IO.File.ReadAllBytes(OnPhone("c.bin")))
+        Finally
+            SoldeLia.frmFloatingButton.CloseFlatingButton()
+            AirSocket.Instance.AllDevices = known
+        End Try
+    End Sub
+
+    <Test>
     Public Sub TextSentArrives()
         Dim frm As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice)
         Find(Of TextBox)(frm, "txtText").Text = "hello phone"
