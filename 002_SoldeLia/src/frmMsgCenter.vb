@@ -150,13 +150,14 @@ Public Class frmMsgCenter
     End Sub
 
     ''' <summary>
-    ''' The main tool items: the message center and the file transfer of the selected phone.
+    ''' The main tool items: the message center, and the file transfer and mirror of the selected phone.
     ''' </summary>
     Private Sub AddStoreBtns()
         If mToolItems.Count > 0 Then Return
         Dim fnt As New Font(Me.Font.FontFamily, 9)
         Me.CreateMainToolItem("MsgCenter", GetMultiLanguage("main_msg_center", "Messages"), fnt, Nothing, New Type() {GetType(frmMsgCenter)}, New Size(110, 26), Nothing, AirModelKey.MessageCenter, menuClick:=Sub(s, e) Me.ShowMsgCenter())
         mFileTransferItem = Me.CreateMainToolItem("FileTransfer", GetMultiLanguage("main_file_transfer", "File transfer"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.FileTransfer, menuClick:=Sub(s, e) Me.GotoFileTransfer(Me.DeviceTracker.Device))
+        Me.CreateMainToolItem("AirMirror", GetMultiLanguage("main_air_mirror", "Mirror"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.AirMirror, menuClick:=Sub(s, e) Me.ShowAirMirror(), blnAutoCheck:=False)
         mToolItems(0).Checked = True
     End Sub
 
