@@ -262,8 +262,57 @@ Partial Public Class frmSOS
     End Sub
 
 
+    ''' <summary>
+    ''' Shows the cast of dev: its screen (picScreen) in place of the share code.
+    ''' </summary>
     Public Sub ShowSupport(dev As AirDevice)
+        If Not Me.Controls.Contains(Me.picScreen) Then
+            Me.picScreen.Dock = DockStyle.Fill
+            Me.picScreen.SizeMode = PictureBoxSizeMode.Zoom
+            Me.Controls.Add(Me.picScreen)
+        End If
+        Me.lblTitle.Text = If(String.IsNullOrEmpty(dev.device_name), mCode, dev.device_name)
+        Me.pnlMain.Hide()
+        Me.picScreen.Show()
+        Me.picScreen.BringToFront()
+        Me.pnlTop.BringToFront()
+    End Sub
 
+    Private WithEvents mClient As MqttRTCClient
+    Friend picScreen As New PictureBox() With {.Name = "picScreen"}
+
+    ''' <summary>
+    ''' Waits on a worker thread for a phone to cast under this computer's share code: the viewing end of
+    ''' the casting's signalling under this computer's unique id, on the broker of the url_mqtt setting.
+    ''' </summary>
+    Private Sub StartReceive()
+        Dim strID As String = MyApp.GetUniqueID()
+        If mClient Is Nothing Then mClient = MyRTC.GetClient(MqttDeviceType.Cast_Win, MqttFeatureType.VirtualDisplay, RTCMode.ScreenViewer, strID, strID)
+        mClient.TargetDevice = New AirDevice() With {.share_code = mCode}
+        mClient.MqttClientID = strID
+        mClient.SetUrlAndPort(AirSetting.GetServerSetting("127.0.0.1:1883", "url_mqtt"))
+        Dim client As MqttRTCClient = mClient
+        ThreadPool.QueueUserWorkItem(Sub() client.StartView(True))
+    End Sub
+
+    ''' <summary>
+    ''' A phone registered: its cast is shown. The link ended (the phone stopped or left): the code again.
+    ''' </summary>
+    Private Sub mClient_SignalCallback(sender As Object, e As RTCEventArgs) Handles mClient.SignalCallback
+        If e.MethodType = MqttMethodType.register_addClient Then
+            Me.BeginInvoke(New MethodInvoker(Sub() Me.ShowSupport(mClient.TargetDevice)))
+        ElseIf e.Step = RTCStep.PeerConnectionState AndAlso mClient.IceState >= RTCIceState.IceDisconnected Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.ShowSOS))
+        End If
+    End Sub
+
+    Private Sub mClient_VideoCallback(sender As Object, e As RTCEventArgs) Handles mClient.VideoCallback
+        If e.Image Is Nothing Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                             Dim old As Image = Me.picScreen.Image
+                                             Me.picScreen.Image = e.Image
+                                             If old IsNot Nothing Then old.Dispose()
+                                         End Sub))
     End Sub
 
     Private Sub SetDeviceNameLocation()
@@ -312,7 +361,14 @@ Partial Public Class frmSOS
             mShownForms.Remove(key)
         Next
     End Sub
+    ''' <summary>
+    ''' Back to the share code when a cast ends.
+    ''' </summary>
     Private Sub ShowSOS()
+        Me.picScreen.Hide()
+        Me.picScreen.Image = Nothing
+        Me.pnlMain.Show()
+        Me.lblTitle.Text = Application.ProductName
     End Sub
     Private Sub ShowConnecting()
     End Sub
@@ -396,7 +452,7 @@ Partial Public Class frmSOS
         Dim user As AirUser = AirSocket.Instance.User
         If user IsNot Nothing Then
             Dim strForm As String = "account_id=" & UrlEncode(user.ID) & "&utoken=" & UrlEncode(user.JwtToken) &
-                "&deviceid=" & UrlEncode(AirSocket.Instance.DeviceID) & "&device_name=" & UrlEncode(AirDevice.LocalDevice.device_name)
+                "&deviceid=" & UrlEncode(AirSocket.Instance.DeviceID) & "&device_name=" & UrlEncode(AirDevice.LocalDevice.device_name) & "&unique_id=" & MyApp.GetUniqueID()
             Dim strRet As String = Nothing
             Dim err As New AirServerRequestErrorArgs()
             Dim reply = AirHelper.GetData(AirSetting.UrlGetShareCode, New Dictionary(Of String, String), System.Text.Encoding.UTF8.GetBytes(strForm), strRet, err)
@@ -422,6 +478,7 @@ Partial Public Class frmSOS
         AirDevice.LocalDevice.share_code = strShareCode
         AirSocket.Instance.ShareCode = strShareCode
         Me.ShowShareCode()
+        Me.StartReceive()
     End Sub
 
     Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs) Handles btnclose.Click
@@ -460,6 +517,7 @@ Partial Public Class frmSOS
     Private Sub frmSOS_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Me.RemoveForm()
         RemoveHandler AirSetting.SettingsChanged, AddressOf Me.OnSettingsChanged
+        If mClient IsNot Nothing Then mClient.Stop(False)
         RemoveHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
         RemoveHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
     End Sub

@@ -1,6 +1,6 @@
 // Stand-in for the cast server's share-code interface, an outside host that can't be had here: the
 // share codes under which a signed-in computer receives casts.
-// - POST /api/cast/sharecode (the url_share_code setting; account_id, utoken, deviceid, device_name):
+// - POST /api/cast/sharecode (the url_share_code setting; account_id, utoken, deviceid, device_name, unique_id):
 //   a new six-digit code for that computer, unused by any other; the computer's old code is dropped.
 //   Reply "share_code".
 // - POST /GetUrlGetDeviceByShareCode (remote_support_server; the body is the client's hidden-string tokens,
@@ -21,6 +21,7 @@ namespace AccountServer
             public string AccountID;
             public string DeviceID;
             public string DeviceName;
+            public string UniqueID;
         }
 
         private readonly List<ShareCode> mShareCodes = new List<ShareCode>();
@@ -28,7 +29,7 @@ namespace AccountServer
 
         partial void AddCastRoutes()
         {
-            mRoutes["/api/cast/sharecode"] = (req, form) => WithSession(form, (acct, s) => Reply(1, "ok", "share_code", NewShareCode(s.AccountID, form["deviceid"], form["device_name"])));
+            mRoutes["/api/cast/sharecode"] = (req, form) => WithSession(form, (acct, s) => Reply(1, "ok", "share_code", NewShareCode(s.AccountID, form["deviceid"], form["device_name"], form["unique_id"])));
             mRoutes["/GetUrlGetDeviceByShareCode"] = (req, form) => DeviceByShareCode(TokenValue(form[null], "AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode", "Langstrlang"));
         }
 
@@ -47,10 +48,10 @@ namespace AccountServer
                 found = mShareCodes.FirstOrDefault(c => c.Code == code);
             if (found == null)
                 return Reply(0, "share code not found");
-            return Reply(1, "ok", "data", new Dictionary<string, object> { { "device_id", found.DeviceID }, { "unique_id", found.DeviceID }, { "device_name", found.DeviceName }, { "session_id", Guid.NewGuid().ToString("N") } });
+            return Reply(1, "ok", "data", new Dictionary<string, object> { { "device_id", found.DeviceID }, { "unique_id", found.UniqueID }, { "device_name", found.DeviceName }, { "session_id", Guid.NewGuid().ToString("N") } });
         }
 
-        private string NewShareCode(string accountID, string deviceID, string deviceName)
+        private string NewShareCode(string accountID, string deviceID, string deviceName, string uniqueID)
         {
             lock (mShareCodes)
             {
@@ -59,7 +60,7 @@ namespace AccountServer
                 do
                     code = mCodeRandom.Next(100000, 1000000).ToString();
                 while (mShareCodes.Any(c => c.Code == code));
-                mShareCodes.Add(new ShareCode { Code = code, AccountID = accountID, DeviceID = deviceID, DeviceName = deviceName });
+                mShareCodes.Add(new ShareCode { Code = code, AccountID = accountID, DeviceID = deviceID, DeviceName = deviceName, UniqueID = uniqueID ?? deviceID });
                 return code;
             }
         }

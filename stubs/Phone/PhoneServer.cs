@@ -77,6 +77,7 @@ namespace Phone
         partial void AddFileHandlers();
         partial void AddMessageHandlers();
         partial void AddMirrorHandlers();
+        partial void AddCastHandlers();
 
         /// <summary>A phone with the content of folder, on lanPort and relayPort of 127.0.0.1 (one listener when equal; 0 picks a free port).</summary>
         public PhoneServer(string folder, int lanPort, int relayPort)
@@ -91,6 +92,7 @@ namespace Phone
             AddFileHandlers();
             AddMessageHandlers();
             AddMirrorHandlers();
+            AddCastHandlers();
         }
 
         /// <summary>The phone's files.</summary>

@@ -105,6 +105,56 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>Debian's mosquitto on a free port of 127.0.0.1.</summary>
+    Private Shared Function StartBroker(ByRef port As Integer) As Process
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim broker As Process = Diagnostics.Process.Start(New ProcessStartInfo("mosquitto", "-p " & port) With {.UseShellExecute = False, .RedirectStandardError = True})
+        Threading.Thread.Sleep(300)
+        Return broker
+    End Function
+
+    ''' <summary>
+    ''' Casting by code: the stand-in phone casts with the code of the second program's cast window; its
+    ''' screen appears in the window as frames, and when the phone stops the window shows its code again.
+    ''' </summary>
+    <Test>
+    Public Sub PhoneCastingWithTheCodeAppearsInTheCastWindowAndEnds()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim port As Integer
+        Dim broker As Process = StartBroker(port)
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
+        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
+        AirSetting.LoadDomainName(True)
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim frm As SoldeLia.frmSOS = Nothing
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            AirSetting.IsFirstRunAirDroidCast = False
+            frm = New SoldeLia.frmSOS(Nothing, True)
+            frm.Show()
+            Dim lbl As Control = frm.Controls.Find("lblAirDroidCast", True)(0)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Text <> ""), "no code shown")
+            StringAssert.StartsWith("casting to", phone.StartCast(lbl.Text, AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port))
+            Dim pic As PictureBox = Nothing
+            Assert.IsTrue(NearbyTests.WaitFor(Function()
+                                                  pic = frm.Controls.Find("picScreen", True).OfType(Of PictureBox)().FirstOrDefault()
+                                                  Return pic IsNot Nothing AndAlso pic.Visible AndAlso pic.Image IsNot Nothing
+                                              End Function, 30), "the phone's screen does not appear")
+            Assert.AreEqual(New Size(Global.Phone.PhoneServer.ScreenWidth, Global.Phone.PhoneServer.ScreenHeight), pic.Image.Size)
+            phone.StopCast()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Visible AndAlso Not pic.Visible, 20), "the window does not return to its code")
+        Finally
+            If frm IsNot Nothing Then frm.Close()
+            phone.Dispose()
+            broker.Kill()
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Casting's signalling through a real broker (Debian's mosquitto on a free port): a viewer registers
     ''' with the sharing end under its id, the sharing end takes it as its client and answers, and the
@@ -113,11 +163,8 @@ Public Class RemoteSupportTests
     ''' </summary>
     <Test>
     Public Sub ViewerRegistersThroughTheBrokerAndSeesTheSharedScreen()
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        Dim broker As Process = Diagnostics.Process.Start(New ProcessStartInfo("mosquitto", "-p " & port) With {.UseShellExecute = False, .RedirectStandardError = True})
+        Dim port As Integer
+        Dim broker As Process = StartBroker(port)
         Dim source = MyRTC.GetClient(MqttDeviceType.Cast_Win, MqttFeatureType.VirtualDisplay, RTCMode.ScreenShare, "0a1b2c3d4e5f60718293a4b5c6d7e8f9", "")
         Dim viewer = MyRTC.GetClient(MqttDeviceType.Cast_Win, MqttFeatureType.VirtualDisplay, RTCMode.ScreenViewer, "0a1b2c3d4e5f60718293a4b5c6d7e8f9", "f9e8d7c6b5a4938271605f4e3d2c1b0a")
         Dim steps As New Concurrent.ConcurrentQueue(Of MqttMethodType)
