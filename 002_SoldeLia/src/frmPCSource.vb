@@ -127,11 +127,16 @@ Partial Public Class frmPCSource
         Me.txtCode.Text = mHistory.SelectedHistory.Code
         mHistory.Hide()
     End Sub
-    Private Sub btnCreate_Click(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>
+    ''' Shares this PC's screen with the device whose code is in the code box.
+    ''' </summary>
+    Private Sub btnCreate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCreate.Click
+        Me.GetDevice()
     End Sub
     Private Sub btnReturn_Click(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
-    Private Sub btnStop_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnStop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnStop.Click
+        Me.StopConnect()
     End Sub
     Private Sub txtCode_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtCode.KeyPress
     End Sub
@@ -156,7 +161,14 @@ Partial Public Class frmPCSource
         Return True
     End Function
 
+    ''' <summary>
+    ''' Connecting shows the indicator, a shared screen the stop button.
+    ''' </summary>
     Private Sub ChangeOnPCConnectState(ByVal state As PCFormState)
+        Me.mPCFormState = state
+        Me.picConnecting.Visible = state = PCFormState.Connecting
+        Me.lblConnecting.Visible = state = PCFormState.Connecting
+        Me.btnStop.Visible = state = PCFormState.Successfu
     End Sub
     Public Function RTCScreenToScreen(ByVal DisplayIndex As Integer) As Integer
     End Function
@@ -188,7 +200,31 @@ Partial Public Class frmPCSource
     Private Sub ResetConnectionLogo(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 #End Region
+    Private mClient As MqttRTCClient
+
+    ''' <summary>
+    ''' On a worker thread (obj: the code): looks up the device under the code and shares this PC's screen
+    ''' with it through the casting's signalling (the broker of url_mqtt, under this account's device id);
+    ''' the session is kept in the history of codes.
+    ''' </summary>
     Private Sub InitServer(ByVal obj As Object)
+        Dim strCode As String = CStr(obj)
+        Dim result As ExecuteResult = AirSocket.Instance.GetDeviceBySharecode(strCode)
+        If Not result.Result Then
+            Me.BeginInvoke(New MethodInvoker(Sub() Me.ChangeOnPCConnectState(PCFormState.ConnectionFail)))
+            Return
+        End If
+        Dim dev As AirDevice = CType(result.Value, AirDevice)
+        mDevice = dev
+        If mClient IsNot Nothing Then mClient.Stop(False)
+        mClient = MyRTC.GetClient(MqttDeviceType.Cast_Win, MqttFeatureType.VirtualDisplay, RTCMode.ScreenShare, AirSocket.Instance.DeviceID, dev.DeviceID)
+        mClient.TargetDevice = dev
+        mClient.ShareCode = strCode
+        mClient.MqttClientID = AirSocket.Instance.DeviceID & "-share"
+        mClient.SetUrlAndPort(AirSetting.GetServerSetting("127.0.0.1:1883", "url_mqtt"))
+        mClient.StartShare(True)
+        AirSetting.AddPCCastShareCode(New AirRemoteSupportHistory(strCode, If(String.IsNullOrEmpty(dev.device_name), dev.model, dev.device_name), ""))
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.ChangeOnPCConnectState(PCFormState.Successfu)))
     End Sub
 
     Private Sub ServerStateChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -207,6 +243,8 @@ Partial Public Class frmPCSource
 
 
     Public Sub GetDevice(Optional ByVal blnRetry As Boolean = False)
+        Me.ChangeOnPCConnectState(PCFormState.Connecting)
+        Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.InitServer, Me.txtCode.Text.Replace(" ", "").Replace("-", ""))
     End Sub
 
     Private Sub HandlePCMsgTimeout()
@@ -256,7 +294,12 @@ Partial Public Class frmPCSource
 
 #End Region
 
+    ''' <summary>
+    ''' Stops sharing this PC's screen; the window asks for a code again.
+    ''' </summary>
     Public Sub StopConnect(Optional ByVal blnShowMe As Boolean = False, Optional ByVal forceStop As Boolean = False)
+        If mClient IsNot Nothing Then mClient.Stop(True)
+        Me.ChangeOnPCConnectState(PCFormState.ConnectionCode)
     End Sub
 
     Private Sub ReconnectPhone(ByVal sender As Object, ByVal e As EventArgs)

@@ -6,6 +6,9 @@
 // - POST /GetUrlGetDeviceByShareCode (remote_support_server; the body is the client's hidden-string tokens,
 //   the code following the token that names it): the computer that receives under the code, as "data"
 //   {device_id, unique_id, device_name, session_id (new for each look-up)}; result 0 for an unknown code.
+//   The looking-up device's id (after the token that names it) is kept as the code's caster.
+// - POST /api/cast/phone (device_id, device_name): a code for a phone that receives a computer's screen.
+// - GET /api/cast/caster?code=: the id of the device that last looked the code up ("caster", empty if none).
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -22,6 +25,7 @@ namespace AccountServer
             public string DeviceID;
             public string DeviceName;
             public string UniqueID;
+            public string Caster;
         }
 
         private readonly List<ShareCode> mShareCodes = new List<ShareCode>();
@@ -30,7 +34,14 @@ namespace AccountServer
         partial void AddCastRoutes()
         {
             mRoutes["/api/cast/sharecode"] = (req, form) => WithSession(form, (acct, s) => Reply(1, "ok", "share_code", NewShareCode(s.AccountID, form["deviceid"], form["device_name"], form["unique_id"])));
-            mRoutes["/GetUrlGetDeviceByShareCode"] = (req, form) => DeviceByShareCode(TokenValue(form[null], "AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode", "Langstrlang"));
+            mRoutes["/GetUrlGetDeviceByShareCode"] = (req, form) => DeviceByShareCode(TokenValue(form[null], "AIRSHARE_GETDEVICE_BYSHARECODEScodeStrCode", "Langstrlang"),
+                TokenValue(form[null], "AIRSHARE_GETDEVICE_BYSHARECODEScodedevidstrDeviceIDd1", "DevidstrUserIDs1D1sAIR"));
+            mRoutes["/api/cast/phone"] = (req, form) => Reply(1, "ok", "share_code", NewShareCode("", form["device_id"], form["device_name"], form["device_id"]));
+            mRoutes["/api/cast/caster"] = (req, form) =>
+            {
+                lock (mShareCodes)
+                    return mShareCodes.Where(c => c.Code == form["code"]).Select(c => Reply(1, "ok", "caster", c.Caster ?? "")).FirstOrDefault() ?? Reply(0, "share code not found");
+            };
         }
 
         /// <summary>The text between two tokens of a body (empty when either is missing).</summary>
@@ -41,13 +52,14 @@ namespace AccountServer
             return end < 0 ? "" : body.Substring(start + before.Length, end - start - before.Length);
         }
 
-        private string DeviceByShareCode(string code)
+        private string DeviceByShareCode(string code, string caster)
         {
             ShareCode found;
             lock (mShareCodes)
                 found = mShareCodes.FirstOrDefault(c => c.Code == code);
             if (found == null)
                 return Reply(0, "share code not found");
+            found.Caster = caster;
             return Reply(1, "ok", "data", new Dictionary<string, object> { { "device_id", found.DeviceID }, { "unique_id", found.UniqueID }, { "device_name", found.DeviceName }, { "session_id", Guid.NewGuid().ToString("N") } });
         }
 

@@ -42,6 +42,14 @@ namespace Phone
                 else if (args.Length > 0)
                     Console.WriteLine(StartCast(args[0], args.Length > 1 ? args[1] : "http://127.0.0.1:18080", args.Length > 2 ? args[2] : "127.0.0.1:1883"));
             };
+            Commands["share"] = rest =>
+            {
+                string[] args = rest.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
+                if (args.Length > 0 && args[0] == "stop")
+                    StopView();
+                else
+                    Console.WriteLine("code " + StartView(args.Length > 0 ? args[0] : "http://127.0.0.1:18080", args.Length > 1 ? args[1] : "127.0.0.1:1883"));
+            };
         }
 
         /// <summary>Looks up the computer under code and waits for it on the broker; the result as text.</summary>

@@ -156,6 +156,50 @@ Public Class RemoteSupportTests
     End Sub
 
     ''' <summary>
+    ''' Sharing this PC's screen: with the code the stand-in phone shows, the share window's create button
+    ''' finds the phone, the phone sees this display's screen as frames, the session is kept in the history
+    ''' of codes, and the stop button ends it.
+    ''' </summary>
+    <Test>
+    Public Sub SharingThisPCsScreenWithThePhonesCodeShowsItThereAndKeepsTheSession()
+        Dim old As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "vb-history-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", dir)
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim port As Integer
+        Dim broker As Process = StartBroker(port)
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
+        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
+        AirSetting.LoadDomainName(True)
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim frm As New SoldeLia.frmPCSource(Nothing)
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Dim code As String = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
+            frm.Show()
+            frm.Controls.Find("txtCode", True)(0).Text = code
+            CType(frm.Controls.Find("btnCreate", True)(0), Button).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() phone.ViewedFrame IsNot Nothing, 30), "the phone sees no frame of this PC's screen")
+            Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, phone.ViewedFrame.Size)
+            Assert.IsTrue(AirSetting.GetPCCastShareCode().Any(Function(h) h.Code = code), "the session is not kept in the history")
+            Dim frames As Integer = phone.ViewedFrames
+            CType(frm.Controls.Find("btnStop", True)(0), Button).PerformClick()
+            Threading.Thread.Sleep(1500)
+            frames = phone.ViewedFrames
+            Threading.Thread.Sleep(1500)
+            Assert.AreEqual(frames, phone.ViewedFrames, "the screen is still sent after stop")
+        Finally
+            frm.Close()
+            phone.StopView()
+            phone.Dispose()
+            broker.Kill()
+            LoginTests.StopAccountServer(server)
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", old)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Casting's signalling through a real broker (Debian's mosquitto on a free port): a viewer registers
     ''' with the sharing end under its id, the sharing end takes it as its client and answers, and the
     ''' viewer, registered, asks it to start; the engine's stand-in then carries this display's screen
