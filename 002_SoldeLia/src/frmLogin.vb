@@ -52,6 +52,20 @@ Public Class frmLogin
     End Sub
 
     ''' <summary>
+    ''' Started with -runapp after a sign-in that left its token: the account signs in by itself.
+    ''' </summary>
+    Protected Overrides Sub OnShown(e As EventArgs)
+        MyBase.OnShown(e)
+        Dim token As String = AirSetting.AutoToken
+        If IsAutoRun AndAlso AirSetting.IsAutoLogin AndAlso Not String.IsNullOrEmpty(token) AndAlso Not String.IsNullOrEmpty(AirSetting.Account) Then
+            Me.SetLoginEnable(False)
+            Dim th As New Thread(Sub() Me.ThreadLogin(AirSetting.Account, Nothing, token))
+            th.IsBackground = True
+            th.Start()
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Brings the sign-in window back to the front with the sign-in panel shown.
     ''' </summary>
     Public Sub ShowLoginWithoutSound()
@@ -81,18 +95,23 @@ Public Class frmLogin
         ' The buttons stay disabled until the answer comes back, so a second click starts nothing.
         Me.SetLoginEnable(False)
         Me.lblErrInfo.Text = ""
-        Dim th As New Thread(Sub() Me.ThreadLogin(acct, pwd))
+        Dim th As New Thread(Sub() Me.ThreadLogin(acct, pwd, Nothing))
         th.IsBackground = True
         th.Start()
     End Sub
 
-    Private Sub ThreadLogin(acct As String, pwd As String)
+    ''' <summary>Signs in with the password, or with autoToken (an automatic sign-in) when given.</summary>
+    Private Sub ThreadLogin(acct As String, pwd As String, autoToken As String)
         Dim socket As AirSocket = Nothing
         Dim user As AirUser = Nothing
         Dim err As String = Nothing
         Try
             socket = AirSocket.Instance
-            socket.Login(acct, pwd)
+            If autoToken Is Nothing Then
+                socket.Login(acct, pwd)
+            Else
+                socket.AutoLogin(acct, autoToken)
+            End If
             user = socket.User
         Catch ex As Exception
             err = ex.Message
@@ -119,15 +138,42 @@ Public Class frmLogin
         Dim main As MainForm = MainForm.Instance
         If main Is Nothing OrElse main.IsDisposed Then
             main = New MainForm()
-            ' Closing the main window ends the program, whose message loop runs on this window.
-            AddHandler main.FormClosed, Sub(s, ev) Me.Close()
+            ' Closing the main window while signed in ends the program, whose message loop runs on
+            ' this window; after the session ended it only goes.
+            AddHandler main.FormClosed, Sub(s, ev)
+                                            If socket.User IsNot Nothing Then Me.Close()
+                                        End Sub
         End If
+        RemoveHandler socket.CallBack, AddressOf Socket_CallBack
+        AddHandler socket.CallBack, AddressOf Socket_CallBack
         main.ShowForm(GetType(frmMain))
         main.Show()
         main.Activate()
         Me.Hide()
         ' The second program receives casts: its cast window opens with a new share code.
         If quameVik.CoreFoundation.Folder.IsAirDroidCast Then Call New frmSOS(frmMain.MsgCenter, True).Show()
+    End Sub
+
+    ''' <summary>
+    ''' The session ended (signed out, or signed in elsewhere): the main window goes and this
+    ''' window comes back; signed in elsewhere, the knocked-out notice tells so.
+    ''' </summary>
+    Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
+        If e.Type <> AirMsgType.Closed OrElse CType(sender, AirSocket).User IsNot Nothing OrElse Me.IsDisposed Then Return
+        RemoveHandler CType(sender, AirSocket).CallBack, AddressOf Socket_CallBack
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.EndSession(e.Msg)))
+    End Sub
+
+    Private Sub EndSession(code As Object)
+        Master.User = Nothing
+        Dim main As MainForm = MainForm.Instance
+        If main IsNot Nothing AndAlso Not main.IsDisposed Then main.Close()
+        Me.ShowLoginWithoutSound()
+        If TypeOf code Is AirErrorCode AndAlso (CType(code, AirErrorCode) = AirErrorCode.Knockout OrElse CType(code, AirErrorCode) = AirErrorCode.KnockoutByMyself) Then
+            Using frm As New frmKnockOut(If(CType(code, AirErrorCode) = AirErrorCode.Knockout, AirKnockOutType.LoginConflict, AirKnockOutType.KNOCKOUT))
+                frm.ShowDialog(Me)
+            End Using
+        End If
     End Sub
 
     Private Sub SetLoginEnable(enable As Boolean)

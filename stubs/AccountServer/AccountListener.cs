@@ -26,16 +26,17 @@ namespace AccountServer
             new Dictionary<string, Func<HttpListenerRequest, NameValueCollection, string>>();
 
         partial void AddAccountRoutes();
-        partial void AddSession(Dictionary<string, object> user);
+        partial void AddSession(Dictionary<string, object> user, string deviceKey);
         partial void AddUpdateRoutes();
         partial void AddCastRoutes();
         partial void AddDeviceRoutes();
+        partial void ClosePush();
 
         public AccountListener(int port, string accountsFile)
         {
             mListener.Prefixes.Add("http://127.0.0.1:" + port + "/");
             mAccountsFile = accountsFile;
-            mRoutes["/api/login"] = (req, form) => req.HttpMethod == "POST" ? Login(form["an"], form["ap"]) : null;
+            mRoutes["/api/login"] = (req, form) => req.HttpMethod == "POST" ? Login(form["an"], form["ap"], form["deviceKey"]) : null;
             AddAccountRoutes();
             AddUpdateRoutes();
             AddCastRoutes();
@@ -51,6 +52,7 @@ namespace AccountServer
         public void Dispose()
         {
             mListener.Close();
+            ClosePush();
         }
 
         private void Serve()
@@ -90,8 +92,8 @@ namespace AccountServer
             }
         }
 
-        /// <summary>The reply to a sign-in with this account and password.</summary>
-        public string Login(string account, string password)
+        /// <summary>The reply to a sign-in with this account and password, from the client deviceKey.</summary>
+        public string Login(string account, string password, string deviceKey = null)
         {
             JavaScriptSerializer json = new JavaScriptSerializer();
             Dictionary<string, object> data = (Dictionary<string, object>)json.DeserializeObject(File.ReadAllText(mAccountsFile));
@@ -100,7 +102,7 @@ namespace AccountServer
                 if (string.Equals(acct["name"] as string, account, StringComparison.OrdinalIgnoreCase) && acct["password"] as string == password)
                 {
                     Dictionary<string, object> user = acct.Where(kv => kv.Key != "password").ToDictionary(kv => kv.Key, kv => kv.Value);
-                    AddSession(user);
+                    AddSession(user, deviceKey);
                     return json.Serialize(new Dictionary<string, object> { { "result", 1 }, { "code", "1" }, { "msg", "ok" }, { "user", user } });
                 }
             }

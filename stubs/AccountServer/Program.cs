@@ -1,8 +1,9 @@
 // Stand-in for the account server, an outside host that can't be had here: starts AccountListener on
 // 127.0.0.1 at the port given on the command line (default 18080), with the accounts of accounts.json
-// beside the program.
+// beside the program. Its console sends notices to the program (see AccountRoutes.cs).
 using System;
 using System.IO;
+using System.Linq;
 using System.Threading;
 
 namespace AccountServer
@@ -16,7 +17,15 @@ namespace AccountServer
             using (AccountListener listener = new AccountListener(port, accounts))
             {
                 listener.Start();
-                Console.WriteLine("account server on http://127.0.0.1:" + port + "/");
+                Console.WriteLine("account server on http://127.0.0.1:" + port + "/, push channel on port " + listener.PushPort);
+                Console.WriteLine("console: notice <account> <title>|<body>");
+                string line;
+                while ((line = Console.ReadLine()) != null)
+                {
+                    string[] words = line.Split(new[] { ' ' }, 3);
+                    if (words.Length == 3 && words[0] == "notice")
+                        Console.WriteLine("sent to " + listener.Notice(words[1], words[2].Split('|')[0], words[2].Split('|').Last()) + " channel(s)");
+                }
                 Thread.Sleep(Timeout.Infinite);
             }
         }

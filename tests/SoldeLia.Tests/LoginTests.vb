@@ -148,4 +148,88 @@ Public Class LoginTests
         End Try
     End Sub
 
+    ''' <summary>Signs in through the sign-in window; the window, once its main window shows.</summary>
+    Private Shared Function SignInThroughTheWindow() As SoldeLia.frmLogin
+        Dim f As New SoldeLia.frmLogin()
+        f.Show()
+        Application.DoEvents()
+        f.Controls.Find("txtUserName", True)(0).Text = "amy@example.com"
+        f.Controls.Find("txtPassword", True)(0).Text = "amy-secret"
+        CType(f.Controls.Find("btnLogin", True)(0), Button).PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.MainForm.Instance IsNot Nothing AndAlso SoldeLia.MainForm.Instance.Visible), "the main window did not open")
+        Return f
+    End Function
+
+    <Test>
+    Public Sub SignInElsewhereShowsTheKnockedOutNoticeAndTheSignInWindow()
+        Dim server = StartAccountServer(Amy.Replace("DEVICES", ""))
+        Dim connected As Boolean = False
+        Dim handler As EventHandler(Of AirEventArgs) = Sub(s, e) If e.Type = AirMsgType.Connect Then connected = True
+        AddHandler AirSocket.Instance.CallBack, handler
+        Dim f As SoldeLia.frmLogin = Nothing
+        Try
+            f = SignInThroughTheWindow()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() connected), "the push channel did not open")
+            Dim notice As Form = Nothing
+            Dim closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        notice = Application.OpenForms.OfType(Of SoldeLia.frmKnockOut)().FirstOrDefault()
+                                        If notice IsNot Nothing Then notice.Close()
+                                    End Sub
+            closer.Start()
+            server.Login("amy@example.com", "amy-secret", "another-pc")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() notice IsNot Nothing), "no knocked-out notice")
+            closer.Stop()
+            Assert.IsNull(AirSocket.Instance.User, "the session did not end")
+            Assert.IsTrue(f.Visible, "the sign-in window is not back")
+            Assert.IsTrue(SoldeLia.MainForm.Instance Is Nothing OrElse Not SoldeLia.MainForm.Instance.Visible, "the main window stayed")
+        Finally
+            RemoveHandler AirSocket.Instance.CallBack, handler
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Close()
+            If f IsNot Nothing Then f.Dispose()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub SignOutEndsTheSessionOnTheServerAndRunAppSignsInWithTheSavedToken()
+        Dim server = StartAccountServer(Amy.Replace("DEVICES", ""))
+        Dim f As SoldeLia.frmLogin = Nothing
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Assert.IsTrue(AirSetting.IsAutoLogin)
+            Dim token As String = AirSetting.AutoToken
+            Assert.IsNotEmpty(token, "no token saved for the automatic sign-in")
+            AirSocket.Instance.User = Nothing
+
+            SoldeLia.frmLogin.IsAutoRun = True
+            f = New SoldeLia.frmLogin()
+            f.Show()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.MainForm.Instance IsNot Nothing AndAlso SoldeLia.MainForm.Instance.Visible), "-runapp did not sign in: " & f.Controls.Find("lblErrInfo", True)(0).Text & " " & AirSetting.Account)
+            Dim user As AirUser = AirSocket.Instance.User
+            Assert.AreEqual("10001", user.ID)
+            Assert.AreNotEqual(token, AirSetting.AutoToken, "the token served twice")
+
+            Dim refuse As EventHandler(Of AirLogoutEventsArgs) = Sub(s, e) e.CanLogout = False
+            AddHandler AirSocket.Instance.AskCanLogout, refuse
+            Assert.IsFalse(AirSocket.Instance.CanLogout().CanLogout, "a listener's refusal is lost")
+            RemoveHandler AirSocket.Instance.AskCanLogout, refuse
+            Assert.IsTrue(AirSocket.Instance.CanLogout().CanLogout)
+
+            AirSocket.Instance.Logout()
+            Assert.IsNull(AirSocket.Instance.User)
+            Assert.IsFalse(AirSetting.IsAutoLogin, "a signed-out account still signs in by itself")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() f.Visible AndAlso (SoldeLia.MainForm.Instance Is Nothing OrElse Not SoldeLia.MainForm.Instance.Visible)), "sign out did not return to the sign-in window")
+            Using web As New Net.WebClient()
+                Dim reply As String = web.UploadString(AirSetting.UrlUpdateDevice, "account_id=10001&utoken=" & user.JwtToken)
+                StringAssert.Contains("40002", reply, "the server still knows the session")
+            End Using
+        Finally
+            SoldeLia.frmLogin.IsAutoRun = False
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Close()
+            If f IsNot Nothing Then f.Dispose()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
 End Class

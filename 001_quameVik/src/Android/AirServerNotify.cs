@@ -122,10 +122,21 @@ namespace quameVik.Android
         /// </summary>
         public AirServerNotify()
         { }
-        /// <summary>
-        /// Ignores the given JSON body, so the result matches the parameterless constructor.
-        /// </summary>
+        /// <summary>A notice from the members of the same names (lower case) of the JSON body.</summary>
         public AirServerNotify(JsonObject body)
-        { }
+        {
+            _MID = body.getString("mid");
+            _ID = body.getString("id");
+            _IconUrl = body.getString("icon_url");
+            _Title = body.getString("title");
+            _NikeName = body.getString("nickname");
+            _Body = body.getString("body");
+            _Type = body.getString("type");
+            _Date = body.getString("date");
+            _State = body.getString("state");
+            _Email = body.getString("email");
+            _Operate = body.getString("operate");
+            _Url = body.getString("url");
+        }
     }
 }

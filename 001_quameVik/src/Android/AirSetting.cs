@@ -842,10 +842,19 @@ namespace quameVik.Android
             }
         }
 
+        /// <summary>
+        /// The address of the push channel for the account, from the push balancer (url_push_lb);
+        /// after the channel closed (intSocketCloseCount), its back-up address where it names one.
+        /// Empty when the balancer could not be asked.
+        /// </summary>
         public static string GetUrlPush(string acctID, out string strRet, AirServerRequestErrorArgs err, int intSocketCloseCount)
         {
-            strRet = string.Empty;
-            return string.Empty;
+            Dictionary<string, string> cookies = new Dictionary<string, string>();
+            JsonObject jo = AirHelper.GetData(UrlPushLB + "?uk=" + System.Web.HttpUtility.UrlEncode(acctID) + "&style=gopush&side=sub", ref cookies, null, out strRet, err);
+            if (err.IsError)
+                return string.Empty;
+            string strUrl = intSocketCloseCount > 0 ? jo.getString("push_ws_sub_url_bak") : null;
+            return string.IsNullOrEmpty(strUrl) ? jo.getString("push_ws_sub_url") ?? string.Empty : strUrl;
         }
 
         /// <summary>

@@ -477,10 +477,12 @@ namespace quameVik.Android
             [MethodImpl(MethodImplOptions.NoInlining)]
             add
             {
+                mAskCanLogout += value;
             }
             [MethodImpl(MethodImplOptions.NoInlining)]
             remove
             {
+                mAskCanLogout -= value;
             }
         }
 
@@ -559,17 +561,58 @@ namespace quameVik.Android
         private AirSocket()
         {
             mDeviceLock = new object();
+            mSocketLock = new object();
+            mTimer = new System.Timers.Timer(PUSH_HEARTBEAT_SECONDS * 1000);
+            mTimer.Elapsed += OnTimerElapsed;
+            mReconnectTimer = new System.Timers.Timer(PUSH_RECONNECT_SECONDS * 1000) { AutoReset = false };
+            mReconnectTimer.Elapsed += (sender, e) => ThreadReconnect(null);
         }
 
 
+        /// <summary>Seconds between two heartbeats of the push channel, and before it is opened again.</summary>
+        public static int PUSH_HEARTBEAT_SECONDS = 30;
+
+        public static int PUSH_RECONNECT_SECONDS = 5;
+
+        // The heartbeat of the push channel: it is kept, or opened again.
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void OnTimerElapsed(object sender, EventArgs e)
         {
+            PostHeartBeat(PUSH_HEARTBEAT_SECONDS);
+            CheckConnectState();
         }
 
+        /// <summary>
+        /// Opens the push channel of the signed-in user: the address comes from the push balancer
+        /// (AirSetting.GetUrlPush), the account, its token and this PC go with it. When no address
+        /// is had, it is tried again later.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void ThreadReconnect(object state)
         {
+            AirUser user = mUser;
+            lock (mSocketLock)
+            {
+                if (user == null || mIsLogouting || mIsConnecting || mIsConnected)
+                    return;
+                mIsConnecting = true;
+            }
+            string strRet;
+            string strUrl = AirSetting.GetUrlPush(user.ID, out strRet, new AirServerRequestErrorArgs(), mReconnectCount++);
+            if (string.IsNullOrEmpty(strUrl))
+            {
+                mIsConnecting = false;
+                mReconnectTimer.Start();
+                return;
+            }
+            mPushUrl = strUrl + (strUrl.Contains("?") ? "&" : "?") + "account_id=" + HttpUtility.UrlEncode(user.ID) + "&utoken=" + HttpUtility.UrlEncode(user.JwtToken ?? string.Empty) + "&deviceid=" + HttpUtility.UrlEncode(mDeviceID ?? string.Empty);
+            WebSocket socket = new WebSocket(mPushUrl);
+            socket.Opened += OnWebSocketOpened;
+            socket.Closed += OnWebSocketClosed;
+            socket.Error += OnWebSocketError;
+            socket.MessageReceived += OnMessageReceived;
+            mPushSocket = socket;
+            socket.Open();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -625,15 +668,48 @@ namespace quameVik.Android
         {
         }
 
+        /// <summary>
+        /// A message of the push channel (JSON), by its "type": the account's device list, a
+        /// device's state, a change of the list (asked for again), a system notice, or the end of
+        /// this session because the account signed in elsewhere (with its error code).
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void RecvRemote(string strMsg)
         {
+            JsonObject dictData = JsonParser.ParseString(strMsg);
+            if (dictData == null)
+                return;
+            AirUser user = mUser;
+            AirDevice dev;
+            switch (dictData.getString("type"))
+            {
+                case "device_list":
+                    RecvDeviceList(dictData);
+                    break;
+                case "device_state":
+                    if (user != null && user.Devices.TryGetValue(dictData.getString(KEY_DEVICE_ID) ?? string.Empty, out dev))
+                        UpdateDevice(dev, dictData, true);
+                    break;
+                case "device_changed":
+                    ThreadPool.QueueUserWorkItem(ThreadRefreshDevices);
+                    break;
+                case "notice":
+                    AirServerNotify notice = new AirServerNotify(dictData);
+                    RaiseCallBack(AirMsgType.None, notice);
+                    break;
+                case "knockout":
+                    OnLoginError(user == null ? null : user.Account, (AirErrorCode)dictData.getInt("code"), dictData.getString("msg"), dictData.ToString());
+                    break;
+            }
         }
 
+        /// <summary>Asks the listeners of AskCanLogout; the answer says whether signing out may go on, and why not.</summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public AirLogoutEventsArgs CanLogout()
         {
-            return null;
+            AirLogoutEventsArgs args = new AirLogoutEventsArgs();
+            mAskCanLogout?.Invoke(this, args);
+            return args;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -654,6 +730,7 @@ namespace quameVik.Android
             RaiseCallBack(t, msg, dev, null);
         }
 
+        // strKey, when given, is the error text of the event.
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void RaiseCallBack(AirMsgType type, object msg, AirDevice dev, string strKey)
         {
@@ -1203,9 +1280,13 @@ namespace quameVik.Android
             return true;
         }
 
+        // The push channel opened or closed: listeners hear Connect or Closed, with the code.
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void OnConnectStateChanged(bool blnConnected, int intCode)
         {
+            mIsConnected = blnConnected;
+            mPushConnectState = blnConnected ? AirPushConnectState.Connected : AirPushConnectState.Disconnected;
+            RaiseCallBack(blnConnected ? AirMsgType.Connect : AirMsgType.Closed, (AirErrorCode)intCode);
         }
 
         /// <summary>
@@ -1217,14 +1298,25 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>
+        /// The server ended the session of strAccount (signed in elsewhere: Knockout, or again from
+        /// this PC: KnockoutByMyself). The session ends here without asking the server, the
+        /// automatic sign-in is dropped, and the listeners hear Closed with the code.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void OnLoginError(string strAccount, AirErrorCode code, string strMsg, string strDetail)
         {
+            AirLogger.Debug("[AirSocket.OnLoginError] " + strAccount + " " + code + " " + strDetail);
+            mLastErrorCode = code;
+            mLastError = strMsg;
+            EndSession();
+            RaiseCallBack(AirMsgType.Closed, code, null, strMsg);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void OnLoginError(AirErrorCode code, string strMsg, string strDetail)
         {
+            OnLoginError(mUser == null ? null : mUser.Account, code, strMsg, strDetail);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -1239,9 +1331,22 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>
+        /// Sends a heartbeat on the push channel; false when it is not open, or when nothing came
+        /// from the server for three heartbeats' time (the channel is then closed, to be opened again).
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool PostHeartBeat(int intTimeOutInSecond)
         {
+            WebSocket socket = mPushSocket;
+            if (socket == null || socket.State != WebSocketState.Open)
+                return false;
+            if ((DateTime.Now - mLastHeartBeatTime).TotalSeconds > 3 * intTimeOutInSecond)
+            {
+                socket.Close();
+                return false;
+            }
+            socket.Send("{\"type\":\"heartbeat\"}");
             return true;
         }
 
@@ -1255,10 +1360,33 @@ namespace quameVik.Android
         {
             string strRet;
             AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
-            AirSignIn sign = AirSignIn.Convert(AirHelper.Login(acct, pwd, out strRet, err));
+            CloseConnection();
+            SignIn(AirHelper.Login(acct, pwd, out strRet, err), err);
+        }
+
+        /// <summary>Signs in with the token an earlier sign-in of the account saved (AirSetting.AutoToken).</summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public void AutoLogin(string acct, string strAutoToken)
+        {
+            string strRet;
+            AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
+            CloseConnection();
+            SignIn(AirHelper.AutoLogin(acct, strAutoToken, out strRet, err), err);
+        }
+
+        /// <summary>
+        /// The server's answer to a sign-in (asked with the push channel of an earlier session
+        /// closed, so that its end does not reach this one): its user becomes the socket's, and its token for the
+        /// next automatic sign-in is saved. Throws with the server's message when it refused.
+        /// </summary>
+        private void SignIn(JsonObject reply, AirServerRequestErrorArgs err)
+        {
+            AirSignIn sign = AirSignIn.Convert(reply);
             if (err.IsError || sign.User == null)
                 throw new Exception(string.IsNullOrEmpty(sign.Msg) ? err.ErrCode.ToString() : sign.Msg);
             SetUser(sign.User);
+            AirSetting.AutoToken = sign.User.AutoToken;
+            AirSetting.IsAutoLogin = !string.IsNullOrEmpty(sign.User.AutoToken);
         }
 
         /// <summary>
@@ -1267,27 +1395,75 @@ namespace quameVik.Android
         /// </summary>
         private void SetUser(AirUser user)
         {
+            CloseConnection();
+            mIsLogouting = false;
+            mReconnectCount = 0;
             mUser = user;
             mDeviceID = user.DeviceID;
             AllDevices = user.Devices;
             mIsLogin = true;
             AirSetting.AccountID = user.ID;
             UserBase.SetUser(user.Account, user.ID, user.Session, user.DeviceID, user.NickName, user.AccountType);
+            mTimer.Start();
+            CheckConnectState();
         }
 
+        /// <summary>
+        /// Signs out: the server ends the session, the push channel closes, the automatic sign-in
+        /// is dropped, and the listeners hear Closed (AirErrorCode.None).
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void Logout()
         {
+            AirUser user = mUser;
+            if (user == null)
+                return;
+            mIsLogouting = true;
+            user.IsLoggingOut = true;
+            PostAccount(AirHelper.HostUrlLB + "/api/logout", "account_id", user.ID, "utoken", user.JwtToken);
+            EndSession();
+            RaiseCallBack(AirMsgType.Closed, AirErrorCode.None);
         }
 
+        /// <summary>The session ends on this PC: no push channel, no user, no automatic sign-in.</summary>
+        private void EndSession()
+        {
+            mIsLogouting = true;
+            CloseConnection();
+            AirSetting.IsAutoLogin = false;
+            AirSetting.AutoToken = string.Empty;
+            mUser = null;
+            mIsLogin = false;
+            AllDevices = null;
+            UserBase.SetUser(string.Empty, string.Empty, string.Empty, string.Empty, string.Empty);
+        }
+
+        /// <summary>Opens the push channel of the signed-in user when it is neither open nor opening.</summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void CheckConnectState()
         {
+            if (mUser == null || mIsLogouting || mIsConnected || mIsConnecting)
+                return;
+            ThreadPool.QueueUserWorkItem(ThreadReconnect);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void CloseConnection()
         {
+            mTimer.Stop();
+            mReconnectTimer.Stop();
+            WebSocket socket = mPushSocket;
+            mPushSocket = null;
+            if (socket != null)
+            {
+                socket.Opened -= OnWebSocketOpened;
+                socket.Closed -= OnWebSocketClosed;
+                socket.Error -= OnWebSocketError;
+                socket.MessageReceived -= OnMessageReceived;
+                socket.Close();
+            }
+            mIsConnected = false;
+            mIsConnecting = false;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

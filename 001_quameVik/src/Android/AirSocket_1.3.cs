@@ -891,25 +891,52 @@ namespace quameVik.Android
                 AirDeviceWebSocket.GetAirDeviceWebSocket(mCurrentDevice).CloseWebSocket(false);
         }
 
+        // The push channel: open, closed (opened again after a while unless signing out), failed,
+        // and its messages (JSON, read by RecvNotify).
         private void OnWebSocketOpened(object obj, EventArgs e)
         {
-            
+            mIsConnecting = false;
+            mReconnectCount = 0;
+            mLastHeartBeatTime = DateTime.Now;
+            OnConnectStateChanged(true, 0);
         }
 
         private void OnWebSocketClosed(object obj, EventArgs e)
         {
-            
+            if (obj != mPushSocket)
+                return;
+            mIsConnecting = false;
+            OnConnectStateChanged(false, 0);
+            if (!mIsLogouting)
+                mReconnectTimer.Start();
         }
 
         private void OnWebSocketError(object obj, SuperSocket.ClientEngine.ErrorEventArgs e)
         {
-            
+            mLastError = e.Exception == null ? null : e.Exception.Message;
+            AirLogger.Debug("[AirSocket.OnWebSocketError] " + mLastError);
+            if (obj == mPushSocket && mIsConnecting && ((WebSocket4Net.WebSocket)obj).State != WebSocket4Net.WebSocketState.Open)
+            {
+                mIsConnecting = false;
+                if (!mIsLogouting)
+                    mReconnectTimer.Start();
+            }
         }
 
 
         private void OnMessageReceived(object obj, MessageReceivedEventArgs e)
         {
-            
+            mLastHeartBeatTime = DateTime.Now;
+            if (string.IsNullOrEmpty(e.Message) || !e.Message.TrimStart().StartsWith("{"))
+                return;
+            try
+            {
+                RecvRemote(e.Message);
+            }
+            catch (Exception ex)
+            {
+                AirLogger.Error("[AirSocket.OnMessageReceived]", ex);
+            }
         }
 
         public bool RemoteSupportPassAuth

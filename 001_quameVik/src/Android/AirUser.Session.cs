@@ -106,6 +106,7 @@ namespace quameVik.Android
             public const string SUBRESULT = "subresult";
             public const string USER_ID = "id";
             public const string DEVICES = "devices";
+            public const string AUTO_TOKEN = "auto_token";
             public const string USER_NICKNAME = "nickname";
             public const string USER_NAME = "name";
             public const string DEVICEID = "deviceid";

@@ -372,6 +372,10 @@ namespace quameVik.Android
             {
                 user.DeviceID = dict.getString(AirModelKey.DEVICEID);
             }
+            if (dict.ContainsKey(AirModelKey.AUTO_TOKEN))
+            {
+                user.AutoToken = dict.getString(AirModelKey.AUTO_TOKEN);
+            }
             if (dict.ContainsKey(AirModelKey.COUNTRY))
             {
                 user.Country = dict.getString(AirModelKey.COUNTRY);
