@@ -155,7 +155,7 @@ Public Class frmLogin
     End Sub
 
     ''' <summary>
-    ''' The session ended (signed out, or signed in elsewhere): the main window goes and this
+    ''' The session ended (signed out, or signed in elsewhere): the main window hides and this
     ''' window comes back; signed in elsewhere, the knocked-out notice tells so.
     ''' </summary>
     Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
@@ -166,8 +166,16 @@ Public Class frmLogin
 
     Private Sub EndSession(code As Object)
         Master.User = Nothing
+        ' As the main menu's sign-out does: the main window hides and its home page goes with the
+        ' session, so that the next sign-in builds a new one.
         Dim main As MainForm = MainForm.Instance
-        If main IsNot Nothing AndAlso Not main.IsDisposed Then main.Close()
+        If main IsNot Nothing AndAlso Not main.IsDisposed Then main.Hide()
+        Dim page As frmMsgCenter = frmMain.MsgCenter
+        If page IsNot Nothing Then
+            Dim home As Form = page.ParentForm
+            page.Close()
+            If home IsNot Nothing Then home.Close()
+        End If
         Me.ShowLoginWithoutSound()
         If TypeOf code Is AirErrorCode AndAlso (CType(code, AirErrorCode) = AirErrorCode.Knockout OrElse CType(code, AirErrorCode) = AirErrorCode.KnockoutByMyself) Then
             Using frm As New frmKnockOut(If(CType(code, AirErrorCode) = AirErrorCode.Knockout, AirKnockOutType.LoginConflict, AirKnockOutType.KNOCKOUT))

@@ -65,7 +65,7 @@ Public Class LoginTests
             Assert.AreEqual("amy@example.com", SoldeLia.Master.User.Account)
             Assert.AreEqual("Amy", SoldeLia.Master.User.NickName)
         Finally
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Close()
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
             f.Dispose()
             server.Dispose()
             SoldeLia.Master.User = Nothing
@@ -101,6 +101,7 @@ Public Class LoginTests
 
     Friend Shared Sub StopAccountServer(server As AccountServer.AccountListener)
         server.Dispose()
+        IO.File.Delete(AccountsFile(New Uri(AirSetting.UrlUpdateDevice).Port))
         Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
         IO.File.Copy(cfg & ".shipped", cfg, True)
         AirSetting.LoadDomainName(True)
@@ -185,7 +186,7 @@ Public Class LoginTests
             Assert.IsTrue(SoldeLia.MainForm.Instance Is Nothing OrElse Not SoldeLia.MainForm.Instance.Visible, "the main window stayed")
         Finally
             RemoveHandler AirSocket.Instance.CallBack, handler
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Close()
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
             If f IsNot Nothing Then f.Dispose()
             StopAccountServer(server)
         End Try
@@ -226,7 +227,7 @@ Public Class LoginTests
             End Using
         Finally
             SoldeLia.frmLogin.IsAutoRun = False
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Close()
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
             If f IsNot Nothing Then f.Dispose()
             StopAccountServer(server)
         End Try
