@@ -7,6 +7,7 @@
 //   code -1021001 when the same client (deviceKey) signed in again, else -1021000.
 // - POST /api/device/list (the url_update_device setting): the account's devices, each with its
 //   "status": "online" when its phone answers at its LAN address and port, else "offline".
+// - GET /api/token/refresh (url_refresh_jwt_token; PX = the refresh token): a new session token.
 // - POST /api/logout: ends the session and its automatic sign-in token.
 // - POST /api/account/auto_login (an, auto_token): a sign-in with the token an earlier one gave.
 // - GET /api/push/lb (url_push_lb): the push channel's address, push_ws_sub_url.
@@ -62,6 +63,7 @@ namespace AccountServer
             mRoutes["/api/device/list"] = (req, form) => WithSession(form, (acct, s) => Reply(1, "ok", "devices", DevicesOf(acct)));
             mRoutes["/api/logout"] = (req, form) => WithSession(form, (acct, s) => { EndSession(s, null); return Reply(1, "ok"); });
             mRoutes["/api/account/auto_login"] = (req, form) => req.HttpMethod == "POST" ? AutoLogin(form["an"], form["auto_token"], form["deviceKey"]) : null;
+            mRoutes["/api/token/refresh"] = (req, form) => RefreshToken(form["account_id"], form["PX"]);
             mRoutes["/api/push/lb"] = (req, form) => Reply(1, "ok", "push_ws_sub_url", "ws://127.0.0.1:" + PushPort + "/push");
             mPushListener.Start();
             new Thread(ServePush) { IsBackground = true }.Start();
@@ -127,6 +129,24 @@ namespace AccountServer
             Dictionary<string, object> user = acct.Where(kv => kv.Key != "password").ToDictionary(kv => kv.Key, kv => kv.Value);
             AddSession(user, deviceKey);
             return Reply(1, "ok", "user", user);
+        }
+
+        /// <summary>
+        /// A new session token for the session whose refresh token (the program's hidden parameter
+        /// name PX) and account are given: data is the token record as JSON text.
+        /// </summary>
+        private string RefreshToken(string accountID, string refreshToken)
+        {
+            Session s;
+            lock (mSessions)
+            {
+                s = mSessions.FirstOrDefault(x => x.AccountID == accountID && x.RefreshToken == refreshToken);
+                if (s == null)
+                    return Reply(0, "refresh refused");
+                s.UToken = NewToken();
+                s.Expires = DateTime.UtcNow.AddSeconds(TokenSeconds);
+            }
+            return Reply(1, "ok", "data", Json.Serialize(new Dictionary<string, object> { { "utoken", s.UToken }, { "utoken_expired", TokenSeconds }, { "urefresh_token", s.RefreshToken }, { "urefresh_token_expired", 30 * 24 * 3600 } }));
         }
 
         partial void ClosePush()

@@ -233,4 +233,21 @@ Public Class LoginTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub ATokenIsRefreshedBeforeItRunsOutAndServesTheNextRequest()
+        Dim server = StartAccountServer(Amy.Replace("DEVICES", DeviceRecord("p", 1)))
+        server.TokenSeconds = 2
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Dim user As AirUser = AirSocket.Instance.User
+            Dim first As String = user.JwtToken
+            Assert.IsTrue(NearbyTests.WaitFor(Function() user.JwtToken <> first), "the token was not refreshed")
+            Assert.IsTrue(AirSocket.Instance.RefreshDevices(), "the refreshed token is refused")
+            Assert.AreEqual(1, user.Devices.Count)
+        Finally
+            AirSocket.Instance.Logout()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
 End Class

@@ -997,7 +997,7 @@ namespace quameVik.Android
             AirUser user = mUser;
             if (user == null)
                 return false;
-            JsonObject reply = PostAccount(AirSetting.UrlUpdateDevice, "account_id", user.ID, "deviceid", mDeviceID, "utoken", user.JwtToken);
+            JsonObject reply = PostAccount(AirSetting.UrlUpdateDevice, "deviceid", mDeviceID);
             if (reply == null)
                 return false;
             RecvDeviceList(reply);
@@ -1010,22 +1010,29 @@ namespace quameVik.Android
         }
 
         /// <summary>
-        /// Posts the form of name/value pairs to an address of the account server; its answer, or
-        /// null when it could not be reached or answered with an error (kept in mLastError).
+        /// Posts the user's account and token and the form of name/value pairs to an address of
+        /// the account server; its answer, or null when it could not be reached or answered with
+        /// an error (kept in mLastError).
         /// </summary>
         private JsonObject PostAccount(string strUrl, params string[] arrNameValues)
         {
-            StringBuilder sb = new StringBuilder();
-            for (int i = 0; i + 1 < arrNameValues.Length; i += 2)
-                sb.Append(i == 0 ? "" : "&").Append(arrNameValues[i]).Append('=').Append(HttpUtility.UrlEncode(arrNameValues[i + 1] ?? string.Empty));
-            string strRet;
-            AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
-            Dictionary<string, string> cookies = new Dictionary<string, string>();
-            JsonObject reply = AirHelper.GetData(strUrl, ref cookies, Encoding.UTF8.GetBytes(sb.ToString()), out strRet, err);
-            if (!err.IsError)
-                return reply;
-            mLastError = reply.getString("msg") ?? err.ErrCode.ToString();
-            return null;
+            for (int intTry = 0; ; intTry++)
+            {
+                AirUser user = mUser;
+                StringBuilder sb = new StringBuilder("account_id=" + HttpUtility.UrlEncode(user == null ? string.Empty : user.ID) + "&utoken=" + HttpUtility.UrlEncode(user == null ? string.Empty : user.JwtToken ?? string.Empty));
+                for (int i = 0; i + 1 < arrNameValues.Length; i += 2)
+                    sb.Append('&').Append(arrNameValues[i]).Append('=').Append(HttpUtility.UrlEncode(arrNameValues[i + 1] ?? string.Empty));
+                string strRet;
+                AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
+                Dictionary<string, string> cookies = new Dictionary<string, string>();
+                JsonObject reply = AirHelper.GetData(strUrl, ref cookies, Encoding.UTF8.GetBytes(sb.ToString()), out strRet, err);
+                if (!err.IsError)
+                    return reply;
+                mLastError = reply.getString("msg") ?? err.ErrCode.ToString();
+                // A stale token (40002) is refreshed, and the request asked once more.
+                if (intTry > 0 || reply.getInt("code") != 40002 || !RefreshJwtToken())
+                    return null;
+            }
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -1420,7 +1427,7 @@ namespace quameVik.Android
                 return;
             mIsLogouting = true;
             user.IsLoggingOut = true;
-            PostAccount(AirHelper.HostUrlLB + "/api/logout", "account_id", user.ID, "utoken", user.JwtToken);
+            PostAccount(AirHelper.HostUrlLB + "/api/logout");
             EndSession();
             RaiseCallBack(AirMsgType.Closed, AirErrorCode.None);
         }

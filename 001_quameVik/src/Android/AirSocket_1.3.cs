@@ -210,13 +210,29 @@ namespace quameVik.Android
           
         }
 
+        // The timer of a token (obj, its JwtInfo) ran out: the user's token is refreshed.
         public void RefreshJwtTokenForThread(object obj)
         {
+            RefreshJwtToken();
         }
 
+        /// <summary>
+        /// Trades the user's refresh token for a new token (UserBase.GetUserToken); the new one is
+        /// the user's from now on. False when no one is signed in or the server refused.
+        /// </summary>
         public bool RefreshJwtToken()
         {
-            // Reports true on every call, so callers retrying on false never retry.
+            AirUser user = mUser;
+            JwtInfo jwt = user == null ? null : user.Jwt.BizJwtInfo;
+            ServerArgs<JwtInfo> arg = UserBase.GetUserToken(jwt);
+            if (arg == null || arg.Code != 1 || arg.Data == null || string.IsNullOrEmpty(arg.Data.utoken))
+                return false;
+            arg.Data.RefreshUrl = jwt.RefreshUrl;
+            user.Jwt.BizJwtInfo = user.Jwt.DefaultJwtToken = arg.Data;
+            user.JwtToken = arg.Data.utoken;
+            user.JwtTokenExpire = arg.Data.utoken_expired;
+            if (!string.IsNullOrEmpty(arg.Data.urefresh_token))
+                user.JwtRefreshToken = arg.Data.urefresh_token;
             return true;
         }
 

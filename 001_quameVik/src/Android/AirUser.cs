@@ -494,6 +494,13 @@ namespace quameVik.Android
             {
                 this.JwtRefreshTokenExpire = dict.getLong(AirModelKey.USER_JWT_REFRESH_TOKEN_EXPIRE);
             }
+            // The token refresh reads the tokens from Jwt: they go there too, with where to refresh them.
+            if (dict.ContainsKey(AirModelKey.USER_JWT_TOKEN))
+            {
+                JwtInfo jwt = new JwtInfo(dict) { RefreshUrl = AirSetting.UrlRefreshJwtToken, utoken = this.JwtToken, urefresh_token = this.JwtRefreshToken, utoken_expired = this.JwtTokenExpire, urefresh_token_expired = this.JwtRefreshTokenExpire };
+                this.Jwt.BizJwtInfo = jwt;
+                this.Jwt.DefaultJwtToken = jwt;
+            }
             AirLogger.Debug($"JWT tokens updated. AccessToken expire: {this.JwtTokenExpire}, RefreshToken expire: {this.JwtRefreshTokenExpire}");
         }
 

@@ -207,7 +207,8 @@ namespace quameVik.Android
                     jwt = MyJson.DeserializeFromJsonString<JwtInfo>(argJsonString.Data, jwt);
                     jwt.SaveToken();
                 }
-                argJwt = new ServerArgs<JwtInfo>() { Code = argJsonString.Code, Msg = argJsonString.Msg, Message = argJsonString.Message, Data = jwt };
+                if (argJsonString != null)
+                    argJwt = new ServerArgs<JwtInfo>() { Code = argJsonString.Code, Msg = argJsonString.Msg, Message = argJsonString.Message, Data = jwt };
             }
             return argJwt;
         }
