@@ -1135,7 +1135,7 @@ namespace quameVik.Android
             AirUser user = mUser;
             if (user == null)
                 return result;
-            result.Result = PostAccount(AirSetting.UrlChangeNickname, "account_id", user.ID, "utoken", user.JwtToken, "nickname", strNickname) != null;
+            result.Result = PostAccount(AirSetting.UrlChangeNickname, "nickname", strNickname) != null;
             if (result.Result)
                 user.NickName = strNickname;
             return result;
