@@ -3,8 +3,9 @@
 // accounts.json (read again on each request) and from what the program sends. A request names its
 // account (account_id) and session token (utoken); an unknown or ended session is refused with code
 // 40002, the code on which the program refreshes its token.
-// - A sign-in ends the account's earlier sessions: each is told "knockout" on its push channel, with
-//   code -1021001 when the same client (deviceKey) signed in again, else -1021000.
+// - A sign-in from another client (deviceKey) ends the account's sessions there: each is told
+//   "knockout" on its push channel, with code -1021000 (a sign-in of the same client, such as a
+//   password check, leaves its session as it is).
 // - POST /api/device/list (the url_update_device setting): the account's devices, each with its
 //   "status": "online" when its phone answers at its LAN address and port, else "offline".
 // - GET /api/token/refresh (url_refresh_jwt_token; PX = the refresh token): a new session token.
@@ -76,12 +77,12 @@ namespace AccountServer
             List<Session> earlier;
             lock (mSessions)
             {
-                earlier = mSessions.Where(x => x.AccountID == s.AccountID).ToList();
+                earlier = mSessions.Where(x => x.AccountID == s.AccountID && x.DeviceKey != deviceKey).ToList();
                 mSessions.Add(s);
                 mAutoTokens[s.AutoToken] = s.AccountID;
             }
             foreach (Session old in earlier)
-                EndSession(old, new Dictionary<string, object> { { "type", "knockout" }, { "code", old.DeviceKey != null && old.DeviceKey == deviceKey ? -1021001 : -1021000 }, { "msg", "signed in elsewhere" } });
+                EndSession(old, new Dictionary<string, object> { { "type", "knockout" }, { "code", -1021000 }, { "msg", "signed in elsewhere" } });
             user["utoken"] = s.UToken;
             user["utoken_expired"] = TokenSeconds;
             user["urefresh_token"] = s.RefreshToken;

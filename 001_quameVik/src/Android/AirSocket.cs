@@ -1020,8 +1020,10 @@ namespace quameVik.Android
             {
                 AirUser user = mUser;
                 StringBuilder sb = new StringBuilder("account_id=" + HttpUtility.UrlEncode(user == null ? string.Empty : user.ID) + "&utoken=" + HttpUtility.UrlEncode(user == null ? string.Empty : user.JwtToken ?? string.Empty));
+                // The account and the token of now are sent in place of any the caller names.
                 for (int i = 0; i + 1 < arrNameValues.Length; i += 2)
-                    sb.Append('&').Append(arrNameValues[i]).Append('=').Append(HttpUtility.UrlEncode(arrNameValues[i + 1] ?? string.Empty));
+                    if (arrNameValues[i] != "account_id" && arrNameValues[i] != "utoken")
+                        sb.Append('&').Append(arrNameValues[i]).Append('=').Append(HttpUtility.UrlEncode(arrNameValues[i + 1] ?? string.Empty));
                 string strRet;
                 AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
                 Dictionary<string, string> cookies = new Dictionary<string, string>();
