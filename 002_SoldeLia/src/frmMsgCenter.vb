@@ -305,8 +305,7 @@ Public Class frmMsgCenter
     ''' </summary>
     Sub GotoFileTransfer(device As AirDevice)
         If device Is Nothing Then Return
-        Dim frm As New frmAndroidFileBase(Me, device)
-        frm.Show(TryCast(Me.TopLevelControl, Form))
+        frmAndroidFileBase.ShowFiles(Me, device)
     End Sub
     Sub GotoCallHistory(device As AirDevice)
 
