@@ -169,6 +169,15 @@ Partial Public Class frmPCSource
         Me.picConnecting.Visible = state = PCFormState.Connecting
         Me.lblConnecting.Visible = state = PCFormState.Connecting
         Me.btnStop.Visible = state = PCFormState.Successfu
+        ' While the screen is shared, the floating tool can stop it.
+        Dim tool As frmPCSourceTool = frmPCSourceTool.GetInstance(TryCast(mDevice, AirDevice))
+        RemoveHandler tool.OnStopScreen, AddressOf Me.frmToolOnStopScreen
+        If state = PCFormState.Successfu Then
+            AddHandler tool.OnStopScreen, AddressOf Me.frmToolOnStopScreen
+            tool.Show()
+        Else
+            tool.Hide()
+        End If
     End Sub
     Public Function RTCScreenToScreen(ByVal DisplayIndex As Integer) As Integer
     End Function
@@ -195,6 +204,7 @@ Partial Public Class frmPCSource
     Private Sub Input(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
     Public Sub frmToolOnStopScreen(ByVal sender As Object, ByVal e As EventArgs)
+        Me.StopConnect()
     End Sub
 
     Private Sub ResetConnectionLogo(ByVal sender As Object, ByVal e As EventArgs)

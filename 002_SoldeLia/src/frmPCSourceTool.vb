@@ -58,6 +58,7 @@ Public Class frmPCSourceTool
         Me.txtHandle = New IntPtr(&HFFFFFF)
         Me.txtForeColor = Color.White
         localize = s_LangSrv
+        AddHandler Me.btnStopScreen.MouseClick, AddressOf Me.btnStopScreen_Click
     End Sub
     Private Shared _instance As frmPCSourceTool = Nothing
     Private Shared ReadOnly _instanceLock As New Object

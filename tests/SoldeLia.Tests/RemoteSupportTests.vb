@@ -158,7 +158,7 @@ Public Class RemoteSupportTests
     ''' <summary>
     ''' Sharing this PC's screen: with the code the stand-in phone shows, the share window's create button
     ''' finds the phone, the phone sees this display's screen as frames, the session is kept in the history
-    ''' of codes, and the stop button ends it.
+    ''' of codes, and the floating tool's stop button ends it.
     ''' </summary>
     <Test>
     Public Sub SharingThisPCsScreenWithThePhonesCodeShowsItThereAndKeepsTheSession()
@@ -184,7 +184,11 @@ Public Class RemoteSupportTests
             Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, phone.ViewedFrame.Size)
             Assert.IsTrue(AirSetting.GetPCCastShareCode().Any(Function(h) h.Code = code), "the session is not kept in the history")
             Dim frames As Integer = phone.ViewedFrames
-            CType(frm.Controls.Find("btnStop", True)(0), Button).PerformClick()
+            Dim tool As Form = Application.OpenForms.OfType(Of SoldeLia.frmPCSourceTool)().First()
+            Assert.IsTrue(tool.Visible, "no floating tool while the screen is shared")
+            Dim stopScreen As Control = tool.Controls.Find("btnStopScreen", True)(0)
+            GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(stopScreen, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+            Assert.IsFalse(tool.Visible, "the tool stays after stop")
             Threading.Thread.Sleep(1500)
             frames = phone.ViewedFrames
             Threading.Thread.Sleep(1500)
