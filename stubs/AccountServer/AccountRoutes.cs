@@ -8,6 +8,8 @@
 //   password check, leaves its session as it is).
 // - POST /api/device/list (the url_update_device setting): the account's devices, each with its
 //   "status": "online" when its phone answers at its LAN address and port, else "offline".
+// - POST /api/friend (url_friend): action=list, the account's friends ("friends" of its record, by
+//   id); action=add (fid or email: another account's name), that account becomes a friend.
 // - GET /api/token/refresh (url_refresh_jwt_token; PX = the refresh token): a new session token.
 // - POST /api/logout: ends the session and its automatic sign-in token.
 // - POST /api/account/auto_login (an, auto_token): a sign-in with the token an earlier one gave.
@@ -64,6 +66,7 @@ namespace AccountServer
             mRoutes["/api/device/list"] = (req, form) => WithSession(form, (acct, s) => Reply(1, "ok", "devices", DevicesOf(acct)));
             mRoutes["/api/logout"] = (req, form) => WithSession(form, (acct, s) => { EndSession(s, null); return Reply(1, "ok"); });
             mRoutes["/api/account/auto_login"] = (req, form) => req.HttpMethod == "POST" ? AutoLogin(form["an"], form["auto_token"], form["deviceKey"]) : null;
+            mRoutes["/api/friend"] = (req, form) => WithSession(form, (acct, s) => form["action"] == "add" ? AddFriend(acct, form["fid"], form["email"]) : Reply(1, "ok", "friends", FriendsOf(acct)));
             mRoutes["/api/token/refresh"] = (req, form) => RefreshToken(form["account_id"], form["PX"]);
             mRoutes["/api/push/lb"] = (req, form) => Reply(1, "ok", "push_ws_sub_url", "ws://127.0.0.1:" + PushPort + "/push");
             mPushListener.Start();
@@ -148,6 +151,38 @@ namespace AccountServer
                 s.Expires = DateTime.UtcNow.AddSeconds(TokenSeconds);
             }
             return Reply(1, "ok", "data", Json.Serialize(new Dictionary<string, object> { { "utoken", s.UToken }, { "utoken_expired", TokenSeconds }, { "urefresh_token", s.RefreshToken }, { "urefresh_token_expired", 30 * 24 * 3600 } }));
+        }
+
+        /// <summary>The account's friends (the ids of its "friends"), each as its id, e-mail and nickname.</summary>
+        private List<Dictionary<string, object>> FriendsOf(Dictionary<string, object> acct)
+        {
+            object[] ids = acct.ContainsKey("friends") ? (object[])acct["friends"] : new object[0];
+            return Accounts().Where(a => ids.Contains(a["id"])).Select(FriendRecord).ToList();
+        }
+
+        private static Dictionary<string, object> FriendRecord(Dictionary<string, object> a)
+        {
+            return new Dictionary<string, object> { { "accountID", a["id"] }, { "email", a["name"] }, { "nickname", a.ContainsKey("nickname") ? a["nickname"] : a["name"] } };
+        }
+
+        /// <summary>Makes the account whose name is fid (else email) a friend of acct, in the accounts file.</summary>
+        private string AddFriend(Dictionary<string, object> acct, string fid, string email)
+        {
+            lock (mRoutes)
+            {
+                Dictionary<string, object> data = (Dictionary<string, object>)Json.DeserializeObject(File.ReadAllText(mAccountsFile));
+                List<Dictionary<string, object>> all = ((object[])data["accounts"]).Cast<Dictionary<string, object>>().ToList();
+                Dictionary<string, object> friend = all.FirstOrDefault(a => string.Equals(a["name"] as string, fid, StringComparison.OrdinalIgnoreCase) || string.Equals(a["name"] as string, email, StringComparison.OrdinalIgnoreCase));
+                if (friend == null || friend["id"] as string == acct["id"] as string)
+                    return Reply(0, "no such account");
+                Dictionary<string, object> mine = all.First(a => a["id"] as string == acct["id"] as string);
+                List<object> ids = (mine.ContainsKey("friends") ? (object[])mine["friends"] : new object[0]).ToList();
+                if (!ids.Contains(friend["id"]))
+                    ids.Add(friend["id"]);
+                mine["friends"] = ids.ToArray();
+                File.WriteAllText(mAccountsFile, Json.Serialize(data));
+                return Reply(1, "ok", "friend", FriendRecord(friend));
+            }
         }
 
         partial void ClosePush()

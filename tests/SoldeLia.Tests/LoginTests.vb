@@ -250,4 +250,25 @@ Public Class LoginTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub FriendsAreListedAndOneCanBeAdded()
+        Dim accounts As String = "{""accounts"": [{""id"": ""10001"", ""name"": ""amy@example.com"", ""password"": ""amy-secret"", ""nickname"": ""Amy"", ""friends"": [""10002""]}, " &
+            "{""id"": ""10002"", ""name"": ""bob@example.com"", ""password"": ""b"", ""nickname"": ""Bob""}, {""id"": ""10003"", ""name"": ""cat@example.com"", ""password"": ""c"", ""nickname"": ""Cat""}]}"
+        Dim server = StartAccountServer(accounts)
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Dim user As AirUser = AirSocket.Instance.User
+            Assert.IsTrue(AirSocket.Instance.GetFriends(Nothing))
+            CollectionAssert.AreEquivalent({"Bob"}, user.Friends.Values.Select(Function(f) f.NickName))
+            Assert.IsNull(AirSocket.Instance.AddFriend("nobody@example.com", ""), "an unknown account became a friend")
+            Assert.AreEqual("Cat", AirSocket.Instance.AddFriend("cat@example.com", "").NickName)
+            user.Friends.Clear()
+            Assert.IsTrue(AirSocket.Instance.GetFriends(Nothing))
+            CollectionAssert.AreEquivalent({"Bob", "Cat"}, user.Friends.Values.Select(Function(f) f.NickName), "the added friend is not kept")
+        Finally
+            AirSocket.Instance.Logout()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
 End Class

@@ -1039,9 +1039,16 @@ namespace quameVik.Android
         /// <param name="fId">朋友ID(手机号/邮箱</param>
         public AirFriend AddFriend(string fId, string fMail)
         {
-            // Per the summary null means failure, and this always returns null, so every add reads
-            // as failed.
-            return null;
+            AirUser user = mUser;
+            JsonObject reply = user == null ? null : PostAccount(AirSetting.UrlFriend, "action", "add", "fid", fId, "email", fMail);
+            JsonObject jo = reply == null ? null : reply.Get("friend") as JsonObject;
+            if (jo == null)
+                return null;
+            AirFriend aFriend = new AirFriend();
+            aFriend.Convert(jo);
+            user.Friends[aFriend.AccountID] = aFriend;
+            user.RaiseFriendRefresh();
+            return aFriend;
         }
 
         /// <summary>
@@ -1071,13 +1078,29 @@ namespace quameVik.Android
 
         public void GetFriendsForThreadQueue(object obj)
         {
-            
+            GetFriends(obj);
         }
 
         /// <summary> 设备的好友 </summary>
+        /// <remarks>The account's friends from the account server become the user's; false when it refused.</remarks>
         public bool GetFriends(object obj)
         {
-            // Reports true for any obj.
+            AirUser user = mUser;
+            JsonObject reply = user == null ? null : PostAccount(AirSetting.UrlFriend, "action", "list");
+            JsonArray list = reply == null ? null : reply.Get("friends") as JsonArray;
+            if (list == null)
+                return false;
+            lock (user.Friends)
+            {
+                user.Friends.Clear();
+                foreach (JsonContainer item in list)
+                {
+                    AirFriend aFriend = new AirFriend();
+                    aFriend.Convert(item as JsonObject);
+                    user.Friends[aFriend.AccountID] = aFriend;
+                }
+            }
+            user.RaiseFriendRefresh();
             return true;
         }
 

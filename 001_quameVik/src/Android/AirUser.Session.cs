@@ -84,6 +84,12 @@ namespace quameVik.Android
             OnStorenfoRefresh?.Invoke();
         }
 
+        /// <summary>Tells the listeners of OnFriendRefresh that the friends changed.</summary>
+        internal void RaiseFriendRefresh()
+        {
+            OnFriendRefresh?.Invoke();
+        }
+
         /// <summary>Tells the listeners of OnDeviceChange that dev came, changed or went.</summary>
         internal void RaiseDeviceChange(AirDevice dev)
         {
