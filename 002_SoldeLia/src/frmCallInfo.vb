@@ -4,16 +4,31 @@ Public Class frmCallInfo
     Inherits frmMsgBase
 
     Private mPhoneContact As quameVik.Android.PhoneContact
+    Private mDevice As quameVik.Android.AirDevice
+    Private mSocket As quameVik.Android.AirSocket
 #Region " 构造函数 "
+    ''' <summary>
+    ''' The call ringing on dev's phone from cont (its name, else its number).
+    ''' </summary>
     Public Sub New(cont As quameVik.Android.PhoneContact,
                    dev As quameVik.Android.AirDevice,
                    soc As quameVik.Android.AirSocket)
-
+        InitializeComponent()
+        mPhoneContact = cont
+        mDevice = dev
+        mSocket = soc
+        InitControls()
     End Sub
 
 #End Region
 
     Private Sub InitControls()
+        Me.Text = "Incoming call"
+        lblTitle.Text = If(String.IsNullOrEmpty(mPhoneContact.Name), mPhoneContact.PhoneNumber, mPhoneContact.Name)
+        lblRemark.Text = mPhoneContact.PhoneNumber
+        lblTimeFrom.Text = Now.ToShortTimeString() & "  " & mDevice.DeviceName
+        AddHandler btnOk.Click, AddressOf btnSendMsg_Click
+        AddHandler btnClose.Click, Sub(s, e) Me.Close()
     End Sub
 
     ''' <summary>
@@ -23,8 +38,12 @@ Public Class frmCallInfo
 
     End Sub
 
+    ''' <summary>
+    ''' Answers the caller with a message: the messages window on the caller's thread.
+    ''' </summary>
     Private Sub btnSendMsg_Click(sender As Object, e As EventArgs)
-
+        frmSMS.ShowSMS(mDevice, mPhoneContact.PhoneNumber)
+        Me.Close()
     End Sub
 
 End Class

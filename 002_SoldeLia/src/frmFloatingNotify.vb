@@ -30,7 +30,23 @@ Public Class frmFloatingNotify
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         Me.Socket = socket
+        Me.Size = New Size(300, 320)
+        Me.StartPosition = FormStartPosition.Manual
+        Me.ShowInTaskbar = False
+        Me.pnlNotify.Dock = DockStyle.Fill
+        Me.pnlNoNotify.Dock = DockStyle.Fill
+        Me.pnlNotify.AutoScroll = True
+        Me.pnlNotify.Controls.Add(Me.lblDetail)
+        Me.pnlNoNotify.Controls.Add(New Label With {.Dock = DockStyle.Fill, .Text = "No notifications", .TextAlign = ContentAlignment.MiddleCenter})
+        Me.pnlNotify.Visible = False
+        Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Me.Location = New Point(area.Right - Me.Width - 10, area.Bottom - Me.Height - 10)
     End Sub
+
+    ''' <summary>
+    ''' The notification opened from the list: its app, package and when it came.
+    ''' </summary>
+    Private lblDetail As New Label With {.Dock = DockStyle.Bottom, .Height = 60, .BackColor = Color.White}
 
 #End Region
 
@@ -39,6 +55,7 @@ Public Class frmFloatingNotify
 
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
+        StartNotifyFloating()
         ' Each AddHandler here is matched by a RemoveHandler in LoadEmptyFrm. Keep the two lists
         ' in step, since a handler left attached keeps the socket holding this form and calling
         ' into it.
@@ -100,16 +117,74 @@ Public Class frmFloatingNotify
     End Sub
 
 
+    ''' <summary>
+    ''' A notification posted on the phone: it joins the list (newest on top) and the window
+    ''' floats up over the others. Raised on the link's thread.
+    ''' </summary>
     Private Sub tbAirSocket_onNotify(objAirNotify As AirNotify)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of AirNotify)(AddressOf tbAirSocket_onNotify), objAirNotify)
+            Return
+        End If
+        HideFloatingNotify()
+        Dim row As New Button With {.Dock = DockStyle.Top, .Height = 40, .Tag = objAirNotify, .Text = objAirNotify.Name & "  (" & objAirNotify.Sku & ")",
+                                    .TextAlign = ContentAlignment.MiddleLeft, .ImageAlign = ContentAlignment.MiddleRight, .FlatStyle = FlatStyle.Flat}
+        If Not String.IsNullOrEmpty(objAirNotify.IconPath) AndAlso IO.File.Exists(objAirNotify.IconPath) Then row.Image = Image.FromFile(objAirNotify.IconPath)
+        AddHandler row.Click, AddressOf NotifyRow_Click
+        Me.pnlNotify.Controls.Add(row)
+        NotifyPanel_Changed(Me, EventArgs.Empty)
+        Me.TopMost = True
+        Me.Show()
     End Sub
 
+    ''' <summary>
+    ''' Opens the clicked notification in the view below the list.
+    ''' </summary>
+    Private Sub NotifyRow_Click(sender As Object, e As EventArgs)
+        Dim notify As AirNotify = CType(CType(sender, Control).Tag, AirNotify)
+        Me.lblDetail.Tag = notify
+        Me.lblDetail.Text = notify.Name & Environment.NewLine & notify.Sku & Environment.NewLine & notify.ID
+    End Sub
+
+    ''' <summary>
+    ''' The list shows while it holds a notification, else the empty view with its guide.
+    ''' </summary>
     Private Sub NotifyPanel_Changed(sender As Object, e As EventArgs)
+        Dim blnAny As Boolean = Me.pnlNotify.Controls.OfType(Of Button)().Any()
+        Me.pnlNotify.Visible = blnAny
+        Me.pnlNoNotify.Visible = Not blnAny
     End Sub
 
+    ''' <summary>
+    ''' The phone removed a notification (e.Msg is its id): it leaves the list and the view.
+    ''' </summary>
     Private Sub tbAirSocket_onRemoveNotify(sender As Object, e As AirEventArgs)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New EventHandler(Of AirEventArgs)(AddressOf tbAirSocket_onRemoveNotify), sender, e)
+            Return
+        End If
+        For Each row As Button In Me.pnlNotify.Controls.OfType(Of Button)().Where(Function(b) CType(b.Tag, AirNotify).ID = CStr(e.Msg)).ToList()
+            Me.pnlNotify.Controls.Remove(row)
+            row.Dispose()
+        Next
+        If TypeOf Me.lblDetail.Tag Is AirNotify AndAlso CType(Me.lblDetail.Tag, AirNotify).ID = CStr(e.Msg) Then
+            Me.lblDetail.Tag = Nothing
+            Me.lblDetail.Text = ""
+        End If
+        NotifyPanel_Changed(Me, EventArgs.Empty)
     End Sub
 
+    ''' <summary>
+    ''' The icon of an app (e.Key is its package) for its notifications.
+    ''' </summary>
     Private Sub Socket_onImage(sender As Object, e As AirImageArgs)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New EventHandler(Of AirImageArgs)(AddressOf Socket_onImage), sender, e)
+            Return
+        End If
+        For Each row As Button In Me.pnlNotify.Controls.OfType(Of Button)().Where(Function(b) CType(b.Tag, AirNotify).Sku = e.Key)
+            row.Image = e.Image
+        Next
     End Sub
 
     Private Sub Socket_onPushFramePreview(sender As Object, e As EventArgs)

@@ -3,23 +3,54 @@ Imports quameVik.Components
 Public Class frmMissCall
     Inherits frmMsgBase
 
+    Private mCallState As quameVik.Android.AirCallState
+    Private mDevice As quameVik.Android.AirDevice
+    Private mSocket As quameVik.Android.AirSocket
+
+    ''' <summary>
+    ''' The call from callState's caller that dev's phone missed, with the phone's count of missed
+    ''' calls.
+    ''' </summary>
     Sub New(callState As quameVik.Android.AirCallState,
             dev As quameVik.Android.AirDevice,
             soc As quameVik.Android.AirSocket)
-
-    End Sub
-
-    Private Sub InitControls()
+        InitializeComponent()
+        mCallState = callState
+        mDevice = dev
+        mSocket = soc
+        InitControls()
     End Sub
 
     ''' <summary>
-    ''' This has no Handles clause, so it runs only when attached with AddHandler.
+    ''' Who called: the name the phone gave, else its matching contact's, else the number.
+    ''' </summary>
+    Friend Shared Function CallerOf(callState As quameVik.Android.AirCallState) As String
+        Dim strName As String = If(String.IsNullOrEmpty(callState.Name), callState.Contacts.Select(Function(c) c.Name).FirstOrDefault(), callState.Name)
+        Return If(String.IsNullOrEmpty(strName), callState.PhoneNumber, strName)
+    End Function
+
+    Private Sub InitControls()
+        Me.Text = "Missed call"
+        lblTitle.Text = CallerOf(mCallState)
+        lblRemark.Text = mCallState.PhoneNumber
+        lblTimeFrom.Text = "Missed at " & Now.ToShortTimeString() & "  " & mDevice.DeviceName
+        lblMissCount.Text = mCallState.MissedCallCount & " missed call(s)"
+        AddHandler lblMissCount.LinkClicked, AddressOf frmMissCall_LinkClick
+        AddHandler btnClose.Click, Sub(s, e) Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The count of missed calls opens their summary.
     ''' </summary>
     Private Sub frmMissCall_LinkClick(sender As Object, e As EventArgs)
-
+        Dim frm As New frmMoreMissCall(mCallState, mDevice, mSocket)
+        frm.Location = New Point(Me.Left, Me.Top - frm.Height - 4)
+        frm.Show()
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
+        MyBase.OnFormClosing(e)
+        If Not e.Cancel Then RemoveCallMissForm(mDevice, Me)
     End Sub
 
 

@@ -4,14 +4,26 @@ Imports quameVik.Components
 Public Class frmMoreMissCall
     Inherits frmMsgBase
 
+    Private mCallState As AirCallState
+    Private mDevice As AirDevice
+
     Sub New(callState As AirCallState,
             dev As AirDevice,
             soc As AirSocket)
-
-
+        InitializeComponent()
+        mCallState = callState
+        mDevice = dev
+        InitControls()
     End Sub
 
+    ''' <summary>
+    ''' The phone's call log: how many calls it missed and the last caller.
+    ''' </summary>
     Private Sub InitControls()
+        Me.Text = "Missed calls"
+        lblTimeFrom.Text = mDevice.DeviceName & ": last from " & frmMissCall.CallerOf(mCallState)
+        lblMissCount.Text = mCallState.MissedCallCount & " missed call(s)"
+        AddHandler btnClose.Click, Sub(s, e) Me.Close()
     End Sub
 
     Private Sub btnClearAll_Click(sender As Object, e As EventArgs)

@@ -125,8 +125,30 @@ Public Class frmMsgBase
     ''' Shared, so there is one busy state for all pop-ups.
     ''' </summary>
     Private Shared _busy As Boolean = False
+    ''' <summary>
+    ''' The pop-up of what the phone told (the link's CallBack): a call's state (an AirCallState,
+    ''' or the phone's "call" message) rings, or shows the missed call. Runs on the UI thread.
+    ''' </summary>
     Public Shared Sub ShowForm(sck As AirSocket, ByVal e As AirEventArgs)
-
+        Dim owner As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault()
+        If owner IsNot Nothing AndAlso owner.InvokeRequired Then
+            owner.BeginInvoke(New Action(Of AirSocket, AirEventArgs)(AddressOf ShowForm), sck, e)
+            Return
+        End If
+        Dim callState As AirCallState = TryCast(e.Msg, AirCallState)
+        If callState Is Nothing AndAlso e.Error = "call" AndAlso TypeOf e.Msg Is AirMsgBase Then
+            callState = AirCallState.Convert(quameVik.CoreFoundation.JsonParser.ParseString(CType(e.Msg, AirMsgBase).Content))
+        End If
+        If callState Is Nothing Then Return
+        Dim strKey As String = e.Device.DeviceID
+        Select Case callState.CallStateType
+            Case AirCallStateType.Ringing
+                ShowCallRingReply(e, sck, strKey, callState)
+            Case AirCallStateType.MissCall
+                ShowCallMissReply(e, sck, strKey, callState)
+            Case AirCallStateType.HookOff, AirCallStateType.EndCall
+                RemoveCallRingingForm(e.Device)
+        End Select
     End Sub
 
     Private Shared Sub timer_tick(state As Object)
@@ -137,40 +159,82 @@ Public Class frmMsgBase
                                sck As AirSocket,
                                strKey As String,
                                callState As AirCallState)
-
+        Dim contact As PhoneContact = If(callState.Contacts.FirstOrDefault(), New PhoneContact With {.Name = callState.Name, .PhoneNumber = callState.PhoneNumber})
+        If String.IsNullOrEmpty(contact.PhoneNumber) Then contact.PhoneNumber = callState.PhoneNumber
+        Dim frm As New frmCallInfo(contact, args.Device, sck)
+        frm.Location = GetAvailableLocation(args.Device, strKey)
+        AddCallRingingForm(args.Device, frm)
+        frm.Show()
     End Sub
 
     Private Shared Sub ShowCallMissReply(args As AirEventArgs,
                                sck As AirSocket,
                                strKey As String,
                                callState As AirCallState)
-
-
+        RemoveCallRingingForm(args.Device)
+        Dim frm As New frmMissCall(callState, args.Device, sck)
+        frm.Location = GetAvailableLocation(args.Device, strKey)
+        AddCallMissForm(args.Device, frm)
+        frm.Show()
     End Sub
 
     ''' <summary>
-    ''' With no declared return type the result is Object, and callers must cast it.
+    ''' The bottom-right corner of the screen, above the pop-ups of other devices.
     ''' </summary>
     Private Shared Function GetAvailableLocation(dev As AirDevice,
-                                         strKey As String)
-
+                                         strKey As String) As Point
+        Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Dim others As Integer
+        SyncLock SyncRoot
+            others = mDicCallRingingFrm.Keys.Concat(mDicCallMissFrm.Keys).Where(Function(k) k <> strKey).Distinct().Count()
+        End SyncLock
+        Return New Point(area.Right - 310, area.Bottom - 140 * (others + 1))
     End Function
 
 #Region " 提供窗口动画通过Bound的更新 "
     Public Shared Sub AddCallRingingForm(dev As AirDevice, frm As frmMsgBase)
-
+        RemoveCallRingingForm(dev)
+        SyncLock SyncRoot
+            mDicCallRingingFrm(dev.DeviceID) = frm
+        End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' The ringing pop-up of dev goes (the call was answered, ended or missed).
+    ''' </summary>
     Public Shared Sub RemoveCallRingingForm(dev As AirDevice)
-
+        Dim frm As frmMsgBase = Nothing
+        SyncLock SyncRoot
+            If mDicCallRingingFrm.TryGetValue(dev.DeviceID, frm) Then mDicCallRingingFrm.Remove(dev.DeviceID)
+        End SyncLock
+        If frm IsNot Nothing AndAlso Not frm.IsDisposed Then frm.Close()
     End Sub
 
     Public Shared Sub AddCallMissForm(dev As AirDevice, frm As frmMsgBase)
+        Dim old As frmMsgBase = Nothing
+        SyncLock SyncRoot
+            mDicCallMissFrm.TryGetValue(dev.DeviceID, old)
+            mDicCallMissFrm(dev.DeviceID) = frm
+        End SyncLock
+        If old IsNot Nothing AndAlso old IsNot frm AndAlso Not old.IsDisposed Then old.Close()
+    End Sub
 
+    ''' <summary>
+    ''' Forgets frm as dev's missed-call pop-up (it is closing).
+    ''' </summary>
+    Public Shared Sub RemoveCallMissForm(dev As AirDevice, frm As frmMsgBase)
+        SyncLock SyncRoot
+            Dim current As frmMsgBase = Nothing
+            If mDicCallMissFrm.TryGetValue(dev.DeviceID, current) AndAlso current Is frm Then mDicCallMissFrm.Remove(dev.DeviceID)
+        End SyncLock
     End Sub
 
     Public Shared Sub RemoveCallMissForm(dev As AirDevice)
-
+        Dim frm As frmMsgBase = Nothing
+        SyncLock SyncRoot
+            If mDicCallMissFrm.TryGetValue(dev.DeviceID, frm) Then mDicCallMissFrm.Remove(dev.DeviceID)
+        End SyncLock
+        If frm IsNot Nothing AndAlso Not frm.IsDisposed Then frm.Close()
     End Sub
 
     Public Shared Sub AnimationRemove(frm As frmMsgBase)

@@ -28,4 +28,28 @@ Public Class NotificationTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub IncomingCallShowsItsCallerThenTheMissedCall()
+        Dim dev As New AirDevice("call-1") With {.DeviceName = "Phone A"}
+        Dim state As New quameVik.CoreFoundation.JsonObject()
+        state.set("number", "+1 555 0100")
+        state.set("state", "ringing")
+        Dim contacts As New quameVik.CoreFoundation.JsonArray()
+        contacts.Add(quameVik.CoreFoundation.JsonObject.Parse("{""name"":""Amy"",""number"":""+1 555 0100""}"))
+        state.set("contacts", contacts)
+        SoldeLia.frmMsgBase.ShowForm(Nothing, New AirEventArgs With {.Device = dev, .Msg = AirCallState.Convert(state)})
+        Dim ringing As SoldeLia.frmCallInfo = Application.OpenForms.OfType(Of SoldeLia.frmCallInfo)().Single()
+        Assert.AreEqual("Amy", ringing.Controls.Find("lblTitle", True)(0).Text)
+
+        state.set("state", "misscall")
+        state.set("missedCount", 2)
+        SoldeLia.frmMsgBase.ShowForm(Nothing, New AirEventArgs With {.Device = dev, .Msg = AirCallState.Convert(state)})
+        Application.DoEvents()
+        Assert.IsTrue(ringing.IsDisposed, "the ringing window goes when the call is missed")
+        Dim missed As SoldeLia.frmMissCall = Application.OpenForms.OfType(Of SoldeLia.frmMissCall)().Single()
+        Assert.AreEqual("Amy", missed.Controls.Find("lblTitle", True)(0).Text)
+        Assert.AreEqual("2 missed call(s)", missed.Controls.Find("lblMissCount", True)(0).Text)
+        missed.Close()
+    End Sub
+
 End Class
