@@ -179,7 +179,7 @@ Public Class frmMsgBase
     End Sub
 
     ''' <summary>
-    ''' The bottom-right corner of the screen, above the pop-ups of other devices.
+    ''' The top-right corner of the screen, below the pop-ups of other devices.
     ''' </summary>
     Private Shared Function GetAvailableLocation(dev As AirDevice,
                                          strKey As String) As Point
@@ -188,7 +188,7 @@ Public Class frmMsgBase
         SyncLock SyncRoot
             others = mDicCallRingingFrm.Keys.Concat(mDicCallMissFrm.Keys).Where(Function(k) k <> strKey).Distinct().Count()
         End SyncLock
-        Return New Point(area.Right - 310, area.Bottom - 140 * (others + 1))
+        Return New Point(area.Right - 310, area.Top + 10 + 160 * others)
     End Function
 
 #Region " 提供窗口动画通过Bound的更新 "

@@ -56,6 +56,26 @@ Public Class frmSMS
         Me.Controls.Add(lstContacts)
         Me.Controls.Add(lstThreads)
         mGroups = SMSGroupControl.GetSMSGroupControl(dev)
+        AddHandler mDevice.Socket.CallBack, AddressOf Socket_CallBack
+    End Sub
+
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        RemoveHandler mDevice.Socket.CallBack, AddressOf Socket_CallBack
+        MyBase.OnFormClosed(e)
+    End Sub
+
+    ''' <summary>
+    ''' A message the phone received (pushed over the link): the threads and the open thread show
+    ''' it.
+    ''' </summary>
+    Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
+        Dim sms As AirSMS = TryCast(e.Msg, AirSMS)
+        If sms Is Nothing OrElse e.Device Is Nothing OrElse e.Device.DeviceID <> mDevice.DeviceID Then Return
+        Me.BeginInvoke(New Action(Sub()
+                                      Dim item As ThreadItem = TryCast(lstThreads.SelectedItem, ThreadItem)
+                                      LoadThreads()
+                                      SelectPhone(If(item IsNot Nothing, item.Group.ContactPhoneNumber, sms.PhoneNumber))
+                                  End Sub))
     End Sub
 
     Public Sub LoadThreads()

@@ -1,6 +1,7 @@
 ''' <summary>
-''' Job 8, notifications: the floating notification belongs to one phone link and closes when the
-''' phone drops the link. The phone is the test's own listener on 127.0.0.1.
+''' Job 8, notifications and calls: the floating notification belongs to one phone link and closes
+''' when the phone drops the link (the phone is the test's own listener on 127.0.0.1); what the
+''' stand-in phone posts floats, opens and goes when removed; a call rings, then shows as missed.
 ''' </summary>
 <TestFixture>
 Public Class NotificationTests
@@ -50,6 +51,31 @@ Public Class NotificationTests
         Assert.AreEqual("Amy", missed.Controls.Find("lblTitle", True)(0).Text)
         Assert.AreEqual("2 missed call(s)", missed.Controls.Find("lblMissCount", True)(0).Text)
         missed.Close()
+    End Sub
+
+    <Test>
+    Public Sub NotificationPushedFromThePhoneFloatsOpensAndGoesWhenRemoved()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim f As New SoldeLia.frmFloatingNotify(AirSocket.Instance)
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            f.Show()
+            phone.RunCommand("push {""type"":""notify"",""id"":""n1"",""name"":""Chat"",""sku"":""com.chat""}")
+            Dim rows As Func(Of List(Of Button)) = Function() f.Controls.Find("pnlNotify", True)(0).Controls.OfType(Of Button)().ToList()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() rows().Count = 1), "the notification did not float")
+            Assert.IsTrue(f.Visible AndAlso f.TopMost)
+            rows()(0).PerformClick()
+            Assert.IsTrue(f.Controls.Find("pnlNotify", True)(0).Controls.OfType(Of Label)().Any(Function(l) l.Text.StartsWith("Chat")), "opened")
+            phone.RunCommand("push {""type"":""remove_notify"",""id"":""n1""}")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() rows().Count = 0), "the removed notification stays")
+            Assert.IsTrue(f.Controls.Find("pnlNoNotify", True)(0).Visible)
+        Finally
+            f.Close()
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
     End Sub
 
 End Class
