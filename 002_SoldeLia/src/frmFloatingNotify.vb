@@ -64,6 +64,7 @@ Public Class frmFloatingNotify
         AddHandler Socket.onImage, AddressOf Socket_onImage
         AddHandler Socket.PushFramePreviewEvent, AddressOf Socket_onPushFramePreview
         AddHandler Socket.onDisconnected, AddressOf tbAirSocket_onDisconnected
+        AddHandler Socket.CallBack, AddressOf Socket_CallBack
     End Sub
 
     Private Sub LoadEmptyFrm()
@@ -74,10 +75,35 @@ Public Class frmFloatingNotify
         RemoveHandler Socket.onImage, AddressOf Socket_onImage
         RemoveHandler Socket.PushFramePreviewEvent, AddressOf Socket_onPushFramePreview
         RemoveHandler Socket.onDisconnected, AddressOf tbAirSocket_onDisconnected
+        RemoveHandler Socket.CallBack, AddressOf Socket_CallBack
     End Sub
 
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
         MyBase.BeforeFormClose(pblnCancelClose)
+        If Not pblnCancelClose Then LoadEmptyFrm()
+    End Sub
+
+    Private Shared mDicForms As New Dictionary(Of AirSocket, frmFloatingNotify)
+
+    ''' <summary>
+    ''' The floating notifications of the link socket (one a link), shown; from then on what the
+    ''' phone posts floats here and its calls pop up.
+    ''' </summary>
+    Public Shared Function ShowFloating(socket As AirSocket) As frmFloatingNotify
+        Dim frm As frmFloatingNotify = Nothing
+        If Not mDicForms.TryGetValue(socket, frm) OrElse frm.IsDisposed Then
+            frm = New frmFloatingNotify(socket)
+            mDicForms(socket) = frm
+        End If
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' A call's state from the phone pops up (frmMsgBase.ShowForm).
+    ''' </summary>
+    Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
+        frmMsgBase.ShowForm(Socket, e)
     End Sub
 
     Private Sub StartNotifyFloating()
@@ -112,14 +138,19 @@ Public Class frmFloatingNotify
 #Region "Socket Event"
 
     Private Sub tbAirSocket_onDisconnected(sender As Object, e As EventArgs)
-        ' A lost connection closes the popup itself.
+        ' A lost connection closes the popup itself, on the window's thread (the link raises this
+        ' on its own).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New EventHandler(AddressOf tbAirSocket_onDisconnected), sender, e)
+            Return
+        End If
         Me.Close()
     End Sub
 
 
     ''' <summary>
     ''' A notification posted on the phone: it joins the list (newest on top) and the window
-    ''' floats up over the others. Raised on the link's thread.
+    ''' floats up over the others, unless do-not-disturb is on. Raised on the link's thread.
     ''' </summary>
     Private Sub tbAirSocket_onNotify(objAirNotify As AirNotify)
         If Me.InvokeRequired Then
@@ -133,6 +164,8 @@ Public Class frmFloatingNotify
         AddHandler row.Click, AddressOf NotifyRow_Click
         Me.pnlNotify.Controls.Add(row)
         NotifyPanel_Changed(Me, EventArgs.Empty)
+        ' Do not disturb (the main menu's setting, or the notification's own) holds the window back.
+        If AirSetting.IsSilentMode OrElse objAirNotify.NoDisturb Then Return
         Me.TopMost = True
         Me.Show()
     End Sub

@@ -143,7 +143,8 @@ Public Class frmMsgBase
         Dim strKey As String = e.Device.DeviceID
         Select Case callState.CallStateType
             Case AirCallStateType.Ringing
-                ShowCallRingReply(e, sck, strKey, callState)
+                ' Do not disturb holds back the ringing; the missed call still shows.
+                If Not AirSetting.IsSilentMode Then ShowCallRingReply(e, sck, strKey, callState)
             Case AirCallStateType.MissCall
                 ShowCallMissReply(e, sck, strKey, callState)
             Case AirCallStateType.HookOff, AirCallStateType.EndCall

@@ -158,6 +158,8 @@ Public Class frmMsgCenter
         Me.CreateMainToolItem("MsgCenter", GetMultiLanguage("main_msg_center", "Messages"), fnt, Nothing, New Type() {GetType(frmMsgCenter)}, New Size(110, 26), Nothing, AirModelKey.MessageCenter, menuClick:=Sub(s, e) Me.ShowMsgCenter())
         mFileTransferItem = Me.CreateMainToolItem("FileTransfer", GetMultiLanguage("main_file_transfer", "File transfer"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.FileTransfer, menuClick:=Sub(s, e) Me.GotoFileTransfer(Me.DeviceTracker.Device))
         Me.CreateMainToolItem("AirMirror", GetMultiLanguage("main_air_mirror", "Mirror"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.AirMirror, menuClick:=Sub(s, e) Me.ShowAirMirror(), blnAutoCheck:=False)
+        Me.CreateMainToolItem("SMS", GetMultiLanguage("main_sms", "Phone messages"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.None, menuClick:=Sub(s, e) Me.GotoSMS(Me.DeviceTracker.Device, ""), blnAutoCheck:=False)
+        Me.CreateMainToolItem("Notification", GetMultiLanguage("main_notification", "Notifications"), fnt, Nothing, Nothing, New Size(110, 26), Nothing, AirModelKey.None, menuClick:=Sub(s, e) Me.GotoNotification(Me.DeviceTracker.Device), blnAutoCheck:=False)
         mToolItems(0).Checked = True
     End Sub
 
@@ -292,7 +294,7 @@ Public Class frmMsgCenter
         frmSMS.ShowSMS(device, strPhone)
     End Sub
     Sub GotoNotification(device As AirDevice)
-
+        If Me.Socket IsNot Nothing Then frmFloatingNotify.ShowFloating(Me.Socket)
     End Sub
     Sub GotoNotification(device As AirDevice, notify As AirNotify)
 

@@ -31,6 +31,7 @@ Public Class frmSMS
     ''' </summary>
     Public Shared Function ShowSMS(dev As AirDevice, strPhone As String) As frmSMS
         Dim frm As frmSMS = Nothing
+        If dev.Socket Is Nothing Then dev.Socket = AirSocket.Instance
         If Not mDicForms.TryGetValue(dev.DeviceID, frm) OrElse frm.IsDisposed Then
             frm = New frmSMS(dev)
             mDicForms(dev.DeviceID) = frm
@@ -56,11 +57,11 @@ Public Class frmSMS
         Me.Controls.Add(lstContacts)
         Me.Controls.Add(lstThreads)
         mGroups = SMSGroupControl.GetSMSGroupControl(dev)
-        AddHandler mDevice.Socket.CallBack, AddressOf Socket_CallBack
+        AddHandler AirSocket.Instance.CallBack, AddressOf Socket_CallBack
     End Sub
 
     Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
-        RemoveHandler mDevice.Socket.CallBack, AddressOf Socket_CallBack
+        RemoveHandler AirSocket.Instance.CallBack, AddressOf Socket_CallBack
         MyBase.OnFormClosed(e)
     End Sub
 
