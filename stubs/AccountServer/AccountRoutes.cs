@@ -6,6 +6,8 @@
 // - A sign-in from another client (deviceKey) ends the account's sessions there: each is told
 //   "knockout" on its push channel, with code -1021000 (a sign-in of the same client, such as a
 //   password check, leaves its session as it is).
+// - The sign-in's user carries the account's device limit (TotalDevice: its max_devices, else
+//   MaxDevices, as the bind route counts it).
 // - POST /api/device/list (the url_update_device setting): the account's devices, each with its
 //   "status": "online" when its phone answers at its LAN address and port, else "offline".
 // - POST /api/friend (url_friend): action=list, the account's friends ("friends" of its record, by
@@ -92,6 +94,7 @@ namespace AccountServer
             user["urefresh_token_expired"] = 30 * 24 * 3600;
             user["auto_token"] = s.AutoToken;
             user["devices"] = DevicesOf(user);
+            user["TotalDevice"] = user.ContainsKey("max_devices") ? user["max_devices"] : MaxDevices;
         }
 
         /// <summary>Ends a session; its push channel is told the message first (when given), then closed.</summary>

@@ -135,6 +135,7 @@ Public Class LoginTests
             Assert.AreEqual(AirDeviceStatus.STATUS_ONLINE, user.Devices("on").DeviceStatus, "the phone that answers is not online")
             Assert.AreEqual(AirDeviceStatus.OFFLINE, user.Devices("off").DeviceStatus)
             Assert.AreEqual(2, AirSocket.Devices.Count)
+            Assert.AreEqual(server.MaxDevices, user.MaxDeviceCount, "the device limit is not the account's")
 
             Dim changed As New List(Of String)
             AddHandler user.OnDeviceChange, Sub(s, e) changed.Add(e.Device.DeviceID)
