@@ -106,6 +106,10 @@ Public NotInheritable Class Config
             Return GetValue("AndroidDeviceNickName", "")
         End Function
 
+        Public Shared Sub SetAndroidDeviceNickName(app As IApplication, value As String)
+            SetValue("AndroidDeviceNickName", value)
+        End Sub
+
         ''' <summary>
         ''' Whether the mouse direction follows the phone's rotation.
         ''' </summary>

@@ -89,10 +89,17 @@ Public Class MainWindowTests
             Dim chk As CheckBox = CType(Open(Of SoldeLia.frmSettings)().Controls.Find("chkMouseDirection", True)(0), CheckBox)
             Dim value As Boolean = Not chk.Checked
             chk.Checked = value
-            Open(Of SoldeLia.frmSettings)().Close()
+            ' The device name is kept only through Edit, then Save.
+            Dim frm As SoldeLia.frmSettings = Open(Of SoldeLia.frmSettings)()
+            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.Controls.Find("btnSettings", True)(0), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            CType(frm.Controls.Find("btnEdit", True)(0), Button).PerformClick()
+            frm.Controls.Find("txtDeviceName", True)(0).Text = "Desk " & value.ToString()
+            CType(frm.Controls.Find("btnSaveDeviceName", True)(0), Button).PerformClick()
+            frm.Close()
             StringAssert.Contains("iPhoneRotation=" & value.ToString(), IO.File.ReadAllText(quameVik.CoreFoundation.Folder.ConfigIniFile))
             CType(center.Controls.Find("btn_Setting", True)(0), Button).PerformClick()
             Assert.AreEqual(value, CType(Open(Of SoldeLia.frmSettings)().Controls.Find("chkMouseDirection", True)(0), CheckBox).Checked, "a new settings window does not show the saved value")
+            Assert.AreEqual("Desk " & value.ToString(), Open(Of SoldeLia.frmSettings)().Controls.Find("txtDeviceName", True)(0).Text)
         Finally
             Done(center)
         End Try
