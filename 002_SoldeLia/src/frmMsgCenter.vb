@@ -122,6 +122,7 @@ Public Class frmMsgCenter
         RemoveHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
         RemoveHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
         If Me.User IsNot Nothing Then RemoveHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
+        If Me.User IsNot Nothing Then RemoveHandler Me.User.UnreadCountChange, AddressOf OnUnreadChanged
     End Sub
 
     Private Sub InitForm()
@@ -143,6 +144,7 @@ Public Class frmMsgCenter
         AddHandler MyUpdate.UpdateCallback, AddressOf OnUpdateFound
         AddHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
         If Me.User IsNot Nothing Then AddHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
+        If Me.User IsNot Nothing Then AddHandler Me.User.UnreadCountChange, AddressOf OnUnreadChanged
         Me.AddStoreBtns()
         Me.SetAvatar()
         Me.niTray.Icon = My.Resources.air_icon
@@ -187,6 +189,8 @@ Public Class frmMsgCenter
         item.AutoCheck = blnAutoCheck
         item.CheckedImage = icon
         item.UnCheckedImage = If(iconUncheck, icon)
+        ' The plain text, which SetBadgeNumber shows with the unread count.
+        item.DrawText = strText
         ' The item keeps what its click hands on: the page types, the statistics key, the menu handler.
         item.Tag = New Object() {arrType, modelKey, menuClick, args, blnIsMainItem}
         AddHandler item.Click, AddressOf ToolItem_ClickEx
@@ -548,11 +552,24 @@ Public Class frmMsgCenter
     End Sub
 
     Private Sub OnUnreadChanged(sender As Object, e As AirUnreadMsgArgs)
-
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.SetBadgeNumber(e.Type, e.Count)))
     End Sub
 
+    ''' <summary>
+    ''' Unread files count on the file-transfer item, messages and notifications on the message
+    ''' center's item; none unread shows the plain text.
+    ''' </summary>
     Private Sub SetBadgeNumber(msgType As AirUnreadMsgType, intNumber As Integer)
-
+        Dim item As tbRadioButton = Nothing
+        Select Case msgType
+            Case AirUnreadMsgType.NotificationFile
+                item = mFileTransferItem
+            Case AirUnreadMsgType.Sms, AirUnreadMsgType.Notification
+                item = mToolItems.FirstOrDefault(Function(one) one.Name = "MsgCenter")
+        End Select
+        If item Is Nothing Then Return
+        item.Text = If(intNumber > 0, String.Format("{0} ({1})", item.DrawText, intNumber), item.DrawText)
     End Sub
 
     Private Sub OnSettingsChanged(sender As Object, e As SettingsChangedEventArgs)

@@ -106,6 +106,21 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub UnreadCountShowsOnTheItemOfItsKind()
+        Dim user As New AirUser()
+        SoldeLia.Master.User = user
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            GetType(AirUser).GetMethod("OnUnreadCountChage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(user, New Object() {3, AirUnreadMsgType.Sms, user})
+            Application.DoEvents()
+            StringAssert.EndsWith("(3)", center.Controls.Find("MsgCenter", True)(0).Text)
+            StringAssert.DoesNotEndWith(")", center.Controls.Find("FileTransfer", True)(0).Text)
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub AboutShowsTheVersion()
         Dim center As SoldeLia.frmMsgCenter = OpenMain()
         Try

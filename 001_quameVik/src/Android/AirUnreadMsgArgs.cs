@@ -6,5 +6,8 @@ namespace quameVik.Android
     public class AirUnreadMsgArgs : EventArgs
     {
         public int Count { get; set; }
+
+        /// <summary>The kind of messages counted.</summary>
+        public AirUnreadMsgType Type { get; set; }
     }
 }

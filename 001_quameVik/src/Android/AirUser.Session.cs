@@ -99,7 +99,7 @@ namespace quameVik.Android
         /// <summary>Tells the listeners of UnreadCountChange that count messages of a kind are unread.</summary>
         private void OnUnreadCountChage(int count, AirUnreadMsgType type, object sender)
         {
-            HandleUnreadCountChange(sender, new AirUnreadMsgArgs { Count = count });
+            HandleUnreadCountChange(sender, new AirUnreadMsgArgs { Count = count, Type = type });
         }
 
         /// <summary>
