@@ -331,6 +331,7 @@ Partial Public Class frmVNC
         AddHandler _AirMirrorControl.TaskListClick, AddressOf TaskListClick
         AddHandler _AirMirrorControl.InputClick, AddressOf OnInputClick
         AddHandler _AirMirrorControl.ShowQuality, AddressOf ShowQuality
+        AddHandler _AirMirrorControl.AmendRotate, Sub() Rotate()
         AddHandler _AirMirrorControl.FullClick, AddressOf fullScreenVNCForm_FullClick
         AddHandler _AirMirrorControl.ScreenshotClick, Sub() _AirMirrorControl.BeginAnnotation()
         AddHandler _AirMirrorControl.StartAnnotation, Sub() RaiseEvent OnStartAnnotation(Me, EventArgs.Empty)
@@ -727,6 +728,7 @@ Partial Public Class frmVNC
         ' Each region is drawn into the screen at its place; a region at the origin with another
         ' size starts a new screen (first frame, rotation, quality).
         Dim frame As Bitmap
+        Dim rotationOld As RotateFlipType = mPhoneRotation
         SyncLock mFrameLock
             For Each shot In e.Screenshots
                 If mScreenImage Is Nothing OrElse (shot.Rectangle.Location = Point.Empty AndAlso shot.Rectangle.Size <> mScreenImage.Size) Then
@@ -745,6 +747,7 @@ Partial Public Class frmVNC
         End SyncLock
         Me.BeginInvoke(New Action(Sub()
                                       If Not ConnectSucced Then ShowConnected()
+                                      If mPhoneRotation <> rotationOld Then OnRotationChanged(Me, New AirEventArgs(Of Integer)((CInt(mPhoneRotation) - CInt(rotationOld) + 4) Mod 4))
                                       mRecordTip?.SetText((DateTime.Now - mRecordStart).ToString("mm\:ss"))
                                       _AirMirrorControl.RefreshImage(frame)
                                   End Sub))
@@ -1301,13 +1304,20 @@ Partial Public Class frmVNC
     Private Sub OnScreenSizeChanged(sender As Object, e As AirEventArgs(Of Size))
     End Sub
 
+    ''' <summary>
+    ''' The phone turned by e.Value quarter turns: with "Follow phone rotation" on, the window turns with it.
+    ''' </summary>
     Private Sub OnRotationChanged(sender As Object, e As AirEventArgs(Of Integer))
-
+        If Config.ConfigHandler.GetiPhoneRotation(Nothing) AndAlso e.Value Mod 2 = 1 Then DoRotate()
     End Sub
 
 
+    ''' <summary>
+    ''' Sizes the window so that the phone's picture gets the size sizeNew.
+    ''' </summary>
     Private Sub ResizeForm(sizeNew As Size)
-
+        Dim sizePicture As Size = _AirMirrorControl.pbScreenImage.Size
+        Me.ClientSize = New Size(Me.ClientSize.Width + sizeNew.Width - sizePicture.Width, Me.ClientSize.Height + sizeNew.Height - sizePicture.Height)
     End Sub
 
     Public Sub EnableListening(sender As Object, e As EventArgs)
@@ -1468,14 +1478,18 @@ Partial Public Class frmVNC
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The rotate button turns the window by a quarter, for a picture the phone shows turned.
+    ''' </summary>
     Public Sub Rotate()
-
+        DoRotate()
     End Sub
 
     Private Sub OnQualityClosed(sender As Object, e As EventArgs)
     End Sub
     Private Sub DoRotate()
-
+        Dim sizePicture As Size = _AirMirrorControl.pbScreenImage.Size
+        ResizeForm(New Size(sizePicture.Height, sizePicture.Width))
     End Sub
     Private Sub OnRotateTimerTick(sender As Object, e As EventArgs)
     End Sub

@@ -102,6 +102,19 @@ Public Class MirrorTests
     End Sub
 
     <Test>
+    Public Sub WindowFollowsThePhoneRotationWhenSet()
+        SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, True)
+        Try
+            Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width)
+            mPhone.Rotation = 1
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height AndAlso mVnc.ClientSize.Width > mVnc.ClientSize.Height), "the window did not turn with the phone")
+            Assert.Greater(mPicture.Width, mPicture.Height)
+        Finally
+            SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub FullScreenCarriesTheMirrorAndItsTools()
         Raise(Find("btnFull"), "OnClick", EventArgs.Empty)
         Assert.IsTrue(mVnc.IsFullScreen)
