@@ -2,9 +2,9 @@ Public Class frmCloseAirMirrorHint
 
     Public ReadOnly Property Selected As String
     ''' <summary>
-    ''' Stays True unless the checkbox raises CheckedChanged.
+    ''' True when "don't ask again" is ticked.
     ''' </summary>
-    Public ReadOnly Property NoHint As Boolean = True
+    Public ReadOnly Property NoHint As Boolean
 
     Public Sub New(airmirrorMode As quameVik.Android.AirMirrorMode)
         InitializeComponent()

@@ -303,6 +303,7 @@ Partial Public Class frmVNC
         If Not IsContains(dev) Then Return
         Dim vnc As frmVNC = DictPlayingVNC(dev.ID)
         If vnc.WindowState = FormWindowState.Minimized Then vnc.WindowState = FormWindowState.Normal
+        If Not vnc.Visible Then vnc.Show()
         vnc.BringToFront()
         vnc.Activate()
     End Sub
@@ -357,8 +358,31 @@ Partial Public Class frmVNC
 
     End Sub
 
+    Private mCloseType As CloseVNCType = CloseVNCType.None
+
+    ''' <summary>
+    ''' Closing asks whether to close the mirror or keep it in the background (hidden, paused), unless
+    ''' the choice was kept with "don't ask again" (AirSetting.AirMirrorCloseType) or CloseVNC names it.
+    ''' </summary>
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
         MyBase.BeforeFormClose(pblnCancelClose)
+        If pblnCancelClose Then Return
+        Dim type As CloseVNCType = If(mCloseType <> CloseVNCType.None, mCloseType, CType(AirSetting.AirMirrorCloseType, CloseVNCType))
+        mCloseType = CloseVNCType.None
+        If type = CloseVNCType.None Then
+            Using frm As New frmCloseAirMirrorHint(AirMirrorMode.Mirror)
+                If frm.ShowDialog(Me) <> DialogResult.OK Then
+                    pblnCancelClose = True
+                    Return
+                End If
+                type = If(frm.Selected = "KeepAlive", CloseVNCType.KeepAlive, CloseVNCType.DirectClose)
+                If frm.NoHint Then AirSetting.AirMirrorCloseType = type
+            End Using
+        End If
+        If type = CloseVNCType.KeepAlive Then
+            pblnCancelClose = True
+            Me.Hide()
+        End If
     End Sub
 
 
@@ -377,6 +401,7 @@ Partial Public Class frmVNC
     End Sub
 
     Public Sub CloseVNC(type As CloseVNCType)
+        mCloseType = type
         Me.Close()
     End Sub
 

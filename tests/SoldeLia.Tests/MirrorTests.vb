@@ -24,7 +24,7 @@ Public Class MirrorTests
 
     <TearDown>
     Public Sub CloseMirror()
-        mVnc.Close()
+        mVnc.CloseVNC(SoldeLia.CloseVNCType.DirectClose)
         AirDeviceWebSocket.GetAirDeviceWebSocket(mDevice).CloseWebSocket(False)
         mPhone.Dispose()
     End Sub
@@ -111,6 +111,27 @@ Public Class MirrorTests
             Assert.Greater(mPicture.Width, mPicture.Height)
         Finally
             SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub ClosingAsksAndKeepsTheMirrorInTheBackground()
+        Try
+            mVnc.BeginInvoke(New Action(Sub()
+                                            Dim hint = Application.OpenForms.OfType(Of SoldeLia.frmCloseAirMirrorHint)().Single()
+                                            CType(hint.Controls.Find("cbNoHint", True)(0), CheckBox).Checked = True
+                                            Raise(hint.Controls.Find("btnKeepAlive", True)(0), "OnClick", EventArgs.Empty)
+                                        End Sub))
+            mVnc.Close()
+            Assert.IsFalse(mVnc.IsDisposed)
+            Assert.IsFalse(mVnc.Visible, "the mirror was not kept in the background")
+            Assert.AreEqual(CInt(SoldeLia.CloseVNCType.KeepAlive), AirSetting.AirMirrorCloseType)
+            mVnc.Close()
+            Assert.IsFalse(mVnc.IsDisposed, "the kept choice was not used")
+            Assert.AreSame(mVnc, SoldeLia.frmVNC.ShowVNC(AirSocket.Instance, mDevice, False, Nothing, Nothing))
+            Assert.IsTrue(mVnc.Visible)
+        Finally
+            AirSetting.AirMirrorCloseType = 0
         End Try
     End Sub
 
