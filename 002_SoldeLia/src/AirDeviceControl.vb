@@ -259,6 +259,7 @@ Public Class AirDeviceControl
         ' A right click selects a row without connecting it; its menu unbinds the device.
         dgvDevices.ContextMenuStrip = New ContextMenuStrip()
         dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_unbind", "Unbind..."), Nothing, AddressOf OnDeleteClick)
+        dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_usb", "Connect over USB..."), Nothing, Sub(o, ev) GoToUSB())
         AddHandler dgvDevices.CellMouseDown, Sub(s, e)
                                                  mRightClick = e.Button = MouseButtons.Right
                                                  If mRightClick AndAlso e.RowIndex >= 0 Then dgvDevices.Rows(e.RowIndex).Selected = True
@@ -866,6 +867,13 @@ Public Class AirDeviceControl
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub GoToUSB()
+        Dim device As AirDevice = Me.GetSelectedDevice()
+        Dim frm As frmUSBConnection = If(frmMain.MsgCenter Is Nothing, Nothing, frmMain.MsgCenter.GotoUSBTool(device))
+        If frm Is Nothing Then Return
+        AddHandler frm.FormClosed, Sub(s, e)
+                                       Me.UpdateDeviceRow(device)
+                                       If frm.HasSuccess Then RaiseEvent OnDeviceChange(Me, New AirEventArgs(device))
+                                   End Sub
     End Sub
 
     Private Function FindFriendRow(dgv As tbDataGridViewEx, devtype As String, iIdx As Integer) As tbDataGridViewContactRow

@@ -316,9 +316,14 @@ Public Class frmMsgCenter
     Sub GotoCallHistory(device As AirDevice)
 
     End Sub
-    Sub GotoUSBTool(device As AirDevice)
-
-    End Sub
+    ''' <summary>Connects the phone over USB in the USB connection window, which it returns (nothing without a phone).</summary>
+    Function GotoUSBTool(device As AirDevice) As frmUSBConnection
+        If device Is Nothing Then Return Nothing
+        Dim frm As New frmUSBConnection(device, New frmUSBDeviceControl(device), False)
+        frm.Show(Me)
+        frm.ConnectDevice()
+        Return frm
+    End Function
 
 
     Sub GotoAirMirror(device As AirDevice) Implements IApplication.GotoAirMirror

@@ -53,6 +53,7 @@ Public Class frmUSBConnection
 
 		mIsInline = blnIsInline
 		mDriverForm = driverFrm
+		mDevice = dev
 		InitControls()
 
 
@@ -70,6 +71,72 @@ Public Class frmUSBConnection
 	End Sub
 
 	Public Sub OnUsbChangedInvoke(ByVal sender As Object, ByVal e As UsbDeviceEventArgs)
+		If Me.IsDisposed OrElse e.Device Is Nothing OrElse mDevice Is Nothing OrElse e.Device.Serial <> mDevice.DeviceID Then Return
+		Select Case e.ConnectionType
+			Case quameVik.CoreFoundation.ConnectionType.USBConnected
+				ShowStep(USBConnectState.NeedEnableUSBDebug, e.Device)
+			Case quameVik.CoreFoundation.ConnectionType.ADBConnected, quameVik.CoreFoundation.ConnectionType.USBDebugConnected
+				If mConnectState <> USBConnectState.Connecting Then ConnectDevice()
+			Case quameVik.CoreFoundation.ConnectionType.USBDisconnected
+				ShowStep(USBConnectState.Offline, e.Device)
+		End Select
+	End Sub
+
+	' The phone this window connects over USB.
+	Private mDevice As AirDevice
+
+	''' <summary>
+	''' Shows the connecting step and links the phone over USB on a thread (adb lists it under the
+	''' device's id and its port is forwarded): linked, the window closes with HasSuccess; not
+	''' listed or not reached, the failure guide (retry, how to turn USB debugging on).
+	''' </summary>
+	Public Sub ConnectDevice()
+		ShowStep(USBConnectState.Connecting, Nothing)
+		mThread = New Thread(Sub()
+								 Dim usb As UsbDevice = UsbDeviceControl.UsbDeviceManager.GetSharedInstance().RefreshAttachedDevices().FirstOrDefault(Function(u) u.Serial = mDevice.DeviceID)
+								 Dim socket As AirSocket = If(Master.Socket, AirSocket.Instance)
+								 If usb IsNot Nothing Then
+									 If mDevice.DeviceData Is Nothing Then mDevice.DeviceData = New AirMobileData(mDevice)
+									 socket.ThreadLinkUSB(mDevice)
+									 HasSuccess = mDevice.DeviceStatus = AirDeviceStatus.LAN AndAlso socket.LinkDataService(mDevice)
+								 End If
+								 If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+								 Me.BeginInvoke(New MethodInvoker(Sub()
+																	  If HasSuccess Then
+																		  Me.Close()
+																	  Else
+																		  mRetryCount += 1
+																		  ShowStep(USBConnectState.Offline, usb)
+																	  End If
+																  End Sub))
+							 End Sub) With {.IsBackground = True}
+		mThread.Start()
+	End Sub
+
+	' The step of pnlMain: connecting, the failure guide or the brief USB debugging guide.
+	Private Sub ShowStep(state As USBConnectState, usb As UsbDevice)
+		mConnectState = state
+		Dim view As UserControl
+		Select Case state
+			Case USBConnectState.Connecting
+				Dim connecting As New frmUSBConnecting(usb)
+				AddHandler connecting.RetryConnect, Sub(s, e) ConnectDevice()
+				view = connecting
+			Case USBConnectState.NeedEnableUSBDebug
+				Dim brief As New frmUSBDebugBriefGuide(usb)
+				AddHandler brief.HowOpen, Sub(s, e) frmUSBDebugGuide.ShowGuide(usb)
+				AddHandler brief.OnClose, Sub(s, e) Me.Close()
+				view = brief
+			Case Else
+				Dim fail As New frmUSBConnectFailGuide(usb)
+				AddHandler fail.RetryConnect, Sub(s, e) ConnectDevice()
+				AddHandler fail.OpenUSBDebug, Sub(s, e) frmUSBDebugGuide.ShowGuide(usb)
+				view = fail
+		End Select
+		pnlMain.Controls.Clear()
+		pnlMain.Size = view.Size
+		Me.ClientSize = New Size(pnlMain.Right, pnlMain.Bottom)
+		pnlMain.Controls.Add(view)
 	End Sub
 
 	Public Sub OnUsbStateChanged(ByVal sender As Object, ByVal e As UsbDeviceEventArgs)

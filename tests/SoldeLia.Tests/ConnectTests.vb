@@ -196,4 +196,36 @@ Public Class ConnectTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub UsbConnectionWindowLinksThePhoneOnAdbOrShowsTheFailureGuide()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = StartPhone(folder)
+        Dim adbDir As String = IO.Path.GetFullPath(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "stubs", "adb"))
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", adbDir & IO.Path.PathSeparator & path)
+        Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:" & phone.LanPort)
+        Dim dev As New AirDevice With {.DeviceID = phone.DeviceId, .Name = "Phone U"}
+        Dim absent As New AirDevice With {.DeviceID = "not-on-usb", .Name = "Phone V"}
+        Dim good As New SoldeLia.frmUSBConnection(dev, New SoldeLia.frmUSBDeviceControl(dev), False)
+        Dim bad As New SoldeLia.frmUSBConnection(absent, New SoldeLia.frmUSBDeviceControl(absent), False)
+        Try
+            good.Show()
+            bad.Show()
+            good.ConnectDevice()
+            bad.ConnectDevice()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() good.IsDisposed, 20), "the phone on adb did not connect")
+            Assert.IsTrue(good.HasSuccess)
+            Assert.AreEqual(1, phone.LinkCount, "the phone's WebSocket is not open")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() bad.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.frmUSBConnectFailGuide)().Any(), 20), "no failure guide for a phone adb does not list")
+            Assert.IsFalse(bad.HasSuccess)
+        Finally
+            bad.Close()
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            Process.Start("adb", "forward --remove-all").WaitForExit()
+            Environment.SetEnvironmentVariable("PATH", path)
+            Environment.SetEnvironmentVariable("ADB_PHONE", Nothing)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class
