@@ -145,6 +145,8 @@ Public Class frmMsgCenter
         AddHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
         If Me.User IsNot Nothing Then AddHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
         If Me.User IsNot Nothing Then AddHandler Me.User.UnreadCountChange, AddressOf OnUnreadChanged
+        ' The device panel beside this window tells of a change of selection.
+        If frmMain.DeviceControl IsNot Nothing Then AddHandler frmMain.DeviceControl.OnDeviceChange, AddressOf User_OnDeviceChange
         Me.AddStoreBtns()
         Me.SetAvatar()
         Me.niTray.Icon = My.Resources.air_icon
@@ -647,7 +649,8 @@ Public Class frmMsgCenter
     End Sub
 
     ''' <summary>
-    ''' A device of the account changed: the connection-failure guide follows its state.
+    ''' A device of the account changed, or another one was selected: the connection-failure guide
+    ''' follows the selected one's state.
     ''' </summary>
     Private Sub User_OnDeviceChange(sender As Object, e As AirEventArgs)
         If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return

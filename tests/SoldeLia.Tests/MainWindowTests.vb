@@ -121,6 +121,31 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub ConnectFailureGuideFollowsTheSelectedDevice()
+        Dim user As New AirUser()
+        Dim phone As New AirDevice With {.Address = "127.0.0.1", .Port = 8888, .Name = "Phone A"}
+        user.RefreshDeviceList(New Dictionary(Of String, AirDevice) From {{phone.Address, phone}}, True)
+        SoldeLia.Master.User = user
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Dim panel As SoldeLia.AirDeviceControl = SoldeLia.frmMain.DeviceControl
+            Dim list As DataGridView = CType(panel.Controls.Find("dgvDevices", True)(0), DataGridView)
+            Dim selectionChanged As EventHandler(Of AirEventArgs) = GetType(SoldeLia.AirDeviceControl).GetField("OnDeviceChangeEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(panel)
+            Dim guide As Control = center.Controls.Find("btnConnectFailureGuide", True)(0)
+            list.Rows(0).Selected = True
+            selectionChanged(panel, New AirEventArgs(phone))
+            Application.DoEvents()
+            Assert.IsTrue(guide.Visible, "an unconnected phone is selected")
+            list.ClearSelection()
+            selectionChanged(panel, New AirEventArgs(CType(Nothing, AirDevice)))
+            Application.DoEvents()
+            Assert.IsFalse(guide.Visible, "no phone is selected")
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub AboutShowsTheVersion()
         Dim center As SoldeLia.frmMsgCenter = OpenMain()
         Try
