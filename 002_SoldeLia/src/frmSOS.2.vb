@@ -362,13 +362,14 @@ Partial Public Class frmSOS
         Next
     End Sub
     ''' <summary>
-    ''' Back to the share code when a cast ends.
+    ''' Back to the share code when a cast ends, waiting for the next phone.
     ''' </summary>
     Private Sub ShowSOS()
         Me.picScreen.Hide()
         Me.picScreen.Image = Nothing
         Me.pnlMain.Show()
         Me.lblTitle.Text = Application.ProductName
+        If Not Me.IsDisposed Then Me.StartReceive()
     End Sub
     Private Sub ShowConnecting()
     End Sub
