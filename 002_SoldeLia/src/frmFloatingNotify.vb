@@ -41,6 +41,8 @@ Public Class frmFloatingNotify
         Me.pnlNotify.Visible = False
         Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
         Me.Location = New Point(area.Right - Me.Width - 10, area.Bottom - Me.Height - 10)
+        ' Disposed without a close (its owner's session ending), it lets go of the socket too.
+        AddHandler Me.Disposed, Sub(s, e) LoadEmptyFrm()
     End Sub
 
     ''' <summary>

@@ -108,6 +108,8 @@ Public Class frmMsgCenter
 
     Protected Overrides Sub BeforeFormShow()
         Me.UpdateToolButtonLocation()
+        ' From the start of the session what the phone posts floats and its calls pop up.
+        Me.GotoNotification(Nothing)
     End Sub
 
     ''' <summary>

@@ -78,4 +78,23 @@ Public Class NotificationTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub CallFromThePhoneRingsFromTheMainWindowsStart()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            phone.RunCommand("call +15550100 ringing")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Application.OpenForms.OfType(Of SoldeLia.frmCallInfo)().Any(Function(f) f.Visible)), "the call did not ring")
+        Finally
+            MainWindowTests.Done(center)
+            SoldeLia.Master.Socket = Nothing
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class
