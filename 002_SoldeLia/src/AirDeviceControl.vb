@@ -215,6 +215,7 @@ Public Class AirDeviceControl
         Me.Controls.Add(pnlNoDevice)
         If Not String.IsNullOrEmpty(strModelName) Then btnModelName.Text = strModelName
         Me.InitDeviceList()
+        Me.InitFriendList()
         InitFileTransfer()
 
         ' In mirroring mode the empty panel's cancel is wired to HideEmptyGuide and the
@@ -269,7 +270,17 @@ Public Class AirDeviceControl
         Me.OnRefreshClick(Me, EventArgs.Empty)
     End Sub
 
+    ''' <summary>
+    ''' The device list's menu opens the account's friends in their window (one per panel).
+    ''' </summary>
     Private Sub InitFriendList()
+        If mUser Is Nothing Then Return
+        dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("friends_caption", "Friends"), Nothing,
+                                              Sub()
+                                                  If ucFriendWindow Is Nothing OrElse ucFriendWindow.IsDisposed Then ucFriendWindow = New frmFriends(mUser)
+                                                  ucFriendWindow.Show(Me.FindForm())
+                                                  ucFriendWindow.Activate()
+                                              End Sub)
     End Sub
 
     Private c_bPauseDragAndDropRefresh As Boolean = False

@@ -12,19 +12,40 @@ Partial Public Class frmFriendListview
 
         ' This call is required by the designer.
         InitializeComponent()
-
+        mUser = user
 
     End Sub
+
+    Private mUser As quameVik.Android.AirUser
 
 
     ''' <summary>
     ''' Overrides without calling MyBase, so the base IntiData does not run for this form.
     ''' </summary>
     Protected Overrides Sub IntiData()
-
+        If mUser Is Nothing Then Return
+        AddHandler mUser.OnFriendRefresh, AddressOf OnFriendRefresh
+        ' The list's last entry adds a friend: a click opens its name for the friend's address.
+        AirFriend.AddFriendDummyFriend.DummyDevice.NickName = GetMultiLanguage("add_friend", "Add friend...")
+        UpdateFriendList(Nothing)
+        OnRefresh()
     End Sub
     Protected Overrides Sub InitControls()
+        MyBase.InitControls()
+        ' The friends are listed by their nickname, which is also what an edit changes.
+        Dim col As OLVColumn = CType(lvwDev.Columns(0), OLVColumn)
+        col.AspectName = "NickName"
+        col.IsEditable = True
+        AddHandler lvwDev.CellEditStarting, AddressOf lvw_CellEditStarting
+        AddHandler lvwDev.CellEditValidating, AddressOf lvw_CellEditValidating
+        AddHandler lvwDev.MouseClick, Sub(s, e)
+                                          Dim item As OLVListItem = lvwDev.GetItemAt(e.X, e.Y)
+                                          If item IsNot Nothing AndAlso TypeOf item.RowObject Is AirDevice AndAlso CType(item.RowObject, AirDevice).IsAddFriend Then lvwDev.StartCellEdit(item, 0)
+                                      End Sub
+    End Sub
 
+    Private Sub OnFriendRefresh()
+        UpdateFriendList(Nothing)
     End Sub
     Protected Overrides Sub SetInterface()
 
@@ -36,7 +57,8 @@ Partial Public Class frmFriendListview
 
     End Sub
     Protected Overrides Sub OnRefresh()
-
+        ShowLoading()
+        Call New Threading.Thread(AddressOf AirSocket.Instance.GetFriendsForThreadQueue) With {.IsBackground = True}.Start(Nothing)
     End Sub
     Public Sub mDeviceControl_OnPhotoLoaded(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -51,11 +73,29 @@ Partial Public Class frmFriendListview
     End Sub
 
     Private Sub UpdateFriendList(ByVal obj As Object)
-
+        If Me.IsDisposed OrElse lvwDev Is Nothing Then Return
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of Object)(AddressOf UpdateFriendList), obj)
+            Return
+        End If
+        Dim lst As New List(Of AirDevice)
+        SyncLock mUser.Friends
+            For Each aFriend As AirFriend In mUser.Friends.Values
+                lst.Add(aFriend.DummyDevice)
+            Next
+        End SyncLock
+        lst.Add(AirFriend.AddFriendDummyFriend.DummyDevice)
+        lvwDev.SetObjects(lst)
+        HideLoading()
     End Sub
 
     Protected Overrides Sub lvw_CellEditStarting(ByVal sender As Object, ByVal e As BrightIdeasSoftware.CellEditEventArgs)
-
+        ' Only the add entry is edited here: its box starts empty for the friend's address.
+        If Not CType(e.RowObject, AirDevice).IsAddFriend Then
+            e.Cancel = True
+        Else
+            e.Control.Text = ""
+        End If
     End Sub
 
     Protected Overrides Sub lvw_CellEditFinished(ByVal sender As Object, ByVal e As BrightIdeasSoftware.CellEditEventArgs)
@@ -75,7 +115,16 @@ Partial Public Class frmFriendListview
     ''' Leaves e unchanged, so no nickname edit is cancelled or rewritten during validation.
     ''' </summary>
     Protected Overrides Sub lvw_CellEditValidating(ByVal sender As Object, ByVal e As BrightIdeasSoftware.CellEditEventArgs)
-
+        ' The address typed on the add entry is sent as a friend request; the entry keeps its label.
+        If Not CType(e.RowObject, AirDevice).IsAddFriend Then Return
+        e.Cancel = True
+        Dim strMail As String = CStr(e.NewValue).Trim()
+        If strMail = "" Then Return
+        ShowLoading()
+        Call New Threading.Thread(Sub()
+                                      AirSocket.Instance.AddFriend(strMail, strMail)
+                                      UpdateFriendList(Nothing)
+                                  End Sub) With {.IsBackground = True}.Start()
     End Sub
 
     Private Sub ShowNoFriend()

@@ -259,10 +259,18 @@ Public Class LoginTests
         Try
             AirSocket.Instance.Login("amy@example.com", "amy-secret")
             Dim user As AirUser = AirSocket.Instance.User
-            Assert.IsTrue(AirSocket.Instance.GetFriends(Nothing))
-            CollectionAssert.AreEquivalent({"Bob"}, user.Friends.Values.Select(Function(f) f.NickName))
             Assert.IsNull(AirSocket.Instance.AddFriend("nobody@example.com", ""), "an unknown account became a friend")
-            Assert.AreEqual("Cat", AirSocket.Instance.AddFriend("cat@example.com", "").NickName)
+            ' The friends window lists the account's friends and its last entry adds one by address.
+            Using f As New SoldeLia.frmFriends(user)
+                f.Show()
+                Dim lvw As BrightIdeasSoftware.ObjectListView = FindList(f)
+                Dim names = Function() String.Join(",", lvw.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                Assert.IsTrue(NearbyTests.WaitFor(Function() names().StartsWith("Bob,")), "the friends are not listed: " & names())
+                lvw.StartCellEdit(CType(lvw.Items(lvw.Items.Count - 1), BrightIdeasSoftware.OLVListItem), 0)
+                lvw.Controls.OfType(Of TextBox)().Single().Text = "cat@example.com"
+                lvw.FinishCellEdit(False)
+                Assert.IsTrue(NearbyTests.WaitFor(Function() names().StartsWith("Bob,Cat,")), "the added friend is not listed: " & names())
+            End Using
             user.Friends.Clear()
             Assert.IsTrue(AirSocket.Instance.GetFriends(Nothing))
             CollectionAssert.AreEquivalent({"Bob", "Cat"}, user.Friends.Values.Select(Function(f) f.NickName), "the added friend is not kept")
@@ -271,5 +279,14 @@ Public Class LoginTests
             StopAccountServer(server)
         End Try
     End Sub
+
+    Private Shared Function FindList(c As Control) As BrightIdeasSoftware.ObjectListView
+        If TypeOf c Is BrightIdeasSoftware.ObjectListView Then Return CType(c, BrightIdeasSoftware.ObjectListView)
+        For Each child As Control In c.Controls
+            Dim found = FindList(child)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
 
 End Class
