@@ -24,6 +24,7 @@ Public Class frmMoreMissCall
         lblTimeFrom.Text = mDevice.DeviceName & ": last from " & frmMissCall.CallerOf(mCallState)
         lblMissCount.Text = mCallState.MissedCallCount & " missed call(s)"
         AddHandler btnClose.Click, Sub(s, e) Me.Close()
+        AddHandler lblMissCount.LinkClicked, AddressOf lblMissCount_Click
     End Sub
 
     Private Sub btnClearAll_Click(sender As Object, e As EventArgs)
@@ -38,7 +39,11 @@ Public Class frmMoreMissCall
     Private Sub frmMoreMissCall_FormClosed(sender As Object, e As FormClosedEventArgs)
     End Sub
 
+    ''' <summary>
+    ''' The count of missed calls opens the phone's call log through the main window.
+    ''' </summary>
     Private Sub lblMissCount_Click(sender As Object, e As EventArgs)
+        If frmMain.MsgCenter IsNot Nothing Then frmMain.MsgCenter.GotoCallHistory(mDevice)
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)

@@ -318,7 +318,8 @@ Public Class frmMsgCenter
         frmAndroidFileBase.ShowFiles(Me, device)
     End Sub
     Sub GotoCallHistory(device As AirDevice)
-
+        If device Is Nothing Then Return
+        frmCallHistory.ShowCallHistory(device)
     End Sub
     ''' <summary>Connects the phone over USB in the USB connection window, which it returns (nothing without a phone).</summary>
     Function GotoUSBTool(device As AirDevice) As frmUSBConnection

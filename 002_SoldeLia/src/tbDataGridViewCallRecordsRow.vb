@@ -122,25 +122,28 @@ Public Class tbDataGridViewCallRecordsRow
 
     Public Property tbTitle() As String
         Get
-            Return Nothing
+            Return mTitle
         End Get
         Set(ByVal value As String)
+            mTitle = value
         End Set
     End Property
 
     Public Property tbRemark() As String
         Get
-            Return Nothing
+            Return mRemark
         End Get
         Set(ByVal value As String)
+            mRemark = value
         End Set
     End Property
 
     Public Property tbTime() As String
         Get
-            Return Nothing
+            Return mTime
         End Get
         Set(ByVal value As String)
+            mTime = value
         End Set
     End Property
 
@@ -154,9 +157,10 @@ Public Class tbDataGridViewCallRecordsRow
 
     Public Property tbKey() As String
         Get
-            Return Nothing
+            Return mKey
         End Get
         Set(ByVal value As String)
+            mKey = value
         End Set
     End Property
 
@@ -181,6 +185,15 @@ Public Class tbDataGridViewCallRecordsRow
     ''' draw for its cells or selection appears only if it is drawn here.
     ''' </summary>
     Protected Overrides Sub Paint(ByVal graphics As System.Drawing.Graphics, ByVal clipBounds As System.Drawing.Rectangle, ByVal rowBounds As System.Drawing.Rectangle, ByVal rowIndex As Integer, ByVal rowState As System.Windows.Forms.DataGridViewElementStates, ByVal isFirstDisplayedRow As Boolean, ByVal isLastVisibleRow As Boolean)
+        ' The caller on top, the kind of call below it, the time at the right.
+        Dim blnSelected As Boolean = (rowState And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected
+        graphics.FillRectangle(If(blnSelected, Brushes.AliceBlue, Brushes.White), rowBounds)
+        Dim fnt As Font = If(Me.DataGridView IsNot Nothing, Me.DataGridView.Font, SystemFonts.DefaultFont)
+        graphics.DrawString(mTitle, fnt, Brushes.Black, rowBounds.Left + 10, rowBounds.Top + 6)
+        graphics.DrawString(mRemark, fnt, Brushes.Gray, rowBounds.Left + 10, rowBounds.Top + 6 + fnt.Height + 2)
+        Dim szTime As SizeF = graphics.MeasureString(mTime, fnt)
+        graphics.DrawString(mTime, fnt, Brushes.Gray, rowBounds.Right - szTime.Width - 10, rowBounds.Top + 6)
+        graphics.DrawLine(Pens.Gainsboro, rowBounds.Left, rowBounds.Bottom - 1, rowBounds.Right, rowBounds.Bottom - 1)
     End Sub
 
     ''' <summary>

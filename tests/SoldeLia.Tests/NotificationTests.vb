@@ -97,4 +97,25 @@ Public Class NotificationTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub CallLogOfThePhoneIsListedFromTheMainWindow()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            phone.RunCommand("call +15550100 misscall")
+            center.GotoCallHistory(dev)
+            Dim grid As DataGridView = CType(Application.OpenForms.OfType(Of SoldeLia.frmCallHistory)().Single().Controls.Find("dgvCalls", True)(0), DataGridView)
+            Dim row As SoldeLia.tbDataGridViewCallRecordsRow = grid.Rows.OfType(Of SoldeLia.tbDataGridViewCallRecordsRow)().Single()
+            Assert.AreEqual("+15550100", row.tbTitle)
+            Assert.AreEqual("Missed", row.tbRemark)
+        Finally
+            MainWindowTests.Done(center)
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class
