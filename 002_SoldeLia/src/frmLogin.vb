@@ -151,6 +151,8 @@ Public Class frmLogin
         main.Activate()
         Me.Hide()
         ' The second program receives casts: its cast window opens with a new share code.
+        ' Its sender mode shares this PC's screen instead, in the frame of the PC-source window.
+        If quameVik.CoreFoundation.Folder.AppType = quameVik.CoreFoundation.RunType.CastSender Then frmPCSourceFrame.ShowFrame() : Return
         If quameVik.CoreFoundation.Folder.IsAirDroidCast Then Call New frmSOS(frmMain.MsgCenter, True).Show()
     End Sub
 

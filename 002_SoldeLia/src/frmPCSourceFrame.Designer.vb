@@ -17,6 +17,14 @@ Partial Class frmPCSourceFrame
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.SkPanel1 = New quameVik.CoreModule.skPanel() With {.Name = "SkPanel1", .Dock = DockStyle.Fill}
+        Me.pnlTop = New quameVik.CoreModule.skPanel() With {.Name = "pnlTop", .Dock = DockStyle.Top, .Height = 4}
+        Me.pnlBottom = New quameVik.CoreModule.skPanel() With {.Name = "pnlBottom", .Dock = DockStyle.Bottom, .Height = 4}
+        Me.pnlLeft = New quameVik.CoreModule.skPanel() With {.Name = "pnlLeft", .Dock = DockStyle.Left, .Width = 4}
+        Me.pnlRight = New quameVik.CoreModule.skPanel() With {.Name = "pnlRight", .Dock = DockStyle.Right, .Width = 4}
+        Me.Controls.AddRange(New Control() {Me.SkPanel1, Me.pnlTop, Me.pnlBottom, Me.pnlLeft, Me.pnlRight})
+        Me.FormBorderStyle = FormBorderStyle.None
+        Me.Name = "frmPCSourceFrame"
     End Sub
     Friend WithEvents pnlLeft As quameVik.CoreModule.skPanel
     Friend WithEvents pnlBottom As quameVik.CoreModule.skPanel

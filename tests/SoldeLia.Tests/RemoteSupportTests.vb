@@ -105,6 +105,36 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The cast program's sender mode: signing in opens the frame that hosts the share window.
+    ''' </summary>
+    <Test>
+    Public Sub SignInInTheSenderModeOpensTheShareWindowInItsFrame()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim old As quameVik.CoreFoundation.RunType = quameVik.CoreFoundation.Folder.AppType
+        Dim f As New SoldeLia.frmLogin()
+        Try
+            quameVik.CoreFoundation.Folder.AppType = quameVik.CoreFoundation.RunType.CastSender
+            f.Show()
+            f.Controls.Find("txtUserName", True)(0).Text = "amy@example.com"
+            f.Controls.Find("txtPassword", True)(0).Text = "amy-secret"
+            CType(f.Controls.Find("btnLogin", True)(0), Button).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.frmPCSourceFrame.GetInstance() IsNot Nothing), "no share window opens")
+            Dim frame As SoldeLia.frmPCSourceFrame = SoldeLia.frmPCSourceFrame.GetInstance()
+            Assert.IsTrue(frame.Visible)
+            Assert.IsTrue(frame.Controls.Find("btnCreate", True)(0).Visible, "the frame hosts no share window")
+            Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmSOS)().Any(), "the receiver's cast window opens too")
+            frame.Close()
+            Assert.IsNull(SoldeLia.frmPCSourceFrame.GetInstance())
+        Finally
+            quameVik.CoreFoundation.Folder.AppType = old
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
+            f.Dispose()
+            SoldeLia.Master.User = Nothing
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
     ''' <summary>Debian's mosquitto on a free port of 127.0.0.1.</summary>
     Private Shared Function StartBroker(ByRef port As Integer) As Process
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)

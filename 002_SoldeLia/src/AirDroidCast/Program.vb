@@ -21,6 +21,8 @@ Module Program
             Exit Sub
         End If
 
+        ' The first argument "-CastSender" starts the sender mode, which shares this PC's screen.
+        If args.Length > 0 AndAlso String.Equals(args(0), "-" & RunType.CastSender.ToString(), StringComparison.InvariantCultureIgnoreCase) Then Folder.AppType = RunType.CastSender
         AirSetting.LoadDomainName(False)
 
 #If AIRDROID Then
