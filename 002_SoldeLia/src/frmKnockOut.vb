@@ -16,6 +16,8 @@ Public Class frmKnockOut
     Protected Overrides Sub SetInterface()
 
         Me.Text = LanguageTextHelper.GetText("knockout_caption")
+        Me.btnOK.Text = LanguageTextHelper.GetText("btnOK", "OK")
+        Me.btnCancel.Text = LanguageTextHelper.GetText("btnCancel", "Cancel")
 
     End Sub
 

@@ -181,6 +181,7 @@ Public Class frmLogin
         Me.ShowLoginWithoutSound()
         If TypeOf code Is AirErrorCode AndAlso (CType(code, AirErrorCode) = AirErrorCode.Knockout OrElse CType(code, AirErrorCode) = AirErrorCode.KnockoutByMyself) Then
             Using frm As New frmKnockOut(If(CType(code, AirErrorCode) = AirErrorCode.Knockout, AirKnockOutType.LoginConflict, AirKnockOutType.KNOCKOUT))
+                frm.StartPosition = FormStartPosition.CenterParent
                 frm.ShowDialog(Me)
             End Using
         End If
