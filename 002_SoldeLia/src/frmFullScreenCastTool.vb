@@ -55,7 +55,7 @@ Public Class frmFullScreenCastTool
         AddHandler quameVik.Android.AirSetting.SettingsChanged, AddressOf OnSettingsChanged
         ' Runs after InitializeComponent so the buttons the tooltip describes already exist.
         RefreshShortcutToolTip()
-
+        RefreshShortcutMenu()
 
     End Sub
 
@@ -68,7 +68,22 @@ Public Class frmFullScreenCastTool
 
     End Sub
 
+    ''' <summary>
+    ''' Each item of the shortcut menu carries the key combination it sends to the phone.
+    ''' </summary>
     Private Sub RefreshShortcutMenu()
+        Dim combos() As Keys = {Keys.Control Or Keys.A, Keys.Control Or Keys.C, Keys.Control Or Keys.X, Keys.Control Or Keys.V, Keys.Control Or Keys.Z, Keys.Control Or Keys.Space}
+        For i As Integer = 0 To cmuShortCut.Items.Count - 1
+            Dim itm As ToolStripMenuItem = CType(cmuShortCut.Items(i), ToolStripMenuItem)
+            itm.Tag = combos(i)
+            itm.ShortcutKeyDisplayString = New KeysConverter().ConvertToString(combos(i))
+            RemoveHandler itm.Click, AddressOf ShortcutKeyMenuItemClicked
+            AddHandler itm.Click, AddressOf ShortcutKeyMenuItemClicked
+        Next
+    End Sub
+
+    Private Sub OnShortcutKeyClick(ByVal a As Object, ByVal c As EventArgs) Handles btnShortcutKey.Click
+        cmuShortCut.Show(btnShortcutKey, New Point(0, btnShortcutKey.Height))
     End Sub
 
     Public Sub RefreshShortcutToolTip()
@@ -80,6 +95,7 @@ Public Class frmFullScreenCastTool
     ''' signature has to fit both.
     ''' </summary>
     Private Sub OnSettingsChanged(ByVal a As Object, ByVal c As quameVik.Android.SettingsChangedEventArgs)
+        RefreshShortcutMenu()
     End Sub
 
 
@@ -193,6 +209,7 @@ Public Class frmFullScreenCastTool
     End Sub
 
     Private Sub ShortcutKeyMenuItemClicked(ByVal sender As Object, ByVal e As EventArgs)
+        RaiseEvent ShortcutKeyClick(Me, New quameVik.Android.AirShortcutKeyArgs(CType(CType(sender, ToolStripItem).Tag, Keys)))
     End Sub
 
     Private Sub OnToolKeyDown(ByVal sender As Object, ByVal e As EventArgs)

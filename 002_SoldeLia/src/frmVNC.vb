@@ -1163,6 +1163,7 @@ Partial Public Class frmVNC
         AddHandler mFullTool.SendDown, AddressOf DownClick
         AddHandler mFullTool.CloseScreenClick, AddressOf ScreenOnAndOffClick
         AddHandler mFullTool.CloseClick, AddressOf fullScreenVNCForm_NormalClick
+        AddHandler mFullTool.ShortcutKeyClick, AddressOf ShortcutKeyClick
         mFullForm.StartPosition = FormStartPosition.Manual
         mFullForm.Bounds = Screen.FromControl(Me).Bounds
         mFullForm.Show()
@@ -1172,6 +1173,15 @@ Partial Public Class frmVNC
         mFullTool.Owner = mFullForm
     End Sub
 
+
+    ''' <summary>
+    ''' A key combination from the full-screen tool's shortcut menu goes to the phone as one key.
+    ''' </summary>
+    Public Sub ShortcutKeyClick(sender As Object, e As AirShortcutKeyArgs)
+        If e.KeyData = Keys.None Then Return
+        Dim args As New scEventKeyArgs(New KeyEventArgs(e.KeyData))
+        SendInput(Sub() mDevice.MobileData.SendKeyboard(EventKeyboard.KeyDownAndUp, args))
+    End Sub
 
     Private Sub SwitchToNormal()
         If mFullForm Is Nothing Then Return

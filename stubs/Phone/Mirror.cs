@@ -32,6 +32,8 @@ namespace Phone
         private bool mLocked;
         private bool mPaused;
         private bool mImeShown;
+        private bool mSelected;
+        private string mClip = string.Empty, mUndo = string.Empty;
         private bool mRemoteControl = true;
 
         /// <summary>The phone's turn, 0..3 quarter turns clockwise.</summary>
@@ -47,7 +49,7 @@ namespace Phone
             Handlers["/sdctl/airmirror/stop"] = req => Mirroring(true, "stopped");
             Handlers["/sdctl/airmirror/screenshot"] = req => Frame(req["quality"]);
             Handlers["/sdctl/airmirror/mouse"] = req => Mouse(new JavaScriptSerializer().Deserialize<Dictionary<string, string>>(req["event"]));
-            Handlers["/sdctl/airmirror/key"] = req => Key(int.Parse(req["code"]), req["shift"] == "1");
+            Handlers["/sdctl/airmirror/key"] = req => req["ctrl"] == "1" ? CtrlKey(int.Parse(req["code"])) : Key(int.Parse(req["code"]), req["shift"] == "1");
             Handlers["/sdctl/airmirror/text"] = req => Apply("text " + req["text"], () => mComposing = req["text"] ?? string.Empty);
             Handlers["/sdctl/airmirror/function_key"] = req => FunctionKey(req["key"] != null ? int.Parse(req["key"]) : -1, req["gesture"]);
             Handlers["/sdctl/airmirror/ime"] = req => Apply("keyboard " + req["enable"], () => mImeShown = req["enable"] == "1");
@@ -98,6 +100,25 @@ namespace Phone
                 else if (key == 24) mVolume = Math.Min(15, mVolume + 1);
                 else if (key == 25) mVolume = Math.Max(0, mVolume - 1);
                 else if (key == 26 || key == -3) mLocked = !mLocked;
+            });
+        }
+
+        /// <summary>Ctrl with a key: select all, copy, cut, paste and undo in the note; Ctrl+Space shows or hides the keyboard.</summary>
+        private object CtrlKey(int code)
+        {
+            return Apply("key code " + code + " with ctrl", () =>
+            {
+                Commit();
+                if (code == 32) { mImeShown = !mImeShown; return; }
+                if (mPage != "Notes") return;
+                string before = mNote;
+                if (code == 65) mSelected = true;
+                else if ((code == 67 || code == 88) && mSelected) mClip = mNote;
+                if (code == 88 && mSelected) mNote = string.Empty;
+                else if (code == 86) mNote = (mSelected ? string.Empty : mNote) + mClip;
+                else if (code == 90) mNote = mUndo;
+                if (code != 65 && code != 67) mSelected = false;
+                if (mNote != before) mUndo = before;
             });
         }
 

@@ -152,6 +152,24 @@ Public Class MirrorTests
     End Sub
 
     <Test>
+    Public Sub FullScreenShortcutMenuCutsAndPastesOnThePhone()
+        Drag(New Point(100, 190), New Point(100, 190))
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "Notes"))
+        For Each key In {Keys.H, Keys.I}
+            Raise(Find("txtInputBox"), "OnKeyDown", New KeyEventArgs(key))
+        Next
+        Raise(Find("btnFull"), "OnClick", EventArgs.Empty)
+        Dim tool = Application.OpenForms.OfType(Of SoldeLia.frmFullScreenCastTool)().Single()
+        Dim item = Function(name As String) CType(tool.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tool), ToolStripMenuItem)
+        item("tsmiSelectAll").PerformClick()
+        item("tsmiCut").PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.NoteText = ""), "the cut did not reach the phone: " & mPhone.NoteText)
+        item("tsmiPaste").PerformClick()
+        item("tsmiPaste").PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.NoteText = "hihi"), "the paste did not reach the phone: " & mPhone.NoteText)
+    End Sub
+
+    <Test>
     Public Sub ScreenshotIsAnnotatedAndSavedAsPng()
         Dim folder As String = quameVik.CoreFoundation.Folder.ScreenShotFolder
         Dim known = IO.Directory.GetFiles(folder, "*.png")
