@@ -97,7 +97,6 @@ Partial Public Class frmConnectingDevice
             End If
             If err IsNot Nothing Then mForm.TitleText = err.Message
             mForm.RaiseConnectFailed()
-            If mForm.Visible Then Me.ShowAutoAuthenticationGuide()
         End Sub
 
         Public Sub ShowNeedManualAuthMsg()

@@ -36,6 +36,7 @@ Public Class ConnectTests
             AddHandler good.OnConnectSuccess, Sub(e) succeeded = True
             AddHandler bad.OnConnectFailed, Sub(s, e) failed = True
             good.Show()
+            bad.Show()
             good.ConnectDevice(Nothing, EventArgs.Empty)
             bad.ConnectDevice(Nothing, EventArgs.Empty)
             Assert.IsTrue(NearbyTests.WaitFor(Function() succeeded AndAlso failed, 30), "no answer from the connecting window")
@@ -43,6 +44,7 @@ Public Class ConnectTests
             Assert.IsTrue(dev.IsDeviceOnline())
             Assert.IsInstanceOf(Of AirMobileData)(dev.DeviceData)
             Assert.AreEqual(AirDeviceStatus.OFFLINE, gone.DeviceStatus)
+            Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmConnectFailedGuide)().Any(), "the guide opened without its link")
         Finally
             good.Close()
             bad.Dispose()
