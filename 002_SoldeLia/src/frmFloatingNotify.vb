@@ -176,7 +176,13 @@ Public Class frmFloatingNotify
     ''' Opens the clicked notification in the view below the list.
     ''' </summary>
     Private Sub NotifyRow_Click(sender As Object, e As EventArgs)
-        Dim notify As AirNotify = CType(CType(sender, Control).Tag, AirNotify)
+        Me.ShowNotify(CType(CType(sender, Control).Tag, AirNotify))
+    End Sub
+
+    ''' <summary>
+    ''' Opens notify in the view below the list.
+    ''' </summary>
+    Public Sub ShowNotify(notify As AirNotify)
         Me.lblDetail.Tag = notify
         Me.lblDetail.Text = notify.Name & Environment.NewLine & notify.Sku & Environment.NewLine & notify.ID
     End Sub

@@ -305,7 +305,7 @@ Public Class frmMsgCenter
         If Me.Socket IsNot Nothing Then frmFloatingNotify.ShowFloating(Me.Socket)
     End Sub
     Sub GotoNotification(device As AirDevice, notify As AirNotify)
-
+        If Me.Socket IsNot Nothing Then frmFloatingNotify.ShowFloating(Me.Socket).ShowNotify(notify)
     End Sub
     Sub GotoSystemNotification()
 

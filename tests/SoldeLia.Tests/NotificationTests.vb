@@ -118,4 +118,18 @@ Public Class NotificationTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub MainWindowOpensANotificationInTheFloatingView()
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            center.GotoNotification(Nothing, New AirNotify With {.ID = "n9", .Name = "Mail", .Sku = "com.mail"})
+            Dim f As SoldeLia.frmFloatingNotify = Application.OpenForms.OfType(Of SoldeLia.frmFloatingNotify)().Single(Function(x) x.Visible)
+            Assert.IsTrue(f.Controls.Find("pnlNotify", True)(0).Controls.OfType(Of Label)().Any(Function(l) l.Text.StartsWith("Mail")), "not opened")
+        Finally
+            MainWindowTests.Done(center)
+            SoldeLia.Master.Socket = Nothing
+        End Try
+    End Sub
+
 End Class
