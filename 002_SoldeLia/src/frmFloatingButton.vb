@@ -237,10 +237,17 @@ Public Class frmFloatingButton
         MyBase.OnLoad(e)
     End Sub
 
+    ''' <summary>The guide beside the button telling to drop files on it, with its arrow.</summary>
     Public Sub ShowFloatingTransferGuide()
+        If mFrmDraggingFileGuide Is Nothing OrElse mFrmDraggingFileGuide.IsDisposed Then mFrmDraggingFileGuide = New frmFloatingTransferGuide()
+        mFrmDraggingFileGuide.MoveGuide()
+        mFrmDraggingFileGuide.Show()
+        mFrmDraggingFileGuide.BringArrow()
     End Sub
 
     Public Sub CloseFloatingTransferGuide()
+        If mFrmDraggingFileGuide IsNot Nothing AndAlso Not mFrmDraggingFileGuide.IsDisposed Then mFrmDraggingFileGuide.Close()
+        mFrmDraggingFileGuide = Nothing
     End Sub
 
     Private Sub InitControls()
@@ -284,7 +291,9 @@ Public Class frmFloatingButton
 
     Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
         MyBase.OnClosing(e)
-        If Not e.Cancel AndAlso mFLButton Is Me Then mFLButton = Nothing
+        If e.Cancel Then Return
+        Me.CloseFloatingTransferGuide()
+        If mFLButton Is Me Then mFLButton = Nothing
     End Sub
 
     Private Sub OnFrmFBStateChange(ByVal sender As Object, ByVal e As FormClosingEventArgs)
@@ -307,6 +316,11 @@ Public Class frmFloatingButton
     Public Shared Sub ShowFlatingButton()
         If mFLButton Is Nothing OrElse mFLButton.IsDisposed Then mFLButton = New frmFloatingButton(Master.Socket)
         mFLButton.Show()
+        ' The first time the button shows, the guide tells to drop files on it; AirSetting.ShowFloatingGuide keeps that it was shown.
+        If Not AirSetting.ShowFloatingGuide Then
+            AirSetting.ShowFloatingGuide = True
+            mFLButton.ShowFloatingTransferGuide()
+        End If
     End Sub
 
     Public Shared Sub CloseFlatingButton()
@@ -407,6 +421,7 @@ Public Class frmFloatingButton
         Dim strFiles() As String = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
         Dim dev As AirDevice = AirSocket.Devices.FirstOrDefault(Function(d) d.Connected)
         If strFiles Is Nothing OrElse strFiles.Length = 0 OrElse dev Is Nothing Then Return
+        Me.CloseFloatingTransferGuide()
         frmAndroidFileBase.SendFiles(Nothing, dev, strFiles)
     End Sub
 

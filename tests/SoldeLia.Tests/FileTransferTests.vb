@@ -98,6 +98,27 @@ Public Class FileTransferTests
     End Sub
 
     <Test>
+    Public Sub FloatingButtonShowsItsTransferGuideTheFirstTimeOnly()
+        AirSetting.ShowFloatingGuide = False
+        Try
+            SoldeLia.frmFloatingButton.ShowFlatingButton()
+            Dim fb As SoldeLia.frmFloatingButton = SoldeLia.frmFloatingButton.Instance
+            Dim guide As SoldeLia.frmFloatingTransferGuide = Application.OpenForms.OfType(Of SoldeLia.frmFloatingTransferGuide).Single()
+            Dim arrow As SoldeLia.frmFloatingGuideArrow = Application.OpenForms.OfType(Of SoldeLia.frmFloatingGuideArrow).Single()
+            Assert.IsTrue(guide.Visible AndAlso arrow.Visible)
+            Assert.IsTrue(guide.Left = fb.Right OrElse guide.Right = fb.Left, "the guide is not beside the button")
+            Assert.AreEqual(fb.Top, arrow.Bottom, "the arrow does not point at the button")
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(guide, {EventArgs.Empty})
+            Assert.IsTrue(guide.IsDisposed AndAlso arrow.IsDisposed)
+            SoldeLia.frmFloatingButton.CloseFlatingButton()
+            SoldeLia.frmFloatingButton.ShowFlatingButton()
+            Assert.IsEmpty(Application.OpenForms.OfType(Of SoldeLia.frmFloatingTransferGuide).ToList())
+        Finally
+            SoldeLia.frmFloatingButton.CloseFlatingButton()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub TextSentArrives()
         Dim frm As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice)
         Find(Of TextBox)(frm, "txtText").Text = "hello phone"
