@@ -849,6 +849,8 @@ Partial Public Class frmVNC
     End Sub
     Private Sub StartMirror()
         If mMirrorThread IsNot Nothing Then Return
+        ' The device the main window hands over may not have been linked through this object.
+        If mDevice.DeviceData Is Nothing Then mDevice.DeviceData = New AirMobileData(mDevice)
         mIsMirrorStopped = False
         mMirrorThread = New Thread(AddressOf MirrorThread) With {.IsBackground = True}
         mMirrorThread.Start()
