@@ -40,11 +40,13 @@ Public Class frmMissCall
     End Sub
 
     ''' <summary>
-    ''' The count of missed calls opens their summary.
+    ''' The count of missed calls opens their summary, below this pop-up (which sits at the
+    ''' screen's top).
     ''' </summary>
     Private Sub frmMissCall_LinkClick(sender As Object, e As EventArgs)
         Dim frm As New frmMoreMissCall(mCallState, mDevice, mSocket)
-        frm.Location = New Point(Me.Left, Me.Top - frm.Height - 4)
+        frm.StartPosition = FormStartPosition.Manual
+        frm.Location = New Point(Me.Left, Me.Bottom + 4)
         frm.Show()
     End Sub
 
