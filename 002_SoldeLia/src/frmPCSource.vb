@@ -64,14 +64,28 @@ Partial Public Class frmPCSource
 #End Region
 
 #Region "Form"
+    ''' <summary>
+    ''' The living room (its picture and link) shows only while this PC lives.
+    ''' </summary>
     Private Sub pnlLivefInit(ByVal sender As Object, ByVal e As EventArgs)
-
+        Dim living As Boolean = Me.mPCFormState = PCFormState.LivingSuccess
+        Me.pnlLivingRoom.Visible = living
+        Me.livingPicBox.Visible = living
+        Me.lnkLiving.Visible = living
     End Sub
 
+    ''' <summary>
+    ''' The cast information ("This PC lives at" and its address) shows only while the screen is shared.
+    ''' </summary>
     Private Sub pnlCastInfo(ByVal sender As Object, ByVal e As EventArgs)
+        Dim sharing As Boolean = Me.mPCFormState = PCFormState.Successfu OrElse Me.mPCFormState = PCFormState.LivingSuccess
+        Me.lblCast_PClive_Title.Visible = sharing
+        Me.lblCast_PClive_Content.Visible = sharing
     End Sub
     Private Sub ChangeBackColor(Optional ByVal blnServerBackColor As Boolean = True)
-
+        Me.currPCBackColor = If(blnServerBackColor, Color.White, Me.BackColor)
+        Me.pnlCode.BackColor = Me.currPCBackColor
+        Me.txtCode.BackColor = Me.currPCBackColor
     End Sub
     Protected Overrides Sub OnShown(ByVal e As System.EventArgs)
         MyBase.OnShown(e)
@@ -92,7 +106,22 @@ Partial Public Class frmPCSource
     Private Sub pnlConnection_Load(ByVal sender As Object, ByVal item As quameVik.CoreModule.skItemInfo)
 
     End Sub
+    ''' <summary>
+    ''' The code box sits in its bordered panel, above the guide that fills the left side; the
+    ''' living room and the cast information follow the form's state.
+    ''' </summary>
     Protected Overrides Sub InitControls()
+        MyBase.InitControls()
+        Me.pnlCode.Controls.Add(Me.txtCode)
+        Me.txtCode.SetBounds(1, (Me.pnlCode.Height - Me.txtCode.Height) \ 2, Me.pnlCode.Width - 2, Me.txtCode.Height)
+        Me.pnlCode.BringToFront()
+        Me.lblGuide.SendToBack()
+        Me.picConnecting.Visible = False
+        Me.lblConnecting.Visible = False
+        Me.ChangeBackColor()
+        Me.pnlLivefInit(Me, EventArgs.Empty)
+        Me.pnlCastInfo(Me, EventArgs.Empty)
+        Me.ActiveControl = Me.txtCode
     End Sub
     Private Sub lnkLiving_Click(sender As Object, e As EventArgs)
 
@@ -154,11 +183,15 @@ Partial Public Class frmPCSource
     End Sub
 
     ''' <summary>
-    ''' Returning True for every key marks Tab, Enter, Escape and the arrows as handled, so they
-    ''' never move focus or close the form. The base class never sees them.
+    ''' Tab, Enter, Escape and the arrows are marked as handled, so they never move focus or close
+    ''' the form; the base class never sees them. Other keys go on, so the code can be typed.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
-        Return True
+        Select Case keyData And Keys.KeyCode
+            Case Keys.Tab, Keys.Enter, Keys.Escape, Keys.Left, Keys.Right, Keys.Up, Keys.Down
+                Return True
+        End Select
+        Return MyBase.ProcessDialogKey(keyData)
     End Function
 
     ''' <summary>
@@ -169,6 +202,8 @@ Partial Public Class frmPCSource
         Me.picConnecting.Visible = state = PCFormState.Connecting
         Me.lblConnecting.Visible = state = PCFormState.Connecting
         Me.btnStop.Visible = state = PCFormState.Successfu
+        Me.pnlLivefInit(Me, EventArgs.Empty)
+        Me.pnlCastInfo(Me, EventArgs.Empty)
         ' While the screen is shared, the floating tool can stop it.
         Dim tool As frmPCSourceTool = frmPCSourceTool.GetInstance(TryCast(mDevice, AirDevice))
         RemoveHandler tool.OnStopScreen, AddressOf Me.frmToolOnStopScreen

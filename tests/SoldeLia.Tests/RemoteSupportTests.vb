@@ -208,7 +208,17 @@ Public Class RemoteSupportTests
             AirSocket.Instance.Login("amy@example.com", "amy-secret")
             Dim code As String = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
             frm.Show()
-            frm.Controls.Find("txtCode", True)(0).Text = code
+            ' The code is typed as a user does: each key goes the message loop's way (key down, then its
+            ' character), and the window may take a key before the code box sees it.
+            Dim box As TextBox = CType(frm.Controls.Find("txtCode", True)(0), quameVik.CoreModule.skTextBox).InnerTextBox
+            Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+            For Each ch As Char In code
+                Dim down As Message = Message.Create(box.Handle, &H100, New IntPtr(AscW(ch)), IntPtr.Zero)
+                If box.PreProcessControlMessage(down) = PreProcessControlState.MessageProcessed Then Continue For
+                Dim typed As Message = Message.Create(box.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)
+                If box.PreProcessControlMessage(typed) <> PreProcessControlState.MessageProcessed Then wndProc.Invoke(box, New Object() {typed})
+            Next
+            Assert.AreEqual(code, box.Text, "the typed code does not reach the code box")
             CType(frm.Controls.Find("btnCreate", True)(0), Button).PerformClick()
             Assert.IsTrue(NearbyTests.WaitFor(Function() phone.ViewedFrame IsNot Nothing, 30), "the phone sees no frame of this PC's screen")
             Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, phone.ViewedFrame.Size)
