@@ -50,6 +50,8 @@ Public Class frmFullScreenCastTool
         ' 在 InitializeComponent() 调用之后添加任何初始化。
 
         Me.intToolWidth = (Me.btnFit.Width + 15) * 5 + Me.btnFit.Left
+        ' As wide as its row of buttons, so that none is cut off at the right edge.
+        Me.Width = Math.Max(Me.Width, Me.tlpMain.GetPreferredSize(Size.Empty).Width)
         ' Subscribed through the type, not through dev, so settings changes arrive whichever
         ' device is shown.
         AddHandler quameVik.Android.AirSetting.SettingsChanged, AddressOf OnSettingsChanged
