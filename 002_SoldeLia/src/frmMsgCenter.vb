@@ -125,6 +125,7 @@ Public Class frmMsgCenter
         RemoveHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
         If Me.User IsNot Nothing Then RemoveHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
         If Me.User IsNot Nothing Then RemoveHandler Me.User.UnreadCountChange, AddressOf OnUnreadChanged
+        If Me.Socket IsNot Nothing Then RemoveHandler Me.Socket.CallBack, AddressOf Socket_CallBack
     End Sub
 
     Private Sub InitForm()
@@ -147,6 +148,8 @@ Public Class frmMsgCenter
         AddHandler MyUpdate.NewestVersionCallback, AddressOf OnNewestVersion
         If Me.User IsNot Nothing Then AddHandler Me.User.OnDeviceChange, AddressOf User_OnDeviceChange
         If Me.User IsNot Nothing Then AddHandler Me.User.UnreadCountChange, AddressOf OnUnreadChanged
+        If Me.Socket IsNot Nothing Then AddHandler Me.Socket.CallBack, AddressOf Socket_CallBack
+        Me.pnlContainer.Controls.Add(Me.lstNotices)
         ' The device panel beside this window tells of a change of selection.
         If frmMain.DeviceControl IsNot Nothing Then AddHandler frmMain.DeviceControl.OnDeviceChange, AddressOf User_OnDeviceChange
         Me.AddStoreBtns()
@@ -561,6 +564,27 @@ Public Class frmMsgCenter
         frmAbout.ShowAbout(Me)
     End Sub
 
+    ''' <summary>
+    ''' The system notices of the session, newest first, in the message center's page.
+    ''' </summary>
+    Private ReadOnly lstNotices As New ListBox() With {.Name = "lstNotices", .Dock = DockStyle.Fill, .BorderStyle = BorderStyle.None}
+
+    ''' <summary>
+    ''' A system notice over the push channel: listed, and counted as an unread notification of
+    ''' the user (its AlertNotify) until the message center is shown.
+    ''' </summary>
+    Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
+        Dim notice As AirServerNotify = TryCast(e.Msg, AirServerNotify)
+        Dim usr As AirUser = Me.User
+        If notice Is Nothing OrElse usr Is Nothing Then Return
+        notice.AlertNotify = New AirNotify() With {.ID = notice.ID, .Name = notice.Title, .NotifyType = AirNotifyType.System, .TotalItems = 1}
+        SyncLock usr.Notifys
+            usr.Notifys.Add(notice.AlertNotify)
+        End SyncLock
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.lstNotices.Items.Insert(0, String.Format("{0}  {1}: {2}", notice.Date, notice.Title, notice.Body))))
+    End Sub
+
     Private Sub OnUnreadChanged(sender As Object, e As AirUnreadMsgArgs)
         If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
         Me.BeginInvoke(New MethodInvoker(Sub() Me.SetBadgeNumber(e.Type, e.Count)))
@@ -726,6 +750,13 @@ Public Class frmMsgCenter
         End If
         Me.Show()
         Me.BringToFront()
+        ' The notices listed here are read now.
+        If Me.User Is Nothing Then Return
+        SyncLock Me.User.Notifys
+            For Each one As AirNotify In Me.User.Notifys.Where(Function(n) n.NotifyType = AirNotifyType.System)
+                one.ReadCount = one.TotalItems
+            Next
+        End SyncLock
     End Sub
 
     Private Sub btnConnectFailureGuide_Click(sender As Object, e As EventArgs)

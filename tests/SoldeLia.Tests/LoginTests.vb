@@ -194,6 +194,33 @@ Public Class LoginTests
     End Sub
 
     <Test>
+    Public Sub NoticePushedByTheServerIsListedAndCountedUnreadUntilTheMessageCenterIsShown()
+        Dim server = StartAccountServer(Amy.Replace("DEVICES", ""))
+        Dim connected As Boolean = False
+        Dim handler As EventHandler(Of AirEventArgs) = Sub(s, e) If e.Type = AirMsgType.Connect Then connected = True
+        AddHandler AirSocket.Instance.CallBack, handler
+        Dim f As SoldeLia.frmLogin = Nothing
+        Try
+            f = SignInThroughTheWindow()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() connected), "the push channel did not open")
+            Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
+            Dim item As Control = center.Controls.Find("MsgCenter", True)(0)
+            Dim list As ListBox = CType(center.Controls.Find("lstNotices", True)(0), ListBox)
+            Assert.AreEqual(1, server.Notice("amy@example.com", "Maintenance", "Tonight at ten"))
+            Assert.IsTrue(NearbyTests.WaitFor(Function() list.Items.Count = 1), "the notice is not listed")
+            StringAssert.Contains("Maintenance: Tonight at ten", list.Items(0).ToString())
+            Assert.IsTrue(NearbyTests.WaitFor(Function() item.Text.EndsWith("(1)")), "the notice is not counted on the badge")
+            CType(item, Object).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Not item.Text.EndsWith(")")), "the badge stays after the message center was shown")
+        Finally
+            RemoveHandler AirSocket.Instance.CallBack, handler
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
+            If f IsNot Nothing Then f.Dispose()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SignOutEndsTheSessionOnTheServerAndRunAppSignsInWithTheSavedToken()
         Dim server = StartAccountServer(Amy.Replace("DEVICES", ""))
         Dim f As SoldeLia.frmLogin = Nothing

@@ -1413,6 +1413,7 @@ namespace quameVik.Android
             mIsLogin = true;
             AirSetting.AccountID = user.ID;
             UserBase.SetUser(user.Account, user.ID, user.Session, user.DeviceID, user.NickName, user.AccountType);
+            user.InitUnreadEvent();
             mTimer.Start();
             CheckConnectState();
         }

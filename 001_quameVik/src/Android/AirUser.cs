@@ -168,11 +168,11 @@ namespace quameVik.Android
         /// </summary>
         public void InitUnreadEvent()
         {
-#if WINDOWS
-            this.OnUnreadCountChage += new AirUnreadMsgEventHander(this.HandleUnreadCountChange);
+            // OnUnreadCountChage hands on to HandleUnreadCountChange itself (AirUser.Session.cs).
             this.unreadTimer.Interval = 1000;
             this.unreadTimer.Elapsed += new ElapsedEventHandler(this.UnreadTimerElapsed);
             this.unreadTimer.Start();
+#if WINDOWS
             this.Favourite = new AirFavourite(this);
             this.GetFavourite(true);
 #endif
@@ -193,7 +193,7 @@ namespace quameVik.Android
         {
             get
             {
-                return this.notificationUnreadCount;
+                return this.SystemNotificationUnreadCount;
             }
         }
 
@@ -333,10 +333,8 @@ namespace quameVik.Android
                 int num = this.notificationUnreadCount;
                 this.OnUnreadCountChage(this.FileUnreadCountWithoutSysNotification, AirUnreadMsgType.NotificationFile, this);
                 this.notificationUnreadCount = this.FileUnreadCount;
-                if (this.notificationUnreadCount > num)
-                {
-                    this.OnUnreadCountChage(this.notificationUnreadCount - num, AirUnreadMsgType.NotificationFile, this);
-                }
+                // All unread notices and notifications, for the message center's badge.
+                this.OnUnreadCountChage(this.notificationUnreadCount, AirUnreadMsgType.Notification, this);
             }
         }
         
