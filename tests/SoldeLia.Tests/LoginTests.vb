@@ -214,6 +214,7 @@ Public Class LoginTests
             Assert.IsTrue(NearbyTests.WaitFor(Function() Not item.Text.EndsWith(")")), "the badge stays after the message center was shown")
         Finally
             RemoveHandler AirSocket.Instance.CallBack, handler
+            SoldeLia.Master.User = Nothing
             If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
             If f IsNot Nothing Then f.Dispose()
             StopAccountServer(server)
