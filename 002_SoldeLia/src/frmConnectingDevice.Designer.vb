@@ -26,6 +26,7 @@ Partial Class frmConnectingDevice
         Me.pnlMain.Controls.Add(Me.btnMini)
         Me.pnlMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlMain.Name = "pnlMain"
+        Me.pnlMain.Size = New System.Drawing.Size(360, 260)
         Me.pnlMain.Padding = New System.Windows.Forms.Padding(8, 32, 8, 8)
         '
         'btnclose
