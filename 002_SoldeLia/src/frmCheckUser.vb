@@ -25,6 +25,7 @@ Public Class frmCheckUser
         Me.Text = LanguageTextHelper.GetText("checkuser_caption")
         ' Only the first 23 characters of the instruction text act as the link, and its data is
         ' the user's reset URL.
+        Me.lblInstruction.Text = LanguageTextHelper.GetText("Verify_password")
         Me.lblInstruction.Links.Add(0, 23, AirSetting.UrlResetPassword)
         Me.lblInstruction.LinkBehavior = LinkBehavior.HoverUnderline
 
