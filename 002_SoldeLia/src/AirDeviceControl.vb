@@ -261,6 +261,7 @@ Public Class AirDeviceControl
         dgvDevices.ContextMenuStrip = New ContextMenuStrip()
         dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_unbind", "Unbind..."), Nothing, AddressOf OnDeleteClick)
         dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_usb", "Connect over USB..."), Nothing, Sub(o, ev) GoToUSB())
+        dgvDevices.ContextMenuStrip.Items.Add(GetMultiLanguage("device_mirror", "Mirror the screen..."), Nothing, Sub(o, ev) If dgvDevices.SelectedRows.Count > 0 Then TryCast(dgvDevices.SelectedRows(0), tbDataGridViewDeviceRow)?.ClickAirMirror())
         AddHandler dgvDevices.CellMouseDown, Sub(s, e)
                                                  mRightClick = e.Button = MouseButtons.Right
                                                  If mRightClick AndAlso e.RowIndex >= 0 Then dgvDevices.Rows(e.RowIndex).Selected = True
@@ -566,6 +567,7 @@ Public Class AirDeviceControl
         r.CreateCells(dgv)
         r.Tag = dev
         r.Height = dgv.RowTemplate.Height
+        AddHandler r.GotoAirMirror, Sub(s, e) If frmMain.MsgCenter IsNot Nothing Then frmMain.MsgCenter.GotoAirMirror(dev)
         dgv.Rows.Insert(Math.Min(index, dgv.Rows.Count), r)
         Me.UpdateDeviceRow(dgv, dev, r.Index)
     End Sub

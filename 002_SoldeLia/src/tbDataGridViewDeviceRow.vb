@@ -166,4 +166,12 @@ Public Class tbDataGridViewDeviceRow
 
     Public Sub RefreshSMSRow()
     End Sub
+
+    ''' <summary>
+    ''' The row's AirMirror menu button (shown while tbCanShowAirMirror): asks the owner to open the
+    ''' mirror of the row's device.
+    ''' </summary>
+    Public Sub ClickAirMirror()
+        If tbCanShowAirMirror Then RaiseEvent GotoAirMirror(Me, EventArgs.Empty)
+    End Sub
 End Class
