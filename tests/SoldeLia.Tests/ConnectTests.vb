@@ -83,10 +83,7 @@ Public Class ConnectTests
     Public Sub PhoneOnlyOnUsbLinksThroughTheAdbForward()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)
-        Dim adbDir As String = IO.Path.GetFullPath(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "stubs", "adb"))
-        Dim path As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", adbDir & IO.Path.PathSeparator & path)
-        Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:" & phone.LanPort)
+        Dim path As String = UseAdbStandIn(phone)
         Dim dev As New AirDevice With {.DeviceID = phone.DeviceId, .Name = "Phone C"}
         Try
             Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
@@ -95,9 +92,7 @@ Public Class ConnectTests
             Assert.IsTrue(NearbyTests.WaitFor(Function() phone.LinkCount = 1, 5))
         Finally
             AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
-            Process.Start("adb", "forward --remove-all").WaitForExit()
-            Environment.SetEnvironmentVariable("PATH", path)
-            Environment.SetEnvironmentVariable("ADB_PHONE", Nothing)
+            EndAdbStandIn(path)
             phone.Dispose()
         End Try
     End Sub
@@ -204,10 +199,7 @@ Public Class ConnectTests
     Public Sub UsbConnectionWindowLinksThePhoneOnAdbOrShowsTheFailureGuide()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)
-        Dim adbDir As String = IO.Path.GetFullPath(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "stubs", "adb"))
-        Dim path As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", adbDir & IO.Path.PathSeparator & path)
-        Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:" & phone.LanPort)
+        Dim path As String = UseAdbStandIn(phone)
         Dim dev As New AirDevice With {.DeviceID = phone.DeviceId, .Name = "Phone U"}
         Dim absent As New AirDevice With {.DeviceID = "not-on-usb", .Name = "Phone V"}
         Dim good As New SoldeLia.frmUSBConnection(dev, New SoldeLia.frmUSBDeviceControl(dev), False)
@@ -225,11 +217,25 @@ Public Class ConnectTests
         Finally
             bad.Close()
             AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
-            Process.Start("adb", "forward --remove-all").WaitForExit()
-            Environment.SetEnvironmentVariable("PATH", path)
-            Environment.SetEnvironmentVariable("ADB_PHONE", Nothing)
+            EndAdbStandIn(path)
             phone.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>Puts the adb stand-in first on the PATH, reaching this phone; the PATH before.</summary>
+    Private Shared Function UseAdbStandIn(phone As Phone.PhoneServer) As String
+        Dim adbDir As String = IO.Path.GetFullPath(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "stubs", "adb"))
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", adbDir & IO.Path.PathSeparator & path)
+        Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:" & phone.LanPort)
+        Return path
+    End Function
+
+    ''' <summary>Ends the stand-in's forwards and restores the PATH.</summary>
+    Private Shared Sub EndAdbStandIn(path As String)
+        Process.Start("adb", "forward --remove-all").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", path)
+        Environment.SetEnvironmentVariable("ADB_PHONE", Nothing)
     End Sub
 
 End Class
