@@ -200,6 +200,15 @@ Partial Public Class frmSOS
         If mblnManualResize Then
             Me.ManualResume()
         End If
+        ' The window that shows the cast goes back to its code.
+        Dim dev As CoreModule.AirPlayDevice = TryCast(sender, CoreModule.AirPlayDevice)
+        If mAirPlayForm Is Nothing OrElse dev Is Nothing OrElse dev.DeviceID <> mAirPlayForm.Device.DeviceID Then Return
+        mShownForms.Remove(AndroidType.AirMirror.ToString.ToLower)
+        mAirPlayForm.Close()
+        mAirPlayForm.Dispose()
+        mAirPlayForm = Nothing
+        Me.pnlMain.Show()
+        Me.lblTitle.Text = Application.ProductName
     End Sub
 
     ''' <summary>
@@ -215,7 +224,25 @@ Partial Public Class frmSOS
             Me.ManualRestore()
         End If
         Me.ManualLimit()
+        If Not HasAirPlayForm() Then Me.ShowAirPlay(TryCast(sender, CoreModule.AirPlayDevice))
+    End Sub
 
+    Private mAirPlayForm As frmAirPlayMirror
+
+    ''' <summary>
+    ''' Shows the cast of a sender to this PC's receiver in this window (its mirror window in place of
+    ''' the code); the window is found under the AirMirror key while it does.
+    ''' </summary>
+    Private Sub ShowAirPlay(dev As CoreModule.AirPlayDevice)
+        If dev Is Nothing Then Return
+        mAirPlayForm = New frmAirPlayMirror(dev) With {.TopLevel = False, .FormBorderStyle = FormBorderStyle.None, .Dock = DockStyle.Fill}
+        Me.Controls.Add(mAirPlayForm)
+        mShownForms(AndroidType.AirMirror.ToString.ToLower) = Me
+        Me.lblTitle.Text = dev.Name
+        Me.pnlMain.Hide()
+        mAirPlayForm.Show()
+        mAirPlayForm.BringToFront()
+        Me.pnlTop.BringToFront()
     End Sub
 
     ''' <summary>
@@ -389,6 +416,7 @@ Partial Public Class frmSOS
         Me.pnlControlPanel.Visible = False
         Me.lblTitle.Text = Application.ProductName
         If mblnRefreshShareCode Then Me.RefreshCode()
+        If AirSetting.IsAirPlayAutoRun Then AirPlay.AirPlay.Start(Me.Handle.ToString())
         Me.ShowGuide()
     End Sub
 
@@ -521,6 +549,7 @@ Partial Public Class frmSOS
         If mClient IsNot Nothing Then mClient.Stop(False)
         RemoveHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
         RemoveHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
+        If mShownForms.Count = 0 Then AirPlay.AirPlay.Stop()
     End Sub
 
     Private Sub lnkCastTrial_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)

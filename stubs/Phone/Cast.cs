@@ -140,17 +140,7 @@ namespace Phone
                     {
                         while (listener == mCastListener)
                         {
-                            using (Bitmap screen = Draw())
-                            {
-                                BitmapData data = screen.LockBits(new Rectangle(Point.Empty, screen.Size), ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb);
-                                byte[] pixels = new byte[screen.Width * screen.Height * 4];
-                                for (int y = 0; y < screen.Height; y++)
-                                    System.Runtime.InteropServices.Marshal.Copy(data.Scan0 + y * data.Stride, pixels, y * screen.Width * 4, screen.Width * 4);
-                                screen.UnlockBits(data);
-                                s.Write(BitConverter.GetBytes(screen.Width), 0, 4);
-                                s.Write(BitConverter.GetBytes(screen.Height), 0, 4);
-                                s.Write(pixels, 0, pixels.Length);
-                            }
+                            WriteScreen(s);
                             Thread.Sleep(500);
                         }
                     }
@@ -159,6 +149,22 @@ namespace Phone
             catch (Exception)
             {
                 // the cast stopped or the viewer left
+            }
+        }
+
+        /// <summary>One frame of the drawn screen: width, height as int32, then BGRA pixels.</summary>
+        private void WriteScreen(Stream s)
+        {
+            using (Bitmap screen = Draw())
+            {
+                BitmapData data = screen.LockBits(new Rectangle(Point.Empty, screen.Size), ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb);
+                byte[] pixels = new byte[screen.Width * screen.Height * 4];
+                for (int y = 0; y < screen.Height; y++)
+                    System.Runtime.InteropServices.Marshal.Copy(data.Scan0 + y * data.Stride, pixels, y * screen.Width * 4, screen.Width * 4);
+                screen.UnlockBits(data);
+                s.Write(BitConverter.GetBytes(screen.Width), 0, 4);
+                s.Write(BitConverter.GetBytes(screen.Height), 0, 4);
+                s.Write(pixels, 0, pixels.Length);
             }
         }
     }

@@ -78,6 +78,7 @@ namespace Phone
         partial void AddMessageHandlers();
         partial void AddMirrorHandlers();
         partial void AddCastHandlers();
+        partial void AddAirPlayHandlers();
 
         /// <summary>A phone with the content of folder, on lanPort and relayPort of 127.0.0.1 (one listener when equal; 0 picks a free port).</summary>
         public PhoneServer(string folder, int lanPort, int relayPort)
@@ -93,6 +94,7 @@ namespace Phone
             AddMessageHandlers();
             AddMirrorHandlers();
             AddCastHandlers();
+            AddAirPlayHandlers();
         }
 
         /// <summary>The phone's files.</summary>

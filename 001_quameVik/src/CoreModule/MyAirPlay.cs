@@ -1,8 +1,5 @@
 using quameVik.CoreFoundation.UsbDriverManager;
-using quameVik.CoreModule.BonjourServices;
-using quameVik.Resources;
 using javax.jmdns;
-using MobileDeviceManager;
 using System;
 using System.Drawing;
 using System.Drawing.Imaging;
@@ -465,7 +462,7 @@ namespace quameVik.CoreModule
 			[MethodImpl(MethodImplOptions.NoInlining)]
 			get
 			{
-				return 0;
+				return raopPort;
 			}
 		}
 
@@ -474,7 +471,7 @@ namespace quameVik.CoreModule
 			[MethodImpl(MethodImplOptions.NoInlining)]
 			get
 			{
-				return 0;
+				return airPlayPort;
 			}
 		}
 
@@ -483,7 +480,7 @@ namespace quameVik.CoreModule
 			[MethodImpl(MethodImplOptions.NoInlining)]
 			get
 			{
-				return 0;
+				return mirrorPort;
 			}
 		}
 
@@ -492,7 +489,7 @@ namespace quameVik.CoreModule
 			[MethodImpl(MethodImplOptions.NoInlining)]
 			get
 			{
-				return null;
+				return serviceName;
 			}
 		}
 
@@ -501,65 +498,124 @@ namespace quameVik.CoreModule
 			[MethodImpl(MethodImplOptions.NoInlining)]
 			get
 			{
-				return null;
+				lock (deviceLock)
+					return new System.Collections.Generic.List<AirPlayDevice>(devices.Values);
 			}
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static bool PortInUse(int port)
 		{
-			return true;
+			// In use when the port cannot be taken on this machine.
+			try
+			{
+				TcpListener listener = new TcpListener(System.Net.IPAddress.Loopback, port);
+				listener.Start();
+				listener.Stop();
+				return false;
+			}
+			catch (SocketException)
+			{
+				return true;
+			}
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static int GetAvailablePort(int intStartPort)
 		{
-			return 0;
+			int port = intStartPort;
+			while (PortInUse(port))
+				port++;
+			return port;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static bool IsServiceRunning()
 		{
-			return true;
+			return serviceStarted;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static bool StartService(string handle)
 		{
-			return true;
+			return StartService(handle, serviceName);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static bool StartService(string handle, string airPlayServiceName)
 		{
-			return true;
+			return StartService(handle, airPlayServiceName, string.Empty, raopPort, airPlayPort, mirrorPort);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static bool StartService(string handle, string airPlayServiceName, string logFileOfAirPlay, int intRaopPort, int intAirPlayPort, int MirrorPort)
 		{
-			return true;
+			// Each port is the first free one from the one asked for; the native receiver listens on them.
+			if (IsServiceRunning())
+				return true;
+			serviceName = airPlayServiceName;
+			raopPort = GetAvailablePort(intRaopPort);
+			airPlayPort = GetAvailablePort(intAirPlayPort);
+			mirrorPort = GetAvailablePort(MirrorPort);
+			currentHandle = handle;
+			serviceStarted = StartNativeService(handle, serviceName, logFileOfAirPlay, raopPort, airPlayPort, mirrorPort);
+			return serviceStarted;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public static void StopService(string handle, string deviceId, System.EventHandler callback = null)
 		{
+			// With a device, only its cast ends; without one, the whole service stops.
+			if (!IsServiceRunning())
+				return;
+			DllHelper.Stop(handle, deviceId ?? string.Empty);
+			if (string.IsNullOrEmpty(deviceId))
+				serviceStarted = false;
+			callback?.Invoke(null, EventArgs.Empty);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static AirPlayDevice FindDevice(string deviceId)
 		{
-			return null;
+			AirPlayDevice device;
+			lock (deviceLock)
+				return devices.TryGetValue(deviceId, out device) ? device : null;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static void OnConnect(string handle, string deviceId, string name)
 		{
+			// Called on the receiver's thread: an exception must not go back into native code.
+			try
+			{
+				AirPlayDevice device = new AirPlayDevice { DeviceID = deviceId, Name = name, State = AirPlayState.Connected };
+				lock (deviceLock)
+					devices[deviceId] = device;
+				ConnectChanged?.Invoke(null, device);
+			}
+			catch (Exception ex)
+			{
+				quameVik.CoreFoundation.Common.LogException(ex, nameof(OnConnect));
+			}
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static void OnDisconnect(string handle, string deviceId)
 		{
+			try
+			{
+				AirPlayDevice device = FindDevice(deviceId);
+				if (device == null)
+					return;
+				lock (deviceLock)
+					devices.Remove(deviceId);
+				device.State = AirPlayState.Disconnected;
+				ConnectChanged?.Invoke(null, device);
+			}
+			catch (Exception ex)
+			{
+				quameVik.CoreFoundation.Common.LogException(ex, nameof(OnDisconnect));
+			}
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -575,6 +631,21 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static void OnFrame(string handle, string deviceId, IntPtr data, int width, int height)
 		{
+			// data holds width * height BGRA pixels, valid only during this call.
+			try
+			{
+				AirPlayDevice device = FindDevice(deviceId);
+				if (device == null || data == IntPtr.Zero)
+					return;
+				byte[] pixels = new byte[width * height * 4];
+				Marshal.Copy(data, pixels, 0, pixels.Length);
+				device.Image = CreateImage(pixels, width, height, PixelFormat.Format32bppArgb);
+				RenderVideo?.Invoke(null, device);
+			}
+			catch (Exception ex)
+			{
+				quameVik.CoreFoundation.Common.LogException(ex, nameof(OnFrame));
+			}
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -585,7 +656,13 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static System.Drawing.Image CreateImage(byte[] data, int width, int height, System.Drawing.Imaging.PixelFormat format)
 		{
-			return null;
+			Bitmap image = new Bitmap(width, height, format);
+			BitmapData bits = image.LockBits(new Rectangle(0, 0, width, height), ImageLockMode.WriteOnly, format);
+			int row = data.Length / height;
+			for (int y = 0; y < height; y++)
+				Marshal.Copy(data, y * row, bits.Scan0 + y * bits.Stride, row);
+			image.UnlockBits(bits);
+			return image;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -634,7 +711,7 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static object GetString(int id)
 		{
-			return null;
+			return ResourceKeys.StringDecoder.Decode(id);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -646,7 +723,7 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static object FormatString(object format, object arg0, object arg1)
 		{
-			return null;
+			return string.Format((string)format, arg0, arg1);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -686,7 +763,7 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static object ConcatStrings(object first, object second)
 		{
-			return null;
+			return string.Concat(first, second);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -1017,13 +1094,13 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static object GetMachineName()
 		{
-			return null;
+			return Environment.MachineName;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static object ToUpperString(object value)
 		{
-			return null;
+			return ((string)value).ToUpper();
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -1035,7 +1112,7 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static IntPtr AllocateMemory(int size)
 		{
-			return default(IntPtr);
+			return Marshal.AllocHGlobal(size);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -1087,7 +1164,13 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private static bool StartNativeService(object handle, object serviceName, object logFile, int intRaopPort, int intAirPlayPort, int MirrorPort)
 		{
-			return true;
+			if (callbacksPtr == IntPtr.Zero)
+				return false;
+			string paraJsons = new System.Web.Script.Serialization.JavaScriptSerializer().Serialize(new System.Collections.Generic.Dictionary<string, object>
+			{
+				{ "name", serviceName }, { "log", logFile }, { "raop_port", intRaopPort }, { "airplay_port", intAirPlayPort }, { "mirror_port", MirrorPort }
+			});
+			return DllHelper.Start((string)handle, callbacksPtr, paraJsons);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
