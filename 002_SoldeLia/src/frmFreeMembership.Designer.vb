@@ -35,6 +35,15 @@ Partial Class frmFreeMembership
         Me.picLoading.Name = "picLoading"
         Me.lblHimt.Name = "lblHimt"
         Me.btnGet.Name = "btnGet"
+        Me.pnlDragDrop.SetBounds(0, 0, 320, 30)
+        Me.btnclose.SetBounds(326, 4, 28, 24)
+        Me.btnclose.Text = "X"
+        Me.picIcon.SetBounds(16, 40, 48, 48)
+        Me.picLoading.SetBounds(76, 40, 16, 16)
+        Me.lblHimt.SetBounds(76, 40, 268, 70)
+        Me.btnGet.SetBounds(110, 124, 140, 32)
+        Me.ClientSize = New System.Drawing.Size(360, 170)
+        Me.BackColor = System.Drawing.Color.White
         Me.Controls.Add(Me.btnclose)
         Me.Controls.Add(Me.picIcon)
         Me.Controls.Add(Me.pnlDragDrop)

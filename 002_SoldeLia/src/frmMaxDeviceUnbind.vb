@@ -28,7 +28,7 @@ Public Class frmMaxDeviceUnbind
         Me.btnGoPremium.Text = TranslateResource.DeviceBind_BindWithOtherLogin4
         Me.btnUnbind.Text = TranslateResource.DeviceBind_Unbind
     End Sub
-    ''' <summary>The list of the account's devices (several may be chosen) in pnlDgv, and the unbind button.</summary>
+    ''' <summary>The list of the account's devices (several may be chosen) in pnlDgv, the unbind button and Go Premium.</summary>
     Private Sub LoadData()
         If Me.DataGridViewMultpleSelection1 IsNot Nothing Then Return
         Me.DataGridViewMultpleSelection1 = New tbDataGridViewMultpleSelection() With {.Name = "dgvDevices", .Dock = DockStyle.Fill,
@@ -40,6 +40,8 @@ Public Class frmMaxDeviceUnbind
         AddHandler Me.DataGridViewMultpleSelection1.MouseUp, AddressOf OnDgvSelectedChanged
         AddHandler Me.DataGridViewMultpleSelection1.SelectionChanged, Sub(s, e) DgvOK()
         AddHandler Me.btnUnbind.Click, AddressOf btnUnbind_Click
+        ' Go Premium: the account's membership, where one is got (frmFreeMembership).
+        AddHandler Me.btnGoPremium.Click, Sub(s, e) frmFreeMembership.Instance.ShowMe(Me)
     End Sub
 
     ''' <summary>The account's devices as rows, once GettingDeviceList has read them.</summary>

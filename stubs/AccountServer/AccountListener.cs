@@ -30,6 +30,7 @@ namespace AccountServer
         partial void AddUpdateRoutes();
         partial void AddCastRoutes();
         partial void AddDeviceRoutes();
+        partial void AddMembershipRoutes();
         partial void ClosePush();
 
         public AccountListener(int port, string accountsFile)
@@ -41,6 +42,7 @@ namespace AccountServer
             AddUpdateRoutes();
             AddCastRoutes();
             AddDeviceRoutes();
+            AddMembershipRoutes();
         }
 
         public void Start()

@@ -1110,6 +1110,32 @@ namespace quameVik.Android
             return true;
         }
 
+        /// <summary>
+        /// The account's membership from the account server (url_get_userinfo): its plan and device
+        /// limit, and the functions it bought, which CheckFunctionCanUse reads. False when refused.
+        /// </summary>
+        public bool GetMembership()
+        {
+            AirUser user = mUser;
+            JsonObject reply = user == null ? null : PostAccount(AirSetting.UrlGetUserInfo);
+            JsonObject info = reply == null ? null : reply.Get("user") as JsonObject;
+            if (info == null)
+                return false;
+            user.UpdateCommonUserInfo(info);
+            user.PerchasedFunction = (CastFunction)info.getInt("purchased_function");
+            return true;
+        }
+
+        /// <summary>
+        /// Asks the account server for a membership (url_freereceive), the purchase path; the
+        /// membership is read again either way. True only when the server granted it.
+        /// </summary>
+        public bool GetFreeMembership()
+        {
+            bool granted = mUser != null && PostAccount(AirSetting.UrlFreeReceive) != null;
+            return GetMembership() && granted;
+        }
+
         public long SendReferrerMail(string fMail)
         {
             // Always 0 for any mail address.
