@@ -127,8 +127,11 @@ Partial Public Class frmPCSource
 
     End Sub
 
+    ''' <summary>
+    ''' The address where this PC lives under the code (the room the broadcast server opened for it).
+    ''' </summary>
     Private Function GetLivingURL(ByVal code As String) As String
-        Return Nothing
+        Return MyLiving.GetLivingClient(code).ShareUrl
     End Function
 #End Region
 
@@ -201,13 +204,14 @@ Partial Public Class frmPCSource
         Me.mPCFormState = state
         Me.picConnecting.Visible = state = PCFormState.Connecting
         Me.lblConnecting.Visible = state = PCFormState.Connecting
-        Me.btnStop.Visible = state = PCFormState.Successfu
+        Dim sharing As Boolean = state = PCFormState.Successfu OrElse state = PCFormState.LivingSuccess
+        Me.btnStop.Visible = sharing
         Me.pnlLivefInit(Me, EventArgs.Empty)
         Me.pnlCastInfo(Me, EventArgs.Empty)
         ' While the screen is shared, the floating tool can stop it.
         Dim tool As frmPCSourceTool = frmPCSourceTool.GetInstance(TryCast(mDevice, AirDevice))
         RemoveHandler tool.OnStopScreen, AddressOf Me.frmToolOnStopScreen
-        If state = PCFormState.Successfu Then
+        If sharing Then
             AddHandler tool.OnStopScreen, AddressOf Me.frmToolOnStopScreen
             tool.Show()
         Else
@@ -270,6 +274,26 @@ Partial Public Class frmPCSource
         mClient.StartShare(True)
         AirSetting.AddPCCastShareCode(New AirRemoteSupportHistory(strCode, If(String.IsNullOrEmpty(dev.device_name), dev.model, dev.device_name), ""))
         Me.BeginInvoke(New MethodInvoker(Sub() Me.ChangeOnPCConnectState(PCFormState.Successfu)))
+        ' The screen also goes live on the broadcast server (url_living), in a room under the code.
+        Dim living As LivingClient = MyLiving.GetLivingClient(strCode)
+        RemoveHandler living.LivingErrorCallback, AddressOf Me.OnLivingCallback
+        AddHandler living.LivingErrorCallback, AddressOf Me.OnLivingCallback
+        living.Start(strCode)
+    End Sub
+
+    ''' <summary>
+    ''' The broadcast server's answer to this PC going live: once its room is open, while the screen is
+    ''' still shared, the window shows the address where this PC lives.
+    ''' </summary>
+    Private Sub OnLivingCallback(ByVal sender As Object, ByVal e As LivingEventArgs)
+        If e.Step <> LivingStep.PresenterResponse OrElse Not String.IsNullOrEmpty(e.ErrMsg) Then Return
+        Dim code As String = CType(sender, LivingClient).LivingID
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                             If Me.mPCFormState <> PCFormState.Successfu Then Return
+                                             Me.lblCast_PClive_Content.Text = Me.GetLivingURL(code)
+                                             Me.lblCast_PClive_Content.AutoLayout()
+                                             Me.ChangeOnPCConnectState(PCFormState.LivingSuccess)
+                                         End Sub))
     End Sub
 
     Private Sub ServerStateChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -344,6 +368,7 @@ Partial Public Class frmPCSource
     ''' </summary>
     Public Sub StopConnect(Optional ByVal blnShowMe As Boolean = False, Optional ByVal forceStop As Boolean = False)
         If mClient IsNot Nothing Then mClient.Stop(True)
+        MyLiving.DisposeAll()
         Me.ChangeOnPCConnectState(PCFormState.ConnectionCode)
     End Sub
 

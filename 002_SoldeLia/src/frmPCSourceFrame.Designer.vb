@@ -24,6 +24,7 @@ Partial Class frmPCSourceFrame
         Me.pnlRight = New quameVik.CoreModule.skPanel() With {.Name = "pnlRight", .Dock = DockStyle.Right, .Width = 4}
         Me.Controls.AddRange(New Control() {Me.SkPanel1, Me.pnlTop, Me.pnlBottom, Me.pnlLeft, Me.pnlRight})
         Me.FormBorderStyle = FormBorderStyle.None
+        Me.StartPosition = FormStartPosition.CenterScreen
         Me.Name = "frmPCSourceFrame"
     End Sub
     Friend WithEvents pnlLeft As quameVik.CoreModule.skPanel

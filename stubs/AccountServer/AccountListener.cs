@@ -32,8 +32,10 @@ namespace AccountServer
         partial void AddDeviceRoutes();
         partial void AddMembershipRoutes();
         partial void ClosePush();
+        partial void AddLivingRoutes(int port);
+        partial void CloseLiving();
 
-        public AccountListener(int port, string accountsFile)
+        public AccountListener(int port, string accountsFile, int livingPort = 0)
         {
             mListener.Prefixes.Add("http://127.0.0.1:" + port + "/");
             mAccountsFile = accountsFile;
@@ -43,6 +45,7 @@ namespace AccountServer
             AddCastRoutes();
             AddDeviceRoutes();
             AddMembershipRoutes();
+            AddLivingRoutes(livingPort);
         }
 
         public void Start()
@@ -55,6 +58,7 @@ namespace AccountServer
         {
             mListener.Close();
             ClosePush();
+            CloseLiving();
         }
 
         private void Serve()

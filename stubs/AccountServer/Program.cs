@@ -1,6 +1,7 @@
 // Stand-in for the account server, an outside host that can't be had here: starts AccountListener on
 // 127.0.0.1 at the port given on the command line (default 18080), with the accounts of accounts.json
-// beside the program. Its console sends notices to the program (see AccountRoutes.cs).
+// beside the program, and the live-broadcast server (LivingRoutes.cs) at the second port (default 9090).
+// Its console sends notices to the program (see AccountRoutes.cs).
 using System;
 using System.IO;
 using System.Linq;
@@ -14,10 +15,10 @@ namespace AccountServer
         {
             int port = args.Length > 0 ? int.Parse(args[0]) : 18080;
             string accounts = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "accounts.json");
-            using (AccountListener listener = new AccountListener(port, accounts))
+            using (AccountListener listener = new AccountListener(port, accounts, args.Length > 1 ? int.Parse(args[1]) : 9090))
             {
                 listener.Start();
-                Console.WriteLine("account server on http://127.0.0.1:" + port + "/, push channel on port " + listener.PushPort);
+                Console.WriteLine("account server on http://127.0.0.1:" + port + "/, push channel on port " + listener.PushPort + ", live broadcasts on port " + listener.LivingPort);
                 Console.WriteLine("console: notice <account> <title>|<body>");
                 string line;
                 while ((line = Console.ReadLine()) != null)

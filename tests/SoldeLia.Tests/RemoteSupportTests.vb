@@ -281,4 +281,52 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Sharing this PC's screen takes it live too: the share window shows the address the broadcast
+    ''' server's stand-in gave, where a plain HTTP client sees this display's screen; stop closes the room.
+    ''' </summary>
+    <Test>
+    Public Sub SharingThisPCsScreenShowsTheLiveAddressWhereAViewerSeesIt()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim port As Integer
+        Dim broker As Process = StartBroker(port)
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
+        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
+        AirSetting.LoadDomainName(True)
+        Dim oldWss As String = MyLiving.LivingUrlWss, oldHost As String = MyLiving.LivingUrlHost
+        MyLiving.LivingUrlWss = "ws://127.0.0.1:" & server.LivingPort
+        MyLiving.LivingUrlHost = "http://127.0.0.1:" & server.LivingPort
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim frm As New SoldeLia.frmPCSource(Nothing)
+        Dim web As New Net.WebClient()
+        Dim status = Function(url As String) As Integer
+                         Try
+                             Return If(web.DownloadData(url).Length > 0, 200, 204)
+                         Catch ex As Net.WebException When ex.Response IsNot Nothing
+                             Return CType(ex.Response, Net.HttpWebResponse).StatusCode
+                         End Try
+                     End Function
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            frm.Show()
+            frm.Controls.Find("txtCode", True)(0).Text = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
+            CType(frm.Controls.Find("btnCreate", True)(0), Button).PerformClick()
+            Dim address As Control = frm.Controls.Find("lblCast_PClive_Content", True)(0)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() address.Visible AndAlso address.Text.StartsWith(MyLiving.LivingUrlHost & "/view/?id="), 30), "no live address shown")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() status(address.Text) = 200, 20), "the address shows no frame")
+            Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, New Bitmap(New IO.MemoryStream(web.DownloadData(address.Text))).Size)
+            CType(frm.Controls.Find("btnStop", True)(0), Button).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() status(address.Text) = 404), "the room stays open after stop")
+        Finally
+            frm.Close()
+            phone.StopView()
+            phone.Dispose()
+            broker.Kill()
+            LoginTests.StopAccountServer(server)
+            MyLiving.LivingUrlWss = oldWss
+            MyLiving.LivingUrlHost = oldHost
+        End Try
+    End Sub
+
 End Class

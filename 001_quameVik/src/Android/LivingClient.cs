@@ -411,7 +411,7 @@ namespace quameVik.Android
                             mRoomPwd = (string)dicMsg["RoomPwd"];
                             mMaxLiveTime = quameVik.CoreFoundation.Common.GetLong(dicMsg["MaxTime"].ToString());
                             mMaxViewer = quameVik.CoreFoundation.Common.GetLong(dicMsg["MaxView"].ToString());
-                            mShareUrl = string.Format("http://live.example/view/?id={0}&key={1}", mRoomID, mRoomPwd);
+                            mShareUrl = string.Format("{0}/view/?id={1}&key={2}", MyLiving.LivingUrlHost.TrimEnd('/'), mRoomID, mRoomPwd);
                             this.OnLivingErrorCallback(this, new LivingEventArgs() { Step = LivingStep.PresenterResponse });
                             mStartLiveTime = ConvertToPCTime(quameVik.CoreFoundation.Common.GetLong(dicMsg["StartTime"].ToString()));
                             mSigSystemTime = ConvertToPCTime(quameVik.CoreFoundation.Common.GetLong(dicMsg["SigSystemTime"].ToString()));
