@@ -2,7 +2,7 @@
 ''' Job 11, membership: the device limit window's Go Premium opens the membership window, which shows
 ''' the account's membership as the account server's stand-in answers it (always unpaid) with the
 ''' account's device limit; getting a membership goes the purchase path and stays unpaid, so a bought
-''' function stays refused.
+''' function stays refused. Without a signed-in account nothing is read and none can be asked for.
 ''' </summary>
 <TestFixture>
 Public Class MembershipTests
@@ -41,6 +41,23 @@ Public Class MembershipTests
             SoldeLia.Master.User = Nothing
             SoldeLia.Master.Socket = Nothing
             LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub WithoutASignedInAccountTheMembershipIsNotReadAndNoneCanBeGot()
+        SoldeLia.Master.Socket = AirSocket.Instance
+        AirSocket.Instance.User = Nothing
+        Dim membership As SoldeLia.frmFreeMembership = SoldeLia.frmFreeMembership.Instance
+        Try
+            membership.Show()
+            Dim hint As Control = membership.Controls.Find("lblHimt", True)(0)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() hint.Text <> ""), "the window shows nothing")
+            StringAssert.Contains("could not be read", hint.Text)
+            Assert.IsFalse(CType(membership.Controls.Find("btnGet", True)(0), Button).Enabled, "a membership can be asked for without an account")
+        Finally
+            membership.Close()
+            SoldeLia.Master.Socket = Nothing
         End Try
     End Sub
 
