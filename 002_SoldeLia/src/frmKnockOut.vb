@@ -28,7 +28,7 @@ Public Class frmKnockOut
 
         ' Only LoginConflict gets knockout_msg. Every other type gets request_knockout_msg.
         If Me.FormType = AirKnockOutType.LoginConflict Then
-            Me.lnkMsg.Text = LanguageTextHelper.GetText("knockout_msg")
+            Me.lnkMsg.Text = LanguageTextHelper.GetText("knockout_msg", "Check your account online: it signed in on another computer.")
         Else
             Me.lnkMsg.Text = LanguageTextHelper.GetText("request_knockout_msg")
         End If

@@ -29,6 +29,8 @@ Partial Class frmLogin
         Me.btnLogin = New System.Windows.Forms.Button()
         Me.btnmini = New System.Windows.Forms.Button()
         Me.btnclose = New System.Windows.Forms.Button()
+        Me.lnkRegister = New System.Windows.Forms.LinkLabel()
+        Me.lnkThirdParty = New System.Windows.Forms.LinkLabel()
         Me.pnl3.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -42,6 +44,8 @@ Partial Class frmLogin
         Me.pnl3.Controls.Add(Me.txtPassword)
         Me.pnl3.Controls.Add(Me.lblErrInfo)
         Me.pnl3.Controls.Add(Me.btnLogin)
+        Me.pnl3.Controls.Add(Me.lnkRegister)
+        Me.pnl3.Controls.Add(Me.lnkThirdParty)
         Me.pnl3.Location = New System.Drawing.Point(0, 40)
         Me.pnl3.Name = "pnl3"
         Me.pnl3.Size = New System.Drawing.Size(360, 330)
@@ -110,6 +114,20 @@ Partial Class frmLogin
         Me.btnLogin.TabIndex = 6
         Me.btnLogin.UseVisualStyleBackColor = False
         '
+        'lnkRegister
+        '
+        Me.lnkRegister.Location = New System.Drawing.Point(40, 284)
+        Me.lnkRegister.Name = "lnkRegister"
+        Me.lnkRegister.Size = New System.Drawing.Size(130, 20)
+        Me.lnkRegister.TabIndex = 9
+        '
+        'lnkThirdParty
+        '
+        Me.lnkThirdParty.Location = New System.Drawing.Point(190, 284)
+        Me.lnkThirdParty.Name = "lnkThirdParty"
+        Me.lnkThirdParty.Size = New System.Drawing.Size(130, 20)
+        Me.lnkThirdParty.TabIndex = 10
+        '
         'btnmini
         '
         Me.btnmini.FlatStyle = System.Windows.Forms.FlatStyle.Flat
@@ -159,4 +177,6 @@ Partial Class frmLogin
     Friend WithEvents btnLogin As System.Windows.Forms.Button
     Friend WithEvents btnmini As System.Windows.Forms.Button
     Friend WithEvents btnclose As System.Windows.Forms.Button
+    Friend WithEvents lnkRegister As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkThirdParty As System.Windows.Forms.LinkLabel
 End Class

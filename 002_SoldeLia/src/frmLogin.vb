@@ -44,6 +44,8 @@ Public Class frmLogin
         Me.lblUserName.Text = GetMultiLanguage("login_user_name", "Account")
         Me.lblPassword.Text = GetMultiLanguage("login_password", "Password")
         Me.btnLogin.Text = GetMultiLanguage("login_button", "Sign in")
+        Me.lnkRegister.Text = GetMultiLanguage("login_register", "Create an account")
+        Me.lnkThirdParty.Text = GetMultiLanguage("login_third_party", "Sign in with WeChat")
         Me.txtUserName.Text = AirSetting.Account
 
         If IsAutoRun Then
@@ -84,7 +86,11 @@ Public Class frmLogin
         End If
     End Sub
 
-    Private Sub btnLogin_Click(sender As Object, e As EventArgs) Handles btnLogin.Click
+    ''' <summary>
+    ''' Signs in with the account and password typed; the register link registers them first.
+    ''' </summary>
+    Private Sub btnLogin_Click(sender As Object, e As EventArgs) Handles btnLogin.Click, lnkRegister.LinkClicked
+        Dim register As Boolean = sender Is Me.lnkRegister
         Dim acct As String = Me.txtUserName.Text.Trim()
         Dim pwd As String = Me.txtPassword.Text
         If acct.Length = 0 OrElse pwd.Length = 0 Then
@@ -95,13 +101,13 @@ Public Class frmLogin
         ' The buttons stay disabled until the answer comes back, so a second click starts nothing.
         Me.SetLoginEnable(False)
         Me.lblErrInfo.Text = ""
-        Dim th As New Thread(Sub() Me.ThreadLogin(acct, pwd, Nothing))
+        Dim th As New Thread(Sub() If Not register OrElse Me.ThreadRegister(acct, pwd) Then Me.ThreadLogin(acct, pwd, Nothing))
         th.IsBackground = True
         th.Start()
     End Sub
 
     ''' <summary>Signs in with the password, or with autoToken (an automatic sign-in) when given.</summary>
-    Private Sub ThreadLogin(acct As String, pwd As String, autoToken As String)
+    Friend Sub ThreadLogin(acct As String, pwd As String, autoToken As String)
         Dim socket As AirSocket = Nothing
         Dim user As AirUser = Nothing
         Dim err As String = Nothing
@@ -191,6 +197,7 @@ Public Class frmLogin
         Me.btnLogin.Enabled = enable
         Me.txtUserName.Enabled = enable
         Me.txtPassword.Enabled = enable
+        Me.lnkRegister.Enabled = enable
     End Sub
 
     Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
@@ -199,6 +206,27 @@ Public Class frmLogin
 
     Private Sub btnmini_Click(sender As Object, e As EventArgs) Handles btnmini.Click
         Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    ''' <summary>
+    ''' Registers the account (the nickname is the e-mail's name); False, with the server's message
+    ''' shown, when it was refused.
+    ''' </summary>
+    Private Function ThreadRegister(acct As String, pwd As String) As Boolean
+        Try
+            AirSocket.Instance.Register(acct, pwd, acct.Split("@"c)(0), "", "")
+            Return True
+        Catch ex As Exception
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 Me.SetLoginEnable(True)
+                                                 Me.lblErrInfo.Text = GetMultiLanguage("register_err_failed", "The account could not be created.") & vbCrLf & ex.Message
+                                             End Sub))
+            Return False
+        End Try
+    End Function
+
+    Private Sub lnkThirdParty_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkThirdParty.LinkClicked
+        frmThirdPartyLogin.ShowThirdPartyLogin(Me, ThirdPartyType.WX)
     End Sub
 
     ''' <summary>

@@ -137,10 +137,14 @@ Public Class frmThirdPartyLogin
         ' test still matches when a query string follows.
         e.Cancel = e.TargetUrl.ToLower.StartsWith("https://www.cast-portal.example/authsuccess.html")
         If e.Cancel Then
+            ' The page hands over the account and a token for its automatic sign-in (an, auto_token):
+            ' the sign-in window that opened this one signs in with them, and this window goes.
+            Dim query As System.Collections.Specialized.NameValueCollection = System.Web.HttpUtility.ParseQueryString(New Uri(e.TargetUrl).Query)
+            Dim login As frmLogin = TryCast(Me.Owner, frmLogin)
             Task.Factory.StartNew(Sub()
-
-                                      End Sub)
-
+                                      If login IsNot Nothing Then login.ThreadLogin(query("an"), Nothing, query("auto_token"))
+                                  End Sub)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End If
     End Sub
 

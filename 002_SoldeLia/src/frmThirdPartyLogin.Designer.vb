@@ -27,29 +27,42 @@ Partial Class frmThirdPartyLogin
         '
         'btnMini
         '
+        Me.btnMini.Location = New System.Drawing.Point(358, 8)
         Me.btnMini.Name = "btnMini"
+        Me.btnMini.Size = New System.Drawing.Size(24, 24)
+        Me.btnMini.Text = "_"
         '
         'btnClose
         '
+        Me.btnClose.Location = New System.Drawing.Point(388, 8)
         Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(24, 24)
+        Me.btnClose.Text = "X"
         '
         'wbLogin
         '
+        Me.wbLogin.Dock = System.Windows.Forms.DockStyle.Fill
         Me.wbLogin.Name = "wbLogin"
         '
         'lblInfo
         '
+        Me.lblInfo.Location = New System.Drawing.Point(10, 490)
         Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.Size = New System.Drawing.Size(400, 20)
         '
         'picIcon
         '
+        Me.picIcon.Location = New System.Drawing.Point(10, 8)
         Me.picIcon.Name = "picIcon"
+        Me.picIcon.Size = New System.Drawing.Size(24, 24)
         Me.picIcon.TabStop = False
         '
         'pnlWeb
         '
         Me.pnlWeb.Controls.Add(Me.wbLogin)
+        Me.pnlWeb.Location = New System.Drawing.Point(10, 40)
         Me.pnlWeb.Name = "pnlWeb"
+        Me.pnlWeb.Size = New System.Drawing.Size(400, 440)
         '
         'frmThirdPartyLogin
         '

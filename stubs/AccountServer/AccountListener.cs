@@ -21,7 +21,7 @@ namespace AccountServer
     {
         private readonly HttpListener mListener = new HttpListener();
         private readonly string mAccountsFile;
-        /// <summary>Path → the reply to a request's form (query and body); a null reply answers 404.</summary>
+        /// <summary>Path → the reply to a request's form (query and body); a null reply answers 404, "Location: url" redirects.</summary>
         private readonly Dictionary<string, Func<HttpListenerRequest, NameValueCollection, string>> mRoutes =
             new Dictionary<string, Func<HttpListenerRequest, NameValueCollection, string>>();
 
@@ -31,6 +31,7 @@ namespace AccountServer
         partial void AddCastRoutes();
         partial void AddDeviceRoutes();
         partial void AddMembershipRoutes();
+        partial void AddRegisterRoutes();
         partial void ClosePush();
         partial void AddLivingRoutes(int port);
         partial void CloseLiving();
@@ -46,6 +47,7 @@ namespace AccountServer
             AddDeviceRoutes();
             AddMembershipRoutes();
             AddLivingRoutes(livingPort);
+            AddRegisterRoutes();
         }
 
         public void Start()
@@ -92,9 +94,21 @@ namespace AccountServer
                     res.StatusCode = 404;
                     return;
                 }
+                if (answer.StartsWith("Location: "))
+                {
+                    res.Redirect(answer.Substring(10));
+                    return;
+                }
                 byte[] reply = Encoding.UTF8.GetBytes(answer);
                 res.ContentType = "application/json; charset=utf-8";
-                res.OutputStream.Write(reply, 0, reply.Length);
+                try
+                {
+                    res.OutputStream.Write(reply, 0, reply.Length);
+                }
+                catch (IOException)
+                {
+                    // the client went away while its answer was made (a page closed while it waited)
+                }
             }
         }
 

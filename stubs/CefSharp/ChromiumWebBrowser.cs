@@ -2,7 +2,7 @@
 // and which cannot run here (Chromium is a renderer with native binaries). It renders no page and
 // runs no script: it shows the address it is on, checks that the page can be reached (a file that
 // exists, a web server that answers) and raises the navigation, loading and error events in the
-// order a browser raises them.
+// order a browser raises them; a server's redirect goes on to its target as a new navigation.
 using System;
 using System.Drawing;
 using System.IO;
@@ -71,11 +71,12 @@ namespace selbeLia.WinForms
             string target = address;
             ThreadPool.QueueUserWorkItem(_ =>
             {
-                var error = Reach(target);
+                string redirect;
+                var error = Reach(target, out redirect);
                 try
                 {
                     if (!IsDisposed)
-                        BeginInvoke(new Action(() => EndLoad(id, target, error)));
+                        BeginInvoke(new Action(() => EndLoad(id, target, error, redirect)));
                 }
                 catch (InvalidOperationException)
                 {
@@ -89,12 +90,19 @@ namespace selbeLia.WinForms
         {
         }
 
-        private void EndLoad(int id, string url, LoadErrorEventArgs error)
+        private void EndLoad(int id, string url, LoadErrorEventArgs error, string redirect)
         {
             if (id != loadId)
                 return; // a later load took over
 
             IsLoading = false;
+            if (redirect != null)
+            {
+                Load(redirect); // raises Navigating for the target, which may cancel
+                if (id == loadId)
+                    LoadingStateChanged?.Invoke(this, new LoadingStateChangedEventArgs(false));
+                return;
+            }
             if (error != null)
             {
                 LoadError?.Invoke(this, error);
@@ -112,9 +120,13 @@ namespace selbeLia.WinForms
             Invalidate();
         }
 
-        /// <summary>Returns null when the page can be had, else the load error (network error numbers).</summary>
-        private static LoadErrorEventArgs Reach(string url)
+        /// <summary>
+        /// Returns null when the page can be had, else the load error (network error numbers);
+        /// redirect is the absolute target where the server redirects.
+        /// </summary>
+        private static LoadErrorEventArgs Reach(string url, out string redirect)
         {
+            redirect = null;
             if (url.Length == 0 || url.StartsWith("about:", StringComparison.OrdinalIgnoreCase) || url.StartsWith("data:", StringComparison.OrdinalIgnoreCase))
                 return null;
 
@@ -131,8 +143,11 @@ namespace selbeLia.WinForms
             {
                 var request = (HttpWebRequest)WebRequest.Create(uri);
                 request.Timeout = 30000;
-                using (request.GetResponse())
+                request.AllowAutoRedirect = false;
+                using (var response = (HttpWebResponse)request.GetResponse())
                 {
+                    if ((int)response.StatusCode / 100 == 3 && response.Headers[HttpResponseHeader.Location] != null)
+                        redirect = new Uri(uri, response.Headers[HttpResponseHeader.Location]).ToString();
                 }
                 return null;
             }

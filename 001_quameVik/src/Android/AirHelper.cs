@@ -216,8 +216,10 @@ namespace quameVik.Android
 
             return HandleSpecialRequest(
                                 RequestRawStream(
-                                        "https://www.account-service.example/auth/reg/?cappSrc=win/",
-                                        new Dictionary<string, string>()
+                                        AirSetting.GetServerSetting("https://www.account-service.example/auth/reg/?cappSrc=win/", @"url_register"),
+                                        cookie,
+                                        ref cookie,
+                                        PostData(new Dictionary<string, string>()
                                         {
                                             
                                                 {"An_name", nick},
@@ -233,9 +235,7 @@ namespace quameVik.Android
                                                 {"isapp", "true"}, //用来区分回调之后是不是Windows App的
                                                 {"from", "windows"},
                                                 {"terms", "y"}
-                                        },
-                                        ref cookie,
-                                        null,
+                                        }),
                                         new AirServerRequestErrorArgs()
                                     ),
                                 new AirServerRequestErrorArgs()
@@ -264,8 +264,10 @@ namespace quameVik.Android
 
             return HandleSpecialRequest(
                                 RequestRawStream(
-                                        "https://www.account-service.example/auth/reg/?cappSrc=win",
-                                        new Dictionary<string, string>()
+                                        AirSetting.GetServerSetting("https://www.account-service.example/auth/reg/?cappSrc=win", @"url_register"),
+                                        cookie,
+                                        ref cookie,
+                                        PostData(new Dictionary<string, string>()
                                         {
                                             
                                                 {"An_name", nick},
@@ -278,13 +280,17 @@ namespace quameVik.Android
                                                 {"needemail", "1"},
                                                 {"source", source},
                                                 {"m", ""}
-                                        },
-                                        ref cookie,
-                                        null,
+                                        }),
                                         new AirServerRequestErrorArgs()
                                     ),
                                 new AirServerRequestErrorArgs()
                             );
+        }
+
+        /// <summary>The form as a request body (name=value pairs, the values URL-encoded).</summary>
+        private static byte[] PostData(Dictionary<string, string> form)
+        {
+            return Encoding.UTF8.GetBytes(string.Join("&", form.Select(kv => kv.Key + "=" + HttpUtility.UrlEncode(kv.Value ?? string.Empty))));
         }
 
         /// <summary>

@@ -1476,9 +1476,16 @@ namespace quameVik.Android
             mIsConnecting = false;
         }
 
+        /// <summary>
+        /// Registers a new account (its e-mail, password and nickname, with the captcha read and
+        /// its id); throws with the server's message when it refused. The account can then sign in.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void Register(string acct, string pwd, string nickname, string strCaptcha, string strCaptchaID)
         {
+            AirSignUp sign = AirSignUp.Convert(AirHelper.Register(acct, pwd, nickname, strCaptcha, strCaptchaID));
+            if (sign.Code != "1")
+                throw new Exception(string.IsNullOrEmpty(sign.Msg) ? sign.Code : sign.Msg);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
