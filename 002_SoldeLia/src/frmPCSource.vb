@@ -75,12 +75,12 @@ Partial Public Class frmPCSource
     End Sub
 
     ''' <summary>
-    ''' The cast information ("This PC lives at" and its address) shows only while the screen is shared.
+    ''' The cast information ("This PC lives at" and its address) shows only while this PC lives.
     ''' </summary>
     Private Sub pnlCastInfo(ByVal sender As Object, ByVal e As EventArgs)
-        Dim sharing As Boolean = Me.mPCFormState = PCFormState.Successfu OrElse Me.mPCFormState = PCFormState.LivingSuccess
-        Me.lblCast_PClive_Title.Visible = sharing
-        Me.lblCast_PClive_Content.Visible = sharing
+        Dim living As Boolean = Me.mPCFormState = PCFormState.LivingSuccess
+        Me.lblCast_PClive_Title.Visible = living
+        Me.lblCast_PClive_Content.Visible = living
     End Sub
     Private Sub ChangeBackColor(Optional ByVal blnServerBackColor As Boolean = True)
         Me.currPCBackColor = If(blnServerBackColor, Color.White, Me.BackColor)
