@@ -1,5 +1,5 @@
 ''' <summary>
-''' Requests the program makes of a phone on the user's behalf.
+''' Requests the program makes on the user's behalf, of a phone and of the account server.
 ''' </summary>
 Public NotInheritable Class AirService
 
@@ -18,5 +18,20 @@ Public NotInheritable Class AirService
         json("cmd") = "request_ext_sd_auth"
         dev.SendSocketCommand(json)
     End Sub
+
+    ''' <summary>Whether an account is signed in.</summary>
+    Public ReadOnly Property IsUserLogin As Boolean
+        Get
+            Return AirSocket.Instance.User IsNot Nothing
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Has the account server send the signed-in account's verification mail again; False when
+    ''' it could not.
+    ''' </summary>
+    Public Function ReSendVerifyEamil() As Boolean
+        Return AirSocket.Instance.ReSendVerifyEmail()
+    End Function
 
 End Class

@@ -152,10 +152,13 @@ Public Class frmLogin
         End If
         RemoveHandler socket.CallBack, AddressOf Socket_CallBack
         AddHandler socket.CallBack, AddressOf Socket_CallBack
-        main.ShowForm(GetType(frmMain))
+        If user.MailVerify Then main.ShowForm(GetType(frmMain))
         main.Show()
         main.Activate()
         Me.Hide()
+        ' An account whose address is not verified is asked to verify it first: the home page
+        ' opens once it is verified, or skipped where the account may (frmVerifyEmail.CloseAndShowMain).
+        If Not user.MailVerify Then Call New frmVerifyEmail().ShowMe(main)
         ' The second program receives casts: its cast window opens with a new share code.
         ' Its sender mode shares this PC's screen instead, in the frame of the PC-source window.
         If quameVik.CoreFoundation.Folder.AppType = quameVik.CoreFoundation.RunType.CastSender Then frmPCSourceFrame.ShowFrame() : Return

@@ -23,6 +23,7 @@ Partial Class frmVerifyEmail
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmVerifyEmail))
+        Me.pnlMain = New quameVik.Components.tbPanel()
         Me.picAirdroid = New quameVik.Components.tbPictureBox()
         Me.btnCancel = New quameVik.Components.tbButton()
         Me.btnOK = New quameVik.Components.tbButton()
@@ -36,7 +37,21 @@ Partial Class frmVerifyEmail
         CType(Me.btnclose, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.lblErrInfo, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picLoading, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnlMain.SuspendLayout()
         Me.SuspendLayout()
+        '
+        'pnlMain
+        '
+        Me.pnlMain.BackColor = System.Drawing.Color.Transparent
+        Me.pnlMain.Controls.Add(Me.lblErrInfo)
+        Me.pnlMain.Controls.Add(Me.btnOK)
+        Me.pnlMain.Controls.Add(Me.btnCancel)
+        Me.pnlMain.Controls.Add(Me.btnclose)
+        Me.pnlMain.Controls.Add(Me.picLoading)
+        Me.pnlMain.Controls.Add(Me.lblAddFriend)
+        Me.pnlMain.Controls.Add(Me.picAirdroid)
+        Me.pnlMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlMain.Name = "pnlMain"
         '
         'picAirdroid
         '
@@ -152,13 +167,7 @@ Partial Class frmVerifyEmail
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(400, 300)
-        Me.Controls.Add(Me.lblErrInfo)
-        Me.Controls.Add(Me.btnOK)
-        Me.Controls.Add(Me.btnCancel)
-        Me.Controls.Add(Me.btnclose)
-        Me.Controls.Add(Me.picLoading)
-        Me.Controls.Add(Me.lblAddFriend)
-        Me.Controls.Add(Me.picAirdroid)
+        Me.Controls.Add(Me.pnlMain)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmVerifyEmail"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -168,10 +177,12 @@ Partial Class frmVerifyEmail
         CType(Me.btnclose, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.lblErrInfo, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picLoading, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.pnlMain.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
 
+    Friend WithEvents pnlMain As quameVik.Components.tbPanel
     Friend WithEvents picAirdroid As quameVik.Components.tbPictureBox
     Friend WithEvents btnCancel As quameVik.Components.tbButton
     Friend WithEvents btnOK As quameVik.Components.tbButton

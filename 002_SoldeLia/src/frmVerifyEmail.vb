@@ -4,6 +4,10 @@ Imports System.Threading
 
 Public Class frmVerifyEmail
     Inherits frmPngBase
+
+    ''' <summary>The account server's last answer: the address is verified.</summary>
+    Private mVerified As Boolean
+
     Public Sub New()
         MyBase.New()
 
@@ -37,6 +41,7 @@ Public Class frmVerifyEmail
 
 
         pngList.SetPng(Me, My.Resources.verifyemail)
+        Me.StartThread(AddressOf EmailAndVerify)
     End Sub
 
 #Region "事件"
@@ -95,10 +100,11 @@ Public Class frmVerifyEmail
     End Sub
 
     Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
-
+        Me.Control_Click(sender, e)
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Me.Control_Click(sender, e)
     End Sub
 
     Private Sub ShowButtons()
@@ -109,11 +115,23 @@ Public Class frmVerifyEmail
     End Sub
 
     Private Sub StartThread(ByVal start As ParameterizedThreadStart)
-
+        Dim workThread As Thread = New Thread(start)
+        workThread.IsBackground = True
+        workThread.Start(Me)
     End Sub
 
+    ''' <summary>
+    ''' Asks the account server, every two seconds while the window is open and the account signed in,
+    ''' until the address is verified (the link of its mail was opened).
+    ''' </summary>
     Private Sub EmailAndVerify(ByVal state As Object)
-
+        Do
+            Dim verified As Boolean = AirSocket.Instance.HasEmailVerified()
+            If Me.IsDisposed OrElse MainForm.Instance Is Nothing OrElse Not AirService.Instance.IsUserLogin Then Return
+            OnServiceCallback(verified)
+            If verified Then Return
+            Thread.Sleep(2000)
+        Loop
     End Sub
 
     Private Sub Input_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
@@ -132,7 +150,8 @@ Public Class frmVerifyEmail
     End Sub
 
     Private Sub OnServiceCallback(ByVal state As Object)
-
+        mVerified = CBool(state)
+        SetControlValue()
     End Sub
 
     ''' <summary>
@@ -150,16 +169,39 @@ Public Class frmVerifyEmail
         If (MainForm.Instance.IsInvokeRequired()) Then
             MainForm.Instance.BeginInvoke(New setControlValueDelegate(AddressOf SetControlValue))
         Else
-
-
+            RefreshView()
         End If
     End Sub
 
+    ''' <summary>
+    ''' Verified, the window gives way to the home page; else it asks for the verification (its
+    ''' message and buttons).
+    ''' </summary>
     Private Sub RefreshView()
+        If Me.IsDisposed Then Return
+        If mVerified Then
+            CloseAndShowMain()
+            Return
+        End If
+        picLoading.Visible = False
+        lblErrInfo.Visible = True
+        btnOK.Visible = True
+        btnCancel.Visible = True
+        ShowButtons()
     End Sub
 
+    ''' <summary>
+    ''' Cancel and close: an account that may skip the verification (CanSkipMailVerify) goes on
+    ''' to the home page unverified; any other signs out.
+    ''' </summary>
     Private Sub Control_Click(ByVal sender As Object, ByVal e As EventArgs)
-
+        Dim user As AirUser = AirSocket.Instance.User
+        If user IsNot Nothing AndAlso user.CanSkipMailVerify Then
+            CloseAndShowMain()
+        Else
+            Me.Close()
+            AirSocket.Instance.Logout()
+        End If
     End Sub
 
 #End Region

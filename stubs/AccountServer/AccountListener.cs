@@ -32,6 +32,7 @@ namespace AccountServer
         partial void AddDeviceRoutes();
         partial void AddMembershipRoutes();
         partial void AddRegisterRoutes();
+        partial void AddVerifyRoutes();
         partial void ClosePush();
         partial void AddLivingRoutes(int port);
         partial void CloseLiving();
@@ -48,6 +49,7 @@ namespace AccountServer
             AddMembershipRoutes();
             AddLivingRoutes(livingPort);
             AddRegisterRoutes();
+            AddVerifyRoutes();
         }
 
         public void Start()

@@ -1497,10 +1497,28 @@ namespace quameVik.Android
             return null;
         }
 
+        /// <summary>
+        /// Asks the account server whether the signed-in account's e-mail address is verified;
+        /// the user keeps the answer (MailVerify). False when no account is signed in.
+        /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         public bool HasEmailVerified()
         {
-            return true;
+            AirUser user = mUser;
+            JsonObject reply = user == null ? null : PostAccount(AirHelper.HostUrlLB + "/api/account/mail/state");
+            if (reply != null)
+                user.MailVerify = reply.getBool("MailVerify");
+            return user != null && user.MailVerify;
+        }
+
+        /// <summary>
+        /// Has the account server send the signed-in account its verification mail again (its
+        /// link verifies the address); false when it could not.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        public bool ReSendVerifyEmail()
+        {
+            return mUser != null && PostAccount(AirHelper.HostUrlLB + "/api/account/mail/resend") != null;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

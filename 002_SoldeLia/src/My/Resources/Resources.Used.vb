@@ -524,6 +524,13 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property [verifyemail]() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("verifyemail", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+
         Friend ReadOnly Property [welcome_state_connected]() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("welcome_state_connected", resourceCulture)
