@@ -151,9 +151,12 @@ namespace Adb
                     using (client)
                     using (TcpClient target = new TcpClient(phone[0], int.Parse(phone[1])))
                     {
-                        Thread back = new Thread(() => Pump(target.GetStream(), client.GetStream())) { IsBackground = true };
+                        // Both streams are taken before either pump runs: a pump that ends closes the other
+                        // socket, and GetStream on it then throws, which would end the whole relay.
+                        NetworkStream fromClient = client.GetStream(), fromPhone = target.GetStream();
+                        Thread back = new Thread(() => Pump(fromPhone, fromClient)) { IsBackground = true };
                         back.Start();
-                        Pump(client.GetStream(), target.GetStream());
+                        Pump(fromClient, fromPhone);
                         back.Join();
                     }
                 }) { IsBackground = true }.Start();

@@ -78,8 +78,7 @@ Public Class ConnectTests
         End Try
     End Sub
 
-    ' Retried: now and then the link through the adb stand-in's forward is not made (cause not found yet).
-    <Test, Retry(3)>
+    <Test>
     Public Sub PhoneOnlyOnUsbLinksThroughTheAdbForward()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)
@@ -194,8 +193,7 @@ Public Class ConnectTests
         End Try
     End Sub
 
-    ' Retried: now and then the link through the adb stand-in's forward is not made (cause not found yet).
-    <Test, Retry(3)>
+    <Test>
     Public Sub UsbConnectionWindowLinksThePhoneOnAdbOrShowsTheFailureGuide()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)
