@@ -188,6 +188,9 @@ Partial Public Class frmSOS
     Private Sub OnSettingsChanged(sender As Object, e As SettingsChangedEventArgs)
         OnUserInfoRefresh()
         Me.btnVip.Hide()
+        ' The receiver's state (AirPlay.Start / Stop keep it) set in the settings window starts or stops it.
+        If e.SettingsType <> SettingsType.AirPlayStatus Then Return
+        If AirSetting.AirPlayState = AirPlayStatus.Visible Then AirPlay.AirPlay.Start(Me.Handle.ToString()) Else AirPlay.AirPlay.Stop()
     End Sub
     ''' <summary>
     ''' Brings back the Rotate button and hides the Up and Down buttons that are shown only during

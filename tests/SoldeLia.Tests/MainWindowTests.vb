@@ -265,4 +265,25 @@ Public Class MainWindowTests
         SoldeLia.frmLogin.BroadcastWindowName = shipped
     End Sub
 
+    <Test>
+    Public Sub ReceiverBoxOfTheSettingsWindowStopsAndStartsTheCastWindowsReceiver()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Dim cast As New SoldeLia.frmSOS(Nothing)
+        Try
+            AirSetting.IsFirstRunAirDroidCast = False
+            AirSetting.IsAirPlayAutoRun = True
+            cast.Show()
+            CType(center.Controls.Find("btn_Setting", True)(0), Button).PerformClick()
+            Dim box As CheckBox = CType(Open(Of SoldeLia.frmSettings)().Controls.Find("cbAirPlayStatus", True)(0), CheckBox)
+            Assert.IsTrue(box.Checked, "the box does not show the running receiver")
+            box.Checked = False
+            Assert.IsFalse(SoldeLia.AirPlay.AirPlay.IsRunning, "the receiver runs on")
+            box.Checked = True
+            Assert.IsTrue(SoldeLia.AirPlay.AirPlay.IsRunning, "the receiver does not start again")
+        Finally
+            cast.Close()
+            Done(center)
+        End Try
+    End Sub
+
 End Class
