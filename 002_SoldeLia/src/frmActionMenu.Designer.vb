@@ -353,7 +353,7 @@ Partial Class frmActionMenu
         'frmActionMenu
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1263, 80)
         Me.ColorLevel = 4
         Me.Controls.Add(Me.btnFull)

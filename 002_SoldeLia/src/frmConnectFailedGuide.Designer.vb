@@ -58,7 +58,7 @@ Partial Class frmConnectFailedGuide
         ' frmConnectFailedGuide
         ' 
         AutoScaleDimensions = New SizeF(6F, 12F)
-        AutoScaleMode = AutoScaleMode.Font
+        AutoScaleMode = AutoScaleMode.None
         ClientSize = New Size(756, 820)
         Controls.Add(btnRetry)
         Controls.Add(lblHowAuthContent)

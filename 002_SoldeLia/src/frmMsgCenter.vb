@@ -192,6 +192,7 @@ Public Class frmMsgCenter
         item.Text = strText
         item.Font = fntText
         item.Size = defaultSize
+        item.MaximumSize = defaultSize
         item.Appearance = Appearance.Button
         item.AutoCheck = blnAutoCheck
         item.CheckedImage = icon
@@ -220,11 +221,14 @@ Public Class frmMsgCenter
     End Sub
 
     ''' <summary>
-    ''' Lines the tool items up in the title bar, after the user-center button.
+    ''' Lines the tool items up in the title bar, after the user-center button; they share the room
+    ''' left of the title-bar buttons (each at most its own default width), so that none covers them.
     ''' </summary>
     Private Sub UpdateToolButtonLocation()
         Dim x As Integer = Me.rdbUserCenter.Right + 8
+        Dim w As Integer = (Me.btnSetting.Left - 4 - x) \ Math.Max(1, mToolItems.Count) - 4
         For Each item As tbRadioButton In mToolItems
+            item.Width = Math.Min(item.MaximumSize.Width, w)
             item.Location = New Point(x, Me.rdbUserCenter.Top + (Me.rdbUserCenter.Height - item.Height) \ 2)
             x = item.Right + 4
         Next
@@ -727,7 +731,7 @@ Public Class frmMsgCenter
 #End Region
 
     Private Sub frmMsgCenter_Resize(sender As Object, e As EventArgs)
-
+        Me.UpdateToolButtonLocation()
     End Sub
 
     Private Sub frmMsgCenter_VisibleChaged(sender As Object, e As EventArgs)

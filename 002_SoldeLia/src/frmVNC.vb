@@ -1648,7 +1648,9 @@ Partial Public Class frmVNC
         AddHandler actionMenu.TopDown, AddressOf DownClick
         AddHandler actionMenu.VolumnDown, AddressOf DownClick
         actionMenu.StartPosition = FormStartPosition.Manual
-        actionMenu.Location = New Point(Me.Left, Me.Bottom)
+        ' Under the window, kept on the window's screen.
+        Dim area As Rectangle = Screen.FromControl(Me).WorkingArea
+        actionMenu.Location = New Point(Math.Max(area.Left, Math.Min(Me.Left, area.Right - actionMenu.Width)), Math.Min(Me.Bottom, area.Bottom - actionMenu.Height))
         actionMenu.Show(Me)
     End Sub
 

@@ -286,4 +286,19 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub ToolItemsStayLeftOfTheTitleBarButtons()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Dim main As Form = CType(center.TopLevelControl, Form)
+        Try
+            For Each width As Integer In {main.Width, main.Width - 100}
+                main.Width = width
+                Application.DoEvents()
+                Assert.LessOrEqual(center.Controls.Find("Notification", True)(0).Right, center.Controls.Find("btnSetting", True)(0).Left, "the last tool item covers the menu button at width " & width)
+            Next
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
 End Class
