@@ -261,20 +261,26 @@ namespace quameVik.Android
                     mMqttClient.DisconnectedAsync -= OnMqttDisconnected;
                     mMqttClient.ConnectingAsync -= OnMqttConnecting;
 
-                    if (mMqttClient.IsConnected)
+                    // The stop goes out on this client, which leaves the field at once: an open that
+                    // follows (a restart) makes its own client instead of reusing this closing one.
+                    var client = mMqttClient;
+                    if (client.IsConnected)
                     {
-                        await SendRequestAsync(MqttMethodType.webrtc_stop);
+                        var stop = SendRequestAsync(MqttMethodType.webrtc_stop);
+                        mMqttClient = null;
+                        await stop;
                         var options = new MqttClientDisconnectOptions
                         {
                             Reason = MqttClientDisconnectReason.NormalDisconnection,
                             ReasonString = "MqttRTCClient::CloseMqttAsync"
                         };
 
-                        await mMqttClient.DisconnectAsync(options, CancellationToken.None);
+                        await client.DisconnectAsync(options, CancellationToken.None);
                     }
 
-                    mMqttClient.Dispose();
-                    mMqttClient = null;
+                    client.Dispose();
+                    if (mMqttClient == client)
+                        mMqttClient = null;
                 }
             }
             catch (Exception ex)
@@ -2019,7 +2025,8 @@ namespace quameVik.Android
                         }
                         break;
                     case MqttMethodType.notify_online:
-                        //对端上线，重新注册
+                        //对端上线，重新注册 (a new round of tries, also after the first round gave up)
+                        mRegisterCount = 0;
                         RegisterClient(true);
                         responseReq = true;
                         break;
