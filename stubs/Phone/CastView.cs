@@ -54,6 +54,8 @@ namespace Phone
         public void StopView()
         {
             mViewCode = null;
+            lock (mViewAsked)
+                mViewAsked.Clear();
             if (mViewMqtt != null)
                 mViewMqtt.Dispose();
             mViewMqtt = null;
