@@ -95,11 +95,11 @@ Public Class frmPCSourceTool
 
     End Sub
 
-    Private Sub btnVoice_Click(sender As Object, e As MouseEventArgs)
+    Private Sub btnVoice_Click(sender As Object, e As MouseEventArgs) Handles btnVoice.MouseClick
         RaiseEvent OnVoiceClick(btnVoice, e)
     End Sub
 
-    Private Sub btnMIC_Click(sender As Object, e As MouseEventArgs)
+    Private Sub btnMIC_Click(sender As Object, e As MouseEventArgs) Handles btnMIC.MouseClick
         RaiseEvent OnMICClick(btnMIC, e)
 
     End Sub
@@ -108,7 +108,7 @@ Public Class frmPCSourceTool
         RaiseEvent OnStopScreen(btnStopScreen, e)
     End Sub
 
-    Private Sub btnScreen_Click(sender As Object, e As EventArgs)
+    Private Sub btnScreen_Click(sender As Object, e As EventArgs) Handles btnScreen.Click
         ' While paused the click is not forwarded; the user gets the experience-mode notice
         ' instead.
         If Not Me.IsPauseScreen Then
@@ -148,7 +148,7 @@ Public Class frmPCSourceTool
                              End Sub))
     End Sub
 
-    Private Sub btnAudio_Click(sender As Object, e As EventArgs)
+    Private Sub btnAudio_Click(sender As Object, e As EventArgs) Handles btnAudio.Click
         If Not Me.IsPauseScreen Then
             ' Audio and handover clicks also raise OnScreenClick, with the button as sender so
             ' listeners can tell them apart.
@@ -170,7 +170,7 @@ Public Class frmPCSourceTool
 
     End Sub
 
-    Private Sub btnHandover_Click(sender As Object, e As EventArgs)
+    Private Sub btnHandover_Click(sender As Object, e As EventArgs) Handles btnHandover.Click
         If Not Me.IsPauseScreen Then
             RaiseEvent OnScreenClick(btnHandover, e)
             Return
