@@ -179,7 +179,7 @@ Partial Class frmSOS
         Me.lnkOpration.Dock = System.Windows.Forms.DockStyle.Top
         Me.lnkOpration.Name = "lnkOpration"
         Me.lnkOpration.Size = New System.Drawing.Size(430, 30)
-        Me.lnkOpration.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lnkOpration.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'frmSOS
         '
