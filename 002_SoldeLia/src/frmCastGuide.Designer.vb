@@ -40,6 +40,7 @@ Partial Class frmCastGuide
         Me.btnclose.SelectedTextColor = System.Drawing.Color.Empty
         Me.btnclose.Size = New System.Drawing.Size(17, 17)
         Me.btnclose.TabIndex = 64
+        Me.btnclose.Text = "X"
         Me.btnclose.UseVisualStyleBackColor = True
         '
         'lblBottom
