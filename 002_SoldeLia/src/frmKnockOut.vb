@@ -30,7 +30,7 @@ Public Class frmKnockOut
         If Me.FormType = AirKnockOutType.LoginConflict Then
             Me.lnkMsg.Text = LanguageTextHelper.GetText("knockout_msg", "Check your account online: it signed in on another computer.")
         Else
-            Me.lnkMsg.Text = LanguageTextHelper.GetText("request_knockout_msg")
+            Me.lnkMsg.Text = LanguageTextHelper.GetText("request_knockout_msg", "Check your account online: this computer was signed out of it.")
         End If
 
     End Sub

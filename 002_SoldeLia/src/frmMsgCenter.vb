@@ -447,6 +447,7 @@ Public Class frmMsgCenter
     ''' Signs out (AirSocket.Logout) and goes back to the sign-in window; the program keeps running.
     ''' </summary>
     Private Sub tsmLogout_Click(sender As Object, e As EventArgs)
+        If Me.Socket IsNot Nothing AndAlso Not Me.Socket.CanLogout().CanLogout Then Return
         AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.Logout, "")
         SendExitHomePage(AirModelKey.ExitHomePageLogout)
         frmFloatingButton.CloseFlatingButton()

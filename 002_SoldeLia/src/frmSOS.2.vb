@@ -42,10 +42,10 @@ Partial Public Class frmSOS
 
 #Region "   Functions   "
     ''' <summary>
-    ''' The registry is cleared only after the loop, so it is not changed while being enumerated.
+    ''' A closing form leaves the registry, so the loop runs over a copy of it.
     ''' </summary>
     Public Shared Sub CloseAll()
-        For Each frm As frmSOS In mShownForms.Values
+        For Each frm As frmSOS In mShownForms.Values.ToList()
             DebugWrite("Call close")
             frm.Close()
         Next
@@ -176,6 +176,7 @@ Partial Public Class frmSOS
         AddHandler AirSetting.SettingsChanged, AddressOf Me.OnSettingsChanged
         AddHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
         AddHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
+        AddHandler AirSocket.Instance.AskCanLogout, AddressOf Me.OnLogout
         Me.SetDragControl(Me.pnlTop)
         Me.btnAddForm.Hide()
         Me.picConnectType.Hide()
@@ -552,6 +553,7 @@ Partial Public Class frmSOS
         If mClient IsNot Nothing Then mClient.Stop(False)
         RemoveHandler AirPlay.AirPlay.Started, AddressOf Me.OnAirPlayStarted
         RemoveHandler AirPlay.AirPlay.Ended, AddressOf Me.OnAirPlayEnded
+        RemoveHandler AirSocket.Instance.AskCanLogout, AddressOf Me.OnLogout
         If mShownForms.Count = 0 Then AirPlay.AirPlay.Stop()
     End Sub
 

@@ -162,16 +162,37 @@ Public Class LoginTests
         Return f
     End Function
 
-    <Test>
-    Public Sub SignInElsewhereShowsTheKnockedOutNoticeAndTheSignInWindow()
-        Dim server = StartAccountServer(Amy.Replace("DEVICES", ""))
+    ''' <summary>
+    ''' The sample account signed in through the sign-in window against a new account server's
+    ''' stand-in (server), once its push channel is open; undo with EndSignIn.
+    ''' </summary>
+    Private Shared Function SignInWithThePushChannel(ByRef server As AccountServer.AccountListener) As SoldeLia.frmLogin
+        server = StartAccountServer(Amy.Replace("DEVICES", ""))
         Dim connected As Boolean = False
         Dim handler As EventHandler(Of AirEventArgs) = Sub(s, e) If e.Type = AirMsgType.Connect Then connected = True
         AddHandler AirSocket.Instance.CallBack, handler
+        Try
+            Dim f As SoldeLia.frmLogin = SignInThroughTheWindow()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() connected), "the push channel did not open")
+            Return f
+        Finally
+            RemoveHandler AirSocket.Instance.CallBack, handler
+        End Try
+    End Function
+
+    Private Shared Sub EndSignIn(f As SoldeLia.frmLogin, server As AccountServer.AccountListener)
+        SoldeLia.Master.User = Nothing
+        If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
+        If f IsNot Nothing Then f.Dispose()
+        If server IsNot Nothing Then StopAccountServer(server)
+    End Sub
+
+    <Test>
+    Public Sub SignInElsewhereShowsTheKnockedOutNoticeAndTheSignInWindow()
+        Dim server As AccountServer.AccountListener = Nothing
         Dim f As SoldeLia.frmLogin = Nothing
         Try
-            f = SignInThroughTheWindow()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() connected), "the push channel did not open")
+            f = SignInWithThePushChannel(server)
             Dim notice As Form = Nothing
             Dim closer As New Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -186,23 +207,16 @@ Public Class LoginTests
             Assert.IsTrue(f.Visible, "the sign-in window is not back")
             Assert.IsTrue(SoldeLia.MainForm.Instance Is Nothing OrElse Not SoldeLia.MainForm.Instance.Visible, "the main window stayed")
         Finally
-            RemoveHandler AirSocket.Instance.CallBack, handler
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
-            If f IsNot Nothing Then f.Dispose()
-            StopAccountServer(server)
+            EndSignIn(f, server)
         End Try
     End Sub
 
     <Test>
     Public Sub NoticePushedByTheServerIsListedAndCountedUnreadUntilTheMessageCenterIsShown()
-        Dim server = StartAccountServer(Amy.Replace("DEVICES", ""))
-        Dim connected As Boolean = False
-        Dim handler As EventHandler(Of AirEventArgs) = Sub(s, e) If e.Type = AirMsgType.Connect Then connected = True
-        AddHandler AirSocket.Instance.CallBack, handler
+        Dim server As AccountServer.AccountListener = Nothing
         Dim f As SoldeLia.frmLogin = Nothing
         Try
-            f = SignInThroughTheWindow()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() connected), "the push channel did not open")
+            f = SignInWithThePushChannel(server)
             Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
             Dim item As Control = center.Controls.Find("MsgCenter", True)(0)
             Dim list As ListBox = CType(center.Controls.Find("lstNotices", True)(0), ListBox)
@@ -213,11 +227,7 @@ Public Class LoginTests
             CType(item, Object).PerformClick()
             Assert.IsTrue(NearbyTests.WaitFor(Function() Not item.Text.EndsWith(")")), "the badge stays after the message center was shown")
         Finally
-            RemoveHandler AirSocket.Instance.CallBack, handler
-            SoldeLia.Master.User = Nothing
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
-            If f IsNot Nothing Then f.Dispose()
-            StopAccountServer(server)
+            EndSignIn(f, server)
         End Try
     End Sub
 
@@ -316,5 +326,51 @@ Public Class LoginTests
         Next
         Return Nothing
     End Function
+
+    <Test>
+    Public Sub SessionEndedByTheAccountItselfShowsItsOwnKnockedOutText()
+        Dim server As AccountServer.AccountListener = Nothing
+        Dim f As SoldeLia.frmLogin = Nothing
+        Try
+            f = SignInWithThePushChannel(server)
+            Dim text As String = Nothing
+            Dim closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        Dim notice As Form = Application.OpenForms.OfType(Of SoldeLia.frmKnockOut)().FirstOrDefault()
+                                        If notice Is Nothing Then Return
+                                        text = notice.Controls.Find("lnkMsg", True)(0).Text
+                                        notice.Close()
+                                    End Sub
+            closer.Start()
+            ' The push channel's message for a session the account ended from this PC (KnockoutByMyself).
+            AirSocket.Instance.RecvRemote("{""type"": ""knockout"", ""code"": -1021001, ""msg"": ""signed out""}")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() text IsNot Nothing), "no knocked-out notice")
+            closer.Stop()
+            StringAssert.DoesNotContain("knockout_msg", text, "the notice shows its language key")
+            StringAssert.DoesNotContain("another computer", text, "the notice tells of a sign-in elsewhere")
+        Finally
+            EndSignIn(f, server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub SignOutFromTheMenuClosesTheCastWindow()
+        Dim server As AccountServer.AccountListener = StartAccountServer(Amy.Replace("DEVICES", ""))
+        Dim f As SoldeLia.frmLogin = Nothing
+        Dim cast As SoldeLia.frmSOS = Nothing
+        Try
+            f = SignInThroughTheWindow()
+            AirSetting.IsFirstRunAirDroidCast = False
+            Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
+            cast = New SoldeLia.frmSOS(center)
+            cast.Show()
+            CType(GetType(SoldeLia.frmMsgCenter).GetProperty("tsmLogout", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center), ToolStripMenuItem).PerformClick()
+            Assert.IsNull(AirSocket.Instance.User, "the account is still signed in")
+            Assert.IsTrue(cast.IsDisposed, "the cast window stays open after sign out")
+        Finally
+            If cast IsNot Nothing Then cast.Dispose()
+            EndSignIn(f, server)
+        End Try
+    End Sub
 
 End Class
