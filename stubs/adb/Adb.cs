@@ -2,7 +2,7 @@
 // is attached here; the stand-in phone (stubs/Phone) at ADB_PHONE (host:port, default
 // 127.0.0.1:8090) counts as the one phone on USB, its serial being its device id (its ping answers it):
 //   adb devices                             lists it ("<serial>\tdevice") while the phone answers
-//   adb [-s serial] forward tcp:L tcp:R     relays local port L to the phone (one relay process each)
+//   adb [-s serial] forward tcp:L tcp:R     relays local port L to the phone (one relay process each; fails when L is taken)
 //   adb [-s serial] forward --remove-all    stops the relays
 //   adb [-s serial] shell getprop NAME      the phone's property (its /sdctl/comm/getprop)
 //   adb start-server | kill-server | version
@@ -31,7 +31,15 @@ namespace Adb
             get { return Path.Combine(Path.GetTempPath(), "adb-standin-" + Phone.Replace(':', '-')); }
         }
 
-        private static int Main(string[] args)
+        // Environment.Exit ends the process at once: when Main just returns, Mono (6.8) now and then
+        // stays in its shutdown for many seconds, waiting beside the idle thread-pool worker that the
+        // phone's ping left, and the program's adb call times out.
+        private static void Main(string[] args)
+        {
+            Environment.Exit(Run(args));
+        }
+
+        private static int Run(string[] args)
         {
             List<string> a = args.ToList();
             string serial = null;
@@ -82,9 +90,8 @@ namespace Adb
                     { UseShellExecute = false, RedirectStandardInput = true, RedirectStandardOutput = true, RedirectStandardError = true });
                 Directory.CreateDirectory(RelayFolder);
                 File.WriteAllText(Path.Combine(RelayFolder, local + ".pid"), p.Id.ToString());
-                for (int i = 0; i < 50 && !Listening(local); i++)
-                    Thread.Sleep(100);
-                return 0;
+                // The relay says when it listens; it ends without a word when the port is taken.
+                return p.StandardOutput.ReadLine() != null ? 0 : Fail("cannot bind listener on tcp:" + local);
             }
             if (a[0] == "shell" && a.Count > 2 && a[1] == "getprop")
             {
@@ -121,27 +128,12 @@ namespace Adb
             }
         }
 
-        private static bool Listening(int port)
-        {
-            try
-            {
-                using (TcpClient c = new TcpClient())
-                {
-                    c.Connect(IPAddress.Loopback, port);
-                    return true;
-                }
-            }
-            catch (SocketException)
-            {
-                return false;
-            }
-        }
-
         /// <summary>The relay of one forward: each connection to 127.0.0.1:local goes on to the phone.</summary>
         private static int Relay(int local)
         {
             TcpListener listener = new TcpListener(IPAddress.Loopback, local);
             listener.Start();
+            Console.WriteLine("listening");
             string[] phone = Phone.Split(':');
             while (true)
             {
