@@ -200,6 +200,7 @@ Partial Class frmPCSource
         Me.btnCreate.Name = "btnCreate"
         Me.btnCreate.Size = New System.Drawing.Size(50, 50)
         Me.btnCreate.TabIndex = 109
+        Me.btnCreate.Text = "Create"
         '
         'lblCast_PClive_Title
         '
