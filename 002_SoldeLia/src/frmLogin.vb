@@ -180,7 +180,13 @@ Public Class frmLogin
         ' As the main menu's sign-out does: the main window hides and its home page goes with the
         ' session, so that the next sign-in builds a new one.
         Dim main As MainForm = MainForm.Instance
-        If main IsNot Nothing AndAlso Not main.IsDisposed Then main.Hide()
+        If main IsNot Nothing AndAlso Not main.IsDisposed Then
+            main.Hide()
+            ' The windows it opened in the session (friends ...) go, as the menu's sign-out disposes them with it.
+            For Each owned As Form In main.OwnedForms
+                owned.Close()
+            Next
+        End If
         Dim page As frmMsgCenter = frmMain.MsgCenter
         If page IsNot Nothing Then
             Dim home As Form = page.ParentForm

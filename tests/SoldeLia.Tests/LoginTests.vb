@@ -193,6 +193,8 @@ Public Class LoginTests
         Dim f As SoldeLia.frmLogin = Nothing
         Try
             f = SignInWithThePushChannel(server)
+            Dim friends As New SoldeLia.frmFriends(AirSocket.Instance.User)
+            friends.Show(SoldeLia.MainForm.Instance)
             Dim notice As Form = Nothing
             Dim closer As New Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -206,6 +208,7 @@ Public Class LoginTests
             Assert.IsNull(AirSocket.Instance.User, "the session did not end")
             Assert.IsTrue(f.Visible, "the sign-in window is not back")
             Assert.IsTrue(SoldeLia.MainForm.Instance Is Nothing OrElse Not SoldeLia.MainForm.Instance.Visible, "the main window stayed")
+            Assert.IsTrue(friends.IsDisposed, "the friends window of the ended session stayed")
         Finally
             EndSignIn(f, server)
         End Try
