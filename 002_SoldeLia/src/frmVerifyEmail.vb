@@ -35,9 +35,9 @@ Public Class frmVerifyEmail
         Me.btnOK.Location = New Point(Me.Width / 2 - Me.btnOK.Width - 8, Me.Height / 5 * 3)
         Me.btnCancel.Location = New Point(Me.Width / 2 + 8, Me.Height / 5 * 3)
 
-        Me.btnOK.Text = MultiLanguageManager.GetString("btnOK")
+        Me.btnOK.Text = LanguageTextHelper.GetText("btnOK", "OK")
 
-        Me.btnCancel.Text = MultiLanguageManager.GetString("btnCancel")
+        Me.btnCancel.Text = LanguageTextHelper.GetText("btnCancel", "Cancel")
 
 
         pngList.SetPng(Me, My.Resources.verifyemail)
@@ -92,7 +92,7 @@ Public Class frmVerifyEmail
             lblErrInfo.Visible = True
             ' Called with no format arguments, so the localized text must not contain placeholders
             ' such as {0}.
-            lblErrInfo.Text = String.Format(MultiLanguageManager.GetString("lblVerifyEmailMessage"))
+            lblErrInfo.Text = String.Format(LanguageTextHelper.GetText("lblVerifyEmailMessage", "The mail was sent again: open its link to verify the address."))
             Me.btnCancel.SetDisplay(tbButton.DisplayType.Normal)
             Me.btnOK.SetDisplay(tbButton.DisplayType.Normal)
             AirService.Instance.ReSendVerifyEamil()

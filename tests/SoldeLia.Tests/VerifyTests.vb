@@ -33,6 +33,8 @@ Public Class VerifyTests
             Dim verify As SoldeLia.frmVerifyEmail = SignInUnverified(f)
             CType(verify.Controls.Find("btnOK", True)(0), Button).PerformClick()
             Assert.IsTrue(server.Mailbox.ContainsKey("dan@example.com"), "the mail was not sent again")
+            Dim texts = {"btnOK", "btnCancel", "lblErrInfo"}.Select(Function(c) verify.Controls.Find(c, True)(0).Text)
+            CollectionAssert.IsEmpty(texts.Intersect({"btnOK", "btnCancel", "lblVerifyEmailMessage"}), "the window shows language keys")
             Using web As New Net.WebClient()
                 web.DownloadString(server.Mailbox("dan@example.com"))
             End Using
