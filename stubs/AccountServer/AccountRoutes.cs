@@ -292,13 +292,8 @@ namespace AccountServer
             using (client)
             {
                 NetworkStream stream = client.GetStream();
-                StringBuilder head = new StringBuilder();
-                int b;
-                while (!head.ToString().EndsWith("\r\n\r\n") && (b = stream.ReadByte()) >= 0)
-                    head.Append((char)b);
-                string[] lines = head.ToString().Split(new[] { "\r\n" }, StringSplitOptions.RemoveEmptyEntries);
-                string key = lines.Where(l => l.StartsWith("Sec-WebSocket-Key:", StringComparison.OrdinalIgnoreCase)).Select(l => l.Substring(18).Trim()).FirstOrDefault();
-                string[] request = lines.Length > 0 ? lines[0].Split(' ') : new string[0];
+                string key;
+                string[] request = ReadHead(stream, out key);
                 NameValueCollection query = System.Web.HttpUtility.ParseQueryString(request.Length > 1 && request[1].Contains('?') ? request[1].Substring(request[1].IndexOf('?')) : "");
                 Session s = FindSession(query["account_id"], query["utoken"]);
                 if (key == null || s == null)
@@ -307,10 +302,7 @@ namespace AccountServer
                     stream.Write(refused, 0, refused.Length);
                     return;
                 }
-                string accept = Convert.ToBase64String(SHA1.Create().ComputeHash(Encoding.ASCII.GetBytes(key + "258EAFA5-E914-47DA-95CA-C5AB0DC85B11")));
-                byte[] reply = Encoding.ASCII.GetBytes("HTTP/1.1 101 Switching Protocols\r\nUpgrade: websocket\r\nConnection: Upgrade\r\nSec-WebSocket-Accept: " + accept + "\r\n\r\n");
-                stream.Write(reply, 0, reply.Length);
-                WebSocket ws = WebSocketProtocol.CreateFromStream(stream, true, null, TimeSpan.FromSeconds(30));
+                WebSocket ws = AcceptWebSocket(stream, key);
                 Dictionary<string, object> acct = Accounts().FirstOrDefault(a => a["id"] as string == s.AccountID);
                 List<Dictionary<string, object>> devices = DevicesOf(acct);
                 lock (s)
@@ -338,6 +330,27 @@ namespace AccountServer
                     if (s.Push == ws)
                         s.Push = null;
             }
+        }
+
+        /// <summary>An HTTP request's head: its request line's parts, and the WebSocket key (null when none is asked).</summary>
+        private static string[] ReadHead(NetworkStream stream, out string key)
+        {
+            StringBuilder head = new StringBuilder();
+            int b;
+            while (!head.ToString().EndsWith("\r\n\r\n") && (b = stream.ReadByte()) >= 0)
+                head.Append((char)b);
+            string[] lines = head.ToString().Split(new[] { "\r\n" }, StringSplitOptions.RemoveEmptyEntries);
+            key = lines.Where(l => l.StartsWith("Sec-WebSocket-Key:", StringComparison.OrdinalIgnoreCase)).Select(l => l.Substring(18).Trim()).FirstOrDefault();
+            return lines.Length > 0 ? lines[0].Split(' ') : new string[0];
+        }
+
+        /// <summary>Answers a WebSocket upgrade under its key and opens the server's end.</summary>
+        private static WebSocket AcceptWebSocket(NetworkStream stream, string key)
+        {
+            string accept = Convert.ToBase64String(SHA1.Create().ComputeHash(Encoding.ASCII.GetBytes(key + "258EAFA5-E914-47DA-95CA-C5AB0DC85B11")));
+            byte[] reply = Encoding.ASCII.GetBytes("HTTP/1.1 101 Switching Protocols\r\nUpgrade: websocket\r\nConnection: Upgrade\r\nSec-WebSocket-Accept: " + accept + "\r\n\r\n");
+            stream.Write(reply, 0, reply.Length);
+            return WebSocketProtocol.CreateFromStream(stream, true, null, TimeSpan.FromSeconds(30));
         }
 
         private static void Send(Session s, Dictionary<string, object> message)

@@ -85,13 +85,8 @@ namespace AccountServer
             using (client)
             {
                 NetworkStream stream = client.GetStream();
-                StringBuilder head = new StringBuilder();
-                int b;
-                while (!head.ToString().EndsWith("\r\n\r\n") && (b = stream.ReadByte()) >= 0)
-                    head.Append((char)b);
-                string[] lines = head.ToString().Split(new[] { "\r\n" }, StringSplitOptions.RemoveEmptyEntries);
-                string key = lines.Where(l => l.StartsWith("Sec-WebSocket-Key:", StringComparison.OrdinalIgnoreCase)).Select(l => l.Substring(18).Trim()).FirstOrDefault();
-                string[] request = lines.Length > 0 ? lines[0].Split(' ') : new string[0];
+                string key;
+                string[] request = ReadHead(stream, out key);
                 if (key == null)
                 {
                     Uri url = new Uri("http://127.0.0.1" + (request.Length > 1 ? request[1] : "/"));
@@ -114,10 +109,7 @@ namespace AccountServer
                         stream.Write(png, 0, png.Length);
                     return;
                 }
-                string accept = Convert.ToBase64String(SHA1.Create().ComputeHash(Encoding.ASCII.GetBytes(key + "258EAFA5-E914-47DA-95CA-C5AB0DC85B11")));
-                byte[] reply = Encoding.ASCII.GetBytes("HTTP/1.1 101 Switching Protocols\r\nUpgrade: websocket\r\nConnection: Upgrade\r\nSec-WebSocket-Accept: " + accept + "\r\n\r\n");
-                stream.Write(reply, 0, reply.Length);
-                WebSocket ws = WebSocketProtocol.CreateFromStream(stream, true, null, TimeSpan.FromSeconds(30));
+                WebSocket ws = AcceptWebSocket(stream, key);
                 List<string> opened = new List<string>();
                 byte[] buffer = new byte[65536];
                 try

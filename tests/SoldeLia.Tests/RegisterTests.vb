@@ -5,9 +5,9 @@
 <TestFixture>
 Public Class RegisterTests
 
-    ''' <summary>Runs steps on a shown sign-in window against the stand-in with the sample account, then cleans up.</summary>
-    Private Shared Sub WithSignInWindow(steps As Action(Of SoldeLia.frmLogin, AccountServer.AccountListener))
-        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+    ''' <summary>Runs steps on a shown sign-in window against the stand-in with these accounts (the sample account by default), then cleans up.</summary>
+    Friend Shared Sub WithSignInWindow(steps As Action(Of SoldeLia.frmLogin, AccountServer.AccountListener), Optional accounts As String = Nothing)
+        Dim server = LoginTests.StartAccountServer(If(accounts, LoginTests.Amy.Replace("DEVICES", "")))
         Dim f As New SoldeLia.frmLogin()
         Try
             f.Show()

@@ -149,6 +149,7 @@ Public Class RemoteSupportTests
     ''' <summary>
     ''' Casting by code: the stand-in phone casts with the code of the second program's cast window; its
     ''' screen appears in the window as frames, and when the phone stops the window shows its code again.
+    ''' A later cast appears too, however late it comes (here after the window's register tries ran out).
     ''' </summary>
     <Test>
     Public Sub PhoneCastingWithTheCodeAppearsInTheCastWindowAndEnds()
@@ -168,15 +169,20 @@ Public Class RemoteSupportTests
             frm.Show()
             Dim lbl As Control = frm.Controls.Find("lblAirDroidCast", True)(0)
             Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Text <> ""), "no code shown")
-            StringAssert.StartsWith("casting to", phone.StartCast(lbl.Text, AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port))
+            Dim url As String = AirSetting.GetServerSetting("", "url_web_api")
+            StringAssert.StartsWith("casting to", phone.StartCast(lbl.Text, url, "127.0.0.1:" & port))
             Dim pic As PictureBox = Nothing
-            Assert.IsTrue(NearbyTests.WaitFor(Function()
-                                                  pic = frm.Controls.Find("picScreen", True).OfType(Of PictureBox)().FirstOrDefault()
-                                                  Return pic IsNot Nothing AndAlso pic.Visible AndAlso pic.Image IsNot Nothing
-                                              End Function, 30), "the phone's screen does not appear")
+            Dim shown As Func(Of Boolean) = Function()
+                                                pic = frm.Controls.Find("picScreen", True).OfType(Of PictureBox)().FirstOrDefault()
+                                                Return pic IsNot Nothing AndAlso pic.Visible AndAlso pic.Image IsNot Nothing
+                                            End Function
+            Assert.IsTrue(NearbyTests.WaitFor(shown, 30), "the phone's screen does not appear")
             Assert.AreEqual(New Size(Global.Phone.PhoneServer.ScreenWidth, Global.Phone.PhoneServer.ScreenHeight), pic.Image.Size)
             phone.StopCast()
             Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Visible AndAlso Not pic.Visible, 20), "the window does not return to its code")
+            NearbyTests.WaitFor(Function() False, 20)
+            phone.StartCast(lbl.Text, url, "127.0.0.1:" & port)
+            Assert.IsTrue(NearbyTests.WaitFor(shown, 30), "a later cast does not appear")
         Finally
             If frm IsNot Nothing Then frm.Close()
             phone.Dispose()
@@ -326,49 +332,6 @@ Public Class RemoteSupportTests
             LoginTests.StopAccountServer(server)
             MyLiving.LivingUrlWss = oldWss
             MyLiving.LivingUrlHost = oldHost
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Casting by code again: after a cast ended the window waits for the next phone however late it
-    ''' comes (here after its own register tries ran out); the phone coming online has it register anew.
-    ''' </summary>
-    <Test>
-    Public Sub APhoneCastingLateAfterAnEndedCastAppearsToo()
-        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
-        Dim port As Integer
-        Dim broker As Process = StartBroker(port)
-        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
-        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
-        AirSetting.LoadDomainName(True)
-        Dim folder As String = Nothing
-        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
-        Dim frm As SoldeLia.frmSOS = Nothing
-        Try
-            AirSocket.Instance.Login("amy@example.com", "amy-secret")
-            AirSetting.IsFirstRunAirDroidCast = False
-            frm = New SoldeLia.frmSOS(Nothing, True)
-            frm.Show()
-            Dim lbl As Control = frm.Controls.Find("lblAirDroidCast", True)(0)
-            Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Text <> ""), "no code shown")
-            Dim url As String = AirSetting.GetServerSetting("", "url_web_api")
-            phone.StartCast(lbl.Text, url, "127.0.0.1:" & port)
-            Dim pic As PictureBox = Nothing
-            Dim shown As Func(Of Boolean) = Function()
-                                                pic = frm.Controls.Find("picScreen", True).OfType(Of PictureBox)().FirstOrDefault()
-                                                Return pic IsNot Nothing AndAlso pic.Visible AndAlso pic.Image IsNot Nothing
-                                            End Function
-            Assert.IsTrue(NearbyTests.WaitFor(shown, 30), "the first cast does not appear")
-            phone.StopCast()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() lbl.Visible AndAlso Not pic.Visible, 20), "the window does not return to its code")
-            NearbyTests.WaitFor(Function() False, 20)
-            phone.StartCast(lbl.Text, url, "127.0.0.1:" & port)
-            Assert.IsTrue(NearbyTests.WaitFor(shown, 30), "a later cast does not appear")
-        Finally
-            If frm IsNot Nothing Then frm.Close()
-            phone.Dispose()
-            broker.Kill()
-            LoginTests.StopAccountServer(server)
         End Try
     End Sub
 

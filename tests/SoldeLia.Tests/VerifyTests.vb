@@ -9,10 +9,8 @@ Public Class VerifyTests
 
     Private Const Dan As String = "{""accounts"": [{""id"": ""10004"", ""name"": ""dan@example.com"", ""password"": ""dan-secret"", ""deviceid"": ""pc-4"", ""MailVerify"": false}]}"
 
-    ''' <summary>Signs in through the sign-in window; the verification window, once its buttons show.</summary>
+    ''' <summary>Signs in through the shown sign-in window; the verification window, once its buttons show.</summary>
     Private Shared Function SignInUnverified(f As SoldeLia.frmLogin) As SoldeLia.frmVerifyEmail
-        f.Show()
-        Application.DoEvents()
         f.Controls.Find("txtUserName", True)(0).Text = "dan@example.com"
         f.Controls.Find("txtPassword", True)(0).Text = "dan-secret"
         CType(f.Controls.Find("btnLogin", True)(0), Button).PerformClick()
@@ -27,43 +25,31 @@ Public Class VerifyTests
 
     <Test>
     Public Sub UnverifiedAccountIsAskedToVerifyAndGoesOnOnceTheMailedLinkIsOpened()
-        Dim server = LoginTests.StartAccountServer(Dan)
-        Dim f As New SoldeLia.frmLogin()
-        Try
-            Dim verify As SoldeLia.frmVerifyEmail = SignInUnverified(f)
-            CType(verify.Controls.Find("btnOK", True)(0), Button).PerformClick()
-            Assert.IsTrue(server.Mailbox.ContainsKey("dan@example.com"), "the mail was not sent again")
-            Dim texts = {"btnOK", "btnCancel", "lblErrInfo"}.Select(Function(c) verify.Controls.Find(c, True)(0).Text)
-            CollectionAssert.IsEmpty(texts.Intersect({"btnOK", "btnCancel", "lblVerifyEmailMessage"}), "the window shows language keys")
-            Using web As New Net.WebClient()
-                web.DownloadString(server.Mailbox("dan@example.com"))
-            End Using
-            Assert.IsTrue(NearbyTests.WaitFor(Function() verify.IsDisposed AndAlso SoldeLia.frmMain.NoPaddingDockContentsPanel IsNot Nothing),
-                          "the home page did not open once the address was verified")
-            Assert.IsTrue(AirSocket.Instance.User.MailVerify)
-        Finally
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
-            f.Dispose()
-            LoginTests.StopAccountServer(server)
-            SoldeLia.Master.User = Nothing
-        End Try
+        RegisterTests.WithSignInWindow(
+            Sub(f, server)
+                Dim verify As SoldeLia.frmVerifyEmail = SignInUnverified(f)
+                CType(verify.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                Assert.IsTrue(server.Mailbox.ContainsKey("dan@example.com"), "the mail was not sent again")
+                Dim texts = {"btnOK", "btnCancel", "lblErrInfo"}.Select(Function(c) verify.Controls.Find(c, True)(0).Text)
+                CollectionAssert.IsEmpty(texts.Intersect({"btnOK", "btnCancel", "lblVerifyEmailMessage"}), "the window shows language keys")
+                Using web As New Net.WebClient()
+                    web.DownloadString(server.Mailbox("dan@example.com"))
+                End Using
+                Assert.IsTrue(NearbyTests.WaitFor(Function() verify.IsDisposed AndAlso SoldeLia.frmMain.NoPaddingDockContentsPanel IsNot Nothing),
+                              "the home page did not open once the address was verified")
+                Assert.IsTrue(AirSocket.Instance.User.MailVerify)
+            End Sub, Dan)
     End Sub
 
     <Test>
     Public Sub CancelSignsOutAnAccountThatMayNotSkipTheVerification()
-        Dim server = LoginTests.StartAccountServer(Dan)
-        Dim f As New SoldeLia.frmLogin()
-        Try
-            CType(SignInUnverified(f).Controls.Find("btnCancel", True)(0), Button).PerformClick()
-            Assert.IsNull(AirSocket.Instance.User, "the account skipped a verification it may not skip")
-            Assert.IsTrue(NearbyTests.WaitFor(Function() f.Visible), "the sign-in window is not back")
-            Assert.IsNull(SoldeLia.frmMain.NoPaddingDockContentsPanel, "the home page opened unverified")
-        Finally
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
-            f.Dispose()
-            LoginTests.StopAccountServer(server)
-            SoldeLia.Master.User = Nothing
-        End Try
+        RegisterTests.WithSignInWindow(
+            Sub(f, server)
+                CType(SignInUnverified(f).Controls.Find("btnCancel", True)(0), Button).PerformClick()
+                Assert.IsNull(AirSocket.Instance.User, "the account skipped a verification it may not skip")
+                Assert.IsTrue(NearbyTests.WaitFor(Function() f.Visible), "the sign-in window is not back")
+                Assert.IsNull(SoldeLia.frmMain.NoPaddingDockContentsPanel, "the home page opened unverified")
+            End Sub, Dan)
     End Sub
 
 End Class
