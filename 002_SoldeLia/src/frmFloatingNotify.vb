@@ -94,7 +94,8 @@ Public Class frmFloatingNotify
     Public Shared Function ShowFloating(socket As AirSocket) As frmFloatingNotify
         Dim frm As frmFloatingNotify = Nothing
         If Not mDicForms.TryGetValue(socket, frm) OrElse frm.IsDisposed Then
-            frm = New frmFloatingNotify(socket)
+            ' Owned by the session's main window, it goes with it at sign-out.
+            frm = New frmFloatingNotify(socket) With {.Owner = MainForm.Instance}
             mDicForms(socket) = frm
         End If
         frm.Show()

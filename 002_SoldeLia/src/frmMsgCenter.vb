@@ -457,7 +457,13 @@ Public Class frmMsgCenter
         ' The main window goes with the session (disposed, not closed: closing it ends the
         ' program); the next sign-in builds a new one.
         Dim main As Form = TryCast(Me.TopLevelControl, Form)
-        If main IsNot Nothing Then main.Dispose()
+        If main IsNot Nothing Then
+            ' The windows it owns (the floating notifications ...) close with it; Mono's Dispose only lets them go.
+            For Each owned As Form In main.OwnedForms
+                owned.Close()
+            Next
+            main.Dispose()
+        End If
         AirServer.Login.ShowLoginForm()
     End Sub
 

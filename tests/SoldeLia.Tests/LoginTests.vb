@@ -151,7 +151,7 @@ Public Class LoginTests
     End Sub
 
     ''' <summary>Signs in through the sign-in window; the window, once its main window shows.</summary>
-    Private Shared Function SignInThroughTheWindow() As SoldeLia.frmLogin
+    Friend Shared Function SignInThroughTheWindow() As SoldeLia.frmLogin
         Dim f As New SoldeLia.frmLogin()
         f.Show()
         Application.DoEvents()

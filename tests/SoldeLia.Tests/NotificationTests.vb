@@ -132,4 +132,32 @@ Public Class NotificationTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub SignOutClosesTheFloatingNotifications()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim server As AccountServer.AccountListener = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim login As SoldeLia.frmLogin = Nothing
+        Try
+            login = LoginTests.SignInThroughTheWindow()
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            phone.RunCommand("push {""type"":""notify"",""id"":""n5"",""name"":""Chat"",""sku"":""com.chat""}")
+            Dim floating As Func(Of SoldeLia.frmFloatingNotify) = Function() Application.OpenForms.OfType(Of SoldeLia.frmFloatingNotify)().FirstOrDefault(
+                Function(x) x.Visible AndAlso x.Controls.Find("pnlNotify", True)(0).Controls.OfType(Of Button)().Any())
+            Assert.IsTrue(NearbyTests.WaitFor(Function() floating() IsNot Nothing), "the notification did not float")
+            Dim f As SoldeLia.frmFloatingNotify = floating()
+            Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
+            CType(GetType(SoldeLia.frmMsgCenter).GetProperty("tsmLogout", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center), ToolStripMenuItem).PerformClick()
+            Assert.IsTrue(login.Visible, "sign out did not return to the sign-in window")
+            Assert.IsTrue(f.IsDisposed, "the floating notifications stay after sign out")
+        Finally
+            MainWindowTests.Done(Nothing)
+            If login IsNot Nothing Then login.Dispose()
+            LoginTests.StopAccountServer(server)
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class
