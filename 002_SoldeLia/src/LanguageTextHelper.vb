@@ -255,7 +255,7 @@ Public NotInheritable Class Localization
 
     Public Shared ReadOnly Property Binding_Device As String
         Get
-            Return LanguageTextHelper.GetText("Binding_Device")
+            Return LanguageTextHelper.GetText("Binding_Device", "Bind device")
         End Get
     End Property
 
@@ -267,7 +267,7 @@ Public NotInheritable Class Localization
 
     Public Shared ReadOnly Property Device_Already_Exist_Binding_hint As String
         Get
-            Return LanguageTextHelper.GetText("Device_Already_Exist_Binding_hint")
+            Return LanguageTextHelper.GetText("Device_Already_Exist_Binding_hint", "A phone that is not bound to your account is connected over USB. Bind it to this account?")
         End Get
     End Property
 
@@ -297,7 +297,7 @@ Public NotInheritable Class Localization
 
     Public Shared ReadOnly Property Not_Now As String
         Get
-            Return LanguageTextHelper.GetText("Not_Now")
+            Return LanguageTextHelper.GetText("Not_Now", "Not now")
         End Get
     End Property
 
@@ -437,31 +437,31 @@ Public NotInheritable Class TranslateResource
 
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin As String
         Get
-            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin")
+            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin", "Delete devices over limit")
         End Get
     End Property
 
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin2 As String
         Get
-            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin2")
+            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin2", "Your account has reached its device limit. Unbind a device below to bind this one, or go premium for more devices.")
         End Get
     End Property
 
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin3 As String
         Get
-            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin3")
+            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin3", "If you purchased our premium version through the official channels, here you can unbind the device and delete it.")
         End Get
     End Property
 
     Public Shared ReadOnly Property DeviceBind_BindWithOtherLogin4 As String
         Get
-            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin4")
+            Return LanguageTextHelper.GetText("DeviceBind_BindWithOtherLogin4", "Go Premium")
         End Get
     End Property
 
     Public Shared ReadOnly Property DeviceBind_Unbind As String
         Get
-            Return LanguageTextHelper.GetText("DeviceBind_Unbind")
+            Return LanguageTextHelper.GetText("DeviceBind_Unbind", "Unbind")
         End Get
     End Property
 
