@@ -4,6 +4,9 @@
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+# A settings folder of this run's own (Config.ini): runs side by side on one machine, each test writing
+# settings such as the receive folder, would otherwise read each other's values from ~/.config.
+export XDG_CONFIG_HOME=$(mktemp -d); trap 'rm -rf "$XDG_CONFIG_HOME"' EXIT
 dotnet build SoldeLia.sln -c Debug -v q -clp:NoSummary\;ErrorsOnly || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe)
 run=(mono "$runner")
