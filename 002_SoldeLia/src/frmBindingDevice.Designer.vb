@@ -81,6 +81,7 @@ Partial Class frmBindingDevice
         'frmBindingDevice
         '
         Me.ClientSize = New System.Drawing.Size(375, 160)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Controls.Add(Me.btnBinding)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.lblWarning)
