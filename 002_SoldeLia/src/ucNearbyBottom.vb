@@ -18,8 +18,8 @@ Public Class ucNearbyBottom
         Me.lblSearchGuide.SetForeColor(Color.FromArgb(51, 165, 242))
         Me.lblSearchGuide.SetActiveLinkColor(Color.FromArgb(51, 165, 242))
         ' Both texts come from the language table and replace the designer text.
-        Me.lblSearching.Text = Languages.Trim("AirMirrorSearchingDevice")
-        Me.lblSearchGuide.Text = Languages.Trim("Common_Table_Reset")
+        Me.lblSearching.Text = Languages.Trim("AirMirrorSearchingDevice", "Searching...")
+        Me.lblSearchGuide.Text = Languages.Trim("Common_Table_Reset", "Reset")
 
         AddHandler lblSearchGuide.LinkClicked, AddressOf Me.lblSearchGuide_LinkClicked
         AddHandler picScan.DoubleClick, AddressOf Me.picScan_DoubleClick
