@@ -236,4 +236,27 @@ Public Class ConnectTests
         Environment.SetEnvironmentVariable("ADB_PHONE", Nothing)
     End Sub
 
+    <Test>
+    Public Sub SignOutClosesThePhoneLink()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = StartPhone(folder)
+        Dim dev As AirDevice = DeviceOf(phone)
+        Dim server As AccountServer.AccountListener = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim login As SoldeLia.frmLogin = Nothing
+        Try
+            login = LoginTests.SignInThroughTheWindow()
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            Assert.AreEqual(1, phone.LinkCount)
+            Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
+            CType(GetType(SoldeLia.frmMsgCenter).GetProperty("tsmLogout", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center), ToolStripMenuItem).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() phone.LinkCount = 0, 10), "the phone's link stays open after sign out")
+        Finally
+            MainWindowTests.Done(Nothing)
+            If login IsNot Nothing Then login.Dispose()
+            LoginTests.StopAccountServer(server)
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -1435,11 +1435,12 @@ namespace quameVik.Android
             RaiseCallBack(AirMsgType.Closed, AirErrorCode.None);
         }
 
-        /// <summary>The session ends on this PC: no push channel, no user, no automatic sign-in.</summary>
+        /// <summary>The session ends on this PC: no push channel, no phone links, no user, no automatic sign-in.</summary>
         private void EndSession()
         {
             mIsLogouting = true;
             CloseConnection();
+            CloseDataService();
             AirSetting.IsAutoLogin = false;
             AirSetting.AutoToken = string.Empty;
             mUser = null;

@@ -872,7 +872,8 @@ namespace quameVik.Android
             return true;
         }
 
-        private readonly Dictionary<string, EventHandler<WebSocket4Net.DataReceivedEventArgs>> mDataHandlers = new Dictionary<string, EventHandler<WebSocket4Net.DataReceivedEventArgs>>();
+        // The device WebSockets that LinkDataService opened (their data handed to Recv), by device id.
+        private static readonly Dictionary<string, AirDeviceWebSocket> mDataLinks = new Dictionary<string, AirDeviceWebSocket>();
 
         // Opens the device's WebSocket (the OpenWebsocket request, over the LAN or the relay) and
         // hands what the phone sends on it to Recv of the program's socket (Instance); true once it is open, within the connect timeout.
@@ -881,12 +882,12 @@ namespace quameVik.Android
             if (dev == null)
                 return false;
             AirDeviceWebSocket wsket = AirDeviceWebSocket.GetAirDeviceWebSocket(dev);
-            lock (mDataHandlers)
+            lock (mDataLinks)
             {
-                if (!mDataHandlers.ContainsKey(dev.DeviceID))
+                if (!mDataLinks.ContainsValue(wsket))
                 {
-                    mDataHandlers[dev.DeviceID] = (s, e) => Instance.Recv(dev, System.Text.Encoding.UTF8.GetString(e.Data));
-                    wsket.websocket_DataReceived += mDataHandlers[dev.DeviceID];
+                    mDataLinks[dev.DeviceID] = wsket;
+                    wsket.websocket_DataReceived += (s, e) => Instance.Recv(dev, System.Text.Encoding.UTF8.GetString(e.Data));
                 }
             }
             if (!wsket.WebSocketIsOpen())
@@ -900,11 +901,17 @@ namespace quameVik.Android
             return true;
         }
 
-        // Closes the WebSocket of the device this socket was made for.
+        // Closes the device WebSockets that LinkDataService opened, and forgets them with the devices'
+        // links (AirDeviceWebSocket.ClearAirDeviceWebSocket): the session's end, so that the next one links anew.
         public void CloseDataService()
         {
-            if (mCurrentDevice != null)
-                AirDeviceWebSocket.GetAirDeviceWebSocket(mCurrentDevice).CloseWebSocket(false);
+            lock (mDataLinks)
+            {
+                foreach (AirDeviceWebSocket wsket in mDataLinks.Values)
+                    wsket.CloseWebSocket(false);
+                mDataLinks.Clear();
+            }
+            AirDeviceWebSocket.ClearAirDeviceWebSocket();
         }
 
         // The push channel: open, closed (opened again after a while unless signing out), failed,
