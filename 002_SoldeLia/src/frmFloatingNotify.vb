@@ -78,6 +78,8 @@ Public Class frmFloatingNotify
         RemoveHandler Socket.PushFramePreviewEvent, AddressOf Socket_onPushFramePreview
         RemoveHandler Socket.onDisconnected, AddressOf tbAirSocket_onDisconnected
         RemoveHandler Socket.CallBack, AddressOf Socket_CallBack
+        ' The empty guide StartNotifyFloating showed goes with the window (at sign-out too).
+        HideFloatingNotify()
     End Sub
 
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
