@@ -80,6 +80,11 @@ Public Class frmMaxDeviceUnbind
             End Sub)
     End Sub
 
+    ''' <summary>Closes the window without unbinding; the binding that asked for it is not made.</summary>
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
+        Me.DialogResult = DialogResult.Cancel
+    End Sub
+
     ''' <summary>
     ''' The text is set before GetDevice starts the background load.
     ''' </summary>
