@@ -146,6 +146,15 @@ Public Class RemoteSupportTests
         Return broker
     End Function
 
+    ''' <summary>The broker, with the settings' MQTT address (url_mqtt) pointed at it.</summary>
+    Private Shared Function UseBroker(ByRef port As Integer) As Process
+        Dim broker As Process = StartBroker(port)
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
+        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
+        AirSetting.LoadDomainName(True)
+        Return broker
+    End Function
+
     ''' <summary>
     ''' Casting by code: the stand-in phone casts with the code of the second program's cast window; its
     ''' screen appears in the window as frames, and when the phone stops the window shows its code again.
@@ -155,10 +164,7 @@ Public Class RemoteSupportTests
     Public Sub PhoneCastingWithTheCodeAppearsInTheCastWindowAndEnds()
         Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
         Dim port As Integer
-        Dim broker As Process = StartBroker(port)
-        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
-        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
-        AirSetting.LoadDomainName(True)
+        Dim broker As Process = UseBroker(port)
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
         Dim frm As SoldeLia.frmSOS = Nothing
@@ -203,10 +209,7 @@ Public Class RemoteSupportTests
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", dir)
         Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
         Dim port As Integer
-        Dim broker As Process = StartBroker(port)
-        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
-        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
-        AirSetting.LoadDomainName(True)
+        Dim broker As Process = UseBroker(port)
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
         Dim frm As New SoldeLia.frmPCSource(Nothing)
@@ -295,10 +298,7 @@ Public Class RemoteSupportTests
     Public Sub SharingThisPCsScreenShowsTheLiveAddressWhereAViewerSeesIt()
         Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
         Dim port As Integer
-        Dim broker As Process = StartBroker(port)
-        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
-        IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:1883", "127.0.0.1:" & port))
-        AirSetting.LoadDomainName(True)
+        Dim broker As Process = UseBroker(port)
         Dim oldWss As String = MyLiving.LivingUrlWss, oldHost As String = MyLiving.LivingUrlHost
         MyLiving.LivingUrlWss = "ws://127.0.0.1:" & server.LivingPort
         MyLiving.LivingUrlHost = "http://127.0.0.1:" & server.LivingPort
