@@ -350,6 +350,8 @@ Public Class frmMsgCenter
         SendExitHomePage(AirModelKey.ExitHomePageExit)
         RaiseEvent OnCloseMainForm(Me, EventArgs.Empty)
         frmFloatingButton.CloseFlatingButton()
+        ' Nearby copies are told goodbye, so this computer leaves their lists.
+        NearbyTransferManager.Instance.StopDiscovery()
         Application.Exit()
     End Sub
     ''' <summary>
