@@ -9,12 +9,14 @@ Imports System.Text
 ''' NearbyAddress: the network's broadcast address; by default 127.255.255.255, which reaches every
 ''' copy on this machine), answers a HELLO with HERE to the asker's own port, and sends BYE when it
 ''' stops. OFFER names files that the receiver fetches over HTTP from the sender. Devices holds
-''' what was heard.
+''' what was heard; every few seconds the copy asks again, and a device that did not answer the
+''' last asking leaves the list.
 ''' </summary>
 Public Class AirNearbyDevices
 
     Private Const Magic As String = "NEARBY1"
     Private Const DefaultPort As Integer = 47631
+    Private Const AskEverySeconds As Integer = 5
 
     Private ReadOnly mLock As New Object()
     Private ReadOnly mDevices As New List(Of NearbyDevice)
@@ -23,6 +25,8 @@ Public Class AirNearbyDevices
     Private ReadOnly mOffered As New Dictionary(Of String, String)
     Private mServer As HttpListener
     Private mServerPort As Integer
+    Private mAskTimer As Threading.Timer
+    Private mAsked As DateTime = DateTime.MaxValue
 
     Public Event OnNearbyDevicesChanged As EventHandler(Of AirNearbyDevicesChangedEventArgs)
     Public Event OnNearbyDevicesCleared As EventHandler
@@ -91,6 +95,7 @@ Public Class AirNearbyDevices
                 mOwn = own
                 client.BeginReceive(AddressOf OnReceive, client)
                 own.BeginReceive(AddressOf OnReceive, own)
+                mAskTimer = New Threading.Timer(AddressOf AskAgain, Nothing, AskEverySeconds * 1000, AskEverySeconds * 1000)
             End If
         End SyncLock
         Refresh()
@@ -98,18 +103,45 @@ Public Class AirNearbyDevices
     End Function
 
     ''' <summary>
-    ''' Asks the network again; the answers come in through OnNearbyDevicesChanged.
+    ''' Starts the list afresh and asks the network again; the answers come in through
+    ''' OnNearbyDevicesChanged.
     ''' </summary>
     Public Sub Refresh()
-        If Send(New IPEndPoint(Address, Port), "HELLO") Then
+        Forget(Devices)
+        If Ask() Then
             RaiseEvent OnNearbyDevicesRefreshed(Me, EventArgs.Empty)
         End If
+    End Sub
+
+    Private Function Ask() As Boolean
+        mAsked = DateTime.Now
+        Return Send(New IPEndPoint(Address, Port), "HELLO")
+    End Function
+
+    ''' <summary>
+    ''' The timer's round: the devices not heard since the last asking leave, the others are asked again.
+    ''' </summary>
+    Private Sub AskAgain(state As Object)
+        Dim asked = mAsked
+        Forget(Devices.FindAll(Function(o) o.LastSeen < asked))
+        Ask()
+    End Sub
+
+    Private Sub Forget(gone As List(Of NearbyDevice))
+        For Each device In gone
+            SyncLock mLock
+                If Not mDevices.Remove(device) Then Continue For
+            End SyncLock
+            RaiseEvent OnNearbyDevicesChanged(Me, New AirNearbyDevicesChangedEventArgs(device, True))
+        Next
     End Sub
 
     Public Sub [Stop]()
         If mClient Is Nothing Then Return
         Send(New IPEndPoint(Address, Port), "BYE")
         SyncLock mLock
+            If mAskTimer IsNot Nothing Then mAskTimer.Dispose()
+            mAskTimer = Nothing
             If mClient IsNot Nothing Then mClient.Close()
             If mOwn IsNot Nothing Then mOwn.Close()
             mClient = Nothing

@@ -38,9 +38,7 @@ Public Class NearbyTests
                                                          Dim data = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, "NEARBY1", "HERE", "quiet-1", "Quiet PC"))
                                                          quiet.Send(data, data.Length, from)
                                                      End Sub)
-            Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
-            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+            ClickReset(panel)
             Assert.IsTrue(WaitFor(Function() Names(list).Contains("Quiet PC")), "the rescan does not find the computer")
         Finally
             quiet.Close()
@@ -81,6 +79,51 @@ Public Class NearbyTests
             transfers.Close()
             IO.File.Delete(source)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reset starts the device panel's nearby list afresh: a computer that does not answer is gone at
+    ''' once and a live copy answers again. A computer that stops answering leaves by itself, and a
+    ''' copy that stops (as one that exits) leaves at once.
+    ''' </summary>
+    <Test>
+    Public Sub ResetStartsAfreshAndComputersThatStopAnsweringLeave()
+        Dim panel As New SoldeLia.AirDeviceControl()
+        Dim other As New SoldeLia.AirNearbyDevices() With {.LocalName = "Other copy"}
+        Dim silent As New UdpClient() With {.EnableBroadcast = True}
+        Dim hello = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, "NEARBY1", "HELLO", "silent-1", "Silent PC"))
+        Dim sayHello = Sub() silent.Send(hello, hello.Length, New IPEndPoint(SoldeLia.NearbyHelper.Nearby.Address, SoldeLia.NearbyHelper.Nearby.Port))
+        Try
+            panel.ShowNearby = True
+            panel.CreateControl()
+            Dim list As ListView = All(panel).OfType(Of ListView)().First()
+            Assert.IsTrue(other.Start())
+            sayHello()
+            Assert.IsTrue(WaitFor(Function() Names(list).Contains("Silent PC") AndAlso Names(list).Contains("Other copy")))
+
+            ClickReset(panel)
+            Assert.IsFalse(Names(list).Contains("Silent PC"), "Reset keeps a computer that does not answer")
+            Assert.IsTrue(WaitFor(Function() Names(list).Contains("Other copy")), "a live copy is not listed again after Reset")
+
+            sayHello()
+            Assert.IsTrue(WaitFor(Function() Names(list).Contains("Silent PC")))
+            Assert.IsTrue(WaitFor(Function() Not Names(list).Contains("Silent PC"), 15), "a computer that stopped answering stays listed")
+            Assert.IsTrue(Names(list).Contains("Other copy"), "a copy that answers leaves the list")
+
+            other.Stop()
+            Assert.IsTrue(WaitFor(Function() Not Names(list).Contains("Other copy"), 2), "a copy that said goodbye stays listed")
+        Finally
+            silent.Close()
+            other.Stop()
+            SoldeLia.NearbyHelper.Nearby.Stop()
+            panel.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Sub ClickReset(panel As Control)
+        Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
     End Sub
 
     Private Shared Function Names(list As ListView) As List(Of String)
