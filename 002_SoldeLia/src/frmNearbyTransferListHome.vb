@@ -16,6 +16,12 @@ Partial Public Class frmNearbyTransferListHome
         Me.frmTransferList.TopLevel = False
         Me.frmTransferList.FormBorderStyle = FormBorderStyle.None
         Me.frmTransferList.Dock = DockStyle.Fill
+        ' The list covers the message center and its header: its link at the top goes back to them.
+        Dim back As New LinkLabel With {.Name = "lblBack", .Text = Languages.Trim("Common_Back", "Back"), .AutoSize = True,
+            .Anchor = AnchorStyles.Top Or AnchorStyles.Right, .BackColor = Color.Transparent}
+        back.Location = New Point(Me.frmTransferList.pnlTop.Width - back.PreferredWidth - 20, 20)
+        AddHandler back.LinkClicked, AddressOf HideTransferList
+        Me.frmTransferList.pnlTop.Controls.Add(back)
         ' A file a nearby computer sends shows in the list in the main window.
         Dim accepted As EventHandler(Of quameVik.Android.AirFileArgs) = Sub(a, c) MainForm.Invoke(New MethodInvoker(Sub() If frmMain.NoPaddingDockContentsPanel IsNot Nothing Then ShowTransferList(a, c)))
         AddHandler NearbyHelper.OnNearbyFileAccepted, accepted
@@ -39,6 +45,14 @@ Partial Public Class frmNearbyTransferListHome
         Call Me.frmTransferList.BringToFront()
         Call Me.frmTransferList.RefreshList()
         Return
+    End Sub
+
+    ''' <summary>
+    ''' Hides the list (it stays in the panel, loaded, for the next file): the main window shows the
+    ''' message center again, and discovery goes on.
+    ''' </summary>
+    Private Sub HideTransferList(a As Object, c As System.EventArgs)
+        Call Me.frmTransferList.Hide()
     End Sub
 
     Private Sub ShowNoDeviceGuide(a As Object, c As System.EventArgs)

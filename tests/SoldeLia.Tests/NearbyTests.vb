@@ -120,6 +120,39 @@ Public Class NearbyTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A file another copy sends shows the transfer list in the main window, over the message center
+    ''' and its header; the list's Back link shows them again.
+    ''' </summary>
+    <Test>
+    Public Sub TheTransferListOfAReceivedFileGoesBackToTheMainWindow()
+        SoldeLia.Master.User = New AirUser()
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Dim other As New SoldeLia.AirNearbyDevices()
+        Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "nearby-" & Guid.NewGuid().ToString("N") & ".txt")
+        IO.File.WriteAllText(source, "from the other copy")
+        Try
+            Dim panel As Panel = SoldeLia.frmMain.NoPaddingDockContentsPanel
+            Assert.IsTrue(other.Start())
+            Assert.IsTrue(WaitFor(Function() other.Devices.Any(Function(d) d.DeviceID = SoldeLia.NearbyHelper.Nearby.LocalID)))
+            Assert.IsTrue(other.SendFiles(other.Devices.First(Function(d) d.DeviceID = SoldeLia.NearbyHelper.Nearby.LocalID), {source}))
+            Dim list As Func(Of SoldeLia.frmNearbyTransferList) = Function() panel.Controls.OfType(Of SoldeLia.frmNearbyTransferList)().FirstOrDefault()
+            Assert.IsTrue(WaitFor(Function() list() IsNot Nothing AndAlso list().Visible AndAlso panel.Controls.GetChildIndex(list()) = 0),
+                          "the received file's list does not show in the main window")
+
+            Dim back As LinkLabel = CType(list().Controls.Find("lblBack", True).Single(), LinkLabel)
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(back, {New LinkLabelLinkClickedEventArgs(back.Links(0))})
+            Assert.IsFalse(list().Visible, "the list stays over the message center")
+            Assert.IsTrue(center.Visible)
+        Finally
+            other.Stop()
+            SoldeLia.NearbyHelper.Nearby.Stop()
+            MainWindowTests.Done(center)
+            IO.File.Delete(source)
+        End Try
+    End Sub
+
     Private Shared Sub ClickReset(panel As Control)
         Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
