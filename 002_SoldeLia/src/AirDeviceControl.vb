@@ -345,6 +345,11 @@ Public Class AirDeviceControl
             .FullRowSelect = True, .MultiSelect = False, .HeaderStyle = ColumnHeaderStyle.None, .BorderStyle = BorderStyle.None}
         lvwNearby.Columns.Add(New BrightIdeasSoftware.OLVColumn() With {.AspectName = "Name", .FillsFreeSpace = True})
         AddHandler lvwNearby.DoubleClick, Sub() If lvwNearby.SelectedIndices.Count > 0 Then SelectNearbyDevice(lvwNearby.SelectedIndices(0))
+        ' Files dropped on a nearby computer's row are offered to it, as a phone's row takes them.
+        lvwNearby.AllowDrop = True
+        AddHandler lvwNearby.DragEnter, AddressOf Devices_DragEnter
+        AddHandler lvwNearby.DragDrop, AddressOf Devices_DragDrop
+        AddHandler lvwNearby.DragLeave, AddressOf Devices_DragLeave
         ucNearby = New ucNearbyBottom() With {.Dock = DockStyle.Bottom}
         AddHandler ucNearby.OnClickSearching, AddressOf NearbyDevicesReflash
         Me.Controls.Add(lvwNearby)
@@ -688,14 +693,21 @@ Public Class AirDeviceControl
         RaiseEvent OnDeviceDragEnter(Me, e)
     End Sub
 
-    ''' <summary>The files go to the device under the mouse, else the selected one, through its file window.</summary>
+    ''' <summary>The files go to the device under the mouse, else the selected one, through its file window;
+    ''' a nearby computer is offered them.</summary>
     Private Sub Devices_DragDrop(sender As Object, e As DragEventArgs)
         m_bIsDragEnter = False
         Dim strFiles() As String = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
         If Not m_allowDragFile OrElse strFiles Is Nothing OrElse strFiles.Length = 0 Then Return
-        Dim dev As AirDevice = If(GetDeviceByMousePos(New Point(e.X, e.Y), deviceState), GetSelectedDevice())
+        Dim blnNearby As Boolean = sender Is lvwNearby
+        Dim dev As AirDevice = If(GetDeviceByMousePos(New Point(e.X, e.Y), If(blnNearby, AirDeviceControlState.Nearyby, deviceState)),
+                                  If(blnNearby, TryCast(lvwNearby.SelectedObject, AirDevice), GetSelectedDevice()))
         RaiseEvent OnDeviceDragDrop(Me, e)
         If dev Is Nothing Then Return
+        If blnNearby Then
+            NearbyHelper.Nearby.SendFiles(CType(dev, NearbyDevice), strFiles)
+            Return
+        End If
         TransferFileConnecting(dev, deviceState)
         frmAndroidFileBase.SendFiles(TryCast(Me.FindForm(), quameVik.Components.IApplication), dev, strFiles)
     End Sub
@@ -721,8 +733,13 @@ Public Class AirDeviceControl
         Return Nothing
     End Function
 
-    ''' <summary>The device of the row under the screen point pos, else Nothing.</summary>
+    ''' <summary>The device of the row (of the nearby list for Nearyby) under the screen point pos, else Nothing.</summary>
     Public Function GetDeviceByMousePos(pos As Point, deviceType As AirDeviceControlState) As AirDevice
+        If deviceType = AirDeviceControlState.Nearyby Then
+            Dim at As Point = lvwNearby.PointToClient(pos)
+            Dim item = TryCast(lvwNearby.GetItemAt(at.X, at.Y), BrightIdeasSoftware.OLVListItem)
+            Return If(item Is Nothing, Nothing, TryCast(item.RowObject, AirDevice))
+        End If
         Dim pnt As Point = dgvDevices.PointToClient(pos)
         Dim hit As DataGridView.HitTestInfo = dgvDevices.HitTest(pnt.X, pnt.Y)
         Return If(hit.RowIndex < 0, Nothing, TryCast(dgvDevices.Rows(hit.RowIndex).Tag, AirDevice))

@@ -153,6 +153,36 @@ Public Class NearbyTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A file dropped on a nearby computer's row of the main window's device panel is offered to that
+    ''' computer (the drop raised as a real one is).
+    ''' </summary>
+    <Test>
+    Public Sub AFileDroppedOnTheNearbyRowOfTheDevicePanelIsOfferedToThatComputer()
+        SoldeLia.Master.User = New AirUser()
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Dim other As New SoldeLia.AirNearbyDevices() With {.LocalName = "Drop target"}
+        Dim offered As New Concurrent.ConcurrentBag(Of String)
+        AddHandler other.OnNearbyFileOffered, Sub(s, e) offered.Add(e.Name)
+        Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "nearby-" & Guid.NewGuid().ToString("N") & ".txt")
+        IO.File.WriteAllText(source, "dropped")
+        Try
+            Dim list As ListView = All(SoldeLia.frmMain.DeviceControl).OfType(Of ListView)().Single()
+            Assert.IsTrue(other.Start())
+            Assert.IsTrue(WaitFor(Function() Names(list).Contains("Drop target")))
+            Dim row As Rectangle = list.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Drop target").Bounds
+            Dim at As Point = list.PointToScreen(New Point(row.X + 5, row.Y + row.Height \ 2))
+            Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, {source}), 0, at.X, at.Y, DragDropEffects.Copy, DragDropEffects.Copy)
+            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {drop})
+            Assert.IsTrue(WaitFor(Function() offered.Contains(IO.Path.GetFileName(source))), "the dropped file is not offered to the computer")
+        Finally
+            other.Stop()
+            SoldeLia.NearbyHelper.Nearby.Stop()
+            MainWindowTests.Done(center)
+            IO.File.Delete(source)
+        End Try
+    End Sub
+
     Private Shared Sub ClickReset(panel As Control)
         Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
