@@ -25,6 +25,7 @@ Partial Class frmCallInfo
         Me.lblTimeFrom = New quameVik.Components.tbLabel()
         Me.pnlButton = New System.Windows.Forms.Panel()
         Me.btnOk = New quameVik.Components.tbButton()
+        Me.btnCallTo = New quameVik.Components.tbButton()
         Me.btnClose = New quameVik.Components.tbButton()
         Me.pnlContent.SuspendLayout()
         Me.pnlButton.SuspendLayout()
@@ -67,6 +68,7 @@ Partial Class frmCallInfo
         '
         'pnlButton
         '
+        Me.pnlButton.Controls.Add(Me.btnCallTo)
         Me.pnlButton.Controls.Add(Me.btnOk)
         Me.pnlButton.Controls.Add(Me.btnClose)
         Me.pnlButton.Dock = System.Windows.Forms.DockStyle.Bottom
@@ -77,14 +79,20 @@ Partial Class frmCallInfo
         '
         Me.btnOk.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnOk.Name = "btnOk"
-        Me.btnOk.Size = New System.Drawing.Size(150, 34)
+        Me.btnOk.Size = New System.Drawing.Size(100, 34)
         Me.btnOk.Text = "Message"
+        '
+        'btnCallTo
+        '
+        Me.btnCallTo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.btnCallTo.Name = "btnCallTo"
+        Me.btnCallTo.Text = "Call back"
         '
         'btnClose
         '
         Me.btnClose.Dock = System.Windows.Forms.DockStyle.Right
         Me.btnClose.Name = "btnClose"
-        Me.btnClose.Size = New System.Drawing.Size(150, 34)
+        Me.btnClose.Size = New System.Drawing.Size(100, 34)
         Me.btnClose.Text = "Close"
         '
         'frmCallInfo
@@ -108,5 +116,6 @@ Partial Class frmCallInfo
     Friend WithEvents btnClose As quameVik.Components.tbButton
     Friend WithEvents pnlButton As System.Windows.Forms.Panel
     Friend WithEvents btnOk As quameVik.Components.tbButton
+    Friend WithEvents btnCallTo As quameVik.Components.tbButton
     Friend WithEvents lblRemark As quameVik.Components.tbLabel
 End Class

@@ -28,14 +28,20 @@ Public Class frmCallInfo
         lblRemark.Text = mPhoneContact.PhoneNumber
         lblTimeFrom.Text = Now.ToShortTimeString() & "  " & mDevice.DeviceName
         AddHandler btnOk.Click, AddressOf btnSendMsg_Click
+        AddHandler btnCallTo.Click, AddressOf btnCallTo_Click
         AddHandler btnClose.Click, Sub(s, e) Me.Close()
     End Sub
 
     ''' <summary>
     ''' Neither click handler has a Handles clause, so each runs only when attached with AddHandler.
+    ''' Calls the caller back: the phone dials the number.
     ''' </summary>
     Private Sub btnCallTo_Click(sender As Object, e As EventArgs)
-
+        Dim soc As quameVik.Android.AirSocket = If(mSocket, If(mDevice.Socket, quameVik.Android.AirSocket.Instance))
+        Dim post As New Specialized.NameValueCollection()
+        post("number") = mPhoneContact.PhoneNumber
+        soc.GetDataFromPhone(mDevice, quameVik.Android.AirSocket.URL_CALL_DIAL, post)
+        Me.Close()
     End Sub
 
     ''' <summary>

@@ -40,14 +40,11 @@ Public Class frmMissCall
     End Sub
 
     ''' <summary>
-    ''' The count of missed calls opens their summary, below this pop-up (which sits at the
-    ''' screen's top).
+    ''' The count of missed calls opens their summary (the phone's one), below this pop-up (which
+    ''' sits at the screen's top).
     ''' </summary>
     Private Sub frmMissCall_LinkClick(sender As Object, e As EventArgs)
-        Dim frm As New frmMoreMissCall(mCallState, mDevice, mSocket)
-        frm.StartPosition = FormStartPosition.Manual
-        frm.Location = New Point(Me.Left, Me.Bottom + 4)
-        frm.Show()
+        frmMoreMissCall.ShowMoreMissCall(mCallState, mDevice, mSocket, New Point(Me.Left, Me.Bottom + 4))
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)

@@ -23,6 +23,7 @@ Partial Class frmMoreMissCall
         Me.lblTimeFrom = New quameVik.Components.tbLabel()
         Me.lblMissCount = New System.Windows.Forms.LinkLabel()
         Me.btnClose = New quameVik.Components.tbButton()
+        Me.btnClearAll = New quameVik.Components.tbButton()
         Me.pnlContent.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -32,6 +33,7 @@ Partial Class frmMoreMissCall
         Me.pnlContent.Controls.Add(Me.lblTimeFrom)
         Me.pnlContent.Controls.Add(Me.lblMissCount)
         Me.pnlContent.Controls.Add(Me.btnClose)
+        Me.pnlContent.Controls.Add(Me.btnClearAll)
         Me.pnlContent.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlContent.Name = "pnlContent"
         '
@@ -61,6 +63,13 @@ Partial Class frmMoreMissCall
         Me.btnClose.Size = New System.Drawing.Size(70, 26)
         Me.btnClose.Text = "Close"
         '
+        'btnClearAll
+        '
+        Me.btnClearAll.Location = New System.Drawing.Point(140, 80)
+        Me.btnClearAll.Name = "btnClearAll"
+        Me.btnClearAll.Size = New System.Drawing.Size(75, 26)
+        Me.btnClearAll.Text = "Clear all"
+        '
         'frmMoreMissCall
         '
         Me.ClientSize = New System.Drawing.Size(300, 110)
@@ -77,5 +86,6 @@ Partial Class frmMoreMissCall
     Friend WithEvents lblMissCount As System.Windows.Forms.LinkLabel
     Friend WithEvents picIcon As quameVik.Components.tbPictureBox
     Friend WithEvents btnClose As quameVik.Components.tbButton
+    Friend WithEvents btnClearAll As quameVik.Components.tbButton
     Friend WithEvents lblTimeFrom As quameVik.Components.tbLabel
 End Class

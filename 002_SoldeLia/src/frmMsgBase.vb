@@ -1,4 +1,4 @@
-Imports quameVik.Android.API
+﻿Imports quameVik.Android.API
 Imports quameVik.Android
 Imports quameVik.Components
 
@@ -68,12 +68,18 @@ Public Class frmMsgBase
     End Sub
 
     Protected Overrides Sub OnClosed(e As EventArgs)
+        MyBase.OnClosed(e)
     End Sub
 
+    ''' <summary>
+    ''' The base lays the pop-up's docked panels out (its buttons below its content).
+    ''' </summary>
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Protected Overrides Sub OnResize(e As EventArgs)
+        MyBase.OnResize(e)
     End Sub
 
 #End Region
@@ -177,6 +183,7 @@ Public Class frmMsgBase
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallMissForm(args.Device, frm)
         frm.Show()
+        frmMoreMissCall.UpdateMissCall(args.Device, callState)
     End Sub
 
     ''' <summary>

@@ -1,8 +1,8 @@
 // Stand-in phone, messages, contacts and calls (a part of the stand-in for the phone, an outside
 // device): the data requests of the program's messages and contacts, answered from the folder's
 // sms.json (the messages: id, threadId, address, name, body, date in ms, type 1 received / 2 sent,
-// read 0/1), contacts.json and calls.json; console commands push a received message, a call's state
-// and a notification.
+// read 0/1), contacts.json and calls.json (number, date, type 1 in / 2 out / 3 missed; a call the program
+// asks for is added); console commands push a received message, a call's state and a notification.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -117,6 +117,15 @@ namespace Phone
             };
             Handlers["/sdctl/contact/list"] = req => new Dictionary<string, object> { { "code", 200 }, { "contacts", Load("contacts.json") ?? new object[0] } };
             Handlers["/sdctl/calllog/list"] = req => new Dictionary<string, object> { { "code", 200 }, { "calls", Load("calls.json") ?? new object[0] } };
+            // The phone calls a number: an outgoing call (type 2) in its call log.
+            Handlers["/sdctl/call/dial"] = req =>
+            {
+                List<object> calls = (Load("calls.json") as object[] ?? new object[0]).ToList();
+                calls.Add(new Dictionary<string, object> { { "number", req["number"] }, { "date", DateTimeOffset.Now.ToUnixTimeMilliseconds() }, { "type", 2 } });
+                Save("calls.json", calls);
+                Log("calling " + req["number"]);
+                return new Dictionary<string, object> { { "code", 200 } };
+            };
 
             // sms <number> <text>: the phone receives a message and tells the program.
             Commands["sms"] = rest =>

@@ -54,6 +54,26 @@ Public Class NotificationTests
     End Sub
 
     <Test>
+    Public Sub MissedCallsSummaryIsOneKeptCurrentAndClearedWithThePopUp()
+        Dim dev As New AirDevice("call-2") With {.DeviceName = "Phone B"}
+        Dim missed As Func(Of Integer, AirEventArgs) = Function(n) New AirEventArgs With {.Device = dev, .Msg = AirCallState.Convert(
+            quameVik.CoreFoundation.JsonObject.Parse("{""number"":""+1 555 0199"",""name"":""Ben"",""state"":""misscall"",""missedCount"":" & n & "}"))}
+        SoldeLia.frmMsgBase.ShowForm(Nothing, missed(1))
+        Dim link As LinkLabel = CType(Application.OpenForms.OfType(Of SoldeLia.frmMissCall)().Single().Controls.Find("lblMissCount", True)(0), LinkLabel)
+        Dim click As MethodInfo = GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic)
+        click.Invoke(link, {New LinkLabelLinkClickedEventArgs(Nothing)})
+        click.Invoke(link, {New LinkLabelLinkClickedEventArgs(Nothing)})
+        SoldeLia.frmMsgBase.ShowForm(Nothing, missed(2))
+        Dim summary As SoldeLia.frmMoreMissCall = Application.OpenForms.OfType(Of SoldeLia.frmMoreMissCall)().Single()
+        Assert.AreEqual("2 missed call(s)", summary.Controls.Find("lblMissCount", True)(0).Text, "the summary shows the newest count")
+
+        CType(summary.Controls.Find("btnClearAll", True)(0), Button).PerformClick()
+        Application.DoEvents()
+        Assert.IsTrue(summary.IsDisposed, "the summary stays")
+        Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmMissCall)().Any(), "the missed call stays")
+    End Sub
+
+    <Test>
     Public Sub NotificationPushedFromThePhoneFloatsOpensAndGoesWhenRemoved()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)

@@ -1107,9 +1107,10 @@ namespace quameVik.Android
         public const string URL_SMS_DELETE = "/sdctl/sms/delete/";
         public const string URL_SMS_READ = "/sdctl/sms/read/";
         public const string URL_SMS_SEARCH = "/sdctl/sms/search/";
-        /// <summary>The phone's contacts and call log.</summary>
+        /// <summary>The phone's contacts and call log; the phone calls a number (form field "number").</summary>
         public const string URL_CONTACTS = "/sdctl/contact/list/";
         public const string URL_CALL_LOG = "/sdctl/calllog/list/";
+        public const string URL_CALL_DIAL = "/sdctl/call/dial/";
 
         /// <summary>The message the phone sent for the last SendSms (null when it failed).</summary>
         public AirSMS LastSentSms { get; private set; }
