@@ -105,9 +105,13 @@ Public Class frmFloatingNotify
     End Function
 
     ''' <summary>
-    ''' A call's state from the phone pops up (frmMsgBase.ShowForm).
+    ''' A call's state or a message from the phone pops up (frmMsgBase.ShowForm); a message is
+    ''' listed here too.
     ''' </summary>
     Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
+        Dim sms As AirSMS = TryCast(e.Msg, AirSMS)
+        If sms IsNot Nothing Then tbAirSocket_onNotify(New AirNotify With {.ID = "sms-" & sms.MessageROWID, .Sku = sms.PhoneNumber, .NotifyType = AirNotifyType.Sms,
+                                                                            .Name = If(String.IsNullOrEmpty(sms.Name), sms.PhoneNumber, sms.Name) & ": " & sms.Content})
         frmMsgBase.ShowForm(Socket, e)
     End Sub
 

@@ -87,17 +87,48 @@ Public Class frmMsgBase
     ''' When called without an argument, blnActive is False.
     ''' </summary>
     Public Shared Sub UpdatePosition(Optional ByVal blnActive As Boolean = False)
-
+        ' The notices stack at the top right, below the call pop-ups, oldest first.
+        Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Dim forms As List(Of frmMsgBase)
+        Dim y As Integer
+        SyncLock SyncRoot
+            y = area.Top + 10 + 160 * mDicCallRingingFrm.Keys.Concat(mDicCallMissFrm.Keys).Distinct().Count()
+            forms = mListFormKey.Select(Function(k) mDictForm(k)).ToList()
+        End SyncLock
+        For Each frm As frmMsgBase In forms
+            frm.Location = New Point(area.Right - 310, y)
+            y += frm.Height + 10
+        Next
     End Sub
 
 #Region " 私有函数 "
 
 #End Region
+    ''' <summary>
+    ''' frm is the notice of strKey: the one shown before under that key closes, and frm leaves
+    ''' the registry when it closes.
+    ''' </summary>
     Public Shared Sub AddNotifyForm(ByVal strKey As String, frm As frmMsgBase)
-
+        Dim old As frmMsgBase = Nothing
+        SyncLock SyncRoot
+            mDictForm.TryGetValue(strKey, old)
+            mDictForm(strKey) = frm
+            mListFormKey.Remove(strKey)
+            mListFormKey.Add(strKey)
+        End SyncLock
+        AddHandler frm.FormClosed, Sub(s, e)
+                                       Dim current As frmMsgBase = Nothing
+                                       If mDictForm.TryGetValue(strKey, current) AndAlso current Is frm Then RemoveNotifyForm(strKey)
+                                   End Sub
+        If old IsNot Nothing AndAlso Not old.IsDisposed Then old.Close()
+        UpdatePosition()
     End Sub
     Public Shared Sub RemoveNotifyForm(ByVal strKey As String)
-
+        SyncLock SyncRoot
+            mDictForm.Remove(strKey)
+            mListFormKey.Remove(strKey)
+        End SyncLock
+        UpdatePosition()
     End Sub
 
 
@@ -110,8 +141,28 @@ Public Class frmMsgBase
     Public Shared Sub ShowNotify(ByVal strContent As String, dev As AirDevice, soc As AirSocket)
 
     End Sub
+    ''' <summary>
+    ''' A notice of dev at the top right: strTitle over strContent and the phone's name. strSKU is
+    ''' what it tells of (a message's sender number): the notice of the same one on that phone
+    ''' gives way to it, and its Reply button opens that thread of the phone's messages.
+    ''' </summary>
     Public Shared Sub ShowNotify(ByVal strSKU As String, strTitle As String, strContent As String, dev As AirDevice, soc As AirSocket)
-
+        Dim frm As New frmMsgBase With {.Text = strTitle, .AssociateName = strSKU, .ClientSize = New Size(300, 110), .FormBorderStyle = FormBorderStyle.FixedToolWindow,
+                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual}
+        frm.Controls.Add(New tbLabel With {.Name = "lblTitle", .Text = strTitle, .Font = New Font(frm.Font, FontStyle.Bold), .Location = New Point(10, 8), .Size = New Size(280, 22)})
+        frm.Controls.Add(New tbLabel With {.Name = "lblContent", .Text = strContent, .Location = New Point(10, 32), .Size = New Size(280, 22)})
+        frm.Controls.Add(New tbLabel With {.Text = dev.DeviceName, .ForeColor = Color.Gray, .Location = New Point(10, 56), .Size = New Size(280, 20)})
+        Dim btnReply As New tbButton With {.Name = "btnReply", .Text = "Reply", .Location = New Point(140, 80), .Size = New Size(75, 26)}
+        Dim btnClose As New tbButton With {.Text = "Close", .Location = New Point(220, 80), .Size = New Size(70, 26)}
+        AddHandler btnReply.Click, Sub(s, e)
+                                       frmSMS.ShowSMS(dev, strSKU)
+                                       frm.Close()
+                                   End Sub
+        AddHandler btnClose.Click, Sub(s, e) frm.Close()
+        frm.Controls.Add(btnReply)
+        frm.Controls.Add(btnClose)
+        AddNotifyForm(dev.DeviceID & "|" & strSKU, frm)
+        frm.Show()
     End Sub
 
     Public Shared Function ShowControlNotify(ByVal strName As String, strTitle As String, strContent As String) As frmMsgBase
@@ -133,12 +184,19 @@ Public Class frmMsgBase
     Private Shared _busy As Boolean = False
     ''' <summary>
     ''' The pop-up of what the phone told (the link's CallBack): a call's state (an AirCallState,
-    ''' or the phone's "call" message) rings, or shows the missed call. Runs on the UI thread.
+    ''' or the phone's "call" message) rings, or shows the missed call; a message it received
+    ''' shows as a notice. Runs on the UI thread.
     ''' </summary>
     Public Shared Sub ShowForm(sck As AirSocket, ByVal e As AirEventArgs)
         Dim owner As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault()
         If owner IsNot Nothing AndAlso owner.InvokeRequired Then
             owner.BeginInvoke(New Action(Of AirSocket, AirEventArgs)(AddressOf ShowForm), sck, e)
+            Return
+        End If
+        Dim sms As AirSMS = TryCast(e.Msg, AirSMS)
+        If sms IsNot Nothing Then
+            ' Do not disturb holds the notice back.
+            If Not AirSetting.IsSilentMode Then ShowNotify(sms.PhoneNumber, If(String.IsNullOrEmpty(sms.Name), sms.PhoneNumber, sms.Name), sms.Content, e.Device, sck)
             Return
         End If
         Dim callState As AirCallState = TryCast(e.Msg, AirCallState)

@@ -582,11 +582,18 @@ Public Class frmMsgCenter
 
     ''' <summary>
     ''' A system notice over the push channel: listed, and counted as an unread notification of
-    ''' the user (its AlertNotify) until the message center is shown.
+    ''' the user (its AlertNotify) until the message center is shown. A message a phone received
+    ''' counts as unread until its thread is opened (SMSGroupControl.RemoveSMSUnread).
     ''' </summary>
     Private Sub Socket_CallBack(sender As Object, e As AirEventArgs)
         Dim notice As AirServerNotify = TryCast(e.Msg, AirServerNotify)
+        Dim sms As AirSMS = TryCast(e.Msg, AirSMS)
         Dim usr As AirUser = Me.User
+        If sms IsNot Nothing AndAlso usr IsNot Nothing Then
+            SyncLock usr.Notifys
+                usr.Notifys.Add(New AirNotify() With {.ID = sms.MessageROWID, .Name = sms.Name, .Sku = sms.PhoneNumber, .NotifyType = AirNotifyType.Sms, .TotalItems = 1})
+            End SyncLock
+        End If
         If notice Is Nothing OrElse usr Is Nothing Then Return
         notice.AlertNotify = New AirNotify() With {.ID = notice.ID, .Name = notice.Title, .NotifyType = AirNotifyType.System, .TotalItems = 1}
         SyncLock usr.Notifys

@@ -118,6 +118,32 @@ Public Class NotificationTests
     End Sub
 
     <Test>
+    Public Sub MessageThePhoneReceivedPopsUpFloatsAndCountsUnread()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim user As New AirUser()
+        SoldeLia.Master.User = user
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            phone.RunCommand("sms +15550100 Running late")
+            Dim notice As Func(Of Form) = Function() Application.OpenForms.OfType(Of SoldeLia.frmMsgBase)().FirstOrDefault(Function(f) f.Visible AndAlso f.Controls.Find("lblContent", False).Any())
+            Assert.IsTrue(NearbyTests.WaitFor(Function() notice() IsNot Nothing), "the message did not pop up")
+            Assert.AreEqual("Running late", notice().Controls.Find("lblContent", False)(0).Text)
+            Assert.IsTrue(Application.OpenForms.OfType(Of SoldeLia.frmFloatingNotify)().Any(
+                Function(f) f.Controls.Find("pnlNotify", True)(0).Controls.OfType(Of Button)().Any(Function(b) b.Text.Contains("Running late"))), "not listed in the corner window")
+            Assert.IsTrue(user.Notifys.Any(Function(n) n.NotifyType = AirNotifyType.Sms AndAlso n.ReadCount < n.TotalItems), "not counted unread")
+        Finally
+            MainWindowTests.Done(center)
+            SoldeLia.Master.Socket = Nothing
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub CallLogOfThePhoneIsListedFromTheMainWindow()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
