@@ -229,8 +229,16 @@ Partial Public Class SMSGroupControl
 
 #Region " Control - ClearSMSGroupUnreadSMSCount "
 
+    ''' <summary>
+    ''' The thread was read: the phone marks its messages read, then the thread counts none new
+    ''' and the unread notices of its number go.
+    ''' </summary>
     Public Sub ClearSMSGroupUnreadSMSCount(smsGroup As AirSMSGroup)
-
+        Dim post As New Specialized.NameValueCollection()
+        post("threadId") = smsGroup.GroupId.ToString()
+        If String.IsNullOrEmpty(Socket.GetDataFromPhone(Me.Device, AirSocket.URL_SMS_READ, post)) Then Return
+        smsGroup.UnReadMessageCount = 0
+        RemoveSMSUnread(Me.Device, smsGroup.ContactPhoneNumber)
     End Sub
 
 
@@ -309,7 +317,15 @@ Partial Public Class SMSGroupControl
     ''' Shared and given the device explicitly, so it can be called without an instance.
     ''' </summary>
     Public Shared Sub RemoveSMSUnread(dev As AirDevice, strNumber As String)
-
+        ' The user's unread notices of messages from that number (frmMsgCenter counts them) are read.
+        Dim usr As AirUser = Master.User
+        If usr Is Nothing Then Return
+        SyncLock usr.Notifys
+            For Each one As AirNotify In usr.Notifys.Where(Function(n) n.NotifyType = AirNotifyType.Sms AndAlso
+                                                               AirdroidContact.RemoveNationCode(n.Sku) = AirdroidContact.RemoveNationCode(strNumber))
+                one.ReadCount = one.TotalItems
+            Next
+        End SyncLock
     End Sub
 
     Public Event MoveRowEvent As MoveRowHandler

@@ -121,6 +121,10 @@ Public Class frmSMS
         mMessages = SMSMessageControl.GetSMSMessageControl(mDevice, item.Group)
         mMessages.GetShowSMSMessage()
         ShowMessages()
+        ' Opened, the thread is read: on the phone, and in the list.
+        If item.Group.UnReadMessageCount = 0 Then Return
+        mGroups.ClearSMSGroupUnreadSMSCount(item.Group)
+        lstThreads.Items(lstThreads.SelectedIndex) = item
     End Sub
 
     Private Sub ShowMessages()

@@ -67,6 +67,30 @@ Public Class MessagesTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub OpeningAThreadMarksItReadOnThePhoneAndInTheList()
+        Dim folder As String = Nothing
+        Using phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+            Dim file As String = IO.Path.Combine(folder, "sms.json")
+            IO.File.WriteAllText(file, "[{""id"":1,""threadId"":7,""address"":""+1 555 0100"",""name"":""Amy"",""body"":""Lunch?"",""date"":5,""type"":1,""read"":0}]")
+            Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+            dev.Socket = New AirSocket(dev)
+            Dim user As New AirUser()
+            user.Notifys.Add(New AirNotify With {.ID = "1", .Sku = "+15550100", .NotifyType = AirNotifyType.Sms, .TotalItems = 1})
+            SoldeLia.Master.User = user
+            Dim f As SoldeLia.frmSMS = SoldeLia.frmSMS.ShowSMS(dev, "+15550100")
+            Try
+                Dim threads As ListBox = f.Controls.OfType(Of ListBox)().Single(Function(l) l.Dock = DockStyle.Left)
+                Assert.AreEqual("Amy (1): Lunch?", threads.SelectedItem.ToString(), "the list still counts it new")
+                StringAssert.Contains("""read"":1", IO.File.ReadAllText(file), "the phone did not mark it read")
+                Assert.AreEqual(0, user.SystemNotificationUnreadCount, "its notice is still unread")
+            Finally
+                f.Close()
+                SoldeLia.Master.User = Nothing
+            End Try
+        End Using
+    End Sub
+
     Private Shared Function All(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(All(c)))
     End Function
