@@ -1,4 +1,4 @@
-﻿Imports quameVik.Android.API
+Imports quameVik.Android.API
 Imports quameVik.Android
 Imports quameVik.Components
 
@@ -118,7 +118,9 @@ Public Class frmMsgBase
         End SyncLock
         AddHandler frm.FormClosed, Sub(s, e)
                                        Dim current As frmMsgBase = Nothing
-                                       If mDictForm.TryGetValue(strKey, current) AndAlso current Is frm Then RemoveNotifyForm(strKey)
+                                       SyncLock SyncRoot
+                                           If mDictForm.TryGetValue(strKey, current) AndAlso current Is frm Then RemoveNotifyForm(strKey)
+                                       End SyncLock
                                    End Sub
         If old IsNot Nothing AndAlso Not old.IsDisposed Then old.Close()
         UpdatePosition()
