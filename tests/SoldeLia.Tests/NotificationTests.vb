@@ -54,6 +54,26 @@ Public Class NotificationTests
     End Sub
 
     <Test>
+    Public Sub MissedCallsSummaryIsOneKeptCurrentAndClearedWithThePopUp()
+        Dim dev As New AirDevice("call-2") With {.DeviceName = "Phone B"}
+        Dim missed As Func(Of Integer, AirEventArgs) = Function(n) New AirEventArgs With {.Device = dev, .Msg = AirCallState.Convert(
+            quameVik.CoreFoundation.JsonObject.Parse("{""number"":""+1 555 0199"",""name"":""Ben"",""state"":""misscall"",""missedCount"":" & n & "}"))}
+        SoldeLia.frmMsgBase.ShowForm(Nothing, missed(1))
+        Dim link As LinkLabel = CType(Application.OpenForms.OfType(Of SoldeLia.frmMissCall)().Single().Controls.Find("lblMissCount", True)(0), LinkLabel)
+        Dim click As MethodInfo = GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic)
+        click.Invoke(link, {New LinkLabelLinkClickedEventArgs(Nothing)})
+        click.Invoke(link, {New LinkLabelLinkClickedEventArgs(Nothing)})
+        SoldeLia.frmMsgBase.ShowForm(Nothing, missed(2))
+        Dim summary As SoldeLia.frmMoreMissCall = Application.OpenForms.OfType(Of SoldeLia.frmMoreMissCall)().Single()
+        Assert.AreEqual("2 missed call(s)", summary.Controls.Find("lblMissCount", True)(0).Text, "the summary shows the newest count")
+
+        CType(summary.Controls.Find("btnClearAll", True)(0), Button).PerformClick()
+        Application.DoEvents()
+        Assert.IsTrue(summary.IsDisposed, "the summary stays")
+        Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmMissCall)().Any(), "the missed call stays")
+    End Sub
+
+    <Test>
     Public Sub NotificationPushedFromThePhoneFloatsOpensAndGoesWhenRemoved()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
@@ -89,6 +109,32 @@ Public Class NotificationTests
             Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
             phone.RunCommand("call +15550100 ringing")
             Assert.IsTrue(NearbyTests.WaitFor(Function() Application.OpenForms.OfType(Of SoldeLia.frmCallInfo)().Any(Function(f) f.Visible)), "the call did not ring")
+        Finally
+            MainWindowTests.Done(center)
+            SoldeLia.Master.Socket = Nothing
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub MessageThePhoneReceivedPopsUpFloatsAndCountsUnread()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim user As New AirUser()
+        SoldeLia.Master.User = user
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Assert.IsTrue(AirSocket.Instance.LinkDeviceEx(dev, AirLinkDeviceType.Manual))
+            phone.RunCommand("sms +15550100 Running late")
+            Dim notice As Func(Of Form) = Function() Application.OpenForms.OfType(Of SoldeLia.frmMsgBase)().FirstOrDefault(Function(f) f.Visible AndAlso f.Controls.Find("lblContent", False).Any())
+            Assert.IsTrue(NearbyTests.WaitFor(Function() notice() IsNot Nothing), "the message did not pop up")
+            Assert.AreEqual("Running late", notice().Controls.Find("lblContent", False)(0).Text)
+            Assert.IsTrue(Application.OpenForms.OfType(Of SoldeLia.frmFloatingNotify)().Any(
+                Function(f) f.Controls.Find("pnlNotify", True)(0).Controls.OfType(Of Button)().Any(Function(b) b.Text.Contains("Running late"))), "not listed in the corner window")
+            Assert.IsTrue(user.Notifys.Any(Function(n) n.NotifyType = AirNotifyType.Sms AndAlso n.ReadCount < n.TotalItems), "not counted unread")
         Finally
             MainWindowTests.Done(center)
             SoldeLia.Master.Socket = Nothing
