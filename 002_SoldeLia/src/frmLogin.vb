@@ -131,7 +131,12 @@ Public Class frmLogin
         Me.SetLoginEnable(True)
         If user Is Nothing Then
             Dim msg As String = GetMultiLanguage("login_err_failed", "Sign-in failed. Check the account and the password.")
-            If Not String.IsNullOrEmpty(err) Then msg = msg & vbCrLf & err
+            ' A request that got no answer (ErrorCode.HttpError) names the server as unreachable.
+            If err = CInt(ErrorCode.HttpError).ToString() Then
+                msg = GetMultiLanguage("login_err_network", "The account server could not be reached. Check the network connection and try again.")
+            ElseIf Not String.IsNullOrEmpty(err) Then
+                msg = msg & vbCrLf & err
+            End If
             Me.lblErrInfo.Text = msg
             Return
         End If

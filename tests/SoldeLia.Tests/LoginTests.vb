@@ -75,6 +75,25 @@ Public Class LoginTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub SignInWithTheServerStoppedSaysItCouldNotBeReached()
+        Dim server As AccountServer.AccountListener = StartAccountServer(Amy.Replace("DEVICES", ""))
+        server.Dispose()
+        Try
+            Using f As New SoldeLia.frmLogin()
+                f.Show()
+                Dim btn As Button = CType(f.Controls.Find("btnLogin", True)(0), Button)
+                f.Controls.Find("txtUserName", True)(0).Text = "amy@example.com"
+                f.Controls.Find("txtPassword", True)(0).Text = "amy-secret"
+                btn.PerformClick()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() btn.Enabled), "the button is not given back")
+                StringAssert.Contains("could not be reached", f.Controls.Find("lblErrInfo", True)(0).Text)
+            End Using
+        Finally
+            StopAccountServer(server)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' An account server's stand-in on a free port with the accounts given (JSON), the settings
     ''' pointed at it; undo with StopAccountServer.

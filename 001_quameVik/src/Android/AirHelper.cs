@@ -196,8 +196,12 @@ namespace quameVik.Android
                             dictCookiesIn,
                             ref dictCookiesOut,
                             arrPost,
-                            new AirServerRequestErrorArgs()
+                            err
                         );
+
+            // A request that failed (no answer) keeps its own error: there is nothing to read.
+            if (err.IsError)
+                return new JsonObject();
 
             return HandleSpecialRequest(strRet, err);
         }
