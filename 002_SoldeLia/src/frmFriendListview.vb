@@ -84,6 +84,8 @@ Partial Public Class frmFriendListview
                 lst.Add(aFriend.DummyDevice)
             Next
         End SyncLock
+        ' While the account has no friends, the no-friend view covers the list.
+        If lst.Count = 0 Then ShowNoFriend() Else HideNoFriend()
         lst.Add(AirFriend.AddFriendDummyFriend.DummyDevice)
         lvwDev.SetObjects(lst)
         HideLoading()
@@ -122,16 +124,33 @@ Partial Public Class frmFriendListview
         If strMail = "" Then Return
         ShowLoading()
         Call New Threading.Thread(Sub()
-                                      AirSocket.Instance.AddFriend(strMail, strMail)
+                                      ' An account the server does not know is told, as frmAddFriend tells a failed add.
+                                      If AirSocket.Instance.AddFriend(strMail, strMail) Is Nothing AndAlso Not Me.IsDisposed Then
+                                          Me.BeginInvoke(New MethodInvoker(Sub() MessageBox.Show(Me.TopLevelControl, strMail & vbCrLf & Localization.Words.sAdd, Me.TopLevelControl.Text)))
+                                      End If
                                       UpdateFriendList(Nothing)
                                   End Sub) With {.IsBackground = True}.Start()
     End Sub
 
     Private Sub ShowNoFriend()
-
+        If mNoFriendForm Is Nothing OrElse mNoFriendForm.IsDisposed Then
+            ' It keeps its designed layout over the whole window.
+            mNoFriendForm = New frmNoFriend() With {.TopLevel = False, .FormBorderStyle = FormBorderStyle.None, .Dock = DockStyle.Fill, .AutoScaleMode = AutoScaleMode.None}
+            mNoFriendForm.btnSendMail.Enabled = True
+            AddHandler mNoFriendForm.SendMail, AddressOf NoFriend_SendMail
+            Me.Controls.Add(mNoFriendForm)
+        End If
+        mNoFriendForm.Show()
+        mNoFriendForm.BringToFront()
     End Sub
     Private Sub HideNoFriend()
+        If mNoFriendForm IsNot Nothing Then mNoFriendForm.Hide()
+    End Sub
 
+    ''' <summary>The invitation goes to an address: the list's add entry opens for it.</summary>
+    Private Sub NoFriend_SendMail(ByVal sender As Object, ByVal e As EventArgs)
+        HideNoFriend()
+        lvwDev.StartCellEdit(CType(lvwDev.Items(lvwDev.Items.Count - 1), OLVListItem), 0)
     End Sub
     Protected Overrides Sub OnItemAdded()
 

@@ -340,6 +340,44 @@ Public Class LoginTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub NoFriendViewInvitesByAddressAndAnUnknownAccountIsTold()
+        Dim server = StartAccountServer("{""accounts"": [{""id"": ""10001"", ""name"": ""amy@example.com"", ""password"": ""amy-secret"", ""nickname"": ""Amy""}, " &
+            "{""id"": ""10003"", ""name"": ""cat@example.com"", ""password"": ""c"", ""nickname"": ""Cat""}]}")
+        Dim told As Boolean = False
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
+                                If box Is Nothing Then Return
+                                told = True
+                                box.Close()
+                            End Sub
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Using f As New SoldeLia.frmFriends(AirSocket.Instance.User)
+                f.Show()
+                Dim none = Function() f.Controls.Find("frmNoFriend", True).FirstOrDefault()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() none() IsNot Nothing AndAlso none().Visible), "no no-friend view for an account without friends")
+                Dim lvw As BrightIdeasSoftware.ObjectListView = FindList(f)
+                For Each mail As String In {"zoe@example.com", "cat@example.com"}
+                    CType(none().Controls.Find("btnSendMail", True)(0), Object).PerformClick()
+                    Assert.IsFalse(none().Visible, "the invitation's address is not asked for")
+                    lvw.Controls.OfType(Of TextBox)().Single().Text = mail
+                    lvw.FinishCellEdit(False)
+                    tm.Start()
+                    NearbyTests.WaitFor(Function() told OrElse lvw.Items.Count > 1)
+                    tm.Stop()
+                Next
+                Assert.IsTrue(told, "the unknown account is not told")
+                Assert.IsTrue(NearbyTests.WaitFor(Function() lvw.Items.Count = 2 AndAlso Not none().Visible), "the added friend does not replace the no-friend view")
+            End Using
+        Finally
+            tm.Dispose()
+            AirSocket.Instance.Logout()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
     Private Shared Function FindList(c As Control) As BrightIdeasSoftware.ObjectListView
         If TypeOf c Is BrightIdeasSoftware.ObjectListView Then Return CType(c, BrightIdeasSoftware.ObjectListView)
         For Each child As Control In c.Controls
