@@ -33,7 +33,7 @@ Public Class frmAlterNickname
     ''' Nickname caption stays hidden until real text is entered.
     ''' </summary>
     Private Sub txtAlterNickname_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If (Me.txtAlterNickname.Text.Length <> 0 AndAlso Me.txtAlterNickname.Text <> "Enter nickname") Then
+        If (Me.txtAlterNickname.Text.Trim().Length <> 0 AndAlso Me.txtAlterNickname.Text <> "Enter nickname") Then
             Me.lblNickname.Visible = True
             Me.btnSave.Enabled = True
         Else

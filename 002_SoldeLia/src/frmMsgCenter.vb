@@ -645,6 +645,8 @@ Public Class frmMsgCenter
                                      Dim name As String = frm.txtAlterNickname.Text.Trim()
                                      Dim result As ExecuteResult = Me.Socket.ChangeNickname(name)
                                      If result Is Nothing OrElse Not result.Result Then
+                                         ' The server's reason, where it gave one, in place of the label's own text.
+                                         If result IsNot Nothing AndAlso Not String.IsNullOrEmpty(result.Message) Then frm.lblAlterFailure.Text = result.Message
                                          frm.ShowAlertFailure()
                                          Return
                                      End If

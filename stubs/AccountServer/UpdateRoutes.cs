@@ -4,7 +4,7 @@
 // reply that MyUpdate reads as a new version (code 1, data with app_ver, url_download,
 // url_updatelog); else code 1 without data, which MyUpdate reads as "newest".
 // It also updates the signed-in account: POST /api/account?action=change_nickname (the
-// url_account_service setting) renames the account of the session in the accounts file.
+// url_account_service setting) renames the account of the session in the accounts file (not to another's nickname).
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;
@@ -26,7 +26,7 @@ namespace AccountServer
                 : other == null ? null : other(req, form);
         }
 
-        /// <summary>Renames the account in the accounts file; an empty name is refused.</summary>
+        /// <summary>Renames the account in the accounts file; an empty name, or another account's, is refused.</summary>
         private string ChangeNickname(Dictionary<string, object> acct, string nickname)
         {
             if (string.IsNullOrWhiteSpace(nickname))
@@ -34,6 +34,8 @@ namespace AccountServer
             lock (mRoutes)
             {
                 Dictionary<string, object> data = (Dictionary<string, object>)Json.DeserializeObject(File.ReadAllText(mAccountsFile));
+                if (((object[])data["accounts"]).Cast<Dictionary<string, object>>().Any(a => a["id"] as string != acct["id"] as string && string.Equals(a["nickname"] as string, nickname.Trim(), StringComparison.OrdinalIgnoreCase)))
+                    return Reply(0, "The nickname is taken by another account.");
                 foreach (Dictionary<string, object> one in ((object[])data["accounts"]).Cast<Dictionary<string, object>>().Where(a => a["id"] as string == acct["id"] as string))
                     one["nickname"] = nickname.Trim();
                 File.WriteAllText(mAccountsFile, Json.Serialize(data));

@@ -222,6 +222,40 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub NicknameOfSpacesIsNotSavedAndARefusalShowsTheServersReason()
+        Dim server As AccountServer.AccountListener = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", "").Replace("}]}", "}, {""id"": ""10002"", ""name"": ""bob@example.com"", ""password"": ""b"", ""nickname"": ""Bob""}]}"))
+        Dim center As SoldeLia.frmMsgCenter = Nothing
+        Dim spacesSave As Boolean = True
+        Dim reason As String = Nothing
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim dlg As Form = Application.OpenForms.OfType(Of SoldeLia.frmAlterNickname)().FirstOrDefault(Function(f) f.Visible)
+                                If dlg Is Nothing Then Return
+                                tm.Dispose()
+                                dlg.Controls.Find("txtAlterNickname", True)(0).Text = "   "
+                                spacesSave = dlg.Controls.Find("btnSave", True)(0).Enabled
+                                dlg.Controls.Find("txtAlterNickname", True)(0).Text = "Bob"
+                                CType(dlg.Controls.Find("btnSave", True)(0), Object).PerformClick()
+                                reason = dlg.Controls.Find("lblAlterFailure", True)(0).Text
+                                dlg.Close()
+                            End Sub
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            SoldeLia.Master.User = AirSocket.Instance.User
+            SoldeLia.Master.Socket = AirSocket.Instance
+            center = OpenMain()
+            tm.Start()
+            Click(center, "rdbUserCenter")
+            Assert.IsFalse(spacesSave, "a nickname of spaces can be saved")
+            Assert.AreEqual("The nickname is taken by another account.", reason)
+            Assert.AreEqual("Amy", SoldeLia.Master.User.NickName)
+        Finally
+            Done(center)
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SignOutReturnsToTheSignInWindow()
         Dim login As New SoldeLia.frmLogin()
         Dim center As SoldeLia.frmMsgCenter = OpenMain()

@@ -1194,6 +1194,8 @@ namespace quameVik.Android
             result.Result = PostAccount(AirSetting.UrlChangeNickname, "nickname", strNickname) != null;
             if (result.Result)
                 user.NickName = strNickname;
+            else
+                result.Message = mLastError;
             return result;
         }
 
