@@ -256,6 +256,22 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub CheckedMenuItemIsDrawnWithItsTick()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Dim menu As ToolStrip = GetType(SoldeLia.frmMsgCenter).GetProperty("menuMain", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center)
+            Dim item As ToolStripMenuItem = CType(menu.Items("tsmNoDisturb"), ToolStripMenuItem)
+            item.Checked = True
+            Using bmp As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(bmp)
+                menu.Renderer.DrawItemCheck(New ToolStripItemImageRenderEventArgs(g, item, New Rectangle(2, 2, 16, 16)))
+                Assert.IsTrue(Enumerable.Range(0, 400).Any(Function(i) bmp.GetPixel(i Mod 20, i \ 20).A > 0), "no tick is drawn")
+            End Using
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SignOutReturnsToTheSignInWindow()
         Dim login As New SoldeLia.frmLogin()
         Dim center As SoldeLia.frmMsgCenter = OpenMain()

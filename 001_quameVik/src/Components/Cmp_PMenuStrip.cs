@@ -199,6 +199,13 @@ namespace quameVik.Components
 
         protected override void OnRenderItemCheck(ToolStripItemImageRenderEventArgs e)
         {
+            //  A checked item gets a tick in its image area, in the colour of its text
+            Rectangle r = e.ImageRectangle.Width > 0 ? e.ImageRectangle : new Rectangle(4, (e.Item.Height - 12) / 2, 12, 12);
+            var mode = e.Graphics.SmoothingMode;
+            e.Graphics.SmoothingMode = SmoothingMode.AntiAlias;
+            using (Pen pen = new Pen(e.Item.Selected ? SelectedItemForeColor : Color.FromArgb(255, 255, 255), 2))
+                e.Graphics.DrawLines(pen, new Point[] { new Point(r.Left + r.Width / 5, r.Top + r.Height / 2), new Point(r.Left + r.Width * 2 / 5, r.Bottom - r.Height / 4), new Point(r.Right - r.Width / 5, r.Top + r.Height / 4) });
+            e.Graphics.SmoothingMode = mode;
         }
     }
 
