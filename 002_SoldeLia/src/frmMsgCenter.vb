@@ -776,6 +776,8 @@ Public Class frmMsgCenter
         AirActionCollectHelper.ClickDeviceHomePageChild(AirModelKey.PhoneConnectFailureGuide, "")
         Dim guide As New frmConnectFailedGuide(Me, ModuleType.None)
         guide.Device = Me.DeviceTracker.Device
+        ' Retry connects the phone again, as choosing it in the device list does.
+        AddHandler guide.OnRetry, Sub(s, ev) If frmMain.DeviceControl IsNot Nothing Then frmMain.DeviceControl.SelectDevice(guide.Device)
         guide.Show(TryCast(Me.TopLevelControl, Form))
     End Sub
 

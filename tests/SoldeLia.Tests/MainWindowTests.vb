@@ -272,6 +272,33 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub ConnectFailureGuidesRetryConnectsThePhoneAgain()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim user As New AirUser()
+        user.RefreshDeviceList(New Dictionary(Of String, AirDevice) From {{dev.Address, dev}}, True)
+        SoldeLia.Master.User = user
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Dim panel As SoldeLia.AirDeviceControl = SoldeLia.frmMain.DeviceControl
+            Dim selectionChanged As EventHandler(Of AirEventArgs) = GetType(SoldeLia.AirDeviceControl).GetField("OnDeviceChangeEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(panel)
+            CType(panel.Controls.Find("dgvDevices", True)(0), DataGridView).Rows(0).Selected = True
+            selectionChanged(panel, New AirEventArgs(dev))
+            Application.DoEvents()
+            CType(center.Controls.Find("btnConnectFailureGuide", True)(0), Object).PerformClick()
+            CType(Open(Of SoldeLia.frmConnectFailedGuide)().Controls.Find("btnRetry", True)(0), Object).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() phone.LinkCount = 1, 30), "Retry did not connect the phone")
+        Finally
+            Done(center)
+            SoldeLia.Master.Socket = Nothing
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SignOutReturnsToTheSignInWindow()
         Dim login As New SoldeLia.frmLogin()
         Dim center As SoldeLia.frmMsgCenter = OpenMain()
