@@ -184,6 +184,7 @@ Public Class frmMsgCenter
             Me.rdbUserCenter.UnCheckedImage = img
         End If
         Me.rdbUserCenter.Text = If(String.IsNullOrEmpty(usr.NickName), usr.Account, usr.NickName)
+        Me.UpdateToolButtonLocation()
     End Sub
 
     Private Function CreateMainToolItem(strName As String, strText As String, fntText As Font, icon As Image, arrType As Type(), defaultSize As Size, iconUncheck As Image, modelKey As AirModelKey, Optional iconReadOnly As Image = Nothing, Optional menuClick As EventHandler = Nothing, Optional args As Object = Nothing, Optional blnIsMainItem As Boolean = True, Optional blnAutoCheck As Boolean = True) As tbRadioButton
@@ -192,7 +193,6 @@ Public Class frmMsgCenter
         item.Text = strText
         item.Font = fntText
         item.Size = defaultSize
-        item.MaximumSize = defaultSize
         item.Appearance = Appearance.Button
         item.AutoCheck = blnAutoCheck
         item.CheckedImage = icon
@@ -221,14 +221,18 @@ Public Class frmMsgCenter
     End Sub
 
     ''' <summary>
-    ''' Lines the tool items up in the title bar, after the user-center button; they share the room
-    ''' left of the title-bar buttons (each at most its own default width), so that none covers them.
+    ''' Lines the tool items up in the title bar, after the user-center button (as wide as its name,
+    ''' at most its designed width); each takes the width its text needs, unread count included, all
+    ''' shrunk alike where the room left of the title-bar buttons is short, so that none covers them.
     ''' </summary>
     Private Sub UpdateToolButtonLocation()
+        Me.rdbUserCenter.Width = Math.Min(200, TextRenderer.MeasureText(Me.rdbUserCenter.Text, Me.rdbUserCenter.Font).Width + 24)
         Dim x As Integer = Me.rdbUserCenter.Right + 8
-        Dim w As Integer = (Me.btnSetting.Left - 4 - x) \ Math.Max(1, mToolItems.Count) - 4
-        For Each item As tbRadioButton In mToolItems
-            item.Width = Math.Min(item.MaximumSize.Width, w)
+        Dim need As Integer() = mToolItems.Select(Function(one) TextRenderer.MeasureText(one.Text, one.Font).Width + 24).ToArray()
+        Dim room As Integer = Me.btnSetting.Left - 4 - x - 4 * mToolItems.Count
+        For i As Integer = 0 To mToolItems.Count - 1
+            Dim item As tbRadioButton = mToolItems(i)
+            item.Width = If(need.Sum() <= room, need(i), need(i) * room \ need.Sum())
             item.Location = New Point(x, Me.rdbUserCenter.Top + (Me.rdbUserCenter.Height - item.Height) \ 2)
             x = item.Right + 4
         Next
@@ -615,6 +619,7 @@ Public Class frmMsgCenter
         End Select
         If item Is Nothing Then Return
         item.Text = If(intNumber > 0, String.Format("{0} ({1})", item.DrawText, intNumber), item.DrawText)
+        Me.UpdateToolButtonLocation()
     End Sub
 
     Private Sub OnSettingsChanged(sender As Object, e As SettingsChangedEventArgs)
