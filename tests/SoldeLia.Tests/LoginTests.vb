@@ -75,6 +75,25 @@ Public Class LoginTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub SignInWithTheServerStoppedSaysItCouldNotBeReached()
+        Dim server As AccountServer.AccountListener = StartAccountServer(Amy.Replace("DEVICES", ""))
+        server.Dispose()
+        Try
+            Using f As New SoldeLia.frmLogin()
+                f.Show()
+                Dim btn As Button = CType(f.Controls.Find("btnLogin", True)(0), Button)
+                f.Controls.Find("txtUserName", True)(0).Text = "amy@example.com"
+                f.Controls.Find("txtPassword", True)(0).Text = "amy-secret"
+                btn.PerformClick()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() btn.Enabled), "the button is not given back")
+                StringAssert.Contains("could not be reached", f.Controls.Find("lblErrInfo", True)(0).Text)
+            End Using
+        Finally
+            StopAccountServer(server)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' An account server's stand-in on a free port with the accounts given (JSON), the settings
     ''' pointed at it; undo with StopAccountServer.
@@ -316,6 +335,44 @@ Public Class LoginTests
             Assert.IsTrue(AirSocket.Instance.GetFriends(Nothing))
             CollectionAssert.AreEquivalent({"Bob", "Cat"}, user.Friends.Values.Select(Function(f) f.NickName), "the added friend is not kept")
         Finally
+            AirSocket.Instance.Logout()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub NoFriendViewInvitesByAddressAndAnUnknownAccountIsTold()
+        Dim server = StartAccountServer("{""accounts"": [{""id"": ""10001"", ""name"": ""amy@example.com"", ""password"": ""amy-secret"", ""nickname"": ""Amy""}, " &
+            "{""id"": ""10003"", ""name"": ""cat@example.com"", ""password"": ""c"", ""nickname"": ""Cat""}]}")
+        Dim told As Boolean = False
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
+                                If box Is Nothing Then Return
+                                told = True
+                                box.Close()
+                            End Sub
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Using f As New SoldeLia.frmFriends(AirSocket.Instance.User)
+                f.Show()
+                Dim none = Function() f.Controls.Find("frmNoFriend", True).FirstOrDefault()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() none() IsNot Nothing AndAlso none().Visible), "no no-friend view for an account without friends")
+                Dim lvw As BrightIdeasSoftware.ObjectListView = FindList(f)
+                For Each mail As String In {"zoe@example.com", "cat@example.com"}
+                    CType(none().Controls.Find("btnSendMail", True)(0), Object).PerformClick()
+                    Assert.IsFalse(none().Visible, "the invitation's address is not asked for")
+                    lvw.Controls.OfType(Of TextBox)().Single().Text = mail
+                    lvw.FinishCellEdit(False)
+                    tm.Start()
+                    NearbyTests.WaitFor(Function() told OrElse lvw.Items.Count > 1)
+                    tm.Stop()
+                Next
+                Assert.IsTrue(told, "the unknown account is not told")
+                Assert.IsTrue(NearbyTests.WaitFor(Function() lvw.Items.Count = 2 AndAlso Not none().Visible), "the added friend does not replace the no-friend view")
+            End Using
+        Finally
+            tm.Dispose()
             AirSocket.Instance.Logout()
             StopAccountServer(server)
         End Try

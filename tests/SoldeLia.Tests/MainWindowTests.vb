@@ -222,6 +222,83 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub NicknameOfSpacesIsNotSavedAndARefusalShowsTheServersReason()
+        Dim server As AccountServer.AccountListener = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", "").Replace("}]}", "}, {""id"": ""10002"", ""name"": ""bob@example.com"", ""password"": ""b"", ""nickname"": ""Bob""}]}"))
+        Dim center As SoldeLia.frmMsgCenter = Nothing
+        Dim spacesSave As Boolean = True
+        Dim reason As String = Nothing
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim dlg As Form = Application.OpenForms.OfType(Of SoldeLia.frmAlterNickname)().FirstOrDefault(Function(f) f.Visible)
+                                If dlg Is Nothing Then Return
+                                tm.Dispose()
+                                dlg.Controls.Find("txtAlterNickname", True)(0).Text = "   "
+                                spacesSave = dlg.Controls.Find("btnSave", True)(0).Enabled
+                                dlg.Controls.Find("txtAlterNickname", True)(0).Text = "Bob"
+                                CType(dlg.Controls.Find("btnSave", True)(0), Object).PerformClick()
+                                reason = dlg.Controls.Find("lblAlterFailure", True)(0).Text
+                                dlg.Close()
+                            End Sub
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            SoldeLia.Master.User = AirSocket.Instance.User
+            SoldeLia.Master.Socket = AirSocket.Instance
+            center = OpenMain()
+            tm.Start()
+            Click(center, "rdbUserCenter")
+            Assert.IsFalse(spacesSave, "a nickname of spaces can be saved")
+            Assert.AreEqual("The nickname is taken by another account.", reason)
+            Assert.AreEqual("Amy", SoldeLia.Master.User.NickName)
+        Finally
+            Done(center)
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub CheckedMenuItemIsDrawnWithItsTick()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Dim menu As ToolStrip = GetType(SoldeLia.frmMsgCenter).GetProperty("menuMain", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center)
+            Dim item As ToolStripMenuItem = CType(menu.Items("tsmNoDisturb"), ToolStripMenuItem)
+            item.Checked = True
+            Using bmp As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(bmp)
+                menu.Renderer.DrawItemCheck(New ToolStripItemImageRenderEventArgs(g, item, New Rectangle(2, 2, 16, 16)))
+                Assert.IsTrue(Enumerable.Range(0, 400).Any(Function(i) bmp.GetPixel(i Mod 20, i \ 20).A > 0), "no tick is drawn")
+            End Using
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub ConnectFailureGuidesRetryConnectsThePhoneAgain()
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim dev As AirDevice = ConnectTests.DeviceOf(phone)
+        Dim user As New AirUser()
+        user.RefreshDeviceList(New Dictionary(Of String, AirDevice) From {{dev.Address, dev}}, True)
+        SoldeLia.Master.User = user
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Dim panel As SoldeLia.AirDeviceControl = SoldeLia.frmMain.DeviceControl
+            Dim selectionChanged As EventHandler(Of AirEventArgs) = GetType(SoldeLia.AirDeviceControl).GetField("OnDeviceChangeEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(panel)
+            CType(panel.Controls.Find("dgvDevices", True)(0), DataGridView).Rows(0).Selected = True
+            selectionChanged(panel, New AirEventArgs(dev))
+            Application.DoEvents()
+            CType(center.Controls.Find("btnConnectFailureGuide", True)(0), Object).PerformClick()
+            CType(Open(Of SoldeLia.frmConnectFailedGuide)().Controls.Find("btnRetry", True)(0), Object).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() phone.LinkCount = 1, 30), "Retry did not connect the phone")
+        Finally
+            Done(center)
+            SoldeLia.Master.Socket = Nothing
+            AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
+            phone.Dispose()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SignOutReturnsToTheSignInWindow()
         Dim login As New SoldeLia.frmLogin()
         Dim center As SoldeLia.frmMsgCenter = OpenMain()
