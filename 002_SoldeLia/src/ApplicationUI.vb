@@ -41,9 +41,10 @@ Public Class ApplicationUI
     End Function
 
     ''' <summary>
-    ''' Dims the main window until the user comes back to it.
+    ''' Dims the main window until the user comes back to it, or the window that raised it (raiser)
+    ''' is hidden or closed.
     ''' </summary>
-    Public Sub ShowDim()
+    Public Sub ShowDim(Optional raiser As Form = Nothing)
         Dim main As MainForm = MainForm.Instance
         If main Is Nothing OrElse main.IsDisposed OrElse Not main.Visible Then Return
         If mDim IsNot Nothing AndAlso Not mDim.IsDisposed Then Return
@@ -63,6 +64,16 @@ Public Class ApplicationUI
         mDim.Show(main)
         AddHandler main.Activated, undim
         AddHandler overlay.Click, undim
+        If raiser Is Nothing Then Return
+        Dim gone As EventHandler = Nothing
+        gone = Sub(s, e)
+                   If raiser.Visible AndAlso Not raiser.IsDisposed Then Return
+                   RemoveHandler raiser.VisibleChanged, gone
+                   RemoveHandler raiser.Disposed, gone
+                   undim(s, e)
+               End Sub
+        AddHandler raiser.VisibleChanged, gone
+        AddHandler raiser.Disposed, gone
     End Sub
 
 End Class

@@ -1,0 +1,36 @@
+''' <summary>
+''' Job 11: the settings window's pages (about, trusted devices, device name, receive folder) and
+''' the dimming it raises over the main window.
+''' </summary>
+<TestFixture>
+Public Class SettingsTests
+
+    ''' <summary>The settings window opened from the main window, on the page of that section button.</summary>
+    Private Shared Function OpenSettings(center As SoldeLia.frmMsgCenter, Optional section As String = "btnSettings") As SoldeLia.frmSettings
+        CType(center.Controls.Find("btn_Setting", True)(0), Button).PerformClick()
+        NearbyTests.WaitFor(Function() Application.OpenForms.OfType(Of SoldeLia.frmSettings)().Any(Function(f) f.Visible))
+        Dim frm As SoldeLia.frmSettings = Application.OpenForms.OfType(Of SoldeLia.frmSettings)().First(Function(f) f.Visible)
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.Controls.Find(section, True)(0), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Return frm
+    End Function
+
+    Private Shared Function Overlays() As IEnumerable(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Opacity < 1 AndAlso f.BackColor = Color.Black)
+    End Function
+
+    <Test>
+    Public Sub AboutPageShowsTheVersionAndTheDimmingGoesWithTheWindow()
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Dim frm As SoldeLia.frmSettings = OpenSettings(center, "btnAbout")
+            StringAssert.Contains(quameVik.CoreFoundation.Common.GetSoftVersion(), frm.Controls.Find("pnlAbout", True)(0).Controls("TbLabel2").Text)
+            Assert.AreEqual(1, Overlays().Count(), "the main window is not dimmed")
+            frm.Close()
+            Application.DoEvents()
+            Assert.IsEmpty(Overlays(), "the dimming stays after the window closed")
+        Finally
+            MainWindowTests.Done(center)
+        End Try
+    End Sub
+
+End Class
