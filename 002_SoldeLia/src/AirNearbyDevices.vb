@@ -35,7 +35,7 @@ Public Class AirNearbyDevices
 
     Public Sub New()
         LocalID = Guid.NewGuid().ToString("N")
-        LocalName = Environment.MachineName
+        LocalName = AirSetting.DeviceName
         Dim intPort As Integer
         If Not Integer.TryParse(Config.GetValue("NearbyPort", ""), intPort) Then intPort = DefaultPort
         Port = intPort

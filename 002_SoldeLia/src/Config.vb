@@ -103,11 +103,11 @@ Public NotInheritable Class Config
         End Sub
 
         Public Shared Function GetAndroidDeviceNickName(app As IApplication) As String
-            Return GetValue("AndroidDeviceNickName", "")
+            Return AirSetting.DeviceName
         End Function
 
         Public Shared Sub SetAndroidDeviceNickName(app As IApplication, value As String)
-            SetValue("AndroidDeviceNickName", value)
+            AirSetting.DeviceName = value
         End Sub
 
         ''' <summary>

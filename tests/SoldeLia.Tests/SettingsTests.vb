@@ -33,4 +33,19 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub SavedDeviceNameIsTheNameThisComputerGivesOut()
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Dim frm As SoldeLia.frmSettings = OpenSettings(center)
+            CType(frm.Controls.Find("btnEdit", True)(0), Button).PerformClick()
+            frm.Controls.Find("txtDeviceName", True)(0).Text = "Desk 7"
+            CType(frm.Controls.Find("btnSaveDeviceName", True)(0), Button).PerformClick()
+            Assert.AreEqual("Desk 7", quameVik.CoreFoundation.Common.GetComputerName(), "the server is told another name")
+            Assert.AreEqual("Desk 7", SoldeLia.NearbyHelper.Nearby.LocalName, "nearby devices see another name")
+        Finally
+            MainWindowTests.Done(center)
+        End Try
+    End Sub
+
 End Class

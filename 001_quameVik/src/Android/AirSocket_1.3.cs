@@ -559,7 +559,7 @@ namespace quameVik.Android
                 return;
             JsonObject hello = new JsonObject();
             hello.set("$type", "hello");
-            hello.set("pc", Environment.MachineName);
+            hello.set("pc", AirSetting.DeviceName);
             hello.set("account", User != null ? User.ID : string.Empty);
             AirDeviceWebSocket.SendMessage(dev, hello.ToString());
         }

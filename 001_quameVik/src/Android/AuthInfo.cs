@@ -11,7 +11,7 @@ namespace quameVik.Android
         {
             Dictionary<object, object> info = new Dictionary<object, object>
             {
-                { "computer_name", Environment.MachineName },
+                { "computer_name", AirSetting.DeviceName },
                 { "processor_count", Environment.ProcessorCount },
                 { "is_64bit", Environment.Is64BitOperatingSystem },
             };

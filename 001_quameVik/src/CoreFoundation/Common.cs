@@ -228,7 +228,7 @@ namespace quameVik.CoreFoundation
 
         public static string GetComputerName()
         {
-            return Environment.MachineName;
+            return quameVik.Android.AirSetting.DeviceName;
         }
 
         public static string GetOsType()
