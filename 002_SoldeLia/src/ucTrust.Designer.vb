@@ -22,7 +22,13 @@ Partial Class ucTrust
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.lblNoDevice = New System.Windows.Forms.Label()
+        Me.dgvTrustList = New System.Windows.Forms.DataGridView()
+        Me.colDeviceName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.colIPAddress = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.cmsTrust = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.cmsDelete = New System.Windows.Forms.ToolStripMenuItem()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.pnlNoTrust = New System.Windows.Forms.Panel()
         Me.lblTrustRemark = New System.Windows.Forms.Label()
@@ -41,11 +47,12 @@ Partial Class ucTrust
         '
         Me.lblNoDevice.Font = New System.Drawing.Font("ˎ̥", 24.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.lblNoDevice.ForeColor = System.Drawing.Color.FromArgb(CType(CType(102, Byte), Integer), CType(CType(102, Byte), Integer), CType(CType(102, Byte), Integer))
-        Me.lblNoDevice.Location = New System.Drawing.Point(234, 168)
+        Me.lblNoDevice.Location = New System.Drawing.Point(60, 168)
         Me.lblNoDevice.Name = "lblNoDevice"
-        Me.lblNoDevice.Size = New System.Drawing.Size(252, 60)
+        Me.lblNoDevice.Size = New System.Drawing.Size(600, 60)
         Me.lblNoDevice.TabIndex = 2
-        Me.lblNoDevice.Text = "Label1"
+        Me.lblNoDevice.Text = "No trusted devices"
+        Me.lblNoDevice.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'PictureBox1
         '
@@ -60,7 +67,7 @@ Partial Class ucTrust
         '
         Me.pnlNoTrust.Controls.Add(Me.lblTrustRemark)
         Me.pnlNoTrust.Controls.Add(Me.TbLabel2)
-        Me.pnlNoTrust.Location = New System.Drawing.Point(25, 180)
+        Me.pnlNoTrust.Location = New System.Drawing.Point(25, 236)
         Me.pnlNoTrust.Name = "pnlNoTrust"
         Me.pnlNoTrust.Size = New System.Drawing.Size(674, 150)
         Me.pnlNoTrust.TabIndex = 6
@@ -71,7 +78,7 @@ Partial Class ucTrust
         Me.lblTrustRemark.Name = "lblTrustRemark"
         Me.lblTrustRemark.Size = New System.Drawing.Size(458, 116)
         Me.lblTrustRemark.TabIndex = 8
-        Me.lblTrustRemark.Text = "RemarkNoDevice"
+        Me.lblTrustRemark.Text = "A phone that links with this computer is trusted and listed here; its menu's Delete removes it."
         '
         'TbLabel2
         '
@@ -82,7 +89,7 @@ Partial Class ucTrust
         Me.TbLabel2.Name = "TbLabel2"
         Me.TbLabel2.Size = New System.Drawing.Size(98, 15)
         Me.TbLabel2.TabIndex = 7
-        Me.TbLabel2.Text = "TbLabel1"
+        Me.TbLabel2.Text = "Trusted devices"
         '
         'lblIPAddress
         '
@@ -131,12 +138,52 @@ Partial Class ucTrust
         Me.pnlTrustDevice.Name = "pnlTrustDevice"
         Me.pnlTrustDevice.Size = New System.Drawing.Size(674, 138)
         Me.pnlTrustDevice.TabIndex = 7
+        Me.pnlTrustDevice.ContextMenuStrip = Me.cmsTrust
+        '
+        'dgvTrustList
+        '
+        Me.dgvTrustList.AllowUserToAddRows = False
+        Me.dgvTrustList.AllowUserToDeleteRows = False
+        Me.dgvTrustList.BackgroundColor = System.Drawing.Color.White
+        Me.dgvTrustList.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colDeviceName, Me.colIPAddress})
+        Me.dgvTrustList.ContextMenuStrip = Me.cmsTrust
+        Me.dgvTrustList.Location = New System.Drawing.Point(24, 165)
+        Me.dgvTrustList.MultiSelect = False
+        Me.dgvTrustList.Name = "dgvTrustList"
+        Me.dgvTrustList.ReadOnly = True
+        Me.dgvTrustList.RowHeadersVisible = False
+        Me.dgvTrustList.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgvTrustList.Size = New System.Drawing.Size(674, 300)
+        Me.dgvTrustList.TabIndex = 8
+        '
+        'colDeviceName
+        '
+        Me.colDeviceName.HeaderText = "Device name"
+        Me.colDeviceName.Name = "colDeviceName"
+        Me.colDeviceName.Width = 400
+        '
+        'colIPAddress
+        '
+        Me.colIPAddress.HeaderText = "IP Address"
+        Me.colIPAddress.Name = "colIPAddress"
+        Me.colIPAddress.Width = 250
+        '
+        'cmsTrust
+        '
+        Me.cmsTrust.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmsDelete})
+        Me.cmsTrust.Name = "cmsTrust"
+        '
+        'cmsDelete
+        '
+        Me.cmsDelete.Name = "cmsDelete"
+        Me.cmsDelete.Text = "Delete"
         '
         'ucTrust
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.pnlTrustDevice)
+        Me.Controls.Add(Me.dgvTrustList)
         Me.Controls.Add(Me.pnlNoTrust)
         Me.Controls.Add(Me.lblNoDevice)
         Me.Controls.Add(Me.PictureBox1)
@@ -160,5 +207,10 @@ Partial Class ucTrust
     Friend WithEvents lblTrust As System.Windows.Forms.Label
     Friend WithEvents lblDeviceName As System.Windows.Forms.Label
     Friend WithEvents pnlTrustDevice As System.Windows.Forms.Panel
+    Friend WithEvents dgvTrustList As System.Windows.Forms.DataGridView
+    Friend WithEvents colDeviceName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colIPAddress As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cmsTrust As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmsDelete As System.Windows.Forms.ToolStripMenuItem
 
 End Class

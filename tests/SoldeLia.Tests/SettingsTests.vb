@@ -48,4 +48,21 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub LinkedPhoneIsTrustedAndItsDeleteRemovesIt()
+        Dim phone As New AirDevice("trust-1") With {.DeviceName = "Phone T", .ip = "127.0.0.1"}
+        GetType(AirSocket).GetMethod("SendHello", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(AirSocket.Instance, {phone})
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Dim list As DataGridView = CType(OpenSettings(center, "btnTrust").Controls.Find("dgvTrustList", True)(0), DataGridView)
+            Dim row As DataGridViewRow = list.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Phone T")
+            GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {New DataGridViewCellEventArgs(0, row.Index)})
+            list.ContextMenuStrip.Items("cmsDelete").PerformClick()
+            Assert.IsFalse(list.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = "Phone T"), "the deleted phone is still listed")
+            Assert.That(AirFileDB.GetInstance().TrustDevice, Has.No.Member("trust-1"))
+        Finally
+            MainWindowTests.Done(center)
+        End Try
+    End Sub
+
 End Class

@@ -46,7 +46,12 @@ namespace quameVik.Android
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public static AirFileDB GetInstance()
         {
-            return default(AirFileDB);
+            lock (_SyncObj)
+            {
+                if (_Instance == null)
+                    _Instance = new AirFileDB();
+                return _Instance;
+            }
         }
 
         /// <summary>
@@ -55,6 +60,7 @@ namespace quameVik.Android
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private AirFileDB()
         {
+            _sqlDBPath = System.IO.Path.Combine(Folder.UserAppDataEx, "DB", "AirFile.db");
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public void Dispose()
@@ -63,6 +69,10 @@ namespace quameVik.Android
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private void ConnectSQL()
         {
+            if (airfile_conn != null)
+                return;
+            airfile_conn = SQLiteClass.CreateConnectionFromFile(_sqlDBPath);
+            Create_Table_Trust(airfile_conn);
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public bool Reload()
@@ -87,7 +97,9 @@ namespace quameVik.Android
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private bool Create_Table_Trust(SQLiteConnection airfile)
         {
-            return true;
+            if (SQLiteClass.CheckTableExist(airfile, "Trust"))
+                return true;
+            return SQLiteClass.ExecuteNoneQuery("CREATE TABLE Trust (DeviceID TEXT PRIMARY KEY, DeviceName TEXT, IP TEXT)", airfile) >= 0;
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
@@ -155,7 +167,12 @@ namespace quameVik.Android
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
             get
             {
-                return null;
+                lock (_SyncObj)
+                {
+                    if (_TrustDevice == null)
+                        UpdateTrustDevice();
+                    return _TrustDevice;
+                }
             }
         }
 
@@ -168,10 +185,12 @@ namespace quameVik.Android
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
             add
             {
+                _TrustChenged += value;
             }
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
             remove
             {
+                _TrustChenged -= value;
             }
         }
 
@@ -182,26 +201,56 @@ namespace quameVik.Android
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private void UpdateTrustDevice()
         {
+            _TrustDevice = GetTrust().ConvertAll(dev => dev.DeviceID);
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public bool InsertTrust(AirDevice dev)
         {
-            return true;
+            if (dev == null || string.IsNullOrEmpty(dev.DeviceID))
+                return false;
+            return ChangeTrust("INSERT OR REPLACE INTO Trust (DeviceID, DeviceName, IP) VALUES (@DeviceID, @DeviceName, @IP)",
+                new SQLiteParameter("@DeviceID", dev.DeviceID), new SQLiteParameter("@DeviceName", dev.DeviceName ?? ""), new SQLiteParameter("@IP", dev.ip ?? ""));
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public bool DeleteTrustByDevice(string strDeviceId)
         {
-            return true;
+            return ChangeTrust("DELETE FROM Trust WHERE DeviceID = @DeviceID", new SQLiteParameter("@DeviceID", strDeviceId ?? ""));
+        }
+
+        /// <summary>Runs a change of the trust table, then refreshes TrustDevice and raises TrustChenged.</summary>
+        private bool ChangeTrust(string sql, params SQLiteParameter[] paras)
+        {
+            string err = string.Empty;
+            int count;
+            lock (_SyncObj)
+            {
+                ConnectSQL();
+                count = SQLiteClass.ExecuteNoneQuery(sql, airfile_conn, paras, null, ref err);
+                UpdateTrustDevice();
+            }
+            if (!string.IsNullOrEmpty(err))
+                Common.LogException(err, "AirFileDB.ChangeTrust");
+            _TrustChenged?.Invoke(this, EventArgs.Empty);
+            return count > 0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public List<AirDevice> GetTrust()
         {
-            return null;
+            List<AirDevice> list = new List<AirDevice>();
+            lock (_SyncObj)
+            {
+                ConnectSQL();
+                DataTable dt = SQLiteClass.ExecuteSQL("SELECT DeviceID, DeviceName, IP FROM Trust ORDER BY rowid", airfile_conn);
+                if (dt != null)
+                    foreach (DataRow dr in dt.Rows)
+                        list.Add(GetAirDeviceFrom(dr));
+            }
+            return list;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private AirDevice GetAirDeviceFrom(DataRow dr)
         {
-            return null;
+            return new AirDevice(Convert.ToString(dr["DeviceID"])) { DeviceName = Convert.ToString(dr["DeviceName"]), ip = Convert.ToString(dr["IP"]) };
         }
         /// <summary>
         /// Paired with ConvertInttoDate; both must agree on the encoding, or trusted-device dates

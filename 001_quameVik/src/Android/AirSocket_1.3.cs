@@ -551,7 +551,8 @@ namespace quameVik.Android
             
         }
 
-        // Tells the phone (an AirDevice) who this computer is once its WebSocket is open.
+        // Tells the phone (an AirDevice) who this computer is once its WebSocket is open; the
+        // phone is then among the trusted devices (AirFileDB, the settings' trusted-devices page).
         private void SendHello(Object obj)
         {
             AirDevice dev = obj as AirDevice;
@@ -562,6 +563,7 @@ namespace quameVik.Android
             hello.set("pc", AirSetting.DeviceName);
             hello.set("account", User != null ? User.ID : string.Empty);
             AirDeviceWebSocket.SendMessage(dev, hello.ToString());
+            AirFileDB.GetInstance().InsertTrust(dev);
         }
 
         private void SendRemoteSupportConnectReqInternal(AirDevice dev, out string strPid)
