@@ -137,14 +137,6 @@ Public Class frmSettings
     Private Sub IniSetting()
         Dim folder As String = Config.GetDefaultDownloadPath()
 
-        ' Only empty boxes are filled, so text already in a box is never overwritten. When this
-        ' box is empty, folder becomes the configured download path and is also the fallback for
-        ' the image and backup boxes below.
-        If Me.txtFilePath.Text = "" Then
-            folder = Config.GetConfigValue(ConfigType.download_path, Config.GetDefaultDownloadPath())
-            Me.txtFilePath.Text = folder
-        End If
-
         ' If the download box was already filled, folder is still the default download path, not
         ' the text in that box. So an unconfigured image or backup folder falls back to the
         ' default path.
@@ -212,9 +204,6 @@ Public Class frmSettings
     Private Sub InitUseStreaming()
     End Sub
 
-    Private Sub SaveSetting()
-    End Sub
-
     Private Sub SaveShortcutKey()
     End Sub
 
@@ -245,18 +234,11 @@ Public Class frmSettings
     Private Sub SaveLang()
     End Sub
 
-    Private Function SelectFolder(strFolder As String) As String
-        Return ""
-    End Function
-
     Private Sub btnMini_Click(sender As Object, e As EventArgs)
     End Sub
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs)
         Me.Close()
-    End Sub
-
-    Private Sub btnFilePath_Click(sender As Object, e As EventArgs)
     End Sub
 
     Private Sub btnImagePath_Click(sender As Object, e As EventArgs)

@@ -27,6 +27,9 @@ Partial Class frmSettings
         Me.cbAutoRun = New quameVik.Components.tbCheckBox()
         Me.cbxLanguage = New System.Windows.Forms.ComboBox()
         Me.lblLanguage = New quameVik.Components.tbLabel()
+        Me.lblFilePath = New quameVik.Components.tbLabel()
+        Me.txtFilePath = New quameVik.Components.tbTextBox()
+        Me.btnFilePath = New quameVik.Components.tbButton()
         Me.pnlSettings = New System.Windows.Forms.Panel()
         Me.TbLabel1 = New quameVik.Components.tbLabel()
         Me.btnSettings = New quameVik.Components.tbRadioButton()
@@ -257,6 +260,9 @@ Partial Class frmSettings
         Me.pnlSettings.Controls.Add(Me.lblLanguage)
         Me.pnlSettings.Controls.Add(Me.cbxLanguage)
         Me.pnlSettings.Controls.Add(Me.cbAutoRun)
+        Me.pnlSettings.Controls.Add(Me.lblFilePath)
+        Me.pnlSettings.Controls.Add(Me.txtFilePath)
+        Me.pnlSettings.Controls.Add(Me.btnFilePath)
         Me.pnlSettings.Location = New System.Drawing.Point(0, 40)
         Me.pnlSettings.Name = "pnlSettings"
         Me.pnlSettings.Size = New System.Drawing.Size(720, 520)
@@ -339,6 +345,30 @@ Partial Class frmSettings
         Me.cbAutoRun.Size = New System.Drawing.Size(400, 24)
         Me.cbAutoRun.TabIndex = 9
         Me.cbAutoRun.Text = "Start with Windows"
+        '
+        'lblFilePath
+        '
+        Me.lblFilePath.Location = New System.Drawing.Point(20, 180)
+        Me.lblFilePath.Name = "lblFilePath"
+        Me.lblFilePath.Size = New System.Drawing.Size(170, 24)
+        Me.lblFilePath.TabIndex = 10
+        Me.lblFilePath.Text = "Receive folder"
+        '
+        'txtFilePath
+        '
+        Me.txtFilePath.Location = New System.Drawing.Point(200, 180)
+        Me.txtFilePath.Name = "txtFilePath"
+        Me.txtFilePath.ReadOnly = True
+        Me.txtFilePath.Size = New System.Drawing.Size(380, 24)
+        Me.txtFilePath.TabIndex = 11
+        '
+        'btnFilePath
+        '
+        Me.btnFilePath.Location = New System.Drawing.Point(590, 178)
+        Me.btnFilePath.Name = "btnFilePath"
+        Me.btnFilePath.Size = New System.Drawing.Size(90, 28)
+        Me.btnFilePath.TabIndex = 12
+        Me.btnFilePath.Text = "Browse..."
         '
         'uctTrust
         '
@@ -1134,6 +1164,9 @@ Partial Class frmSettings
     Friend WithEvents cbAutoRun As quameVik.Components.tbCheckBox
     Friend WithEvents cbxLanguage As System.Windows.Forms.ComboBox
     Friend WithEvents lblLanguage As quameVik.Components.tbLabel
+    Friend WithEvents lblFilePath As quameVik.Components.tbLabel
+    Friend WithEvents txtFilePath As quameVik.Components.tbTextBox
+    Friend WithEvents btnFilePath As quameVik.Components.tbButton
     Friend WithEvents pnlSettings As System.Windows.Forms.Panel
     Friend WithEvents TbLabel1 As quameVik.Components.tbLabel
     Friend WithEvents btnSettings As quameVik.Components.tbRadioButton

@@ -65,4 +65,33 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub ReceiveFolderPickedInSettingsIsKeptAndShownAgain()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "receive-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim before As String = AirSetting.ReceiveFileFolder
+        Dim center As SoldeLia.frmMsgCenter = MainWindowTests.OpenMain()
+        Try
+            Dim frm As SoldeLia.frmSettings = OpenSettings(center)
+            frm.Controls.Find("txtFilePath", True)(0).Text = folder
+            ' The folder dialog opens on the box's folder; its OK takes it.
+            Dim tm As New Timer With {.Interval = 200}
+            AddHandler tm.Tick, Sub()
+                                    Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                    If dlg Is Nothing Then Return
+                                    tm.Dispose()
+                                    dlg.AcceptButton.PerformClick()
+                                End Sub
+            tm.Start()
+            CType(frm.Controls.Find("btnFilePath", True)(0), Button).PerformClick()
+            Assert.AreEqual(folder, AirSetting.ReceiveFileFolder)
+            frm.Close()
+            Assert.AreEqual(folder, OpenSettings(center).Controls.Find("txtFilePath", True)(0).Text, "a new settings window does not show the folder")
+        Finally
+            AirSetting.ReceiveFileFolder = before
+            MainWindowTests.Done(center)
+            IO.Directory.Delete(folder)
+        End Try
+    End Sub
+
 End Class
