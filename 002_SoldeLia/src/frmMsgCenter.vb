@@ -554,7 +554,7 @@ Public Class frmMsgCenter
         If reply Is Nothing OrElse Me.IsDisposed Then Return
         Dim url As String = If(String.IsNullOrEmpty(reply.Data.url_updatelog), reply.Data.url_download, reply.Data.url_updatelog)
         Me.BeginInvoke(New MethodInvoker(Sub()
-                                              Dim frm As New frmNewVersionInfoWebPage(url)
+                                              Dim frm As New frmNewVersionInfoWebPage(url) With {.DownloadUrl = reply.Data.url_download}
                                               frm.Show()
                                           End Sub))
     End Sub

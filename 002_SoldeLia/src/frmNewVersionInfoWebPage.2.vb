@@ -43,13 +43,6 @@ Public Class frmNewVersionInfoWebPage
 
     End Sub
 
-    ''' <summary>
-    ''' The base form's OnClose event closes the window the same way as the button.
-    ''' </summary>
-    Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click, Me.OnClose
-        Me.Close()
-    End Sub
-
     Private Sub wbNavigate_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs)
 
     End Sub

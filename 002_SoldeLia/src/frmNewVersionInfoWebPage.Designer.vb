@@ -98,8 +98,8 @@ Partial Class frmNewVersionInfoWebPage
         Me.btnclose.PaddingFore = New System.Windows.Forms.Padding(0)
         Me.btnclose.Size = New System.Drawing.Size(45, 45)
         Me.btnclose.TabIndex = 11
-        Me.btnclose.Text = "btnclose"
-        Me.btnclose.TextColor = System.Drawing.Color.Transparent
+        Me.btnclose.Text = "X"
+        Me.btnclose.TextColor = System.Drawing.Color.WhiteSmoke
         '
         'frmNewVersionInfoWebPage
         '

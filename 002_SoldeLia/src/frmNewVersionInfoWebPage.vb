@@ -12,6 +12,11 @@ Public Class frmNewVersionInfoWebPage
 
     Private _strUrl As String
 
+    ''' <summary>
+    ''' Where the served update is downloaded; the info link opens it (the page's address without it).
+    ''' </summary>
+    Public Property DownloadUrl As String
+
 
 #Region "事件"
 
@@ -25,11 +30,18 @@ Public Class frmNewVersionInfoWebPage
         _strUrl = strUrl
 
         ' The argument is a ByVal copy. The field is set inside CrateWebBrowser, and it must be
-        ' set before the Add below.
-        Me.CrateWebBrowser(web)
-        pnlContainer.Controls.Add(web)
+        ' set before the Add below. Mono's WebBrowser draws no page: there the info link, with the
+        ' served version, takes the page's place.
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            Me.CrateWebBrowser(web)
+            pnlContainer.Controls.Add(web)
+        Else
+            pnlContainer.Visible = False
+            lblInfo.Bounds = Rectangle.Inflate(pnlContainer.Bounds, -20, -20)
+            lblInfo.TextAlign = ContentAlignment.TopLeft
+        End If
 
-        lblInfo.Text = MultiLanguageManager.GetString("lblInfo")
+        lblInfo.Text = MultiLanguageManager.GetString("lblInfo") & " " & MyUpdate.NewestVersion
         Me.pnlDragDrop.AllowDrop = True
     End Sub
 
@@ -163,7 +175,14 @@ Public Class frmNewVersionInfoWebPage
 
     Private Sub lbl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblInfo.LinkClicked
         ' The page opens outside this dialog, and the dialog then closes.
-        WebHelper.OpenUrlByBrowser(_strUrl)
+        WebHelper.OpenUrlByBrowser(If(String.IsNullOrEmpty(Me.DownloadUrl), _strUrl, Me.DownloadUrl))
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The base form's OnClose event closes the window the same way as the button.
+    ''' </summary>
+    Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click, Me.OnClose
         Me.Close()
     End Sub
 

@@ -218,6 +218,7 @@ Partial Class frmToNewest
         Me.Name = "frmToNewest"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "frmToNewest"
         Me.tlpMain.ResumeLayout(False)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()

@@ -24,6 +24,7 @@ Public Class frmToNewest
         Else
             Me.lblTitle.Text = TranslateResource.Alert_APP_NM
         End If
+        Me.InitializeTrans()
     End Sub
 
 

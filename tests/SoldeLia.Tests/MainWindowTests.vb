@@ -166,7 +166,7 @@ Public Class MainWindowTests
             Assert.IsNotNull(Open(Of SoldeLia.frmToNewest)(), "no answer that this version is the newest")
             IO.File.WriteAllText(served, "{""app_ver"": ""99.0.0.0"", ""url_download"": ""http://127.0.0.1:1/setup.exe""}")
             Click(center, "tsmUpdate")
-            Assert.IsNotNull(Open(Of SoldeLia.frmNewVersionInfoWebPage)(), "a newer version served shows no new-version window")
+            StringAssert.Contains("99.0.0.0", Open(Of SoldeLia.frmNewVersionInfoWebPage)().Controls.Find("lblInfo", True)(0).Text, "the new-version window does not show the served version")
         Finally
             IO.File.Delete(served)
             Done(center)
