@@ -200,11 +200,11 @@ Partial Class frmToNewest
         'frmToNewest
         '
         Me.ClientSize = New System.Drawing.Size(539, 828)
+        Me.Controls.Add(Me.lblTitleHint)
         Me.Controls.Add(Me.tlpMain)
         Me.Controls.Add(Me.lblHint3)
         Me.Controls.Add(Me.lblHint1)
         Me.Controls.Add(Me.lblHint2)
-        Me.Controls.Add(Me.lblTitleHint)
         Me.Controls.Add(Me.lblTitle)
         Me.Controls.Add(Me.btnclose)
         Me.Controls.Add(Me.btnGooglePlay)
