@@ -200,11 +200,11 @@ Partial Class frmToNewest
         'frmToNewest
         '
         Me.ClientSize = New System.Drawing.Size(539, 828)
+        Me.Controls.Add(Me.lblTitleHint)
         Me.Controls.Add(Me.tlpMain)
         Me.Controls.Add(Me.lblHint3)
         Me.Controls.Add(Me.lblHint1)
         Me.Controls.Add(Me.lblHint2)
-        Me.Controls.Add(Me.lblTitleHint)
         Me.Controls.Add(Me.lblTitle)
         Me.Controls.Add(Me.btnclose)
         Me.Controls.Add(Me.btnGooglePlay)
@@ -218,6 +218,7 @@ Partial Class frmToNewest
         Me.Name = "frmToNewest"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "frmToNewest"
         Me.tlpMain.ResumeLayout(False)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
