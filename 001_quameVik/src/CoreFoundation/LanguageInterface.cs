@@ -138,10 +138,12 @@ namespace quameVik.CoreFoundation
                 if (e.Cancel)
                     return;
             }
-            LangInfo found = FindLanguage(Language.Name);
+            // The invariant culture (no language set, e.g. LANG=C under Mono) reads as English.
+            string name = string.IsNullOrEmpty(Language.Name) ? "en" : Language.Name;
+            LangInfo found = FindLanguage(name);
             if (found == null && Language.Parent != null && !string.IsNullOrEmpty(Language.Parent.Name))
                 found = FindLanguage(Language.Parent.Name);
-            currentLanguage = found ?? new LangInfo(string.IsNullOrEmpty(Language.Name) ? "en" : Language.Name, null);
+            currentLanguage = found ?? new LangInfo(name, null);
             LoadLangFile(currentLanguage.FileName);
             if (DisplayLanguageChanged != null)
                 DisplayLanguageChanged(this, Language);
