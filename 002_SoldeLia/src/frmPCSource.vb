@@ -226,7 +226,13 @@ Partial Public Class frmPCSource
 
     End Sub
 
+    ''' <summary>
+    ''' Tells the user strMsg; with isTryAgen its retry button looks the code up again (isCancel adds Cancel).
+    ''' </summary>
     Private Sub ShowMessage(ByVal strMsg As String, Optional ByVal icon As tbMessageBoxIcon = tbMessageBoxIcon.PopupsError, Optional ByVal isTryAgen As Boolean = False, Optional ByVal isCancel As Boolean = True)
+        Dim buttons As MessageBoxButtons = If(isTryAgen AndAlso isCancel, MessageBoxButtons.RetryCancel, MessageBoxButtons.OK)
+        Dim result As DialogResult = tbMessageBox.Show(Me, strMsg, Me.btnCreate.Text, buttons, icon)
+        If isTryAgen AndAlso (result = DialogResult.Retry OrElse result = DialogResult.OK) Then Me.GetDevice(True)
     End Sub
 
     Private Sub OnTimedEvent(source As Object, e As ElapsedEventArgs)
@@ -260,7 +266,11 @@ Partial Public Class frmPCSource
         Dim strCode As String = CStr(obj)
         Dim result As ExecuteResult = AirSocket.Instance.GetDeviceBySharecode(strCode)
         If Not result.Result Then
-            Me.BeginInvoke(New MethodInvoker(Sub() Me.ChangeOnPCConnectState(PCFormState.ConnectionFail)))
+            ' The server's answer (a wrong code) tells why; without one the service failed.
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 Me.ChangeOnPCConnectState(PCFormState.ConnectionFail)
+                                                 If String.IsNullOrEmpty(result.Message) Then Me.HandleAPIError(AirErrorCode.GetDeviceFailed) Else Me.ShowMessage(result.Message)
+                                             End Sub))
             Return
         End If
         Dim dev As AirDevice = CType(result.Value, AirDevice)
@@ -312,13 +322,23 @@ Partial Public Class frmPCSource
 
 
     Public Sub GetDevice(Optional ByVal blnRetry As Boolean = False)
+        Dim code As String = Me.txtCode.Text.Replace(" ", "").Replace("-", "").Trim(ChrW(0))
+        ' Without a code there is nothing to look up: the window asks for it.
+        If code = "" Then
+            Me.ShowMessage(Me.lblTitle.Text, tbMessageBoxIcon.Warning)
+            Return
+        End If
         Me.ChangeOnPCConnectState(PCFormState.Connecting)
-        Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.InitServer, Me.txtCode.Text.Replace(" ", "").Replace("-", ""))
+        Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.InitServer, code)
     End Sub
 
     Private Sub HandlePCMsgTimeout()
     End Sub
+    ''' <summary>
+    ''' A request the server did not answer: the service error with its code, and a retry.
+    ''' </summary>
     Private Sub HandleAPIError(ByVal errorCode As AirErrorCode)
+        Me.ShowMessage(AirGlobal.ErrMsgService & " (" & CInt(errorCode) & ")", tbMessageBoxIcon.PopupsError, True)
     End Sub
 
     Private Sub UpdateTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -256,6 +256,7 @@ Partial Public Class tbMessageBox
         Me.arrCustomButtonWidth = arrButtonWidth
         Me.panelCustomButtons.Controls.Add(tableLayoutPanel)
         Me.Controls.Add(Me.panelCustomButtons)
+        Me.panelCustomButtons.BringToFront()
 
     End Sub
 
@@ -292,6 +293,9 @@ Partial Public Class tbMessageBox
         Me.lblText.MaximumSize = New Size(intMaxTextSize, 0)
         Me.lblText.AutoSize = True
         Me.lblText.Text = text
+        ' The text 20 px in from the edges, the window sized to it above the buttons.
+        Me.lblText.Location = New Point(20, 20)
+        Me.ClientSize = New Size(Math.Max(300, Me.lblText.PreferredWidth + 40), Me.lblText.PreferredHeight + 40 + Me.pnlButtons.Height)
 
         messageBoxType = icon
         Me.img = If(customizeIcon, Me.GetMsgIcon())

@@ -291,6 +291,41 @@ Public Class RemoteSupportTests
     End Sub
 
     ''' <summary>
+    ''' Sharing this PC's screen: create without a code asks for it, with a wrong one tells the server's
+    ''' answer; nothing is shared.
+    ''' </summary>
+    <Test>
+    Public Sub CreateWithAnEmptyOrWrongCodeTellsTheUser()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim frm As New SoldeLia.frmPCSource(Nothing)
+        Dim told As New List(Of String)
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.OfType(Of SoldeLia.tbMessageBox)().ToList()
+                                        told.Add(box.Controls.Find("lblText", True)(0).Text)
+                                        box.Close()
+                                    Next
+                                End Sub
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            frm.Show()
+            closer.Start()
+            Dim create As Button = CType(frm.Controls.Find("btnCreate", True)(0), Button)
+            create.PerformClick()
+            CollectionAssert.AreEqual({frm.Controls.Find("lblTitle", True)(0).Text}, told, "an empty code is not asked for")
+            frm.Controls.Find("txtCode", True)(0).Text = "000 000"
+            create.PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() told.Count = 2), "a wrong code tells nothing")
+            Assert.AreEqual(AirSocket.Instance.GetDeviceBySharecode("000000").Message, told(1))
+            Assert.IsFalse(frm.Controls.Find("btnStop", True)(0).Visible, "a wrong code shares")
+        Finally
+            closer.Stop()
+            frm.Close()
+            LoginTests.StopAccountServer(server)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sharing this PC's screen takes it live too: the share window shows the address the broadcast
     ''' server's stand-in gave, where a plain HTTP client sees this display's screen; stop closes the room.
     ''' </summary>
