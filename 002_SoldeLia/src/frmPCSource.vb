@@ -145,12 +145,13 @@ Partial Public Class frmPCSource
     Private Sub frmPCSource_HideDeviceInfo(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
     ''' <summary>
-    ''' Opens the history of the codes cast to; an entry picked there fills the code box.
+    ''' Opens the history of the codes cast to, as it stands now (a window kept from before reloads it);
+    ''' an entry picked there fills the code box.
     ''' </summary>
     Private Sub btnHistory_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHistory.Click
         If mHistory Is Nothing OrElse mHistory.IsDisposed Then
             mHistory = New frmHistory()
-        ElseIf mHistory.Visible Then
+        Else
             mHistory.LoadHistory()
         End If
         mHistory.Show(Me)

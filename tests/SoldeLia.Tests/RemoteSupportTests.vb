@@ -93,7 +93,10 @@ Public Class RemoteSupportTests
             GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(code, {EventArgs.Empty})
             Assert.AreEqual("654321", frm.Controls.Find("txtCode", True)(0).Text)
 
-            history.Show()
+            ' Opened again, it shows the history as it is now.
+            AirSetting.AddPCCastShareCode(New AirRemoteSupportHistory("777888", "Lab", ""))
+            CType(frm.Controls.Find("btnHistory", True)(0), Button).PerformClick()
+            Assert.IsTrue(history.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.ucRemoteSupportHistory)().Any(Function(r) r.History.Code = "777888"), "the history shows the list it loaded first")
             Dim clear As LinkLabel = CType(history.Controls.Find("lnkClear", True)(0), LinkLabel)
             GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(clear, {New LinkLabelLinkClickedEventArgs(clear.Links(0))})
             Assert.AreEqual(0, history.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.ucRemoteSupportHistory)().Count())
