@@ -40,11 +40,13 @@ Public Class frmPCSourceFrame
     End Function
 
     ''' <summary>
-    ''' Opens the frame of the PC-source window (the one frame, created on first use).
+    ''' Opens the frame of the PC-source window (the one frame, created on first use), owned by the
+    ''' session's main window: signing out closes it with the windows that one owns, and so ends the sharing.
     ''' </summary>
     Public Shared Function ShowFrame() As frmPCSourceFrame
         Dim frm As frmPCSourceFrame = GetInstance()
         If frm Is Nothing OrElse frm.IsDisposed Then frm = New frmPCSourceFrame()
+        frm.Owner = MainForm.Instance
         frm.Show()
         frm.Activate()
         Return frm

@@ -109,7 +109,7 @@ Public Class RemoteSupportTests
     End Sub
 
     ''' <summary>
-    ''' The cast program's sender mode: signing in opens the frame that hosts the share window.
+    ''' The cast program's sender mode: signing in opens the frame that hosts the share window; signing out closes it.
     ''' </summary>
     <Test>
     Public Sub SignInInTheSenderModeOpensTheShareWindowInItsFrame()
@@ -127,7 +127,10 @@ Public Class RemoteSupportTests
             Assert.IsTrue(frame.Visible)
             Assert.IsTrue(frame.Controls.Find("btnCreate", True)(0).Visible, "the frame hosts no share window")
             Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmSOS)().Any(), "the receiver's cast window opens too")
-            frame.Close()
+            ' Signing out closes it, and its close ends the sharing.
+            Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
+            CType(GetType(SoldeLia.frmMsgCenter).GetProperty("tsmLogout", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center), ToolStripMenuItem).PerformClick()
+            Assert.IsTrue(frame.IsDisposed, "the share window stays open after sign out")
             Assert.IsNull(SoldeLia.frmPCSourceFrame.GetInstance())
         Finally
             quameVik.CoreFoundation.Folder.AppType = old
