@@ -115,6 +115,7 @@ Partial Public Class frmPCSource
         Me.pnlCode.Controls.Add(Me.txtCode)
         Me.txtCode.SetBounds(1, (Me.pnlCode.Height - Me.txtCode.Height) \ 2, Me.pnlCode.Width - 2, Me.txtCode.Height)
         Me.pnlCode.BringToFront()
+        Me.lblTitle.AutoSize = True
         Me.lblGuide.SendToBack()
         Me.picConnecting.Visible = False
         Me.lblConnecting.Visible = False
@@ -154,6 +155,9 @@ Partial Public Class frmPCSource
         Else
             mHistory.LoadHistory()
         End If
+        ' Over the middle of this window (its own start position is manual).
+        Dim area As Rectangle = Me.RectangleToScreen(Me.ClientRectangle)
+        mHistory.Location = New Point(area.Left + (area.Width - mHistory.Width) \ 2, area.Top + (area.Height - mHistory.Height) \ 2)
         mHistory.Show(Me)
     End Sub
     Private Sub mHistory_HistorySelected(ByVal sender As Object, ByVal e As EventArgs) Handles mHistory.HistorySelected
