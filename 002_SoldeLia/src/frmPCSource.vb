@@ -155,9 +155,8 @@ Partial Public Class frmPCSource
         Else
             mHistory.LoadHistory()
         End If
-        ' Over the middle of this window (its own start position is manual).
-        Dim area As Rectangle = Me.RectangleToScreen(Me.ClientRectangle)
-        mHistory.Location = New Point(area.Left + (area.Width - mHistory.Width) \ 2, area.Top + (area.Height - mHistory.Height) \ 2)
+        ' Under the code box that it fills, as a drop-down list (its own start position is manual).
+        mHistory.Location = Me.pnlCode.PointToScreen(New Point(0, Me.pnlCode.Height))
         mHistory.Show(Me)
     End Sub
     Private Sub mHistory_HistorySelected(ByVal sender As Object, ByVal e As EventArgs) Handles mHistory.HistorySelected
