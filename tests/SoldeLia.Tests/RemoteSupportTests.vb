@@ -93,7 +93,10 @@ Public Class RemoteSupportTests
             GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(code, {EventArgs.Empty})
             Assert.AreEqual("654321", frm.Controls.Find("txtCode", True)(0).Text)
 
-            history.Show()
+            ' Opened again, it shows the history as it is now.
+            AirSetting.AddPCCastShareCode(New AirRemoteSupportHistory("777888", "Lab", ""))
+            CType(frm.Controls.Find("btnHistory", True)(0), Button).PerformClick()
+            Assert.IsTrue(history.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.ucRemoteSupportHistory)().Any(Function(r) r.History.Code = "777888"), "the history shows the list it loaded first")
             Dim clear As LinkLabel = CType(history.Controls.Find("lnkClear", True)(0), LinkLabel)
             GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(clear, {New LinkLabelLinkClickedEventArgs(clear.Links(0))})
             Assert.AreEqual(0, history.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.ucRemoteSupportHistory)().Count())
@@ -106,7 +109,7 @@ Public Class RemoteSupportTests
     End Sub
 
     ''' <summary>
-    ''' The cast program's sender mode: signing in opens the frame that hosts the share window.
+    ''' The cast program's sender mode: signing in opens the frame that hosts the share window; signing out closes it.
     ''' </summary>
     <Test>
     Public Sub SignInInTheSenderModeOpensTheShareWindowInItsFrame()
@@ -124,7 +127,10 @@ Public Class RemoteSupportTests
             Assert.IsTrue(frame.Visible)
             Assert.IsTrue(frame.Controls.Find("btnCreate", True)(0).Visible, "the frame hosts no share window")
             Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmSOS)().Any(), "the receiver's cast window opens too")
-            frame.Close()
+            ' Signing out closes it, and its close ends the sharing.
+            Dim center As SoldeLia.frmMsgCenter = SoldeLia.frmMain.NoPaddingDockContentsPanel.Controls.OfType(Of SoldeLia.frmMsgCenter)().First()
+            CType(GetType(SoldeLia.frmMsgCenter).GetProperty("tsmLogout", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(center), ToolStripMenuItem).PerformClick()
+            Assert.IsTrue(frame.IsDisposed, "the share window stays open after sign out")
             Assert.IsNull(SoldeLia.frmPCSourceFrame.GetInstance())
         Finally
             quameVik.CoreFoundation.Folder.AppType = old
@@ -287,6 +293,41 @@ Public Class RemoteSupportTests
             source.Stop(False)
             viewer.Stop(False)
             broker.Kill()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sharing this PC's screen: create without a code asks for it, with a wrong one tells the server's
+    ''' answer; nothing is shared.
+    ''' </summary>
+    <Test>
+    Public Sub CreateWithAnEmptyOrWrongCodeTellsTheUser()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim frm As New SoldeLia.frmPCSource(Nothing)
+        Dim told As New List(Of String)
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.OfType(Of SoldeLia.tbMessageBox)().ToList()
+                                        told.Add(box.Controls.Find("lblText", True)(0).Text)
+                                        box.Close()
+                                    Next
+                                End Sub
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            frm.Show()
+            closer.Start()
+            Dim create As Button = CType(frm.Controls.Find("btnCreate", True)(0), Button)
+            create.PerformClick()
+            CollectionAssert.AreEqual({frm.Controls.Find("lblTitle", True)(0).Text}, told, "an empty code is not asked for")
+            frm.Controls.Find("txtCode", True)(0).Text = "000 000"
+            create.PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() told.Count = 2), "a wrong code tells nothing")
+            Assert.AreEqual(AirSocket.Instance.GetDeviceBySharecode("000000").Message, told(1))
+            Assert.IsFalse(frm.Controls.Find("btnStop", True)(0).Visible, "a wrong code shares")
+        Finally
+            closer.Stop()
+            frm.Close()
+            LoginTests.StopAccountServer(server)
         End Try
     End Sub
 
