@@ -111,12 +111,15 @@ Public Class frmKeyboardInput
 
     ''' <summary>
     ''' Enter is sent as a device key in either mode; the phone keeps the text sent so far, and the
-    ''' box starts again empty (the line feed that follows is cleared in CanInputChanged).
+    ''' box starts again empty (the line feed that follows is cleared in CanInputChanged). Without
+    ''' ImeSendingBuffered every other key goes to the phone as it is typed.
     ''' </summary>
     Private Sub frmKeyboardInput_KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Enter Then
             _AirDevice.MobileData.SendKeyboard(quameVik.CoreModule.EventKeyboard.KeyDownAndUp, New quameVik.CoreModule.scEventKeyArgs() With {.KeyCode = Keys.Enter, .KeyData = Keys.Enter, .KeyValue = Keys.Enter})
             txtInputBox.Text = Nothing
+        ElseIf Not _AirDevice.ImeSendingBuffered Then
+            _AirDevice.MobileData.SendKeyboard(quameVik.CoreModule.EventKeyboard.KeyDownAndUp, New quameVik.CoreModule.scEventKeyArgs(e))
         End If
     End Sub
 

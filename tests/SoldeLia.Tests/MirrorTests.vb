@@ -65,17 +65,22 @@ Public Class MirrorTests
     End Sub
 
     <Test>
-    Public Sub KeyboardWindowSendsTheTextOnEnter()
+    Public Sub KeyboardWindowSendsKeysAsTypedOrTheTextOnEnter()
         Drag(New Point(100, 190), New Point(100, 190))
         Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "Notes"))
         Raise(Find("btnInput"), "OnClick", EventArgs.Empty)
         Dim keyboard = Application.OpenForms.OfType(Of SoldeLia.frmKeyboardInput)().Single()
         Try
-            CType(keyboard.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
             Dim box = keyboard.Controls.Find("txtInputBox", True)(0)
+            CType(keyboard.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+            For Each key In {Keys.H, Keys.I}
+                Raise(box, "OnKeyDown", New KeyEventArgs(key))
+            Next
+            Assert.AreEqual("hi", mPhone.NoteText, "the keys were not sent as typed")
+            CType(keyboard.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
             box.Text = "on my way"
             Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-            Assert.AreEqual("on my way" & vbLf, mPhone.NoteText)
+            Assert.AreEqual("hion my way" & vbLf, mPhone.NoteText)
             Assert.AreEqual("", box.Text)
         Finally
             keyboard.Close()
