@@ -7,6 +7,10 @@ Public Class frmActionMenu
     Public Sub New(ByVal dev As AirDevice)
         InitializeComponent()
         mDevice = dev
+        ' The menus' items are no controls, so they are shown in the display language here.
+        For Each item As ToolStripItem In cmsQuality.Items.Cast(Of ToolStripItem)().Concat(cmsSaveAS.Items.Cast(Of ToolStripItem)())
+            item.Text = TranslateData(item.Text)
+        Next
         ' Detaching before attaching keeps OnHideActionChanged subscribed only once, even if this
         ' code runs again on the same instance.
         RemoveHandler HideActionChanged, AddressOf OnHideActionChanged
@@ -152,6 +156,13 @@ Public Class frmActionMenu
     End Sub
     Private Sub btnFull_MouseClick(sender As Object, e As EventArgs) Handles btnFull.Click
         RaiseEvent FullClick(sender, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The definition button opens the quality menu under it; its items switch the definition.
+    ''' </summary>
+    Private Sub btnDefinition_Click(sender As Object, e As EventArgs) Handles btnDefinition.Click
+        cmsQuality.Show(btnDefinition, 0, btnDefinition.Height)
     End Sub
 
 #End Region

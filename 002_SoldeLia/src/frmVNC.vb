@@ -1516,7 +1516,7 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' The rotate button turns the window by a quarter, for a picture the phone shows turned.
+    ''' The rotate button turns the window by a quarter to fit a picture the phone shows turned.
     ''' </summary>
     Public Sub Rotate()
         DoRotate()
@@ -1524,9 +1524,30 @@ Partial Public Class frmVNC
 
     Private Sub OnQualityClosed(sender As Object, e As EventArgs)
     End Sub
+    ''' <summary>
+    ''' Turns the window to follow the picture: the room for the picture gets its sides swapped when
+    ''' it lies the other way from the phone's frame.
+    ''' </summary>
     Private Sub DoRotate()
+        Dim sizeFrame As Size
+        SyncLock mFrameLock
+            If mScreenImage Is Nothing Then Return
+            sizeFrame = mScreenImage.Size
+        End SyncLock
+        Dim sizeRoom As Size
+        With _AirMirrorControl
+            sizeRoom = New Size(.ClientSize.Width, .ClientSize.Height - If(.pnlAnnotation.Visible, .pnlAnnotation.Height, 0) - If(.pnlFunction.Visible, .pnlFunction.Height, 0))
+        End With
+        If (sizeFrame.Width > sizeFrame.Height) = (sizeRoom.Width > sizeRoom.Height) Then Return
+        Me.ClientSize = New Size(Me.ClientSize.Width + sizeRoom.Height - sizeRoom.Width, Me.ClientSize.Height + sizeRoom.Width - sizeRoom.Height)
+    End Sub
+
+    ''' <summary>
+    ''' Zooms the phone's picture by the factor; the window grows or shrinks around it.
+    ''' </summary>
+    Private Sub Zoom(factor As Double)
         Dim sizePicture As Size = _AirMirrorControl.pbScreenImage.Size
-        ResizeForm(New Size(sizePicture.Height, sizePicture.Width))
+        ResizeForm(New Size(CInt(sizePicture.Width * factor), CInt(sizePicture.Height * factor)))
     End Sub
     Private Sub OnRotateTimerTick(sender As Object, e As EventArgs)
     End Sub
@@ -1647,6 +1668,10 @@ Partial Public Class frmVNC
         AddHandler actionMenu.BottomUp, AddressOf UpClick
         AddHandler actionMenu.TopDown, AddressOf DownClick
         AddHandler actionMenu.VolumnDown, AddressOf DownClick
+        AddHandler actionMenu.AmendRotate, Sub() Rotate()
+        AddHandler actionMenu.ZoomIn, Sub() Zoom(1.25)
+        AddHandler actionMenu.ZoomOut, Sub() Zoom(0.8)
+        AddHandler actionMenu.MenuClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Menu)
         actionMenu.StartPosition = FormStartPosition.Manual
         ' Under the window, kept on the window's screen.
         Dim area As Rectangle = Screen.FromControl(Me).WorkingArea

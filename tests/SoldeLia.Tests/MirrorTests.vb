@@ -108,15 +108,40 @@ Public Class MirrorTests
 
     <Test>
     Public Sub WindowFollowsThePhoneRotationWhenSet()
+        mPhone.Rotation = 1
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height))
+        Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width, "the window turned though following is off")
         SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, True)
         Try
-            Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width)
-            mPhone.Rotation = 1
+            mPhone.Rotation = 2
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Height > Frame().Width))
+            Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width, "the window did not follow the upright picture")
+            mPhone.Rotation = 3
             Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height AndAlso mVnc.ClientSize.Width > mVnc.ClientSize.Height), "the window did not turn with the phone")
             Assert.Greater(mPicture.Width, mPicture.Height)
         Finally
             SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
         End Try
+    End Sub
+
+    <Test>
+    Public Sub ActionMenuRotatesZoomsAndSwitchesTheDefinition()
+        Dim menu = SoldeLia.frmActionMenu.GetActionMenu(mDevice)
+        Dim button = Function(name As String) menu.Controls.Find(name, True)(0)
+        mPhone.Rotation = 1
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height))
+        Raise(button("btnRotate"), "OnClick", EventArgs.Empty)
+        Assert.Greater(mVnc.ClientSize.Width, mVnc.ClientSize.Height, "the window did not turn")
+        Dim width As Integer = mPicture.Width
+        Raise(button("btnZoomIn"), "OnClick", EventArgs.Empty)
+        Assert.Greater(mPicture.Width, width, "the picture did not grow")
+        Raise(button("btnZoomOut"), "OnClick", EventArgs.Empty)
+        Assert.AreEqual(width, mPicture.Width, 2, "the picture did not shrink back")
+        Raise(button("btnDefinition"), "OnClick", EventArgs.Empty)
+        Dim quality = CType(menu.GetType().GetProperty("cmsQuality", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(menu), ContextMenuStrip)
+        Assert.IsTrue(quality.Visible, "the definition menu did not open")
+        quality.Items("tsmiLD").PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Height = Phone.PhoneServer.ScreenWidth \ 2), "the frames are not at low definition")
     End Sub
 
     <Test>
