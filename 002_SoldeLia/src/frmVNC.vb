@@ -768,7 +768,10 @@ Partial Public Class frmVNC
             Next
             If mScreenImage Is Nothing Then Return
             frame = New Bitmap(mScreenImage)
-            If mRecordStream IsNot Nothing Then frame.Save(mRecordStream, Imaging.ImageFormat.Jpeg)
+            If mRecordStream IsNot Nothing Then
+                frame.Save(mRecordStream, Imaging.ImageFormat.Jpeg)
+                mRecordFrames += 1
+            End If
         End SyncLock
         Me.BeginInvoke(New Action(Sub()
                                       If Not ConnectSucced Then ShowConnected()
@@ -1581,6 +1584,7 @@ Partial Public Class frmVNC
     Private mRecordFile As String
     Private mRecordTip As frmScreenRecordingTime
     Private mRecordStart As DateTime
+    Private mRecordFrames As Integer
 
     ''' <summary>
     ''' Starts the phone's screen stream, then asks for frames at the chosen quality until the
@@ -1735,12 +1739,14 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' Records the frames as they come, one JPEG after another; ffmpeg turns them into an MP4.
+    ''' Records the frames as they come, one JPEG after another; ffmpeg turns them into an MP4 at the
+    ''' rate they came, so that the video lasts as long as the recording.
     ''' </summary>
     Private Sub StartRecording()
         mRecordFile = IO.Path.Combine(quameVik.CoreFoundation.Folder.ScreenShotFolder, "Record_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".mjpeg")
         SyncLock mFrameLock
             mRecordStream = IO.File.Create(mRecordFile)
+            mRecordFrames = 0
         End SyncLock
         mRecordStart = DateTime.Now
         _AirMirrorControl.UserTranscribe(True)
@@ -1759,8 +1765,9 @@ Partial Public Class frmVNC
         mRecordTip.CloseTip()
         mRecordTip = Nothing
         Dim strFile As String = mRecordFile
+        Dim strRate As String = String.Format("{{-framerate {0}/{1}}} ", mRecordFrames * 1000, CLng(Math.Max(1, (DateTime.Now - mRecordStart).TotalMilliseconds)))
         ThreadPool.QueueUserWorkItem(Sub()
-                                         quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2("{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
+                                         quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2(strRate & "{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
                                          IO.File.Delete(strFile)
                                          If Not IO.File.Exists(IO.Path.ChangeExtension(strFile, ".mp4")) Then Return
                                          Me.BeginInvoke(New Action(Sub()

@@ -221,15 +221,18 @@ Public Class MirrorTests
     End Sub
 
     <Test>
-    Public Sub RecordingGivesAPlayableVideo()
+    Public Sub RecordingGivesAVideoAsLongAsTheRecording()
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
+        Dim watch = Diagnostics.Stopwatch.StartNew()
         Dim frames As New HashSet(Of Image)
-        NearbyTests.WaitFor(Function() frames.Add(mVnc.AirMirrorControl.mImgRefresh) AndAlso frames.Count > 4, 30)
+        NearbyTests.WaitFor(Function() frames.Add(mVnc.AirMirrorControl.mImgRefresh) AndAlso frames.Count > 9, 30)
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
+        Dim recorded As Double = watch.Elapsed.TotalSeconds
         Assert.IsTrue(NearbyTests.WaitFor(Function() mVnc.Text.EndsWith(".mp4"), 30), "no video made")
         Dim video As String = mVnc.Text.Substring(mVnc.Text.IndexOf(" - ") + 3)
-        Dim probe = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("ffprobe", "-v error -count_frames -show_entries stream=nb_read_frames -of csv=p=0 """ & video & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Assert.Greater(CInt(probe.StandardOutput.ReadToEnd().Trim()), 2, "the video holds too few frames")
+        Dim probe = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & video & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim length As Double = Double.Parse(probe.StandardOutput.ReadToEnd().Trim(), Globalization.CultureInfo.InvariantCulture)
+        Assert.AreEqual(recorded, length, recorded * 0.25, "the video does not last as long as the recording")
         IO.File.Delete(video)
     End Sub
 

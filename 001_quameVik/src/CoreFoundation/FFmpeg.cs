@@ -35,21 +35,23 @@ namespace quameVik.CoreFoundation
 
         /// <summary>
         /// Converts the input. The arguments are option groups in braces, e.g.
-        /// "{-}\r\n&lt;input&gt; {-y} {-acodec aac}"; "{-}" stands for the input. The output goes
+        /// "{-}\r\n&lt;input&gt; {-y} {-acodec aac}"; "{-}" stands for the input, and options before it
+        /// apply to the input (e.g. "{-framerate 5} {-}\r\n&lt;input&gt; ..."). The output goes
         /// beside the input: .m4r for a MOV container ("-f mov"), else .mp4. Runs until the
         /// converter ends; CommandEnd carries the output path, or none when the run failed.
         /// </summary>
         public void ConvertFile2(string arguments, string inputPath)
         {
-            List<string> options = new List<string>();
+            List<string> options = new List<string>(), inputOptions = new List<string>();
             foreach (Match m in Regex.Matches(arguments ?? "", "\\{(.*?)\\}"))
             {
                 string option = m.Groups[1].Value.Trim();
-                if (option.Length > 0 && option != "-") options.Add(option);
+                if (option == "-") { inputOptions = options; options = new List<string>(); }
+                else if (option.Length > 0) options.Add(option);
             }
             string joined = string.Join(" ", options.ToArray());
             string outputPath = Path.ChangeExtension(inputPath, joined.Contains("-f mov") ? ".m4r" : ".mp4");
-            string commandLine = string.Format("-i \"{0}\" {1} \"{2}\"", inputPath, joined, outputPath);
+            string commandLine = string.Format("{3} -i \"{0}\" {1} \"{2}\"", inputPath, joined, outputPath, string.Join(" ", inputOptions.ToArray()));
 
             ProcessStartInfo info = new ProcessStartInfo(MediaReader.ConverterProgram, commandLine);
             info.UseShellExecute = false;
