@@ -28,7 +28,7 @@ Public Class frmCloseAirMirrorHint
 
     End Sub
 
-    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click, btnDirectClose.Click
 
         Me._Selected = "Close"
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -40,6 +40,7 @@ Partial Class frmCloseAirMirrorHint
         Me.lblWarning.Name = "lblWarning"
         Me.lblWarning.Size = New System.Drawing.Size(300, 50)
         Me.lblWarning.TabIndex = 1
+        Me.lblWarning.Text = "Close the {mode} now, or keep it running in the background?"
         '
         'btnDirectClose
         '
@@ -47,6 +48,7 @@ Partial Class frmCloseAirMirrorHint
         Me.btnDirectClose.Name = "btnDirectClose"
         Me.btnDirectClose.Size = New System.Drawing.Size(100, 30)
         Me.btnDirectClose.TabIndex = 3
+        Me.btnDirectClose.Text = "Close"
         '
         'btnKeepAlive
         '
@@ -54,6 +56,7 @@ Partial Class frmCloseAirMirrorHint
         Me.btnKeepAlive.Name = "btnKeepAlive"
         Me.btnKeepAlive.Size = New System.Drawing.Size(100, 30)
         Me.btnKeepAlive.TabIndex = 2
+        Me.btnKeepAlive.Text = "Keep running"
         '
         'pnlTop
         '
@@ -71,6 +74,7 @@ Partial Class frmCloseAirMirrorHint
         Me.txtTitle.Name = "txtTitle"
         Me.txtTitle.Size = New System.Drawing.Size(300, 18)
         Me.txtTitle.TabIndex = 0
+        Me.txtTitle.Text = "Close"
         '
         'btnClose
         '
@@ -78,6 +82,7 @@ Partial Class frmCloseAirMirrorHint
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(20, 20)
         Me.btnClose.TabIndex = 1
+        Me.btnClose.Text = "X"
         '
         'cbNoHint
         '
@@ -85,6 +90,7 @@ Partial Class frmCloseAirMirrorHint
         Me.cbNoHint.Name = "cbNoHint"
         Me.cbNoHint.Size = New System.Drawing.Size(120, 20)
         Me.cbNoHint.TabIndex = 4
+        Me.cbNoHint.Text = "Don't ask again"
         '
         'frmCloseAirMirrorHint
         '

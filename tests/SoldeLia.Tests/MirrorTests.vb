@@ -24,7 +24,7 @@ Public Class MirrorTests
 
     <TearDown>
     Public Sub CloseMirror()
-        mVnc.CloseVNC(SoldeLia.CloseVNCType.DirectClose)
+        If Not mVnc.IsDisposed Then mVnc.CloseVNC(SoldeLia.CloseVNCType.DirectClose)
         AirDeviceWebSocket.GetAirDeviceWebSocket(mDevice).CloseWebSocket(False)
         mPhone.Dispose()
     End Sub
@@ -163,6 +163,23 @@ Public Class MirrorTests
         Finally
             AirSetting.AirMirrorCloseType = 0
         End Try
+    End Sub
+
+    <Test>
+    Public Sub ClosingDirectlyFromTheQuestionEndsTheMirror()
+        Dim question As String = Nothing
+        Dim log As New System.Collections.Concurrent.ConcurrentQueue(Of String)
+        AddHandler mPhone.Logged, Sub(line) log.Enqueue(line)
+        mVnc.BeginInvoke(New Action(Sub()
+                                        Dim hint = Application.OpenForms.OfType(Of SoldeLia.frmCloseAirMirrorHint)().Single()
+                                        question = hint.Controls.Find("lblWarning", True)(0).Text
+                                        Raise(hint.Controls.Find("btnDirectClose", True)(0), "OnClick", EventArgs.Empty)
+                                        If hint.Visible Then hint.DialogResult = DialogResult.Cancel
+                                    End Sub))
+        mVnc.Close()
+        StringAssert.StartsWith("Close", question)
+        Assert.IsTrue(mVnc.IsDisposed, "the mirror was not closed")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() log.Any(Function(l) l.Contains("mirror stopped"))), "the mirror did not stop")
     End Sub
 
     <Test>
