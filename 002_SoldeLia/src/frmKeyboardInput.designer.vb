@@ -51,6 +51,7 @@ Partial Class frmKeyboardInput
         Me.btnmini.Name = "btnmini"
         Me.btnmini.Size = New System.Drawing.Size(28, 15)
         Me.btnmini.TabIndex = 4
+        Me.btnmini.Text = "_"
         Me.btnmini.Tag = "DisableDrag"
         Me.ToolTip1.SetToolTip(Me.btnmini, Global.SoldeLia.My.Resources.Lang.lang_minimize)
         '
@@ -63,6 +64,7 @@ Partial Class frmKeyboardInput
         Me.btnclose.Name = "btnclose"
         Me.btnclose.Size = New System.Drawing.Size(27, 14)
         Me.btnclose.TabIndex = 3
+        Me.btnclose.Text = "X"
         Me.btnclose.Tag = "DisableDrag"
         Me.ToolTip1.SetToolTip(Me.btnclose, Global.SoldeLia.My.Resources.Lang.lang_close)
         '
