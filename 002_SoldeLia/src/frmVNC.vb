@@ -1696,12 +1696,15 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' The mirror pauses while its window is minimized or hidden and resumes when it is shown again.
+    ''' The mirror pauses while its window is minimized or hidden and resumes when it is shown again;
+    ''' its action menu hides and shows with it.
     ''' </summary>
     Private Sub OnFormResize(sender As Object, e As EventArgs)
         Dim blnPause As Boolean = Me.WindowState = FormWindowState.Minimized OrElse Not Me.Visible
         If blnPause = mIsPaused Then Return
         mIsPaused = blnPause
+        Dim actionMenu As frmActionMenu = frmActionMenu.GetActionMenu(mDevice)
+        If actionMenu IsNot Nothing Then actionMenu.Visible = Not blnPause
         SendInput(Sub()
                       If blnPause Then mDevice.AirMirror.MirrorIntentPause() Else mDevice.AirMirror.MirrorIntentResume()
                   End Sub)

@@ -155,6 +155,7 @@ Public Class MirrorTests
             mVnc.Close()
             Assert.IsFalse(mVnc.IsDisposed)
             Assert.IsFalse(mVnc.Visible, "the mirror was not kept in the background")
+            Assert.IsFalse(SoldeLia.frmActionMenu.GetActionMenu(mDevice).Visible, "its action menu stayed on the screen")
             Assert.AreEqual(CInt(SoldeLia.CloseVNCType.KeepAlive), AirSetting.AirMirrorCloseType)
             mVnc.Close()
             Assert.IsFalse(mVnc.IsDisposed, "the kept choice was not used")
