@@ -108,6 +108,7 @@ Public Class MirrorTests
 
     <Test>
     Public Sub WindowFollowsThePhoneRotationWhenSet()
+        SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
         mPhone.Rotation = 1
         Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height))
         Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width, "the window turned though following is off")
@@ -128,6 +129,7 @@ Public Class MirrorTests
     Public Sub ActionMenuRotatesZoomsAndSwitchesTheDefinition()
         Dim menu = SoldeLia.frmActionMenu.GetActionMenu(mDevice)
         Dim button = Function(name As String) menu.Controls.Find(name, True)(0)
+        SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
         mPhone.Rotation = 1
         Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height))
         Raise(button("btnRotate"), "OnClick", EventArgs.Empty)
