@@ -768,7 +768,10 @@ Partial Public Class frmVNC
             Next
             If mScreenImage Is Nothing Then Return
             frame = New Bitmap(mScreenImage)
-            If mRecordStream IsNot Nothing Then frame.Save(mRecordStream, Imaging.ImageFormat.Jpeg)
+            If mRecordStream IsNot Nothing Then
+                frame.Save(mRecordStream, Imaging.ImageFormat.Jpeg)
+                mRecordFrames += 1
+            End If
         End SyncLock
         Me.BeginInvoke(New Action(Sub()
                                       If Not ConnectSucced Then ShowConnected()
@@ -1516,7 +1519,7 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' The rotate button turns the window by a quarter, for a picture the phone shows turned.
+    ''' The rotate button turns the window by a quarter to fit a picture the phone shows turned.
     ''' </summary>
     Public Sub Rotate()
         DoRotate()
@@ -1524,9 +1527,30 @@ Partial Public Class frmVNC
 
     Private Sub OnQualityClosed(sender As Object, e As EventArgs)
     End Sub
+    ''' <summary>
+    ''' Turns the window to follow the picture: the room for the picture gets its sides swapped when
+    ''' it lies the other way from the phone's frame.
+    ''' </summary>
     Private Sub DoRotate()
+        Dim sizeFrame As Size
+        SyncLock mFrameLock
+            If mScreenImage Is Nothing Then Return
+            sizeFrame = mScreenImage.Size
+        End SyncLock
+        Dim sizeRoom As Size
+        With _AirMirrorControl
+            sizeRoom = New Size(.ClientSize.Width, .ClientSize.Height - If(.pnlAnnotation.Visible, .pnlAnnotation.Height, 0) - If(.pnlFunction.Visible, .pnlFunction.Height, 0))
+        End With
+        If (sizeFrame.Width > sizeFrame.Height) = (sizeRoom.Width > sizeRoom.Height) Then Return
+        Me.ClientSize = New Size(Me.ClientSize.Width + sizeRoom.Height - sizeRoom.Width, Me.ClientSize.Height + sizeRoom.Width - sizeRoom.Height)
+    End Sub
+
+    ''' <summary>
+    ''' Zooms the phone's picture by the factor; the window grows or shrinks around it.
+    ''' </summary>
+    Private Sub Zoom(factor As Double)
         Dim sizePicture As Size = _AirMirrorControl.pbScreenImage.Size
-        ResizeForm(New Size(sizePicture.Height, sizePicture.Width))
+        ResizeForm(New Size(CInt(sizePicture.Width * factor), CInt(sizePicture.Height * factor)))
     End Sub
     Private Sub OnRotateTimerTick(sender As Object, e As EventArgs)
     End Sub
@@ -1560,6 +1584,7 @@ Partial Public Class frmVNC
     Private mRecordFile As String
     Private mRecordTip As frmScreenRecordingTime
     Private mRecordStart As DateTime
+    Private mRecordFrames As Integer
 
     ''' <summary>
     ''' Starts the phone's screen stream, then asks for frames at the chosen quality until the
@@ -1647,6 +1672,10 @@ Partial Public Class frmVNC
         AddHandler actionMenu.BottomUp, AddressOf UpClick
         AddHandler actionMenu.TopDown, AddressOf DownClick
         AddHandler actionMenu.VolumnDown, AddressOf DownClick
+        AddHandler actionMenu.AmendRotate, Sub() Rotate()
+        AddHandler actionMenu.ZoomIn, Sub() Zoom(1.25)
+        AddHandler actionMenu.ZoomOut, Sub() Zoom(0.8)
+        AddHandler actionMenu.MenuClick, Sub() SendFunctionKey(WebRTCMouseFunctionKey.Menu)
         actionMenu.StartPosition = FormStartPosition.Manual
         ' Under the window, kept on the window's screen.
         Dim area As Rectangle = Screen.FromControl(Me).WorkingArea
@@ -1667,12 +1696,15 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' The mirror pauses while its window is minimized or hidden and resumes when it is shown again.
+    ''' The mirror pauses while its window is minimized or hidden and resumes when it is shown again;
+    ''' its action menu hides and shows with it.
     ''' </summary>
     Private Sub OnFormResize(sender As Object, e As EventArgs)
         Dim blnPause As Boolean = Me.WindowState = FormWindowState.Minimized OrElse Not Me.Visible
         If blnPause = mIsPaused Then Return
         mIsPaused = blnPause
+        Dim actionMenu As frmActionMenu = frmActionMenu.GetActionMenu(mDevice)
+        If actionMenu IsNot Nothing Then actionMenu.Visible = Not blnPause
         SendInput(Sub()
                       If blnPause Then mDevice.AirMirror.MirrorIntentPause() Else mDevice.AirMirror.MirrorIntentResume()
                   End Sub)
@@ -1710,12 +1742,14 @@ Partial Public Class frmVNC
     End Sub
 
     ''' <summary>
-    ''' Records the frames as they come, one JPEG after another; ffmpeg turns them into an MP4.
+    ''' Records the frames as they come, one JPEG after another; ffmpeg turns them into an MP4 at the
+    ''' rate they came, so that the video lasts as long as the recording.
     ''' </summary>
     Private Sub StartRecording()
         mRecordFile = IO.Path.Combine(quameVik.CoreFoundation.Folder.ScreenShotFolder, "Record_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".mjpeg")
         SyncLock mFrameLock
             mRecordStream = IO.File.Create(mRecordFile)
+            mRecordFrames = 0
         End SyncLock
         mRecordStart = DateTime.Now
         _AirMirrorControl.UserTranscribe(True)
@@ -1734,8 +1768,9 @@ Partial Public Class frmVNC
         mRecordTip.CloseTip()
         mRecordTip = Nothing
         Dim strFile As String = mRecordFile
+        Dim strRate As String = String.Format("{{-framerate {0}/{1}}} ", mRecordFrames * 1000, CLng(Math.Max(1, (DateTime.Now - mRecordStart).TotalMilliseconds)))
         ThreadPool.QueueUserWorkItem(Sub()
-                                         quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2("{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
+                                         quameVik.CoreFoundation.FFmpeg.Handle().ConvertFile2(strRate & "{-}" & vbCrLf & strFile & " {-y} {-pix_fmt yuv420p}", strFile)
                                          IO.File.Delete(strFile)
                                          If Not IO.File.Exists(IO.Path.ChangeExtension(strFile, ".mp4")) Then Return
                                          Me.BeginInvoke(New Action(Sub()

@@ -24,7 +24,7 @@ Public Class MirrorTests
 
     <TearDown>
     Public Sub CloseMirror()
-        mVnc.CloseVNC(SoldeLia.CloseVNCType.DirectClose)
+        If Not mVnc.IsDisposed Then mVnc.CloseVNC(SoldeLia.CloseVNCType.DirectClose)
         AirDeviceWebSocket.GetAirDeviceWebSocket(mDevice).CloseWebSocket(False)
         mPhone.Dispose()
     End Sub
@@ -65,17 +65,22 @@ Public Class MirrorTests
     End Sub
 
     <Test>
-    Public Sub KeyboardWindowSendsTheTextOnEnter()
+    Public Sub KeyboardWindowSendsKeysAsTypedOrTheTextOnEnter()
         Drag(New Point(100, 190), New Point(100, 190))
         Assert.IsTrue(NearbyTests.WaitFor(Function() mPhone.Page = "Notes"))
         Raise(Find("btnInput"), "OnClick", EventArgs.Empty)
         Dim keyboard = Application.OpenForms.OfType(Of SoldeLia.frmKeyboardInput)().Single()
         Try
-            CType(keyboard.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
             Dim box = keyboard.Controls.Find("txtInputBox", True)(0)
+            CType(keyboard.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+            For Each key In {Keys.H, Keys.I}
+                Raise(box, "OnKeyDown", New KeyEventArgs(key))
+            Next
+            Assert.AreEqual("hi", mPhone.NoteText, "the keys were not sent as typed")
+            CType(keyboard.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
             box.Text = "on my way"
             Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-            Assert.AreEqual("on my way" & vbLf, mPhone.NoteText)
+            Assert.AreEqual("hion my way" & vbLf, mPhone.NoteText)
             Assert.AreEqual("", box.Text)
         Finally
             keyboard.Close()
@@ -103,15 +108,42 @@ Public Class MirrorTests
 
     <Test>
     Public Sub WindowFollowsThePhoneRotationWhenSet()
+        SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
+        mPhone.Rotation = 1
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height))
+        Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width, "the window turned though following is off")
         SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, True)
         Try
-            Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width)
-            mPhone.Rotation = 1
+            mPhone.Rotation = 2
+            Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Height > Frame().Width))
+            Assert.Greater(mVnc.ClientSize.Height, mVnc.ClientSize.Width, "the window did not follow the upright picture")
+            mPhone.Rotation = 3
             Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height AndAlso mVnc.ClientSize.Width > mVnc.ClientSize.Height), "the window did not turn with the phone")
             Assert.Greater(mPicture.Width, mPicture.Height)
         Finally
             SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
         End Try
+    End Sub
+
+    <Test>
+    Public Sub ActionMenuRotatesZoomsAndSwitchesTheDefinition()
+        Dim menu = SoldeLia.frmActionMenu.GetActionMenu(mDevice)
+        Dim button = Function(name As String) menu.Controls.Find(name, True)(0)
+        SoldeLia.Config.ConfigHandler.SetiPhoneRotation(Nothing, False)
+        mPhone.Rotation = 1
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Width > Frame().Height))
+        Raise(button("btnRotate"), "OnClick", EventArgs.Empty)
+        Assert.Greater(mVnc.ClientSize.Width, mVnc.ClientSize.Height, "the window did not turn")
+        Dim width As Integer = mPicture.Width
+        Raise(button("btnZoomIn"), "OnClick", EventArgs.Empty)
+        Assert.Greater(mPicture.Width, width, "the picture did not grow")
+        Raise(button("btnZoomOut"), "OnClick", EventArgs.Empty)
+        Assert.AreEqual(width, mPicture.Width, 2, "the picture did not shrink back")
+        Raise(button("btnDefinition"), "OnClick", EventArgs.Empty)
+        Dim quality = CType(menu.GetType().GetProperty("cmsQuality", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(menu), ContextMenuStrip)
+        Assert.IsTrue(quality.Visible, "the definition menu did not open")
+        quality.Items("tsmiLD").PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Frame().Height = Phone.PhoneServer.ScreenWidth \ 2), "the frames are not at low definition")
     End Sub
 
     <Test>
@@ -125,6 +157,7 @@ Public Class MirrorTests
             mVnc.Close()
             Assert.IsFalse(mVnc.IsDisposed)
             Assert.IsFalse(mVnc.Visible, "the mirror was not kept in the background")
+            Assert.IsFalse(SoldeLia.frmActionMenu.GetActionMenu(mDevice).Visible, "its action menu stayed on the screen")
             Assert.AreEqual(CInt(SoldeLia.CloseVNCType.KeepAlive), AirSetting.AirMirrorCloseType)
             mVnc.Close()
             Assert.IsFalse(mVnc.IsDisposed, "the kept choice was not used")
@@ -133,6 +166,23 @@ Public Class MirrorTests
         Finally
             AirSetting.AirMirrorCloseType = 0
         End Try
+    End Sub
+
+    <Test>
+    Public Sub ClosingDirectlyFromTheQuestionEndsTheMirror()
+        Dim question As String = Nothing
+        Dim log As New System.Collections.Concurrent.ConcurrentQueue(Of String)
+        AddHandler mPhone.Logged, Sub(line) log.Enqueue(line)
+        mVnc.BeginInvoke(New Action(Sub()
+                                        Dim hint = Application.OpenForms.OfType(Of SoldeLia.frmCloseAirMirrorHint)().Single()
+                                        question = hint.Controls.Find("lblWarning", True)(0).Text
+                                        Raise(hint.Controls.Find("btnDirectClose", True)(0), "OnClick", EventArgs.Empty)
+                                        If hint.Visible Then hint.DialogResult = DialogResult.Cancel
+                                    End Sub))
+        mVnc.Close()
+        StringAssert.StartsWith("Close", question)
+        Assert.IsTrue(mVnc.IsDisposed, "the mirror was not closed")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() log.Any(Function(l) l.Contains("mirror stopped"))), "the mirror did not stop")
     End Sub
 
     <Test>
@@ -191,15 +241,18 @@ Public Class MirrorTests
     End Sub
 
     <Test>
-    Public Sub RecordingGivesAPlayableVideo()
+    Public Sub RecordingGivesAVideoAsLongAsTheRecording()
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
+        Dim watch = Diagnostics.Stopwatch.StartNew()
         Dim frames As New HashSet(Of Image)
-        NearbyTests.WaitFor(Function() frames.Add(mVnc.AirMirrorControl.mImgRefresh) AndAlso frames.Count > 4, 30)
+        NearbyTests.WaitFor(Function() frames.Add(mVnc.AirMirrorControl.mImgRefresh) AndAlso frames.Count > 9, 30)
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
+        Dim recorded As Double = watch.Elapsed.TotalSeconds
         Assert.IsTrue(NearbyTests.WaitFor(Function() mVnc.Text.EndsWith(".mp4"), 30), "no video made")
         Dim video As String = mVnc.Text.Substring(mVnc.Text.IndexOf(" - ") + 3)
-        Dim probe = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("ffprobe", "-v error -count_frames -show_entries stream=nb_read_frames -of csv=p=0 """ & video & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Assert.Greater(CInt(probe.StandardOutput.ReadToEnd().Trim()), 2, "the video holds too few frames")
+        Dim probe = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & video & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim length As Double = Double.Parse(probe.StandardOutput.ReadToEnd().Trim(), Globalization.CultureInfo.InvariantCulture)
+        Assert.AreEqual(recorded, length, recorded * 0.25, "the video does not last as long as the recording")
         IO.File.Delete(video)
     End Sub
 
