@@ -50,11 +50,21 @@ Public Class frmUSBConnectFailGuide
 
     End Sub
 
+    ''' <summary>The first hint (USB debugging not on?) opens the USB debugging guide through the window that hosts this panel.</summary>
+    Private Sub lblConnectFailureHint1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblConnectFailureHint1.LinkClicked
+        RaiseEvent OpenUSBDebug(sender, e)
+    End Sub
+
+    ''' <summary>The hosting window links the phone again.</summary>
+    Private Sub btnRetryConnect_Click(sender As Object, e As EventArgs) Handles btnRetryConnect.Click
+        RaiseEvent RetryConnect(sender, e)
+    End Sub
+
     ''' <summary>
-    ''' Handles the first hint's link, not the second. ShowDialog blocks until the guide closes;
-    ''' clearing frmHow afterwards makes the next click build a new guide.
+    ''' The second hint (allowed this computer on the phone?) shows how. ShowDialog blocks until the
+    ''' guide closes; clearing frmHow afterwards makes the next click build a new guide.
     ''' </summary>
-    Private Sub lblConnectFailureHint2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblConnectFailureHint1.LinkClicked
+    Private Sub lblConnectFailureHint2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblConnectFailureHint2.LinkClicked
 
         If frmHow IsNot Nothing Then
             frmHow.BringToFront()

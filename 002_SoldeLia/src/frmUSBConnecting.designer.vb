@@ -99,7 +99,7 @@ Partial Class frmUSBConnecting
         'frmUSBConnecting
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(251, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.pbComputer)

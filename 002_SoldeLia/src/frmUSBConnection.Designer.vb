@@ -27,6 +27,7 @@ Partial Class frmUSBConnection
 		Me.components = New System.ComponentModel.Container()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUSBConnection))
 		Me.pnlMain = New quameVik.Components.tbPanel()
+		Me.btnclose = New System.Windows.Forms.Button()
 		Me.SuspendLayout()
 		'
 		'pnlMain
@@ -34,14 +35,25 @@ Partial Class frmUSBConnection
 		resources.ApplyResources(Me.pnlMain, "pnlMain")
 		Me.pnlMain.Name = "pnlMain"
 		'
+		'btnclose
+		'
+		Me.btnclose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+		Me.btnclose.Name = "btnclose"
+		Me.btnclose.Size = New System.Drawing.Size(26, 26)
+		Me.btnclose.TabStop = False
+		Me.btnclose.Text = "X"
+		'
 		'frmUSBConnection
 		'
 		resources.ApplyResources(Me, "$this")
 		Me.Controls.Add(Me.pnlMain)
 		Me.Name = "frmUSBConnection"
 		Me.Controls.SetChildIndex(Me.pnlMain, 0)
+		Me.Controls.Add(Me.btnclose)
+		Me.Controls.SetChildIndex(Me.btnclose, 0)
 		Me.ResumeLayout(False)
 
 	End Sub
 	Friend WithEvents pnlMain As quameVik.Components.tbPanel
+	Friend WithEvents btnclose As System.Windows.Forms.Button
 End Class

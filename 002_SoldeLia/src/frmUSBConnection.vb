@@ -133,10 +133,18 @@ Public Class frmUSBConnection
 				AddHandler fail.OpenUSBDebug, Sub(s, e) frmUSBDebugGuide.ShowGuide(usb)
 				view = fail
 		End Select
+		' The step grows to hold its controls (the connecting step's Retry button stands past its 500 px), keeping its left margin on the right.
+		Dim parts = view.Controls.Cast(Of Control)()
+		view.Size = New Size(Math.Max(view.Width, parts.Max(Function(c) c.Right) + parts.Min(Function(c) c.Left)), view.Height)
 		pnlMain.Controls.Clear()
 		pnlMain.Size = view.Size
 		Me.ClientSize = New Size(pnlMain.Right, pnlMain.Bottom)
+		btnclose.Location = New Point(pnlMain.Right - btnclose.Width - 6, 6)
 		pnlMain.Controls.Add(view)
+	End Sub
+
+	Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
+		Me.Close()
 	End Sub
 
 	Public Sub OnUsbStateChanged(ByVal sender As Object, ByVal e As UsbDeviceEventArgs)

@@ -194,26 +194,29 @@ Public Class ConnectTests
     End Sub
 
     <Test>
-    Public Sub UsbConnectionWindowLinksThePhoneOnAdbOrShowsTheFailureGuide()
+    Public Sub UsbConnectionWindowShowsTheFailureGuideAndItsRetryLinksThePhoneOnAdb()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)
         Dim path As String = UseAdbStandIn(phone)
+        Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:1")
         Dim dev As New AirDevice With {.DeviceID = phone.DeviceId, .Name = "Phone U"}
-        Dim absent As New AirDevice With {.DeviceID = "not-on-usb", .Name = "Phone V"}
-        Dim good As New SoldeLia.frmUSBConnection(dev, New SoldeLia.frmUSBDeviceControl(dev), False)
-        Dim bad As New SoldeLia.frmUSBConnection(absent, New SoldeLia.frmUSBDeviceControl(absent), False)
+        Dim frm As New SoldeLia.frmUSBConnection(dev, New SoldeLia.frmUSBDeviceControl(dev), False)
         Try
-            good.Show()
-            bad.Show()
-            good.ConnectDevice()
-            bad.ConnectDevice()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() good.IsDisposed, 20), "the phone on adb did not connect")
-            Assert.IsTrue(good.HasSuccess)
+            frm.Show()
+            frm.ConnectDevice()
+            Dim guide As SoldeLia.frmUSBConnectFailGuide = Nothing
+            Assert.IsTrue(NearbyTests.WaitFor(Function()
+                                                  guide = frm.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.frmUSBConnectFailGuide)().FirstOrDefault()
+                                                  Return guide IsNot Nothing
+                                              End Function, 20), "no failure guide while adb does not list the phone")
+            Assert.IsFalse(frm.HasSuccess)
+            Environment.SetEnvironmentVariable("ADB_PHONE", "127.0.0.1:" & phone.LanPort)
+            CType(guide.Controls.Find("btnRetryConnect", True)(0), Button).PerformClick()
+            Assert.IsTrue(NearbyTests.WaitFor(Function() frm.IsDisposed, 20), "the guide's retry did not connect the phone on adb")
+            Assert.IsTrue(frm.HasSuccess)
             Assert.AreEqual(1, phone.LinkCount, "the phone's WebSocket is not open")
-            Assert.IsTrue(NearbyTests.WaitFor(Function() bad.Controls.Find("pnlMain", True)(0).Controls.OfType(Of SoldeLia.frmUSBConnectFailGuide)().Any(), 20), "no failure guide for a phone adb does not list")
-            Assert.IsFalse(bad.HasSuccess)
         Finally
-            bad.Close()
+            frm.Dispose()
             AirDeviceWebSocket.GetAirDeviceWebSocket(dev).CloseWebSocket(False)
             EndAdbStandIn(path)
             phone.Dispose()
