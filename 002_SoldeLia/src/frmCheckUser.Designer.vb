@@ -35,7 +35,7 @@ Partial Class frmCheckUser
         Me.lblUserName.ForeColor_MouseHover = System.Drawing.SystemColors.WindowText
         Me.lblUserName.Location = New System.Drawing.Point(56, 53)
         Me.lblUserName.Name = "lblUserName"
-        Me.lblUserName.Size = New System.Drawing.Size(0, 14)
+        Me.lblUserName.Size = New System.Drawing.Size(390, 17)
         Me.lblUserName.TabIndex = 6
         Me.lblUserName.Text = "lblContent"
         '
@@ -58,7 +58,7 @@ Partial Class frmCheckUser
         Me.lblErrInfo.ForeColor_MouseHover = System.Drawing.SystemColors.WindowText
         Me.lblErrInfo.Location = New System.Drawing.Point(55, 110)
         Me.lblErrInfo.Name = "lblErrInfo"
-        Me.lblErrInfo.Size = New System.Drawing.Size(0, 14)
+        Me.lblErrInfo.Size = New System.Drawing.Size(205, 17)
         Me.lblErrInfo.TabIndex = 8
         '
         'btnCancel

@@ -108,9 +108,13 @@ Public Class ConnectTests
             Using f As New SoldeLia.frmCheckUser(SoldeLia.Master.User, SoldeLia.Master.User.Devices("phone-x"))
                 f.Show()
                 Dim ok As Button = CType(f.Controls.Find("btnOK", True)(0), Button)
+                Dim refusal As Control = f.Controls.Find("lblErrInfo", True)(0)
+                ok.PerformClick()
+                Assert.IsNotEmpty(refusal.Text, "an empty password is refused without a word")
                 f.Controls.Find("txtpwd", True)(0).Text = "wrong"
                 ok.PerformClick()
                 Assert.IsTrue(NearbyTests.WaitFor(Function() ok.Enabled), "no answer to a wrong password")
+                Assert.IsNotEmpty(refusal.Text, "a wrong password is refused without a word")
                 Assert.IsTrue(SoldeLia.Master.User.Devices.ContainsKey("phone-x"), "a wrong password unbound the device")
                 f.Controls.Find("txtpwd", True)(0).Text = "amy-secret"
                 ok.PerformClick()
