@@ -147,8 +147,6 @@ Partial Class frmFileExist
         Me.cbxUnPrompt.AutoSize = True
         Me.cbxUnPrompt.Checked = True
         Me.cbxUnPrompt.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.cbxUnPrompt.Image = Global.SoldeLia.My.Resources.Resources.CheckboxUnSelected
-        Me.cbxUnPrompt.ImageChecked = Global.SoldeLia.My.Resources.Resources.CheckboxSelected
         Me.cbxUnPrompt.Location = New System.Drawing.Point(18, 201)
         Me.cbxUnPrompt.Name = "cbxUnPrompt"
         Me.cbxUnPrompt.Size = New System.Drawing.Size(91, 14)

@@ -30,6 +30,7 @@ Public Class frmFileExist
     End Sub
     Protected Overrides Sub SetInterface()
         MyBase.SetInterface()
+        Label1.Text = LanguageHelper.GetText(CStr(Label1.Tag))
         btnCopyAndReplace.Text = LanguageHelper.GetText("CopyAlert_CoverBtn")
         btnNoCopy.Text = LanguageHelper.GetText("CopyAlert_UnpostBtn")
         btnCopyNew.Text = LanguageHelper.GetText("CopyAlert_KeepBoth")
