@@ -219,20 +219,21 @@ Partial Public Class frmAndroidFileBase
         Return 0L
     End Function
 
-    ''' <summary>Shows the transfer in its row of the transfer list, adding the row the first time.</summary>
+    ''' <summary>Shows the transfer in its row of the transfer list, adding the row the first time: one row a transfer order, so a
+    ''' record made anew for the same order (a download kept beside an existing file) takes over its row.</summary>
     Protected Overridable Sub DataTransferProgress(ByVal e As DataTransferEventArgs)
         If Me.IsDisposed Then Return
         If Me.InvokeRequired Then
             Me.BeginInvoke(New MethodInvoker(Sub() DataTransferProgress(e)))
             Return
         End If
-        Dim row As ListViewItem = lvwTransfer.Items.Cast(Of ListViewItem).FirstOrDefault(Function(r) r.Tag Is e)
+        Dim row As ListViewItem = lvwTransfer.Items.Cast(Of ListViewItem).FirstOrDefault(Function(r) CType(r.Tag, DataTransferEventArgs).Order = e.Order)
         If row Is Nothing Then
             row = lvwTransfer.Items.Add(Path.GetFileName(If(e.IsUpload, e.FileOnPC, e.FileOnPhone)))
-            row.Tag = e
             row.SubItems.AddRange({If(e.IsUpload, "PC → " & mDevice.Name, mDevice.Name & " → PC"), "", ""})
             row.EnsureVisible()
         End If
+        row.Tag = e
         row.SubItems(2).Text = e.Progress & "%"
         row.SubItems(3).Text = If(e.Cancel, GetMultiLanguage("file_cancelled", "cancelled"), If(Not e.HasEnded, If(e.TransSize > 0, Utility.FormatFileSize(e.TransSize) & " / " & Utility.FormatFileSize(e.FileSize), GetMultiLanguage("file_waiting", "waiting")), If(e.Success, GetMultiLanguage("file_done", "done"), e.ErrorMsg)))
         OnTransferNumberChange()
@@ -653,8 +654,10 @@ Partial Public Class frmAndroidFileBase
         If Not Me.IsDisposed Then Me.BeginInvoke(New MethodInvoker(Sub() ShowFolder(mCurrentSelectPath)))
     End Sub
 
-    ''' <summary>Fetches the queued files of the phone one by one into their places on the PC.</summary>
+    ''' <summary>Fetches the queued files of the phone one by one into their places on the PC; a file already there is asked
+    ''' about, unless an answer was kept ("Don't ask again"), as Upload keeps it.</summary>
     Protected Sub Download()
+        Dim keptAnswer As DialogResult = DialogResult.None
         Do
             Dim args As DataTransferEventArgs
             SyncLock mUploadLock
@@ -662,7 +665,12 @@ Partial Public Class frmAndroidFileBase
                 args = mDownloadQueue.Dequeue()
             End SyncLock
             If File.Exists(args.FileOnPC) AndAlso args.OnFileExsited IsNot Nothing Then
-                args.OnFileExsited(Me, args)
+                If keptAnswer <> DialogResult.None Then
+                    args.FileOperation = keptAnswer
+                Else
+                    args.OnFileExsited(Me, args)
+                    If args.KeepFileOperationSetting Then keptAnswer = args.FileOperation
+                End If
                 Select Case args.FileOperation
                     Case DialogResult.Retry
                         args = New DataTransferEventArgs(args.FileOnPhone, FileUtility.CreateNewPathOnPC(args.FileOnPC)) With {.Order = args.Order}

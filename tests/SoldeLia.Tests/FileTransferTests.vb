@@ -188,6 +188,67 @@ Public Class FileTransferTests
     End Sub
 
     <Test>
+    Public Sub SendThePhoneRefusesShowsTheFailure()
+        IO.Directory.CreateDirectory(OnPhone("x.txt"))
+        Dim files As ListView = Find(Of ListView)(SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice), "lvwFiles")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() files.Items.Count = 1), "the phone's folder is not listed")
+        SendAnswering("data", "btnCopyAndReplace")
+        Dim row As ListViewItem = Find(Of ListView)(files.FindForm(), "lvwTransfer").Items.Cast(Of ListViewItem).Last()
+        Assert.IsFalse(CType(row.Tag, quameVik.CoreFoundation.DataTransferEventArgs).Success)
+        StringAssert.DoesNotContain("x.txt", row.SubItems(3).Text, "the phone's path stands for the failure")
+    End Sub
+
+    ''' <summary>Answers up to most file-exists questions (on a thread of its own, for 20 s) with the button, ticking "Don't ask again" first where kept; the count of questions.</summary>
+    Private Function AnswerEach(button As String, kept As Boolean, most As Integer) As Func(Of Integer)
+        Dim asked As Integer = 0
+        Dim answer As New Threading.Thread(
+            Sub()
+                Dim deadline As DateTime = DateTime.Now.AddSeconds(20)
+                While DateTime.Now < deadline AndAlso asked < most
+                    Threading.Thread.Sleep(100)
+                    Dim dlg As SoldeLia.frmFileExist = Application.OpenForms.OfType(Of SoldeLia.frmFileExist).FirstOrDefault()
+                    Try
+                        If dlg IsNot Nothing AndAlso dlg.IsHandleCreated Then dlg.Invoke(New MethodInvoker(
+                            Sub()
+                                If Not dlg.Visible OrElse dlg.Operate <> DialogResult.None Then Return
+                                asked += 1
+                                dlg.UnPrompt = kept
+                                Find(Of Button)(dlg, button).PerformClick()
+                            End Sub))
+                    Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is ObjectDisposedException
+                    End Try
+                End While
+            End Sub) With {.IsBackground = True}
+        answer.Start()
+        Return Function() asked
+    End Function
+
+    <Test>
+    Public Sub DownloadsOfFilesAlreadyOnThePcFollowTheAnswer()
+        IO.Directory.CreateDirectory(OnPhone(""))
+        IO.Directory.CreateDirectory(mReceived)
+        For Each name As String In {"a.txt", "b.txt"}
+            IO.File.WriteAllText(OnPhone(name), "phone")
+            IO.File.WriteAllText(IO.Path.Combine(mReceived, name), "pc")
+        Next
+        Dim frm As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, mDevice)
+        Dim files As ListView = Find(Of ListView)(frm, "lvwFiles"), rows As ListView = Find(Of ListView)(frm, "lvwTransfer")
+        Dim allEnded As Func(Of Boolean) = Function() rows.Items.Cast(Of ListViewItem).All(Function(r) CType(r.Tag, quameVik.CoreFoundation.DataTransferEventArgs).HasEnded)
+        Assert.IsTrue(NearbyTests.WaitFor(Function() files.Items.Count = 2), "the phone's folder is not listed")
+        AnswerEach("btnCopyNew", False, 1)
+        files.Items(0).Selected = True
+        Find(Of Button)(frm, "btnDownload").PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() IO.File.Exists(IO.Path.Combine(mReceived, "a (1).txt")) AndAlso allEnded(), 20), "keeping both left a row that never ends")
+        Assert.AreEqual(1, rows.Items.Count)
+        Dim asked As Func(Of Integer) = AnswerEach("btnSkip", True, 2)
+        files.Items(1).Selected = True
+        Find(Of Button)(frm, "btnDownload").PerformClick()
+        Assert.IsTrue(NearbyTests.WaitFor(Function() rows.Items.Count = 3 AndAlso allEnded(), 20), "the downloads did not end")
+        Assert.AreEqual(1, asked(), "the answer kept was asked again")
+        Assert.AreEqual("pc", IO.File.ReadAllText(IO.Path.Combine(mReceived, "b.txt")))
+    End Sub
+
+    <Test>
     Public Sub FileOfferedByThePhoneIsReceivedAndSaved()
         IO.Directory.CreateDirectory(OnPhone(""))
         IO.File.Copy(PcFile("song.mp3", 400000), OnPhone("song.mp3"))

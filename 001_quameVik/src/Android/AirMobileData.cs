@@ -1361,7 +1361,6 @@ namespace quameVik.Android
                     postData.Add("data", Convert.ToBase64String(arrBuffer, 0, intRead));
                     if (GetFileJson(string.Format("/sdctl/file/upload/?path={0}&offset={1}&total={2}", Uri.EscapeDataString(fileOnPhone), lngOffset, lngTotal), postData, false) == null)
                     {
-                        args.ErrorMsg = fileOnPhone;
                         args.Status = TaskState.NetworkError;
                         return false;
                     }
@@ -1607,7 +1606,6 @@ namespace quameVik.Android
                     JsonObject jo = GetFileJson(string.Format("/sdctl/file/download/?path={0}&offset={1}&len={2}", Uri.EscapeDataString(fileInfoFromPhone.Path), lngOffset, TransferPieceSize), null, true);
                     if (jo == null)
                     {
-                        eArgs.ErrorMsg = fileInfoFromPhone.Path;
                         eArgs.Status = TaskState.NetworkError;
                         break;
                     }
