@@ -93,6 +93,7 @@ Partial Class frmMaxDeviceUnbind
         Me.btnClose.Size = New System.Drawing.Size(35, 35)
         Me.btnClose.TabIndex = 0
         Me.btnClose.TabStop = False
+        Me.btnClose.Text = "X"
         Me.btnClose.UseVisualStyleBackColor = False
         '
         'PictureBox2
@@ -195,14 +196,15 @@ Partial Class frmMaxDeviceUnbind
         Me.Controls.Add(Me.btnUnbind)
         Me.Controls.Add(Me.pnlDgv)
         Me.Controls.Add(Me.btnGoPremium)
-        Me.Controls.Add(Me.pnlTop)
-        Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.pnlMain)
+        Me.Controls.Add(Me.btnClose)
+        Me.Controls.Add(Me.pnlTop)
         Me.Controls.Add(Me.PictureBox2)
         Me.FormMode = SoldeLia.SoldeLiaType.Screening
         Me.Name = "frmMaxDeviceUnbind"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "frmMaxDeviceUnbind"
         Me.pnlTop.ResumeLayout(False)
         Me.pnlTop.PerformLayout()

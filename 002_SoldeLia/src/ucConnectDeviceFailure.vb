@@ -21,6 +21,22 @@ Public Class ucConnectDeviceFailure
             lblConnectedFailure.Text = value
         End Set
     End Property
+    ''' <summary>
+    ''' Lays the panel out on the room the control has: the message beside the icon, wrapped to that room, the retry
+    ''' link under the message, the whole centred (the designer leaves the link on the icon and the message 89 px wide).
+    ''' </summary>
+    Protected Overrides Sub OnLayout(e As LayoutEventArgs)
+        MyBase.OnLayout(e)
+        If pnlMain Is Nothing Then Return
+        Dim room As Integer = Math.Max(Me.ClientSize.Width - lblConnectedFailure.Left - 20, 50)
+        Dim text As Size = TextRenderer.MeasureText(lblConnectedFailure.Text, lblConnectedFailure.Font, New Size(room, 0), TextFormatFlags.WordBreak)
+        lblConnectedFailure.Size = New Size(Math.Min(text.Width + 6, room), text.Height + 4)
+        btnRetry.Size = TextRenderer.MeasureText(btnRetry.Text, btnRetry.Font) + New Size(12, 8)
+        btnRetry.Location = New Point(lblConnectedFailure.Left, lblConnectedFailure.Bottom + 4)
+        pnlMain.Size = New Size(Math.Max(lblConnectedFailure.Right, btnRetry.Right), btnRetry.Bottom)
+        pnlMain.Location = New Point(Math.Max((Me.ClientSize.Width - pnlMain.Width) \ 2, 0), Math.Max((Me.ClientSize.Height - pnlMain.Height) \ 2, 0))
+    End Sub
+
     Public Property RetryText As String
         Get
             Return btnRetry.Text
