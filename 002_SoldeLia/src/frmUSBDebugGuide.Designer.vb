@@ -43,6 +43,7 @@ Partial Class frmUSBDebugGuide
         Me.btnclose.Size = New System.Drawing.Size(44, 50)
         Me.btnclose.TabIndex = 44
         Me.btnclose.Tag = "hover_notstr"
+        Me.btnclose.Text = "X"
         Me.btnclose.TooltipText = Nothing
         '
         'lblBottom

@@ -95,10 +95,10 @@ Public Class frmUSBDebugGuide
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub BtnClose_Click(sender As Object, e As EventArgs)
+    Private Sub BtnClose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
  
-        ' Stops the device's adb before the window closes.
-        _device.KillAdb()
+        ' Stops the device's adb before the window closes (there is none where adb did not list the phone).
+        _device?.KillAdb()
         Me.Close()
         Me.Dispose()
     End Sub

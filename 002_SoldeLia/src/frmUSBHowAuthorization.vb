@@ -19,4 +19,9 @@ Public Class frmUSBHowAuthorization
     Private Sub frmUSBHowAuthorization_MouseEnter(ByVal sender As Object, ByVal e As MouseEventArgs)
 
     End Sub
+
+    ''' <summary>The hint (shown modal, with no button) goes away when clicked.</summary>
+    Private Sub frmUSBHowAuthorization_Click(sender As Object, e As EventArgs) Handles Me.Click
+        Me.Close()
+    End Sub
 End Class
