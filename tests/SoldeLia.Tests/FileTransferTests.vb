@@ -13,6 +13,7 @@ Public Class FileTransferTests
     Private mDevice As AirDevice
     Private mReceived As String
     Private mReceiveFolder As String
+    Private mAnswerUntil As DateTime
 
     <SetUp>
     Public Sub StartPhone()
@@ -26,6 +27,7 @@ Public Class FileTransferTests
     <TearDown>
     Public Sub StopPhone()
         AirSetting.ReceiveFileFolder = mReceiveFolder
+        mAnswerUntil = DateTime.MinValue
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             If TypeOf frm Is SoldeLia.frmAndroidFileBase OrElse TypeOf frm Is SoldeLia.frmFileReceive Then frm.Close()
         Next
@@ -198,14 +200,14 @@ Public Class FileTransferTests
         StringAssert.DoesNotContain("x.txt", row.SubItems(3).Text, "the phone's path stands for the failure")
     End Sub
 
-    ''' <summary>Answers up to most file-exists questions (on a thread of its own, for 20 s) with the button, ticking "Don't ask again" first where kept; the count of questions.</summary>
+    ''' <summary>Answers up to most file-exists questions (on a thread of its own, for 20 s or until the test ends) with the button, ticking "Don't ask again" first where kept; the count of questions.</summary>
     Private Function AnswerEach(button As String, kept As Boolean, most As Integer) As Func(Of Integer)
         Dim asked As Integer = 0
         Dim answer As New Threading.Thread(
             Sub()
-                Dim deadline As DateTime = DateTime.Now.AddSeconds(20)
-                While DateTime.Now < deadline AndAlso asked < most
+                Do
                     Threading.Thread.Sleep(100)
+                    If DateTime.Now >= mAnswerUntil OrElse asked >= most Then Exit Do
                     Dim dlg As SoldeLia.frmFileExist = Application.OpenForms.OfType(Of SoldeLia.frmFileExist).FirstOrDefault()
                     Try
                         If dlg IsNot Nothing AndAlso dlg.IsHandleCreated Then dlg.Invoke(New MethodInvoker(
@@ -217,8 +219,9 @@ Public Class FileTransferTests
                             End Sub))
                     Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is ObjectDisposedException
                     End Try
-                End While
+                Loop
             End Sub) With {.IsBackground = True}
+        mAnswerUntil = DateTime.Now.AddSeconds(20)
         answer.Start()
         Return Function() asked
     End Function
