@@ -59,6 +59,7 @@ Partial Class frmActionMenu
         Me.btnRotate.SizeToImage = False
         Me.btnRotate.TabIndex = 27
         Me.btnRotate.TabStop = False
+        Me.btnRotate.Text = "Rotate"
         '
         'btnVideo
         '
@@ -78,6 +79,7 @@ Partial Class frmActionMenu
         Me.btnVideo.SizeToImage = False
         Me.btnVideo.TabIndex = 28
         Me.btnVideo.TabStop = False
+        Me.btnVideo.Text = "Record"
         '
         'btnDefinition
         '
@@ -97,6 +99,7 @@ Partial Class frmActionMenu
         Me.btnDefinition.SizeToImage = False
         Me.btnDefinition.TabIndex = 29
         Me.btnDefinition.TabStop = False
+        Me.btnDefinition.Text = "Definition"
         '
         'btnScreenshot
         '
@@ -117,6 +120,7 @@ Partial Class frmActionMenu
         Me.btnScreenshot.SizeToImage = False
         Me.btnScreenshot.TabIndex = 30
         Me.btnScreenshot.TabStop = False
+        Me.btnScreenshot.Text = "Screenshot"
         '
         'cmsSaveAS
         '
@@ -167,6 +171,7 @@ Partial Class frmActionMenu
         Me.btnQuality.SizeToImage = False
         Me.btnQuality.TabIndex = 35
         Me.btnQuality.TabStop = False
+        Me.btnQuality.Text = "Quality"
         '
         'cmsQuality
         '
@@ -216,6 +221,7 @@ Partial Class frmActionMenu
         Me.btnVolumn.SizeToImage = False
         Me.btnVolumn.TabIndex = 34
         Me.btnVolumn.TabStop = False
+        Me.btnVolumn.Text = "Volume"
         '
         'btnLock
         '
@@ -235,6 +241,7 @@ Partial Class frmActionMenu
         Me.btnLock.SizeToImage = False
         Me.btnLock.TabIndex = 33
         Me.btnLock.TabStop = False
+        Me.btnLock.Text = "Lock"
         '
         'btnDown
         '
@@ -254,6 +261,7 @@ Partial Class frmActionMenu
         Me.btnDown.SizeToImage = False
         Me.btnDown.TabIndex = 32
         Me.btnDown.TabStop = False
+        Me.btnDown.Text = "Volume down"
         '
         'btnUp
         '
@@ -273,6 +281,7 @@ Partial Class frmActionMenu
         Me.btnUp.SizeToImage = False
         Me.btnUp.TabIndex = 36
         Me.btnUp.TabStop = False
+        Me.btnUp.Text = "Volume up"
         '
         'btnZoomIn
         '
@@ -292,6 +301,7 @@ Partial Class frmActionMenu
         Me.btnZoomIn.SizeToImage = False
         Me.btnZoomIn.TabIndex = 37
         Me.btnZoomIn.TabStop = False
+        Me.btnZoomIn.Text = "Zoom in"
         '
         'btnZoomOut
         '
@@ -311,6 +321,7 @@ Partial Class frmActionMenu
         Me.btnZoomOut.SizeToImage = False
         Me.btnZoomOut.TabIndex = 38
         Me.btnZoomOut.TabStop = False
+        Me.btnZoomOut.Text = "Zoom out"
         '
         'btnMenu
         '
@@ -330,6 +341,7 @@ Partial Class frmActionMenu
         Me.btnMenu.SizeToImage = False
         Me.btnMenu.TabIndex = 39
         Me.btnMenu.TabStop = False
+        Me.btnMenu.Text = "Menu"
         '
         'btnFull
         '
@@ -349,6 +361,7 @@ Partial Class frmActionMenu
         Me.btnFull.SizeToImage = False
         Me.btnFull.TabIndex = 40
         Me.btnFull.TabStop = False
+        Me.btnFull.Text = "Full screen"
         '
         'frmActionMenu
         '

@@ -246,6 +246,26 @@ Public Class tbMiddleCenterIconButton
 
     Private m_ToolTip As ToolTip
 
+    ''' <summary>
+    ''' The icon in the middle, and the button's text over it (grey while the button is disabled).
+    ''' </summary>
+    Protected Overrides Sub OnPaint(e As PaintEventArgs)
+        MyBase.OnPaint(e)
+        If Me.Image IsNot Nothing Then e.Graphics.DrawImage(Me.Image, (Me.Width - Me.Image.Width) \ 2, (Me.Height - Me.Image.Height) \ 2)
+        TextRenderer.DrawText(e.Graphics, Me.Text, Me.Font, Me.ClientRectangle, If(Me.Enabled, Me.ForeColor, SystemColors.GrayText),
+                              TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
+    End Sub
+
+    Protected Overrides Sub OnEnabledChanged(e As EventArgs)
+        MyBase.OnEnabledChanged(e)
+        Me.Invalidate()
+    End Sub
+
+    Protected Overrides Sub OnTextChanged(e As EventArgs)
+        MyBase.OnTextChanged(e)
+        Me.Invalidate()
+    End Sub
+
     ' Appearance the designers of frmActionMenu and ucAirMirrorControl set on this button.
     Public Property Image As Image
     Public Property OverImage As Image

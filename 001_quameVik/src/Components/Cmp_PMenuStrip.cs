@@ -175,12 +175,22 @@ namespace quameVik.Components
                 //  Set font with display content font
                 e.Item.Font = new Font("Type writer", 12);
                 //  Render display content color
-                e.TextColor = e.Item.Selected ? SelectedItemForeColor : Color.FromArgb(255, 255, 255);
+                e.TextColor = TextColorOf(e.Item);
                 //  Print display content in center
                 TextFormatFlags flags = TextFormatFlags.Default | TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter;
                 // A transparent background keeps the selection fill painted underneath visible.
                 TextRenderer.DrawText(e.Graphics, e.Text, e.Item.Font, e.TextRectangle, e.TextColor, Color.Transparent, flags);
             }
+        }
+
+        /// <summary>
+        /// White on a dark menu, black on a light one (such as the mirror's light grey menus); a
+        /// selected item takes SelectedItemForeColor where one is set.
+        /// </summary>
+        private Color TextColorOf(ToolStripItem item)
+        {
+            if (item.Selected && !SelectedItemForeColor.IsEmpty) return SelectedItemForeColor;
+            return BackColor.GetBrightness() < 0.5f ? Color.White : Color.Black;
         }
 
         protected override void OnRenderImageMargin(ToolStripRenderEventArgs e)
@@ -203,7 +213,7 @@ namespace quameVik.Components
             Rectangle r = e.ImageRectangle.Width > 0 ? e.ImageRectangle : new Rectangle(4, (e.Item.Height - 12) / 2, 12, 12);
             var mode = e.Graphics.SmoothingMode;
             e.Graphics.SmoothingMode = SmoothingMode.AntiAlias;
-            using (Pen pen = new Pen(e.Item.Selected ? SelectedItemForeColor : Color.FromArgb(255, 255, 255), 2))
+            using (Pen pen = new Pen(TextColorOf(e.Item), 2))
                 e.Graphics.DrawLines(pen, new Point[] { new Point(r.Left + r.Width / 5, r.Top + r.Height / 2), new Point(r.Left + r.Width * 2 / 5, r.Bottom - r.Height / 4), new Point(r.Right - r.Width / 5, r.Top + r.Height / 4) });
             e.Graphics.SmoothingMode = mode;
         }
