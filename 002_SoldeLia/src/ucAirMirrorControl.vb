@@ -298,6 +298,9 @@ Public Class ucAirMirrorControl
             intLeft += ctl.Width
         Next
         pnlAnnotation.Visible = False
+        For Each btn As quameVik.Components.tbButton In New quameVik.Components.tbButton() {btnUndo, btnDiscard, btnDone}
+            btn.DrawText = TranslateData(btn.DrawText)
+        Next
         txtInputBox.Bounds = New Rectangle(0, -40, 10, 20)
         mTextBox = New AlphaBlendTextBox() With {.Visible = False, .BorderStyle = BorderStyle.FixedSingle}
         pbScreenImage.Controls.Add(mTextBox)
