@@ -181,6 +181,7 @@ Partial Class ucAirMirrorControl
         Me.btnTask.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnTask.Size = New System.Drawing.Size(46, 30)
         Me.btnTask.TabIndex = 41
+        Me.btnTask.Text = "Recent"
         Me.btnTask.UseVisualStyleBackColor = True
         '
         'btnInput
@@ -198,6 +199,7 @@ Partial Class ucAirMirrorControl
         Me.btnInput.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnInput.Size = New System.Drawing.Size(46, 30)
         Me.btnInput.TabIndex = 43
+        Me.btnInput.Text = "Keys"
         Me.btnInput.UseVisualStyleBackColor = True
         '
         'btnMenu
@@ -232,6 +234,7 @@ Partial Class ucAirMirrorControl
         Me.btnHome.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnHome.Size = New System.Drawing.Size(46, 30)
         Me.btnHome.TabIndex = 45
+        Me.btnHome.Text = "Home"
         Me.btnHome.UseVisualStyleBackColor = True
         '
         'btnBack
@@ -249,6 +252,7 @@ Partial Class ucAirMirrorControl
         Me.btnBack.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnBack.Size = New System.Drawing.Size(46, 30)
         Me.btnBack.TabIndex = 46
+        Me.btnBack.Text = "Back"
         Me.btnBack.UseVisualStyleBackColor = True
         '
         'btnScreenshot
@@ -266,6 +270,7 @@ Partial Class ucAirMirrorControl
         Me.btnScreenshot.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnScreenshot.Size = New System.Drawing.Size(46, 30)
         Me.btnScreenshot.TabIndex = 54
+        Me.btnScreenshot.Text = "Shot"
         Me.btnScreenshot.UseVisualStyleBackColor = True
         '
         'pbScreenImage
@@ -312,6 +317,7 @@ Partial Class ucAirMirrorControl
         Me.btnFull.RoundStart = quameVik.Components.RoundStyle.All
         Me.btnFull.Size = New System.Drawing.Size(46, 27)
         Me.btnFull.TabIndex = 21
+        Me.btnFull.Text = "Full"
         Me.btnFull.UseVisualStyleBackColor = True
         Me.btnFull.Visible = False
         '
@@ -361,6 +367,7 @@ Partial Class ucAirMirrorControl
         Me.btnVideo.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnVideo.Size = New System.Drawing.Size(46, 30)
         Me.btnVideo.TabIndex = 39
+        Me.btnVideo.Text = "Record"
         Me.btnVideo.UseVisualStyleBackColor = True
         '
         'btnMore
@@ -446,6 +453,7 @@ Partial Class ucAirMirrorControl
         Me.btnQuality.RoundStart = quameVik.Components.RoundStyle.None
         Me.btnQuality.Size = New System.Drawing.Size(46, 30)
         Me.btnQuality.TabIndex = 49
+        Me.btnQuality.Text = "Quality"
         Me.btnQuality.UseVisualStyleBackColor = True
         '
         'btnZoomOut
@@ -590,7 +598,7 @@ Partial Class ucAirMirrorControl
         Me.rdbRectangle.CheckedImage = CType(resources.GetObject("rdbRectangle.CheckedImage"), System.Drawing.Image)
         Me.rdbRectangle.DrawBackColor = System.Drawing.Color.Transparent
         Me.rdbRectangle.DrawText = Nothing
-        Me.rdbRectangle.DrawTextColor = System.Drawing.Color.White
+        Me.rdbRectangle.DrawTextColor = System.Drawing.Color.Black
         Me.rdbRectangle.Image = CType(resources.GetObject("rdbRectangle.Image"), System.Drawing.Image)
         Me.rdbRectangle.Location = New System.Drawing.Point(92, 0)
         Me.rdbRectangle.Name = "rdbRectangle"
@@ -598,6 +606,7 @@ Partial Class ucAirMirrorControl
         Me.rdbRectangle.RoundStart = quameVik.Components.RoundStyle.None
         Me.rdbRectangle.Size = New System.Drawing.Size(46, 30)
         Me.rdbRectangle.TabIndex = 60
+        Me.rdbRectangle.Text = "Rect"
         Me.rdbRectangle.TabStop = True
         Me.rdbRectangle.UseVisualStyleBackColor = False
         Me.rdbRectangle.Visible = False
@@ -623,7 +632,7 @@ Partial Class ucAirMirrorControl
         Me.rdbCircle.CheckedImage = CType(resources.GetObject("rdbCircle.CheckedImage"), System.Drawing.Image)
         Me.rdbCircle.DrawBackColor = System.Drawing.Color.Transparent
         Me.rdbCircle.DrawText = Nothing
-        Me.rdbCircle.DrawTextColor = System.Drawing.Color.White
+        Me.rdbCircle.DrawTextColor = System.Drawing.Color.Black
         Me.rdbCircle.Image = CType(resources.GetObject("rdbCircle.Image"), System.Drawing.Image)
         Me.rdbCircle.Location = New System.Drawing.Point(184, 0)
         Me.rdbCircle.Name = "rdbCircle"
@@ -631,6 +640,7 @@ Partial Class ucAirMirrorControl
         Me.rdbCircle.RoundStart = quameVik.Components.RoundStyle.None
         Me.rdbCircle.Size = New System.Drawing.Size(46, 30)
         Me.rdbCircle.TabIndex = 62
+        Me.rdbCircle.Text = "Circle"
         Me.rdbCircle.TabStop = True
         Me.rdbCircle.UseVisualStyleBackColor = False
         Me.rdbCircle.Visible = False
@@ -641,7 +651,7 @@ Partial Class ucAirMirrorControl
         Me.rdbArrow.CheckedImage = CType(resources.GetObject("rdbArrow.CheckedImage"), System.Drawing.Image)
         Me.rdbArrow.DrawBackColor = System.Drawing.Color.Transparent
         Me.rdbArrow.DrawText = Nothing
-        Me.rdbArrow.DrawTextColor = System.Drawing.Color.White
+        Me.rdbArrow.DrawTextColor = System.Drawing.Color.Black
         Me.rdbArrow.Image = CType(resources.GetObject("rdbArrow.Image"), System.Drawing.Image)
         Me.rdbArrow.Location = New System.Drawing.Point(138, 0)
         Me.rdbArrow.Name = "rdbArrow"
@@ -649,6 +659,7 @@ Partial Class ucAirMirrorControl
         Me.rdbArrow.RoundStart = quameVik.Components.RoundStyle.None
         Me.rdbArrow.Size = New System.Drawing.Size(46, 30)
         Me.rdbArrow.TabIndex = 61
+        Me.rdbArrow.Text = "Arrow"
         Me.rdbArrow.TabStop = True
         Me.rdbArrow.UseVisualStyleBackColor = False
         Me.rdbArrow.Visible = False
@@ -659,7 +670,7 @@ Partial Class ucAirMirrorControl
         Me.rdbPen.CheckedImage = CType(resources.GetObject("rdbPen.CheckedImage"), System.Drawing.Image)
         Me.rdbPen.DrawBackColor = System.Drawing.Color.Transparent
         Me.rdbPen.DrawText = Nothing
-        Me.rdbPen.DrawTextColor = System.Drawing.Color.White
+        Me.rdbPen.DrawTextColor = System.Drawing.Color.Black
         Me.rdbPen.Image = CType(resources.GetObject("rdbPen.Image"), System.Drawing.Image)
         Me.rdbPen.Location = New System.Drawing.Point(230, 0)
         Me.rdbPen.Name = "rdbPen"
@@ -667,6 +678,7 @@ Partial Class ucAirMirrorControl
         Me.rdbPen.RoundStart = quameVik.Components.RoundStyle.None
         Me.rdbPen.Size = New System.Drawing.Size(46, 30)
         Me.rdbPen.TabIndex = 63
+        Me.rdbPen.Text = "Pen"
         Me.rdbPen.TabStop = True
         Me.rdbPen.UseVisualStyleBackColor = False
         Me.rdbPen.Visible = False
@@ -677,7 +689,7 @@ Partial Class ucAirMirrorControl
         Me.rdbText.CheckedImage = CType(resources.GetObject("rdbText.CheckedImage"), System.Drawing.Image)
         Me.rdbText.DrawBackColor = System.Drawing.Color.Transparent
         Me.rdbText.DrawText = Nothing
-        Me.rdbText.DrawTextColor = System.Drawing.Color.White
+        Me.rdbText.DrawTextColor = System.Drawing.Color.Black
         Me.rdbText.Image = CType(resources.GetObject("rdbText.Image"), System.Drawing.Image)
         Me.rdbText.Location = New System.Drawing.Point(276, 0)
         Me.rdbText.Name = "rdbText"
@@ -685,6 +697,7 @@ Partial Class ucAirMirrorControl
         Me.rdbText.RoundStart = quameVik.Components.RoundStyle.None
         Me.rdbText.Size = New System.Drawing.Size(46, 30)
         Me.rdbText.TabIndex = 64
+        Me.rdbText.Text = "Text"
         Me.rdbText.TabStop = True
         Me.rdbText.UseVisualStyleBackColor = False
         Me.rdbText.Visible = False

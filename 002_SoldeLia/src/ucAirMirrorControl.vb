@@ -278,6 +278,7 @@ Public Class ucAirMirrorControl
         pnlFunction.Dock = DockStyle.Bottom
         pnlFunction.Height = HeightTitleBarNew
         pnlFunction.BackColor = Color.FromArgb(40, 40, 40)
+        pnlFunction.ForeColor = Color.White
         Dim intLeft As Integer = 0
         For Each btn As Control In New Control() {btnScreenshot, btnInput, btnBack, btnHome, btnTask, btnVideo, btnQuality, btnFull}
             pnlFunction.Controls.Add(btn)
