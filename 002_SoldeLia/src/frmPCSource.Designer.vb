@@ -66,7 +66,7 @@ Partial Class frmPCSource
         Me.btnHistory.Name = "btnHistory"
         Me.btnHistory.Size = New System.Drawing.Size(48, 48)
         Me.btnHistory.TabIndex = 2
-        Me.btnHistory.Text = "tbButton1"
+        Me.btnHistory.Text = "History"
         Me.btnHistory.UseMnemonic = False
         '
         'picVerticalSeperator
@@ -243,7 +243,7 @@ Partial Class frmPCSource
         Me.btnStop.Name = "btnStop"
         Me.btnStop.Size = New System.Drawing.Size(330, 50)
         Me.btnStop.TabIndex = 133
-        Me.btnStop.Text = "tbButton2"
+        Me.btnStop.Text = "Stop sharing"
         Me.btnStop.Visible = False
         '
         'lblScreenTime
