@@ -100,6 +100,7 @@ Partial Class ucRemoteSupportHistory
         Me.btnCancel.Size = New System.Drawing.Size(50, 23)
         Me.btnCancel.TabIndex = 5
         Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.Visible = False
         '
         'btnSave
         '
@@ -108,6 +109,7 @@ Partial Class ucRemoteSupportHistory
         Me.btnSave.Size = New System.Drawing.Size(50, 24)
         Me.btnSave.TabIndex = 5
         Me.btnSave.Text = "Save"
+        Me.btnSave.Visible = False
         '
         'ucRemoteSupportHistory
         '

@@ -72,7 +72,7 @@ Public Class ucRemoteSupportHistory
         Me.txtRemarkEx.Location = New Point(txtRemark.Location.X, txtRemark.Location.Y + txtRemark.Height - 5)
 
         Me.txtRemarkEx.Text = Web.HttpUtility.HtmlDecode(History.Remark)
-        Me.txtRemarkEx.Visible = True
+        Me.ShowEditBox(True)
 
         ' ParentForm is used directly, so this only works once the control is on a form.
         Me.ParentForm.ActiveControl = Me.txtRemarkEx
@@ -101,7 +101,7 @@ Public Class ucRemoteSupportHistory
     Public Sub FinishEditing()
         If Me.txtRemarkEx.Visible Then
             Me.txtRemark.Value = Web.HttpUtility.HtmlEncode(Me.txtRemarkEx.Text)
-            Me.txtRemarkEx.Visible = False
+            Me.ShowEditBox(False)
             Me.mREState = RemarkEditState.Normal
             History.Remark = _EncodeTextForPattern(Me.txtRemarkEx.Text)
             AirSetting.AddPCCastShareCode(History)
@@ -112,7 +112,7 @@ Public Class ucRemoteSupportHistory
     End Sub
 
     Public Sub CancelEditing()
-        Me.txtRemarkEx.Visible = False
+        Me.ShowEditBox(False)
         Me.mREState = RemarkEditState.Normal
 
         RemoveHandler Me.ParentForm.Move, AddressOf Me.CancelEditing
@@ -130,6 +130,15 @@ Public Class ucRemoteSupportHistory
             Me.txtRemarkEx.SelectAll()
         End If
     End Sub
+    ''' <summary>
+    ''' The edit box with its Cancel and Save, shown only while the remark is edited.
+    ''' </summary>
+    Private Sub ShowEditBox(blnShow As Boolean)
+        Me.txtRemarkEx.Visible = blnShow
+        Me.btnCancel.Visible = blnShow
+        Me.btnSave.Visible = blnShow
+    End Sub
+
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
         Call CancelEditing()
     End Sub
