@@ -41,11 +41,11 @@ Partial Class frmPCSourceTool
         Me.btnStopScreen.Font = New System.Drawing.Font("Microsoft YaHei UI", 9.0!)
         Me.btnStopScreen.ForeColor = System.Drawing.Color.White
         Me.btnStopScreen.ImageSize = New System.Drawing.Size(20, 20)
-        Me.btnStopScreen.Location = New System.Drawing.Point(-18, 9)
+        Me.btnStopScreen.Location = New System.Drawing.Point(0, 9)
         Me.btnStopScreen.Name = "btnStopScreen"
         Me.btnStopScreen.Size = New System.Drawing.Size(30, 53)
         Me.btnStopScreen.TabIndex = 8
-        Me.btnStopScreen.Text = "skButton1"
+        Me.btnStopScreen.Text = "Stop"
         Me.btnStopScreen.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnStopScreen.UseVisualStyleBackColor = False
         '
@@ -61,7 +61,7 @@ Partial Class frmPCSourceTool
         Me.btnScreenEx.Name = "btnScreenEx"
         Me.btnScreenEx.Size = New System.Drawing.Size(30, 53)
         Me.btnScreenEx.TabIndex = 6
-        Me.btnScreenEx.Text = "skButton1"
+        Me.btnScreenEx.Text = ""
         Me.btnScreenEx.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.btnScreenEx.UseVisualStyleBackColor = False
         '
@@ -81,14 +81,14 @@ Partial Class frmPCSourceTool
         Me.btnVoice.ButtonImage = CType(resources.GetObject("btnVoice.ButtonImage"), System.Drawing.Image)
         Me.btnVoice.ButtonStyle = quameVik.CoreModule.ButtonStyle.SystemCtrl
         Me.btnVoice.Enabled = False
-        Me.btnVoice.Font = New System.Drawing.Font("Microsoft YaHei UI", 9.0!)
+        Me.btnVoice.Font = New System.Drawing.Font("Microsoft YaHei UI", 6.0!)
         Me.btnVoice.ForeColor = System.Drawing.Color.White
         Me.btnVoice.ImageSize = New System.Drawing.Size(18, 18)
         Me.btnVoice.Location = New System.Drawing.Point(5, 206)
         Me.btnVoice.Name = "btnVoice"
         Me.btnVoice.Size = New System.Drawing.Size(22, 36)
         Me.btnVoice.TabIndex = 3
-        Me.btnVoice.Text = "skButton3"
+        Me.btnVoice.Text = "Voice"
         Me.btnVoice.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.btnVoice.UseVisualStyleBackColor = False
         '
@@ -98,14 +98,14 @@ Partial Class frmPCSourceTool
         Me.btnMIC.ButtonImage = CType(resources.GetObject("btnMIC.ButtonImage"), System.Drawing.Image)
         Me.btnMIC.ButtonStyle = quameVik.CoreModule.ButtonStyle.SystemCtrl
         Me.btnMIC.Enabled = False
-        Me.btnMIC.Font = New System.Drawing.Font("Microsoft YaHei UI", 9.0!)
+        Me.btnMIC.Font = New System.Drawing.Font("Microsoft YaHei UI", 6.0!)
         Me.btnMIC.ForeColor = System.Drawing.Color.White
         Me.btnMIC.ImageSize = New System.Drawing.Size(18, 18)
         Me.btnMIC.Location = New System.Drawing.Point(5, 258)
         Me.btnMIC.Name = "btnMIC"
         Me.btnMIC.Size = New System.Drawing.Size(22, 36)
         Me.btnMIC.TabIndex = 1
-        Me.btnMIC.Text = "skButton2"
+        Me.btnMIC.Text = "Mic"
         Me.btnMIC.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.btnMIC.UseVisualStyleBackColor = False
         '
@@ -115,14 +115,14 @@ Partial Class frmPCSourceTool
         Me.btnAudio.ButtonImage = CType(resources.GetObject("btnAudio.ButtonImage"), System.Drawing.Image)
         Me.btnAudio.ButtonStyle = quameVik.CoreModule.ButtonStyle.SystemCtrl
         Me.btnAudio.Enabled = False
-        Me.btnAudio.Font = New System.Drawing.Font("Microsoft YaHei UI", 9.0!)
+        Me.btnAudio.Font = New System.Drawing.Font("Microsoft YaHei UI", 6.0!)
         Me.btnAudio.ForeColor = System.Drawing.Color.White
         Me.btnAudio.ImageSize = New System.Drawing.Size(18, 18)
         Me.btnAudio.Location = New System.Drawing.Point(5, 310)
         Me.btnAudio.Name = "btnAudio"
         Me.btnAudio.Size = New System.Drawing.Size(22, 36)
         Me.btnAudio.TabIndex = 4
-        Me.btnAudio.Text = "skButton4"
+        Me.btnAudio.Text = "Audio"
         Me.btnAudio.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.btnAudio.UseVisualStyleBackColor = False
         '
@@ -131,14 +131,14 @@ Partial Class frmPCSourceTool
         Me.btnHandover.BackColor = System.Drawing.Color.Transparent
         Me.btnHandover.ButtonImage = CType(resources.GetObject("btnHandover.ButtonImage"), System.Drawing.Image)
         Me.btnHandover.ButtonStyle = quameVik.CoreModule.ButtonStyle.SystemCtrl
-        Me.btnHandover.Font = New System.Drawing.Font("Microsoft YaHei UI", 9.0!)
+        Me.btnHandover.Font = New System.Drawing.Font("Microsoft YaHei UI", 6.0!)
         Me.btnHandover.ForeColor = System.Drawing.Color.White
         Me.btnHandover.ImageSize = New System.Drawing.Size(24, 24)
         Me.btnHandover.Location = New System.Drawing.Point(3, 362)
         Me.btnHandover.Name = "btnHandover"
         Me.btnHandover.Size = New System.Drawing.Size(26, 36)
         Me.btnHandover.TabIndex = 5
-        Me.btnHandover.Text = "skButton5"
+        Me.btnHandover.Text = "Handover"
         Me.btnHandover.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.btnHandover.UseVisualStyleBackColor = False
         '
@@ -152,9 +152,10 @@ Partial Class frmPCSourceTool
         Me.btnScreen.ImageSize = New System.Drawing.Size(20, 20)
         Me.btnScreen.Location = New System.Drawing.Point(0, 22)
         Me.btnScreen.Name = "btnScreen"
+        Me.btnScreen.Padding = New System.Windows.Forms.Padding(30, 0, 0, 0)
         Me.btnScreen.Size = New System.Drawing.Size(170, 36)
         Me.btnScreen.TabIndex = 0
-        Me.btnScreen.Text = "skButton1"
+        Me.btnScreen.Text = "Screen"
         Me.btnScreen.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.btnScreen.UseVisualStyleBackColor = False
         '

@@ -59,6 +59,13 @@ Public Class frmPCSourceTool
         Me.txtForeColor = Color.White
         localize = s_LangSrv
         AddHandler Me.btnStopScreen.MouseClick, AddressOf Me.btnStopScreen_Click
+        ' Its buttons are white on black (the form kept the default light grey), and the bar behind the
+        ' voice, microphone, audio and handover buttons lies under them, not over them.
+        Me.BackColor = Color.Black
+        Me.pnlTool.SendToBack()
+        ' It floats at the top right of the screen (its start position is manual, and nothing else places it).
+        Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Me.Location = New Point(area.Right - Me.Width, area.Top)
     End Sub
     Private Shared _instance As frmPCSourceTool = Nothing
     Private Shared ReadOnly _instanceLock As New Object
