@@ -302,6 +302,9 @@ Public Class ucAirMirrorControl
         For Each btn As quameVik.Components.tbButton In New quameVik.Components.tbButton() {btnUndo, btnDiscard, btnDone}
             btn.DrawText = TranslateData(btn.DrawText)
         Next
+        For Each item As ToolStripItem In cmsSaveAS.Items
+            item.Text = TranslateData(item.Text)
+        Next
         txtInputBox.Bounds = New Rectangle(0, -40, 10, 20)
         mTextBox = New AlphaBlendTextBox() With {.Visible = False, .BorderStyle = BorderStyle.FixedSingle}
         pbScreenImage.Controls.Add(mTextBox)
