@@ -278,6 +278,7 @@ Public Class ucAirMirrorControl
         pnlFunction.Dock = DockStyle.Bottom
         pnlFunction.Height = HeightTitleBarNew
         pnlFunction.BackColor = Color.FromArgb(40, 40, 40)
+        pnlFunction.ForeColor = Color.White
         Dim intLeft As Integer = 0
         For Each btn As Control In New Control() {btnScreenshot, btnInput, btnBack, btnHome, btnTask, btnVideo, btnQuality, btnFull}
             pnlFunction.Controls.Add(btn)
@@ -298,6 +299,12 @@ Public Class ucAirMirrorControl
             intLeft += ctl.Width
         Next
         pnlAnnotation.Visible = False
+        For Each btn As quameVik.Components.tbButton In New quameVik.Components.tbButton() {btnUndo, btnDiscard, btnDone}
+            btn.DrawText = TranslateData(btn.DrawText)
+        Next
+        For Each item As ToolStripItem In cmsSaveAS.Items
+            item.Text = TranslateData(item.Text)
+        Next
         txtInputBox.Bounds = New Rectangle(0, -40, 10, 20)
         mTextBox = New AlphaBlendTextBox() With {.Visible = False, .BorderStyle = BorderStyle.FixedSingle}
         pbScreenImage.Controls.Add(mTextBox)
