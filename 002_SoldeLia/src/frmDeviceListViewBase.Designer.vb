@@ -92,7 +92,7 @@ Partial Class frmDeviceListViewBase
         Me.btnRefresh.Name = "btnRefresh"
         Me.btnRefresh.NormalState.BackgroundImage = Global.SoldeLia.My.Resources.Themes.default_scale_100.btn_normal_normal
         Me.btnRefresh.NormalState.BorderColor = System.Drawing.Color.FromArgb(CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(255,Byte),Integer))
-        Me.btnRefresh.NormalState.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer))
+        Me.btnRefresh.NormalState.ForeColor = System.Drawing.Color.Black
         Me.btnRefresh.Size = New System.Drawing.Size(119, 31)
         Me.btnRefresh.TabIndex = 1
         Me.btnRefresh.Text = "刷新"
@@ -145,7 +145,7 @@ Partial Class frmDeviceListViewBase
         Me.btnBack.Name = "btnBack"
         Me.btnBack.NormalState.BackgroundImage = Global.SoldeLia.My.Resources.Themes.default_scale_100.btn_normal_normal
         Me.btnBack.NormalState.BorderColor = System.Drawing.Color.FromArgb(CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(255,Byte),Integer))
-        Me.btnBack.NormalState.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer))
+        Me.btnBack.NormalState.ForeColor = System.Drawing.Color.Black
         Me.btnBack.Size = New System.Drawing.Size(119, 31)
         Me.btnBack.TabIndex = 1
         Me.btnBack.Text = "返回"
@@ -179,7 +179,7 @@ Partial Class frmDeviceListViewBase
         Me.btnViewList.Name = "btnViewList"
         Me.btnViewList.NormalState.BackgroundImage = Global.SoldeLia.My.Resources.Themes.default_scale_100.btn_normal_normal
         Me.btnViewList.NormalState.BorderColor = System.Drawing.Color.FromArgb(CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(255,Byte),Integer))
-        Me.btnViewList.NormalState.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer))
+        Me.btnViewList.NormalState.ForeColor = System.Drawing.Color.Black
         Me.btnViewList.Size = New System.Drawing.Size(20, 37)
         Me.btnViewList.TabIndex = 1
         Me.btnViewList.Text = "查看设备列表"

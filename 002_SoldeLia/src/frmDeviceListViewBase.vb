@@ -165,7 +165,7 @@ Public Class frmDeviceListViewBase
         SetInterface()
         IntiData()
 
-        quameVik.Components.Localisation.Translate(Owner)
+        quameVik.Components.Localisation.Translate(Me)
     End Sub
 
     ''' <summary>
