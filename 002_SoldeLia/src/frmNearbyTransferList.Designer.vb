@@ -69,7 +69,7 @@ Partial Class frmNearbyTransferList
         Me.btnStart.FlatAppearance.BorderSize = 0
         Me.btnStart.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnStart.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
-        Me.btnStart.ForeColor = System.Drawing.Color.White
+        Me.btnStart.ForeColor = System.Drawing.Color.Black
         Me.btnStart.Location = New System.Drawing.Point(12, 8)
         Me.btnStart.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnStart.Name = "btnStart"
@@ -84,7 +84,7 @@ Partial Class frmNearbyTransferList
         Me.btnStop.FlatAppearance.BorderSize = 0
         Me.btnStop.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnStop.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
-        Me.btnStop.ForeColor = System.Drawing.Color.White
+        Me.btnStop.ForeColor = System.Drawing.Color.Black
         Me.btnStop.Location = New System.Drawing.Point(96, 8)
         Me.btnStop.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnStop.Name = "btnStop"
@@ -99,7 +99,7 @@ Partial Class frmNearbyTransferList
         Me.btnDelete.FlatAppearance.BorderSize = 0
         Me.btnDelete.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnDelete.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
-        Me.btnDelete.ForeColor = System.Drawing.Color.White
+        Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.Location = New System.Drawing.Point(180, 8)
         Me.btnDelete.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnDelete.Name = "btnDelete"
@@ -114,7 +114,7 @@ Partial Class frmNearbyTransferList
         Me.btnMoveUp.FlatAppearance.BorderSize = 0
         Me.btnMoveUp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnMoveUp.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
-        Me.btnMoveUp.ForeColor = System.Drawing.Color.White
+        Me.btnMoveUp.ForeColor = System.Drawing.Color.Black
         Me.btnMoveUp.Location = New System.Drawing.Point(264, 8)
         Me.btnMoveUp.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnMoveUp.Name = "btnMoveUp"
@@ -129,7 +129,7 @@ Partial Class frmNearbyTransferList
         Me.btnMoveDown.FlatAppearance.BorderSize = 0
         Me.btnMoveDown.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnMoveDown.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
-        Me.btnMoveDown.ForeColor = System.Drawing.Color.White
+        Me.btnMoveDown.ForeColor = System.Drawing.Color.Black
         Me.btnMoveDown.Location = New System.Drawing.Point(348, 8)
         Me.btnMoveDown.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnMoveDown.Name = "btnMoveDown"
@@ -144,7 +144,7 @@ Partial Class frmNearbyTransferList
         Me.btnOpen.FlatAppearance.BorderSize = 0
         Me.btnOpen.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnOpen.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
-        Me.btnOpen.ForeColor = System.Drawing.Color.White
+        Me.btnOpen.ForeColor = System.Drawing.Color.Black
         Me.btnOpen.Location = New System.Drawing.Point(432, 8)
         Me.btnOpen.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnOpen.Name = "btnOpen"
@@ -175,6 +175,7 @@ Partial Class frmNearbyTransferList
         'pnlTop
         '
         Me.pnlTop.AllowDrop = True
+        Me.pnlTop.Controls.Add(Me.lblTitle)
         Me.pnlTop.BackgroundImage = CType(resources.GetObject("pnlTop.BackgroundImage"), System.Drawing.Image)
         Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlTop.Location = New System.Drawing.Point(0, 0)

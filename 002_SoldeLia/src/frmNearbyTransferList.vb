@@ -96,6 +96,12 @@ Public Class frmNearbyTransferList
 
         Me.dgvItem.ContextMenuStrip = Me.menuDownload
 
+        ' The designer's texts are the language's keys; the menus' items are no controls.
+        quameVik.Components.Localisation.Translate(Me)
+        For Each item As ToolStripItem In Me.menuDownload.Items.Cast(Of ToolStripItem)().Concat(Me.menuDownloadError.Items.Cast(Of ToolStripItem)())
+            item.Text = TranslateData(item.Text)
+        Next
+
         Me.InitQueue()
     End Sub
 
@@ -244,7 +250,7 @@ Public Class frmNearbyTransferList
 
         ' The first Yes confirms removing the records. The second question decides whether files
         ' are deleted too.
-        If MessageBox.Show(Me, "确定要删除所选下载记录吗？", "多条记录", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
+        If MessageBox.Show(Me, TranslateData("确定要删除所选下载记录吗？"), TranslateData("多条记录"), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
             Dim args As MultiThreadDownloadDeleteFileArgs = Nothing
             If MessageBox.Show(Me, L.Str1222, L.Str1221, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 ' Only a Yes on the second question builds delete arguments. Otherwise args stays
