@@ -64,6 +64,7 @@ Partial Class frmConnectFailedGuide
         Controls.Add(lblHowAuthContent)
         Controls.Add(picHowAuth)
         Name = "frmConnectFailedGuide"
+        StartPosition = FormStartPosition.CenterScreen
         Text = resources.GetString("$this.Text")
         CType(picHowAuth, System.ComponentModel.ISupportInitialize).EndInit()
         ResumeLayout(False)

@@ -47,6 +47,8 @@ Public Class frmConnectFailedGuide
         End If
 
         lblHowAuthContent.Text = LNG("前往设置", "setting")
+        ' The link opens the settings on the phone, so it shows where the guide has one.
+        lblHowAuthContent.Visible = Device IsNot Nothing
         Me.Icon = My.Resources.air_icon
 
         ' Edu builds show a different guide picture. The link text stays the same.
