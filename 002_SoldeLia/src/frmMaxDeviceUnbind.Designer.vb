@@ -201,6 +201,7 @@ Partial Class frmMaxDeviceUnbind
         Me.Controls.Add(Me.pnlTop)
         Me.Controls.Add(Me.PictureBox2)
         Me.FormMode = SoldeLia.SoldeLiaType.Screening
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(45, Byte), Integer), CType(CType(53, Byte), Integer))
         Me.Name = "frmMaxDeviceUnbind"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
