@@ -180,7 +180,7 @@ Partial Class frmDeviceListViewBase
         Me.btnViewList.NormalState.BackgroundImage = Global.SoldeLia.My.Resources.Themes.default_scale_100.btn_normal_normal
         Me.btnViewList.NormalState.BorderColor = System.Drawing.Color.FromArgb(CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(215,Byte),Integer), CType(CType(255,Byte),Integer))
         Me.btnViewList.NormalState.ForeColor = System.Drawing.Color.Black
-        Me.btnViewList.Size = New System.Drawing.Size(20, 37)
+        Me.btnViewList.Size = New System.Drawing.Size(170, 37)
         Me.btnViewList.TabIndex = 1
         Me.btnViewList.Text = "查看设备列表"
         '
