@@ -59,6 +59,7 @@ Partial Class frmFeedback
         Me.btnmini.Location = New System.Drawing.Point(742, 4)
         Me.btnmini.Name = "btnmini"
         Me.btnmini.Size = New System.Drawing.Size(24, 24)
+        Me.btnmini.Text = "_"
         '
         'btnclose
         '
@@ -66,6 +67,7 @@ Partial Class frmFeedback
         Me.btnclose.Location = New System.Drawing.Point(770, 4)
         Me.btnclose.Name = "btnclose"
         Me.btnclose.Size = New System.Drawing.Size(24, 24)
+        Me.btnclose.Text = "X"
         '
         'frmFeedback
         '
