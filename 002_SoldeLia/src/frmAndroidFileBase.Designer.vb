@@ -28,6 +28,7 @@ Partial Class frmAndroidFileBase
         Me.btnSendText = New System.Windows.Forms.Button()
         Me.lvwTransfer = New System.Windows.Forms.ListView()
         Me.lblStatus = New System.Windows.Forms.Label()
+        Me.btnClose = New System.Windows.Forms.Button()
         Me.pnlTop.SuspendLayout()
         Me.pnlText.SuspendLayout()
         Me.SuspendLayout()
@@ -76,12 +77,21 @@ Partial Class frmAndroidFileBase
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.lblStatus.Height = 20
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Text = "X"
+        Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnClose.Size = New System.Drawing.Size(26, 26)
+        Me.btnClose.Location = New System.Drawing.Point(570, 4)
+        Me.btnClose.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.btnClose.TabStop = False
         Me.ClientSize = New System.Drawing.Size(600, 480)
         Me.Controls.Add(Me.mListView)
         Me.Controls.Add(Me.pnlTop)
         Me.Controls.Add(Me.pnlText)
         Me.Controls.Add(Me.lvwTransfer)
         Me.Controls.Add(Me.lblStatus)
+        Me.Controls.Add(Me.btnClose)
+        Me.Controls.SetChildIndex(Me.btnClose, 0)
         Me.Name = "frmAndroidFileBase"
         Me.pnlTop.ResumeLayout(False)
         Me.pnlTop.PerformLayout()
@@ -100,5 +110,6 @@ Partial Class frmAndroidFileBase
     Friend WithEvents btnSendText As System.Windows.Forms.Button
     Friend WithEvents lvwTransfer As System.Windows.Forms.ListView
     Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents btnClose As System.Windows.Forms.Button
 
 End Class

@@ -97,11 +97,16 @@ Partial Public Class frmAndroidFileBase
         AddHandler mListView.DragDrop, AddressOf lvwFiles_DragDrop
     End Sub
 
-    ''' <summary>The file window of the device, made when first asked for, shown and brought to the front.</summary>
+    ''' <summary>The file window of the device, made when first asked for, shown and brought to the front. Owned by the
+    ''' session's main window, it goes with it at sign-out, and opens over its right side, beside the device list.</summary>
     Public Shared Function ShowFiles(app As quameVik.Components.IApplication, dev As AirDevice) As frmAndroidFileBase
         Dim frm As frmAndroidFileBase = Nothing
         If Not mForms.TryGetValue(dev.DeviceID, frm) OrElse frm.IsDisposed Then
-            frm = New frmAndroidFileBase(app, dev)
+            frm = New frmAndroidFileBase(app, dev) With {.Owner = MainForm.Instance}
+            If frm.Owner IsNot Nothing Then
+                frm.StartPosition = FormStartPosition.Manual
+                frm.Location = New Point(frm.Owner.Right - frm.Width - 20, frm.Owner.Top + 100)
+            End If
             mForms(dev.DeviceID) = frm
         End If
         frm.Show()
@@ -708,6 +713,10 @@ Partial Public Class frmAndroidFileBase
     Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
         RemoveHandler AirSocket.Instance.FileMsg, AddressOf OnEventRaised
         MyBase.OnFormClosed(e)
+    End Sub
+
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
+        Me.Close()
     End Sub
 
     Private Sub btnUp_Click(sender As Object, e As EventArgs) Handles btnUp.Click

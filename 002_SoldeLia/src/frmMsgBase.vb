@@ -150,7 +150,7 @@ Public Class frmMsgBase
     ''' </summary>
     Public Shared Sub ShowNotify(ByVal strSKU As String, strTitle As String, strContent As String, dev As AirDevice, soc As AirSocket)
         Dim frm As New frmMsgBase With {.Text = strTitle, .AssociateName = strSKU, .ClientSize = New Size(300, 110), .FormBorderStyle = FormBorderStyle.FixedToolWindow,
-                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual}
+                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual, .Owner = MainForm.Instance}
         frm.Controls.Add(New tbLabel With {.Name = "lblTitle", .Text = strTitle, .Font = New Font(frm.Font, FontStyle.Bold), .Location = New Point(10, 8), .Size = New Size(280, 22)})
         frm.Controls.Add(New tbLabel With {.Name = "lblContent", .Text = strContent, .Location = New Point(10, 32), .Size = New Size(280, 22)})
         frm.Controls.Add(New tbLabel With {.Text = dev.DeviceName, .ForeColor = Color.Gray, .Location = New Point(10, 56), .Size = New Size(280, 20)})
@@ -228,7 +228,7 @@ Public Class frmMsgBase
                                callState As AirCallState)
         Dim contact As PhoneContact = If(callState.Contacts.FirstOrDefault(), New PhoneContact With {.Name = callState.Name, .PhoneNumber = callState.PhoneNumber})
         If String.IsNullOrEmpty(contact.PhoneNumber) Then contact.PhoneNumber = callState.PhoneNumber
-        Dim frm As New frmCallInfo(contact, args.Device, sck)
+        Dim frm As New frmCallInfo(contact, args.Device, sck) With {.Owner = MainForm.Instance}
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallRingingForm(args.Device, frm)
         frm.Show()
@@ -239,7 +239,7 @@ Public Class frmMsgBase
                                strKey As String,
                                callState As AirCallState)
         RemoveCallRingingForm(args.Device)
-        Dim frm As New frmMissCall(callState, args.Device, sck)
+        Dim frm As New frmMissCall(callState, args.Device, sck) With {.Owner = MainForm.Instance}
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallMissForm(args.Device, frm)
         frm.Show()
@@ -265,6 +265,8 @@ Public Class frmMsgBase
         SyncLock SyncRoot
             mDicCallRingingFrm(dev.DeviceID) = frm
         End SyncLock
+        ' The notices make room below the call pop-ups (they lay hidden under a new one).
+        UpdatePosition()
     End Sub
 
     ''' <summary>
@@ -285,6 +287,7 @@ Public Class frmMsgBase
             mDicCallMissFrm(dev.DeviceID) = frm
         End SyncLock
         If old IsNot Nothing AndAlso old IsNot frm AndAlso Not old.IsDisposed Then old.Close()
+        UpdatePosition()
     End Sub
 
     ''' <summary>

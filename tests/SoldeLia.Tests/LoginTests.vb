@@ -214,6 +214,11 @@ Public Class LoginTests
             f = SignInWithThePushChannel(server)
             Dim friends As New SoldeLia.frmFriends(AirSocket.Instance.User)
             friends.Show(SoldeLia.MainForm.Instance)
+            ' The windows the session opens for a phone: its files and a message's notice.
+            Dim dev As New AirDevice With {.DeviceID = "gone", .IPForLan = "127.0.0.1", .Port = 9, .Name = "Phone A"}
+            Dim files As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, dev)
+            SoldeLia.frmMsgBase.ShowNotify("5551234", "Dora", "hello", dev, AirSocket.Instance)
+            Dim popup As Form = SoldeLia.frmMsgBase.mDictForm("gone|5551234")
             Dim notice As Form = Nothing
             Dim closer As New Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -228,6 +233,8 @@ Public Class LoginTests
             Assert.IsTrue(f.Visible, "the sign-in window is not back")
             Assert.IsTrue(SoldeLia.MainForm.Instance Is Nothing OrElse Not SoldeLia.MainForm.Instance.Visible, "the main window stayed")
             Assert.IsTrue(friends.IsDisposed, "the friends window of the ended session stayed")
+            Assert.IsTrue(files.IsDisposed, "the phone's file window stayed")
+            Assert.IsTrue(popup.IsDisposed, "the message's notice stayed")
         Finally
             EndSignIn(f, server)
         End Try
