@@ -549,7 +549,8 @@ Partial Public Class frmAndroidFileBase
 
     Protected Function GetTransferTaskCount() As Int32
         SyncLock mUploadLock
-            Return mUploadQueue.Count + mDownloadQueue.Count + If(mthdUpload IsNot Nothing AndAlso mthdUpload.IsAlive, 1, 0) + If(mthdDownload IsNot Nothing AndAlso mthdDownload.IsAlive, 1, 0)
+            ' The files waiting and the one each thread is on (a thread that is ending counts none).
+            Return mUploadQueue.Count + mDownloadQueue.Count + If(mCurrentUploadID IsNot Nothing, 1, 0) + If(mCurrentDownloadID IsNot Nothing, 1, 0)
         End SyncLock
     End Function
 
@@ -562,7 +563,6 @@ Partial Public Class frmAndroidFileBase
     Protected Overridable Sub AddToUpload(ByVal args As DataTransferEventArgs)
         args.IsUpload = True
         args.Order = GetNextTransferOrder()
-        DataTransferProgress(args)
         SyncLock mUploadLock
             mUploadQueue.Enqueue(args)
             mintUpLoadFileCount += 1
@@ -571,6 +571,8 @@ Partial Public Class frmAndroidFileBase
                 mthdUpload.Start()
             End If
         End SyncLock
+        ' Shown once queued, so that the count of transfers holds it.
+        DataTransferProgress(args)
     End Sub
 
     Protected Overridable Sub AddToDownload(ByVal lstArgs As List(Of DataTransferEventArgs))
@@ -581,7 +583,6 @@ Partial Public Class frmAndroidFileBase
 
     Protected Overridable Sub AddToDownload(ByVal args As DataTransferEventArgs)
         args.Order = GetNextTransferOrder()
-        DataTransferProgress(args)
         SyncLock mUploadLock
             mDownloadQueue.Enqueue(args)
             If mthdDownload Is Nothing OrElse Not mthdDownload.IsAlive Then
@@ -589,6 +590,7 @@ Partial Public Class frmAndroidFileBase
                 mthdDownload.Start()
             End If
         End SyncLock
+        DataTransferProgress(args)
     End Sub
 
     Protected Overridable Sub OnTransferNumberChange()
@@ -610,12 +612,14 @@ Partial Public Class frmAndroidFileBase
         Do
             Dim args As DataTransferEventArgs
             SyncLock mUploadLock
+                mCurrentUploadID = Nothing
                 If mUploadQueue.Count = 0 Then
                     mintUpLoadFileCount = 0
                     mKeepAnswer = Nothing
                     Exit Do
                 End If
                 args = mUploadQueue.Dequeue()
+                mCurrentUploadID = args.FileOnPC
             End SyncLock
             intIndex += 1
             Dim strFolder As String = args.FileOnPhone.Substring(0, args.FileOnPhone.LastIndexOf("/"c))
@@ -666,8 +670,10 @@ Partial Public Class frmAndroidFileBase
         Do
             Dim args As DataTransferEventArgs
             SyncLock mUploadLock
+                mCurrentDownloadID = Nothing
                 If mDownloadQueue.Count = 0 Then Exit Do
                 args = mDownloadQueue.Dequeue()
+                mCurrentDownloadID = args.FileOnPhone
             End SyncLock
             If File.Exists(args.FileOnPC) AndAlso args.OnFileExsited IsNot Nothing Then
                 If keptAnswer <> DialogResult.None Then
@@ -694,6 +700,8 @@ Partial Public Class frmAndroidFileBase
             args.HasEnded = True
             DataTransferProgress(args)
         Loop
+        ' The count shown with the last one was taken before it left; it reads none now.
+        If Not Me.IsDisposed Then Me.BeginInvoke(New MethodInvoker(AddressOf OnTransferNumberChange))
     End Sub
 
     Private Sub OnDataTransfer(sender As Object, e As DataTransferEventArgs)

@@ -248,6 +248,7 @@ Public Class FileTransferTests
         Find(Of Button)(frm, "btnDownload").PerformClick()
         Assert.IsTrue(NearbyTests.WaitFor(Function() rows.Items.Count = 3 AndAlso allEnded(), 20), "the downloads did not end")
         Assert.AreEqual(1, asked(), "the answer kept was asked again")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() Find(Of Label)(frm, "lblStatus").Text.Contains("   0 ")), "the count of transfers stays above none: " & Find(Of Label)(frm, "lblStatus").Text)
         Assert.AreEqual("pc", IO.File.ReadAllText(IO.Path.Combine(mReceived, "b.txt")))
     End Sub
 
