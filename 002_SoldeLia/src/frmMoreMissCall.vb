@@ -33,6 +33,7 @@ Public Class frmMoreMissCall
         End If
         frm.UpdateMissCall(callState)
         frm.Show()
+        UpdatePosition()
         Return frm
     End Function
 

@@ -95,6 +95,10 @@ Public Class frmMsgBase
             y = area.Top + 10 + 160 * mDicCallRingingFrm.Keys.Concat(mDicCallMissFrm.Keys).Distinct().Count()
             forms = mListFormKey.Select(Function(k) mDictForm(k)).ToList()
         End SyncLock
+        ' And below the missed calls' summaries, which open under their pop-ups.
+        For Each summary As frmMoreMissCall In Application.OpenForms.OfType(Of frmMoreMissCall)()
+            y = Math.Max(y, summary.Bottom + 10)
+        Next
         For Each frm As frmMsgBase In forms
             frm.Location = New Point(area.Right - 310, y)
             y += frm.Height + 10
