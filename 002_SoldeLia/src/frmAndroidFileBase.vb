@@ -102,7 +102,7 @@ Partial Public Class frmAndroidFileBase
     Public Shared Function ShowFiles(app As quameVik.Components.IApplication, dev As AirDevice) As frmAndroidFileBase
         Dim frm As frmAndroidFileBase = Nothing
         If Not mForms.TryGetValue(dev.DeviceID, frm) OrElse frm.IsDisposed Then
-            frm = New frmAndroidFileBase(app, dev) With {.Owner = MainForm.Instance}
+            frm = New frmAndroidFileBase(app, dev) With {.Owner = frmMsgBase.SessionWindow()}
             If frm.Owner IsNot Nothing Then
                 frm.StartPosition = FormStartPosition.Manual
                 frm.Location = New Point(frm.Owner.Right - frm.Width - 20, frm.Owner.Top + 100)

@@ -28,7 +28,7 @@ Public Class frmMoreMissCall
     Public Shared Function ShowMoreMissCall(callState As AirCallState, dev As AirDevice, soc As AirSocket, location As Point) As frmMoreMissCall
         Dim frm As frmMoreMissCall = Nothing
         If Not mDicForms.TryGetValue(dev.DeviceID, frm) OrElse frm.IsDisposed Then
-            frm = New frmMoreMissCall(callState, dev, soc) With {.Location = location, .Owner = MainForm.Instance}
+            frm = New frmMoreMissCall(callState, dev, soc) With {.Location = location, .Owner = SessionWindow()}
             mDicForms(dev.DeviceID) = frm
         End If
         frm.UpdateMissCall(callState)

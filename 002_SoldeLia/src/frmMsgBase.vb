@@ -105,6 +105,15 @@ Public Class frmMsgBase
         Next
     End Sub
 
+    ''' <summary>
+    ''' The session's main window, which owns the pop-ups so that they close with the session (its end closes
+    ''' the windows it owns); Nothing without one (the menu's sign-out disposes it, and leaves it as MainForm.Instance).
+    ''' </summary>
+    Friend Shared Function SessionWindow() As Form
+        Dim main As MainForm = MainForm.Instance
+        Return If(main Is Nothing OrElse main.IsDisposed, Nothing, main)
+    End Function
+
 #Region " 私有函数 "
 
 #End Region
@@ -154,7 +163,7 @@ Public Class frmMsgBase
     ''' </summary>
     Public Shared Sub ShowNotify(ByVal strSKU As String, strTitle As String, strContent As String, dev As AirDevice, soc As AirSocket)
         Dim frm As New frmMsgBase With {.Text = strTitle, .AssociateName = strSKU, .ClientSize = New Size(300, 110), .FormBorderStyle = FormBorderStyle.FixedToolWindow,
-                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual, .Owner = MainForm.Instance}
+                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual, .Owner = SessionWindow()}
         frm.Controls.Add(New tbLabel With {.Name = "lblTitle", .Text = strTitle, .Font = New Font(frm.Font, FontStyle.Bold), .Location = New Point(10, 8), .Size = New Size(280, 22)})
         frm.Controls.Add(New tbLabel With {.Name = "lblContent", .Text = strContent, .Location = New Point(10, 32), .Size = New Size(280, 22)})
         frm.Controls.Add(New tbLabel With {.Text = dev.DeviceName, .ForeColor = Color.Gray, .Location = New Point(10, 56), .Size = New Size(280, 20)})
@@ -232,7 +241,7 @@ Public Class frmMsgBase
                                callState As AirCallState)
         Dim contact As PhoneContact = If(callState.Contacts.FirstOrDefault(), New PhoneContact With {.Name = callState.Name, .PhoneNumber = callState.PhoneNumber})
         If String.IsNullOrEmpty(contact.PhoneNumber) Then contact.PhoneNumber = callState.PhoneNumber
-        Dim frm As New frmCallInfo(contact, args.Device, sck) With {.Owner = MainForm.Instance}
+        Dim frm As New frmCallInfo(contact, args.Device, sck) With {.Owner = SessionWindow()}
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallRingingForm(args.Device, frm)
         frm.Show()
@@ -243,7 +252,7 @@ Public Class frmMsgBase
                                strKey As String,
                                callState As AirCallState)
         RemoveCallRingingForm(args.Device)
-        Dim frm As New frmMissCall(callState, args.Device, sck) With {.Owner = MainForm.Instance}
+        Dim frm As New frmMissCall(callState, args.Device, sck) With {.Owner = SessionWindow()}
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallMissForm(args.Device, frm)
         frm.Show()
