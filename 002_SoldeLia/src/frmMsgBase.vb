@@ -95,11 +95,24 @@ Public Class frmMsgBase
             y = area.Top + 10 + 160 * mDicCallRingingFrm.Keys.Concat(mDicCallMissFrm.Keys).Distinct().Count()
             forms = mListFormKey.Select(Function(k) mDictForm(k)).ToList()
         End SyncLock
+        ' And below the missed calls' summaries, which open under their pop-ups.
+        For Each summary As frmMoreMissCall In Application.OpenForms.OfType(Of frmMoreMissCall)()
+            y = Math.Max(y, summary.Bottom + 10)
+        Next
         For Each frm As frmMsgBase In forms
             frm.Location = New Point(area.Right - 310, y)
             y += frm.Height + 10
         Next
     End Sub
+
+    ''' <summary>
+    ''' The session's main window, which owns the pop-ups so that they close with the session (its end closes
+    ''' the windows it owns); Nothing without one (the menu's sign-out disposes it, and leaves it as MainForm.Instance).
+    ''' </summary>
+    Friend Shared Function SessionWindow() As Form
+        Dim main As MainForm = MainForm.Instance
+        Return If(main Is Nothing OrElse main.IsDisposed, Nothing, main)
+    End Function
 
 #Region " 私有函数 "
 
@@ -150,7 +163,7 @@ Public Class frmMsgBase
     ''' </summary>
     Public Shared Sub ShowNotify(ByVal strSKU As String, strTitle As String, strContent As String, dev As AirDevice, soc As AirSocket)
         Dim frm As New frmMsgBase With {.Text = strTitle, .AssociateName = strSKU, .ClientSize = New Size(300, 110), .FormBorderStyle = FormBorderStyle.FixedToolWindow,
-                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual}
+                                        .ShowInTaskbar = False, .TopMost = True, .StartPosition = FormStartPosition.Manual, .Owner = SessionWindow()}
         frm.Controls.Add(New tbLabel With {.Name = "lblTitle", .Text = strTitle, .Font = New Font(frm.Font, FontStyle.Bold), .Location = New Point(10, 8), .Size = New Size(280, 22)})
         frm.Controls.Add(New tbLabel With {.Name = "lblContent", .Text = strContent, .Location = New Point(10, 32), .Size = New Size(280, 22)})
         frm.Controls.Add(New tbLabel With {.Text = dev.DeviceName, .ForeColor = Color.Gray, .Location = New Point(10, 56), .Size = New Size(280, 20)})
@@ -228,7 +241,7 @@ Public Class frmMsgBase
                                callState As AirCallState)
         Dim contact As PhoneContact = If(callState.Contacts.FirstOrDefault(), New PhoneContact With {.Name = callState.Name, .PhoneNumber = callState.PhoneNumber})
         If String.IsNullOrEmpty(contact.PhoneNumber) Then contact.PhoneNumber = callState.PhoneNumber
-        Dim frm As New frmCallInfo(contact, args.Device, sck)
+        Dim frm As New frmCallInfo(contact, args.Device, sck) With {.Owner = SessionWindow()}
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallRingingForm(args.Device, frm)
         frm.Show()
@@ -239,7 +252,7 @@ Public Class frmMsgBase
                                strKey As String,
                                callState As AirCallState)
         RemoveCallRingingForm(args.Device)
-        Dim frm As New frmMissCall(callState, args.Device, sck)
+        Dim frm As New frmMissCall(callState, args.Device, sck) With {.Owner = SessionWindow()}
         frm.Location = GetAvailableLocation(args.Device, strKey)
         AddCallMissForm(args.Device, frm)
         frm.Show()
@@ -265,6 +278,8 @@ Public Class frmMsgBase
         SyncLock SyncRoot
             mDicCallRingingFrm(dev.DeviceID) = frm
         End SyncLock
+        ' The notices make room below the call pop-ups (they lay hidden under a new one).
+        UpdatePosition()
     End Sub
 
     ''' <summary>
@@ -285,6 +300,7 @@ Public Class frmMsgBase
             mDicCallMissFrm(dev.DeviceID) = frm
         End SyncLock
         If old IsNot Nothing AndAlso old IsNot frm AndAlso Not old.IsDisposed Then old.Close()
+        UpdatePosition()
     End Sub
 
     ''' <summary>
