@@ -18,7 +18,8 @@ Public Class frmFeedback
         ' Only one feedback window exists at a time. strEmail is used only when a new form is
         ' built, so a call while the window is still open keeps the e-mail it was created with.
         If feedbackform Is Nothing OrElse feedbackform.IsDisposed Then
-            feedbackform = New frmFeedback(strEmail)
+            ' Owned by the session's main window, it closes with the session (sign-out, knocked out).
+            feedbackform = New frmFeedback(strEmail) With {.Owner = frmMsgBase.SessionWindow()}
         End If
 
         If Not feedbackform.Visible Then

@@ -219,6 +219,8 @@ Public Class LoginTests
             Dim files As SoldeLia.frmAndroidFileBase = SoldeLia.frmAndroidFileBase.ShowFiles(Nothing, dev)
             SoldeLia.frmMsgBase.ShowNotify("5551234", "Dora", "hello", dev, AirSocket.Instance)
             Dim popup As Form = SoldeLia.frmMsgBase.mDictForm("gone|5551234")
+            SoldeLia.frmFeedback.ShowFeedback("amy@example.com")
+            Dim feedback As Form = Application.OpenForms.OfType(Of SoldeLia.frmFeedback)().First()
             Dim notice As Form = Nothing
             Dim closer As New Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -235,6 +237,7 @@ Public Class LoginTests
             Assert.IsTrue(friends.IsDisposed, "the friends window of the ended session stayed")
             Assert.IsTrue(files.IsDisposed, "the phone's file window stayed")
             Assert.IsTrue(popup.IsDisposed, "the message's notice stayed")
+            Assert.IsTrue(feedback.IsDisposed, "the feedback window with the account stayed")
         Finally
             EndSignIn(f, server)
         End Try
