@@ -32,6 +32,16 @@ Partial Public Class frmFriendListview
     End Sub
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
+        ' The friends window is narrower than the list's design: Refresh keeps to the title's right edge, the
+        ' search box giving way to it, and Back, which the list covers in the middle, stands at the bottom's right.
+        Dim margin As Integer = btnViewList.Left
+        btnRefresh.Left = pnlTitle.ClientSize.Width - btnRefresh.Width - margin
+        txtSearch.Width = btnRefresh.Left - margin - txtSearch.Left
+        pnlBottom.Controls.Add(btnBack)
+        btnBack.Bounds = New Rectangle(pnlBottom.ClientSize.Width - btnBack.Width - margin, btnViewList.Top, btnBack.Width, btnViewList.Height)
+        btnRefresh.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+        txtSearch.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
+        btnBack.Anchor = AnchorStyles.Top Or AnchorStyles.Right
         ' The friends are listed by their nickname, which is also what an edit changes.
         Dim col As OLVColumn = CType(lvwDev.Columns(0), OLVColumn)
         col.AspectName = "NickName"
