@@ -10,6 +10,12 @@ Partial Public Class frmColorAndWidthSetting
 
     Public Sub New()
         InitializeComponent()
+        ' The font size menu offers the named sizes that FontSizeClick knows; the middle one is
+        ' the button's first text.
+        For Each key As String In New String() {"StringFontBig", "StringFontMiddle", "StringFontSmall"}
+            Me.cmsFontSize.Items.Add(LanguageTextHelper.GetText(key), Nothing, AddressOf FontSizeClick)
+        Next
+        FontSizeClick(Me.cmsFontSize.Items(1), EventArgs.Empty)
     End Sub
 
     Public ReadOnly Property AnnotationColor As Color

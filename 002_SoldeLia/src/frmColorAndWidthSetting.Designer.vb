@@ -42,34 +42,67 @@ Partial Class frmColorAndWidthSetting
         Me.tlpMain.Controls.Add(Me.rdbGray)
         Me.tlpMain.Controls.Add(Me.rdbBlack)
         Me.tlpMain.Controls.Add(Me.rdbCustomize)
+        Me.tlpMain.ColumnCount = 7
+        Me.tlpMain.RowCount = 1
+        Me.tlpMain.Location = New System.Drawing.Point(0, 0)
+        Me.tlpMain.Size = New System.Drawing.Size(210, 30)
         Me.tlpMain.Name = "tlpMain"
         '
         'rdbRed
         '
+        ' The swatch is the button's back colour (the custom colour's, as picked, too).
+        Me.rdbRed.BackColor = System.Drawing.ColorTranslator.FromHtml("#dd3d36")
+        Me.rdbRed.ColorNormal = System.Drawing.Color.White
+        Me.rdbRed.ColorChecked = System.Drawing.Color.White
+        Me.rdbRed.Size = New System.Drawing.Size(24, 24)
         Me.rdbRed.Name = "rdbRed"
         '
         'rdbBlue
         '
+        Me.rdbBlue.BackColor = System.Drawing.ColorTranslator.FromHtml("#3a89c9")
+        Me.rdbBlue.ColorNormal = System.Drawing.Color.White
+        Me.rdbBlue.ColorChecked = System.Drawing.Color.White
+        Me.rdbBlue.Size = New System.Drawing.Size(24, 24)
         Me.rdbBlue.Name = "rdbBlue"
         '
         'rdbGreen
         '
+        Me.rdbGreen.BackColor = System.Drawing.ColorTranslator.FromHtml("#58b6b8")
+        Me.rdbGreen.ColorNormal = System.Drawing.Color.White
+        Me.rdbGreen.ColorChecked = System.Drawing.Color.White
+        Me.rdbGreen.Size = New System.Drawing.Size(24, 24)
         Me.rdbGreen.Name = "rdbGreen"
         '
         'rdbYellow
         '
+        Me.rdbYellow.BackColor = System.Drawing.ColorTranslator.FromHtml("#e9c01b")
+        Me.rdbYellow.ColorNormal = System.Drawing.Color.White
+        Me.rdbYellow.ColorChecked = System.Drawing.Color.White
+        Me.rdbYellow.Size = New System.Drawing.Size(24, 24)
         Me.rdbYellow.Name = "rdbYellow"
         '
         'rdbBlack
         '
+        Me.rdbBlack.BackColor = System.Drawing.ColorTranslator.FromHtml("#000000")
+        Me.rdbBlack.ColorNormal = System.Drawing.Color.White
+        Me.rdbBlack.ColorChecked = System.Drawing.Color.White
+        Me.rdbBlack.Size = New System.Drawing.Size(24, 24)
         Me.rdbBlack.Name = "rdbBlack"
         '
         'rdbGray
         '
+        Me.rdbGray.BackColor = System.Drawing.ColorTranslator.FromHtml("#c0c3d5")
+        Me.rdbGray.ColorNormal = System.Drawing.Color.White
+        Me.rdbGray.ColorChecked = System.Drawing.Color.White
+        Me.rdbGray.Size = New System.Drawing.Size(24, 24)
         Me.rdbGray.Name = "rdbGray"
         '
         'rdbCustomize
         '
+        Me.rdbCustomize.BackColor = System.Drawing.ColorTranslator.FromHtml("#8e44ad")
+        Me.rdbCustomize.ColorNormal = System.Drawing.Color.White
+        Me.rdbCustomize.ColorChecked = System.Drawing.Color.White
+        Me.rdbCustomize.Size = New System.Drawing.Size(24, 24)
         Me.rdbCustomize.Name = "rdbCustomize"
         '
         'tlpWidth
@@ -77,23 +110,34 @@ Partial Class frmColorAndWidthSetting
         Me.tlpWidth.Controls.Add(Me.rdb4)
         Me.tlpWidth.Controls.Add(Me.rdb6)
         Me.tlpWidth.Controls.Add(Me.rdb10)
-        Me.tlpWidth.Controls.Add(Me.btnFontSize)
+        Me.tlpWidth.ColumnCount = 3
+        Me.tlpWidth.RowCount = 1
+        Me.tlpWidth.Location = New System.Drawing.Point(0, 31)
+        Me.tlpWidth.Size = New System.Drawing.Size(210, 30)
         Me.tlpWidth.Name = "tlpWidth"
         '
         'rdb4
         '
+        Me.rdb4.Text = "4"
+        Me.rdb4.Size = New System.Drawing.Size(60, 24)
         Me.rdb4.Name = "rdb4"
         '
         'rdb6
         '
+        Me.rdb6.Text = "6"
+        Me.rdb6.Size = New System.Drawing.Size(60, 24)
         Me.rdb6.Name = "rdb6"
         '
         'rdb10
         '
+        Me.rdb10.Text = "10"
+        Me.rdb10.Size = New System.Drawing.Size(60, 24)
         Me.rdb10.Name = "rdb10"
         '
         'btnFontSize
         '
+        Me.btnFontSize.Location = New System.Drawing.Point(3, 34)
+        Me.btnFontSize.Size = New System.Drawing.Size(100, 24)
         Me.btnFontSize.Name = "btnFontSize"
         '
         'cmsFontSize
@@ -102,10 +146,15 @@ Partial Class frmColorAndWidthSetting
         '
         'picSeperator
         '
+        Me.picSeperator.BackColor = System.Drawing.Color.LightGray
+        Me.picSeperator.Location = New System.Drawing.Point(0, 30)
+        Me.picSeperator.Size = New System.Drawing.Size(210, 1)
         Me.picSeperator.Name = "picSeperator"
         '
         'frmColorAndWidthSetting
         '
+        Me.ClientSize = New System.Drawing.Size(210, 61)
+        Me.Controls.Add(Me.btnFontSize)
         Me.Controls.Add(Me.picSeperator)
         Me.Controls.Add(Me.tlpWidth)
         Me.Controls.Add(Me.tlpMain)

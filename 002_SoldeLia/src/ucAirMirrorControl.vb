@@ -299,6 +299,10 @@ Public Class ucAirMirrorControl
             intLeft += ctl.Width
         Next
         pnlAnnotation.Visible = False
+        ' The designer's gesture and listening buttons have no use on this control: hidden, they no
+        ' longer cover the annotation bar's tools.
+        btnGesture.Visible = False
+        btnListening.Visible = False
         For Each btn As quameVik.Components.tbButton In New quameVik.Components.tbButton() {btnUndo, btnDiscard, btnDone}
             btn.DrawText = TranslateData(btn.DrawText)
         Next

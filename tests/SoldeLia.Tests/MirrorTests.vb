@@ -240,6 +240,17 @@ Public Class MirrorTests
         IO.File.Delete(saved)
     End Sub
 
+    ''' <summary>The text tool's size button offers the named sizes; the one picked sets the size.</summary>
+    <Test>
+    Public Sub TextSizeMenuOffersTheNamedSizes()
+        Using setting As New SoldeLia.frmColorAndWidthSetting()
+            Dim menu = CType(GetType(SoldeLia.frmColorAndWidthSetting).GetProperty("cmsFontSize", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(setting), ContextMenuStrip)
+            CollectionAssert.AreEqual({"Large", "Medium", "Small"}, menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text))
+            menu.Items(0).PerformClick()
+            Assert.AreEqual(30, setting.AnnotationFontSize)
+        End Using
+    End Sub
+
     <Test>
     Public Sub RecordingGivesAVideoAsLongAsTheRecording()
         Raise(Find("btnVideo"), "OnClick", EventArgs.Empty)
