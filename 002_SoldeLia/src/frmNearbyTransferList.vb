@@ -744,9 +744,24 @@ Public Class frmNearbyTransferList
     Public Sub OnTaskHasDownloadSucceed(ByVal sender As Object, ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem)
     End Sub
 
+    ''' <summary>
+    ''' The state's text, in the words of the file windows' transfer rows.
+    ''' </summary>
     Private Function GetStatusText(ByVal value As Integer) As String
-        Return CType(value, TaskState).ToString()
-
+        Select Case CType(value, TaskState)
+            Case TaskState.Waiting
+                Return GetMultiLanguage("file_waiting", "waiting")
+            Case TaskState.Downloading
+                Return GetMultiLanguage("file_receiving", "receiving")
+            Case TaskState.Stopping, TaskState.Stopped
+                Return GetMultiLanguage("DownloadPaused", "paused")
+            Case TaskState.DownloadSucceed
+                Return GetMultiLanguage("file_done", "done")
+            Case TaskState.DeleteWaiting
+                Return GetMultiLanguage("file_cancelled", "cancelled")
+            Case Else
+                Return GetMultiLanguage("file_receive_failed", "failed")
+        End Select
     End Function
 
     Private Function GetStatistics() As TaskStatistics

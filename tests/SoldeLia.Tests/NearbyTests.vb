@@ -70,8 +70,9 @@ Public Class NearbyTests
             Dim target As String = IO.Path.Combine(AirSetting.ReceiveFileFolder, IO.Path.GetFileName(source))
             Assert.IsTrue(WaitFor(Function() IO.File.Exists(target)), "the file is not written on the receiving side")
             CollectionAssert.AreEqual(bytes, IO.File.ReadAllBytes(target))
+            ' The row shows the state in the words of the file windows (done).
             Dim grid As DataGridView = All(transfers).OfType(Of DataGridView)().First()
-            Assert.IsTrue(WaitFor(Function() grid.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = IO.Path.GetFileName(source) AndAlso CStr(r.Cells(2).Value) = "DownloadSucceed")),
+            Assert.IsTrue(WaitFor(Function() grid.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = IO.Path.GetFileName(source) AndAlso CStr(r.Cells(2).Value) = SoldeLia.LanguageFunctions.GetMultiLanguage("file_done", "done"))),
                           "the transfer list does not show the file received")
         Finally
             other.Stop()
