@@ -61,10 +61,10 @@ Partial Public Class frmFriendListview
 
     End Sub
     ''' <summary>
-    ''' The base click handling is replaced, not extended, since no MyBase call is made.
+    ''' Lists the friends again from the server.
     ''' </summary>
     Protected Overrides Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        OnRefresh()
     End Sub
     Protected Overrides Sub OnRefresh()
         ShowLoading()

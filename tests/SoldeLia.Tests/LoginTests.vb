@@ -321,11 +321,12 @@ Public Class LoginTests
         End Try
     End Sub
 
+    Private Const AmyWithFriendBob As String = "{""accounts"": [{""id"": ""10001"", ""name"": ""amy@example.com"", ""password"": ""amy-secret"", ""nickname"": ""Amy"", ""friends"": [""10002""]}, " &
+            "{""id"": ""10002"", ""name"": ""bob@example.com"", ""password"": ""b"", ""nickname"": ""Bob""}, {""id"": ""10003"", ""name"": ""cat@example.com"", ""password"": ""c"", ""nickname"": ""Cat""}]}"
+
     <Test>
     Public Sub FriendsAreListedAndOneCanBeAdded()
-        Dim accounts As String = "{""accounts"": [{""id"": ""10001"", ""name"": ""amy@example.com"", ""password"": ""amy-secret"", ""nickname"": ""Amy"", ""friends"": [""10002""]}, " &
-            "{""id"": ""10002"", ""name"": ""bob@example.com"", ""password"": ""b"", ""nickname"": ""Bob""}, {""id"": ""10003"", ""name"": ""cat@example.com"", ""password"": ""c"", ""nickname"": ""Cat""}]}"
-        Dim server = StartAccountServer(accounts)
+        Dim server = StartAccountServer(AmyWithFriendBob)
         Try
             AirSocket.Instance.Login("amy@example.com", "amy-secret")
             Dim user As AirUser = AirSocket.Instance.User
@@ -344,6 +345,27 @@ Public Class LoginTests
             user.Friends.Clear()
             Assert.IsTrue(AirSocket.Instance.GetFriends(Nothing))
             CollectionAssert.AreEquivalent({"Bob", "Cat"}, user.Friends.Values.Select(Function(f) f.NickName), "the added friend is not kept")
+        Finally
+            AirSocket.Instance.Logout()
+            StopAccountServer(server)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub RefreshListsAFriendTheServerAddedSince()
+        Dim server = StartAccountServer(AmyWithFriendBob)
+        Try
+            AirSocket.Instance.Login("amy@example.com", "amy-secret")
+            Using f As New SoldeLia.frmFriends(AirSocket.Instance.User)
+                f.Show()
+                Dim lvw As BrightIdeasSoftware.ObjectListView = FindList(f)
+                Dim names = Function() String.Join(",", lvw.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                Assert.IsTrue(NearbyTests.WaitFor(Function() names().StartsWith("Bob,")), "the friends are not listed: " & names())
+                Dim file As String = AccountsFile(New Uri(AirSetting.UrlUpdateDevice).Port)
+                IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("[""10002""]", "[""10002"", ""10003""]"))
+                CType(f.Controls.Find("btnRefresh", True)(0), Object).PerformClick()
+                Assert.IsTrue(NearbyTests.WaitFor(Function() names().StartsWith("Bob,Cat,")), "the friend the server added is not listed: " & names())
+            End Using
         Finally
             AirSocket.Instance.Logout()
             StopAccountServer(server)
