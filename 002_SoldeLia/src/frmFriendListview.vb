@@ -28,7 +28,8 @@ Partial Public Class frmFriendListview
         ' The list's last entry adds a friend: a click opens its name for the friend's address.
         AirFriend.AddFriendDummyFriend.DummyDevice.NickName = GetMultiLanguage("add_friend", "Add friend...")
         UpdateFriendList(Nothing)
-        OnRefresh()
+        ' Fetched once the window is made (this runs while it is), so the listing is handed back to its thread.
+        Me.BeginInvoke(New MethodInvoker(AddressOf OnRefresh))
     End Sub
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
