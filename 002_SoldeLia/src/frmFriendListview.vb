@@ -53,6 +53,11 @@ Partial Public Class frmFriendListview
                                           Dim item As OLVListItem = lvwDev.GetItemAt(e.X, e.Y)
                                           If item IsNot Nothing AndAlso TypeOf item.RowObject Is AirDevice AndAlso CType(item.RowObject, AirDevice).IsAddFriend Then lvwDev.StartCellEdit(item, 0)
                                       End Sub
+        ' The search box would take on the title panel's transparent text colour, which hid what was typed.
+        txtSearch.ForeColor = Color.Black
+        ' It narrows the list to the friends whose nickname holds its text; Back clears it.
+        AddHandler txtSearch.TextChanged, Sub() OnSearch()
+        AddHandler btnBack.Click, Sub() OnBack()
     End Sub
 
     Private Sub OnFriendRefresh()
@@ -92,11 +97,11 @@ Partial Public Class frmFriendListview
         Dim lst As New List(Of AirDevice)
         SyncLock mUser.Friends
             For Each aFriend As AirFriend In mUser.Friends.Values
-                lst.Add(aFriend.DummyDevice)
+                If InStr(aFriend.DummyDevice.NickName & "", txtSearch.Text, CompareMethod.Text) > 0 Then lst.Add(aFriend.DummyDevice)
             Next
         End SyncLock
         ' While the account has no friends, the no-friend view covers the list.
-        If lst.Count = 0 Then ShowNoFriend() Else HideNoFriend()
+        If mUser.Friends.Count = 0 Then ShowNoFriend() Else HideNoFriend()
         lst.Add(AirFriend.AddFriendDummyFriend.DummyDevice)
         lvwDev.SetObjects(lst)
         HideLoading()
@@ -172,7 +177,11 @@ Partial Public Class frmFriendListview
     End Sub
 
     Protected Overrides Sub OnSearch()
+        UpdateFriendList(Nothing)
+    End Sub
 
+    Protected Overrides Sub OnBack()
+        txtSearch.Text = ""
     End Sub
 
 
