@@ -4,6 +4,9 @@ Partial Class frmFriendListview
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' A closed window no longer hears of the account's friends (it was left subscribed, and its listing then failed).
+        If disposing AndAlso mUser IsNot Nothing Then RemoveHandler mUser.OnFriendRefresh, AddressOf OnFriendRefresh
+        MyBase.Dispose(disposing)
     End Sub
 
     'Windows 窗体设计器所必需的

@@ -184,6 +184,11 @@ Partial Public Class frmFriendListview
         txtSearch.Text = ""
     End Sub
 
+    ''' <summary>The friends window gives way to the main window's device list.</summary>
+    Protected Overrides Sub OnClickViewList()
+        CType(Me.TopLevelControl, Form).Close()
+    End Sub
+
 
 
     ''' <summary>
