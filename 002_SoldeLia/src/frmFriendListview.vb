@@ -28,7 +28,8 @@ Partial Public Class frmFriendListview
         ' The list's last entry adds a friend: a click opens its name for the friend's address.
         AirFriend.AddFriendDummyFriend.DummyDevice.NickName = GetMultiLanguage("add_friend", "Add friend...")
         UpdateFriendList(Nothing)
-        OnRefresh()
+        ' Fetched once the window is made (this runs while it is), so the listing is handed back to its thread.
+        Me.BeginInvoke(New MethodInvoker(AddressOf OnRefresh))
     End Sub
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
@@ -52,6 +53,11 @@ Partial Public Class frmFriendListview
                                           Dim item As OLVListItem = lvwDev.GetItemAt(e.X, e.Y)
                                           If item IsNot Nothing AndAlso TypeOf item.RowObject Is AirDevice AndAlso CType(item.RowObject, AirDevice).IsAddFriend Then lvwDev.StartCellEdit(item, 0)
                                       End Sub
+        ' The search box would take on the title panel's transparent text colour, which hid what was typed.
+        txtSearch.ForeColor = Color.Black
+        ' It narrows the list to the friends whose nickname holds its text; Back clears it.
+        AddHandler txtSearch.TextChanged, Sub() OnSearch()
+        AddHandler btnBack.Click, Sub() OnBack()
     End Sub
 
     Private Sub OnFriendRefresh()
@@ -61,10 +67,10 @@ Partial Public Class frmFriendListview
 
     End Sub
     ''' <summary>
-    ''' The base click handling is replaced, not extended, since no MyBase call is made.
+    ''' Lists the friends again from the server.
     ''' </summary>
     Protected Overrides Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        OnRefresh()
     End Sub
     Protected Overrides Sub OnRefresh()
         ShowLoading()
@@ -91,11 +97,11 @@ Partial Public Class frmFriendListview
         Dim lst As New List(Of AirDevice)
         SyncLock mUser.Friends
             For Each aFriend As AirFriend In mUser.Friends.Values
-                lst.Add(aFriend.DummyDevice)
+                If InStr(aFriend.DummyDevice.NickName & "", txtSearch.Text, CompareMethod.Text) > 0 Then lst.Add(aFriend.DummyDevice)
             Next
         End SyncLock
         ' While the account has no friends, the no-friend view covers the list.
-        If lst.Count = 0 Then ShowNoFriend() Else HideNoFriend()
+        If mUser.Friends.Count = 0 Then ShowNoFriend() Else HideNoFriend()
         lst.Add(AirFriend.AddFriendDummyFriend.DummyDevice)
         lvwDev.SetObjects(lst)
         HideLoading()
@@ -171,7 +177,16 @@ Partial Public Class frmFriendListview
     End Sub
 
     Protected Overrides Sub OnSearch()
+        UpdateFriendList(Nothing)
+    End Sub
 
+    Protected Overrides Sub OnBack()
+        txtSearch.Text = ""
+    End Sub
+
+    ''' <summary>The friends window gives way to the main window's device list.</summary>
+    Protected Overrides Sub OnClickViewList()
+        CType(Me.TopLevelControl, Form).Close()
     End Sub
 
 
