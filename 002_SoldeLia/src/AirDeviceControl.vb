@@ -218,14 +218,12 @@ Public Class AirDeviceControl
         Me.InitFriendList()
         InitFileTransfer()
 
-        ' In mirroring mode the empty panel's cancel is wired to HideEmptyGuide and the
-        ' drag-and-drop timer is not started. Outside mirroring the timer starts and no cancel
-        ' handler is attached.
-        If blnIsAirMirror Then
-            ' Each InitNew call in mirroring mode adds another subscription, so calling it twice
-            ' makes HideEmptyGuide run twice per cancel.
-            AddHandler pnlNoDevice.OnCancel, AddressOf HideEmptyGuide
-        Else
+        ' The empty panel's cancel is wired to HideEmptyGuide in either mode. In mirroring mode
+        ' the drag-and-drop timer is not started; outside mirroring it starts.
+        ' Each InitNew call adds another subscription, so calling it twice makes HideEmptyGuide
+        ' run twice per cancel.
+        AddHandler pnlNoDevice.OnCancel, AddressOf HideEmptyGuide
+        If Not blnIsAirMirror Then
             ' Starting a Windows Forms timer that is already running has no further effect, so
             ' repeated calls are harmless here.
             tmrDragAndDrop.Start()
@@ -311,6 +309,7 @@ Public Class AirDeviceControl
     End Function
 
     Private Sub HideEmptyGuide()
+        pnlNoDevice.Visible = False
     End Sub
 
     Private Function NewRadioBtnOnPannel(pannel As Panel, name As String, text As String,

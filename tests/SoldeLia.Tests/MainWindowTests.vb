@@ -120,6 +120,21 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    ''' <summary>An account with no device: the guide's Cancel gives the device list back, where its menu opens Friends.</summary>
+    <Test>
+    Public Sub TheNoDeviceGuideIsCancelledInTheMainWindow()
+        SoldeLia.Master.User = New AirUser()
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Dim guide As SoldeLia.ucNoBindingDevice = SoldeLia.frmMain.DeviceControl.Controls.OfType(Of SoldeLia.ucNoBindingDevice)().First()
+            Assert.IsTrue(guide.Visible)
+            CType(guide.Controls.Find("btnCancel", False)(0), Button).PerformClick()
+            Assert.IsFalse(guide.Visible, "Cancel leaves the guide over the device list")
+        Finally
+            Done(center)
+        End Try
+    End Sub
+
     <Test>
     Public Sub ConnectFailureGuideFollowsTheSelectedDevice()
         Dim user As New AirUser()
