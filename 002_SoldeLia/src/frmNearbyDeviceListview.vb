@@ -309,9 +309,9 @@ Public Class frmNearbyDeviceListview
     Protected Overrides Sub lvw_BeforeSorting(sender As Object, e As BeforeSortingEventArgs)
     End Sub
 
+    ''' <summary>The nearby list gives way to the main window's device list.</summary>
     Protected Overrides Sub OnClickViewList()
-
-
+        Me.Close()
     End Sub
     Private Sub mvwDevice_Scroll(sender As Object, e As ScrollEventArgs)
     End Sub

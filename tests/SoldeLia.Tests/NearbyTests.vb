@@ -184,6 +184,18 @@ Public Class NearbyTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The nearby list, a window without a frame, gives way to the main window's device list.
+    ''' </summary>
+    <Test>
+    Public Sub ViewTheDeviceListClosesTheNearbyList()
+        Using f As New SoldeLia.frmNearbyDeviceListview(Nothing)
+            f.Show()
+            CType(f.Controls.Find("btnViewList", True)(0), Object).PerformClick()
+            Assert.IsTrue(f.IsDisposed, "the nearby list stays over the main window")
+        End Using
+    End Sub
+
     Private Shared Sub ClickReset(panel As Control)
         Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
