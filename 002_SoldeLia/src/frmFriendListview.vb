@@ -150,8 +150,9 @@ Partial Public Class frmFriendListview
 
     Private Sub ShowNoFriend()
         If mNoFriendForm Is Nothing OrElse mNoFriendForm.IsDisposed Then
-            ' It keeps its designed layout over the whole window.
-            mNoFriendForm = New frmNoFriend() With {.TopLevel = False, .FormBorderStyle = FormBorderStyle.None, .Dock = DockStyle.Fill, .AutoScaleMode = AutoScaleMode.None}
+            ' It keeps its designed layout over the window, above the bottom's Back and View the device list.
+            mNoFriendForm = New frmNoFriend() With {.TopLevel = False, .FormBorderStyle = FormBorderStyle.None, .Bounds = New Rectangle(0, 0, Me.ClientSize.Width, pnlBottom.Top),
+                .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom, .AutoScaleMode = AutoScaleMode.None}
             mNoFriendForm.btnSendMail.Enabled = True
             AddHandler mNoFriendForm.SendMail, AddressOf NoFriend_SendMail
             Me.Controls.Add(mNoFriendForm)
