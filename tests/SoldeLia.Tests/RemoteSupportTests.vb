@@ -376,4 +376,66 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Knocked out while the share window's box is open (create with no code): the share ends all the
+    ''' same, the live address closes, and the share window and its floating tool go.
+    ''' </summary>
+    <Test>
+    Public Sub KnockOutWhileTheShareWindowsBoxIsOpenEndsTheShare()
+        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
+        Dim port As Integer
+        Dim broker As Process = UseBroker(port)
+        Dim oldWss As String = MyLiving.LivingUrlWss, oldHost As String = MyLiving.LivingUrlHost
+        MyLiving.LivingUrlWss = "ws://127.0.0.1:" & server.LivingPort
+        MyLiving.LivingUrlHost = "http://127.0.0.1:" & server.LivingPort
+        Dim folder As String = Nothing
+        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
+        Dim old As quameVik.CoreFoundation.RunType = quameVik.CoreFoundation.Folder.AppType
+        Dim f As SoldeLia.frmLogin = Nothing
+        Dim status = Function(url As String) As Integer
+                         Try
+                             Return If(New Net.WebClient().DownloadData(url).Length > 0, 200, 204)
+                         Catch ex As Net.WebException When ex.Response IsNot Nothing
+                             Return CType(ex.Response, Net.HttpWebResponse).StatusCode
+                         End Try
+                     End Function
+        ' While a box is open the same account signs in elsewhere; then the boxes are closed, the last first.
+        Dim closer As New Timer With {.Interval = 300}
+        AddHandler closer.Tick, Sub()
+                                    Dim boxes As List(Of Form) = Application.OpenForms.OfType(Of Form)().Where(Function(b) TypeOf b Is SoldeLia.tbMessageBox OrElse TypeOf b Is SoldeLia.frmKnockOut).ToList()
+                                    If boxes.Count = 0 Then Return
+                                    If AirSocket.Instance.User IsNot Nothing Then AirSocket.Instance.RecvRemote("{""type"": ""knockout"", ""code"": -1021000, ""msg"": ""signed in elsewhere""}") Else boxes.Last().Close()
+                                End Sub
+        Try
+            quameVik.CoreFoundation.Folder.AppType = quameVik.CoreFoundation.RunType.CastSender
+            f = LoginTests.SignInThroughTheWindow()
+            Dim frame As SoldeLia.frmPCSourceFrame = SoldeLia.frmPCSourceFrame.GetInstance()
+            Dim code As Control = frame.Controls.Find("txtCode", True)(0)
+            code.Text = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
+            Dim create As Button = CType(frame.Controls.Find("btnCreate", True)(0), Button)
+            create.PerformClick()
+            Dim address As Control = frame.Controls.Find("lblCast_PClive_Content", True)(0)
+            Assert.IsTrue(NearbyTests.WaitFor(Function() address.Visible AndAlso status(address.Text) = 200, 30), "the screen does not go live")
+            code.Text = ""
+            closer.Start()
+            create.PerformClick()
+            Assert.IsNull(AirSocket.Instance.User, "not knocked out")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() status(address.Text) = 404), "the live address still answers after the knock-out")
+            Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmPCSourceTool)().Any(Function(t) t.Visible), "the floating tool stays")
+            Assert.IsTrue(frame.IsDisposed, "the share window stays")
+        Finally
+            closer.Stop()
+            quameVik.CoreFoundation.Folder.AppType = old
+            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
+            If f IsNot Nothing Then f.Dispose()
+            SoldeLia.Master.User = Nothing
+            phone.StopView()
+            phone.Dispose()
+            broker.Kill()
+            LoginTests.StopAccountServer(server)
+            MyLiving.LivingUrlWss = oldWss
+            MyLiving.LivingUrlHost = oldHost
+        End Try
+    End Sub
+
 End Class
