@@ -81,12 +81,12 @@ Public Class TextElement
     Private strText As String
     Private txtFont As Font
 
-    Public Sub New(ByVal strText As String, ByVal rect As Rectangle, ByVal color As Color, ByVal intWidth As Integer)
+    Public Sub New(ByVal strText As String, ByVal rect As Rectangle, ByVal color As Color, ByVal intWidth As Integer, ByVal sngFontSize As Single)
         Me.strText = strText
         Me.rect = New RectangleF(rect.X, rect.Y, rect.Width, rect.Height)
         mColor = color
         mWidth = intWidth
-        txtFont = New System.Drawing.Font("Tahoma", 13, FontStyle.Bold)
+        txtFont = New System.Drawing.Font("Tahoma", sngFontSize, FontStyle.Bold)
     End Sub
 
     Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics)

@@ -515,8 +515,10 @@ Public Class ucAirMirrorControl
         If mTextBox Is Nothing OrElse Not mTextBox.Visible Then Return
         mTextBox.Visible = False
         If mTextBox.Text.Length > 0 Then
-            mTextSize = TextRenderer.MeasureText(mTextBox.Text, New Font(Me.Font.FontFamily, 8 + mPen.Width * 2))
-            mAnnotationElements.Add(New TextElement(mTextBox.Text, New Rectangle(mTextLocation, mTextSize), mPen.Color, CInt(mPen.Width)))
+            ' The size picked in the pen window, or the first size (13) where it was never opened.
+            Dim sngSize As Single = If(mColorSetting Is Nothing, 13, mColorSetting.AnnotationFontSize)
+            mTextSize = TextRenderer.MeasureText(mTextBox.Text, New Font("Tahoma", sngSize, FontStyle.Bold))
+            mAnnotationElements.Add(New TextElement(mTextBox.Text, New Rectangle(mTextLocation, mTextSize), mPen.Color, CInt(mPen.Width), sngSize))
         End If
         RedrawAnnotation()
     End Sub

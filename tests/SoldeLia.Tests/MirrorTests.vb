@@ -226,16 +226,25 @@ Public Class MirrorTests
         Raise(Find("btnScreenshot"), "OnClick", EventArgs.Empty)
         Drag(New Point(40, 300), New Point(200, 400))
         CType(Find("rdbText"), RadioButton).Checked = True
-        Drag(New Point(50, 500), New Point(50, 500))
-        Dim box = mPicture.Controls.OfType(Of TextBox)().Single(Function(t) t.Visible)
-        box.Text = "look"
-        Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Raise(Find("rdbText"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Dim setting = Application.OpenForms.OfType(Of SoldeLia.frmColorAndWidthSetting)().Single()
+        Dim sizes = CType(GetType(SoldeLia.frmColorAndWidthSetting).GetProperty("cmsFontSize", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(setting), ContextMenuStrip)
+        ' "BIG" at Large above, at Small below.
+        For Each y In {440, 560}
+            sizes.Items(If(y = 440, 0, 2)).PerformClick()
+            Drag(New Point(50, y), New Point(50, y))
+            Dim box = mPicture.Controls.OfType(Of TextBox)().Single(Function(t) t.Visible)
+            box.Text = "BIG"
+            Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Next
         Raise(Find("btnDone"), "OnClick", EventArgs.Empty)
 
         Dim saved = IO.Directory.GetFiles(folder, "*.png").Except(known).Single()
         Using png As New Bitmap(saved)
             Dim edge As Color = png.GetPixel(40 * png.Width \ Phone.PhoneServer.ScreenWidth + 1, 350 * png.Height \ Phone.PhoneServer.ScreenHeight)
             Assert.IsTrue(edge.R > 200 AndAlso edge.G < 80, "no rectangle drawn: " & edge.ToString())
+            Dim inked = Function(top As Integer) (From x In Enumerable.Range(0, png.Width), y In Enumerable.Range(top * png.Height \ 640, 80 * png.Height \ 640) Where png.GetPixel(x, y).ToArgb() = Color.Red.ToArgb()).Count()
+            Assert.Greater(inked(440), 2 * inked(560), "the text is not drawn in the size picked")
         End Using
         IO.File.Delete(saved)
     End Sub
