@@ -131,6 +131,30 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void FoldersListedOnSeveralThreadsAtOnceAllArrive()
+        {
+            // A drop on a phone row lists the folder while its file window lists it too (issue 27).
+            string files = string.Join(",", Enumerable.Range(0, 3000).Select(i => "{\"name\":\"f" + i + "\",\"size\":1,\"dir\":0,\"time\":0}"));
+            using (TinyHttpServer phone = new TinyHttpServer(Encoding.UTF8.GetBytes("{\"result\":1,\"files\":[" + files + "]}")))
+            {
+                AirMobileData data = new AirMobileData(new AirDevice { IPForLan = "127.0.0.1", Port = new Uri(phone.Url).Port });
+                Exception failure = null;
+                Thread[] threads = Enumerable.Range(0, 8).Select(n => new Thread(() =>
+                {
+                    try
+                    {
+                        for (int i = 0; i < 6; i++)
+                            Assert.AreEqual(3000, ((List<AndroidFileEntry>)data.GetFiles("/sdcard/d" + n + "-" + i, true).Value).Count);
+                    }
+                    catch (Exception e) { failure = e; }
+                })).ToArray();
+                Array.ForEach(threads, t => t.Start());
+                Assert.IsTrue(threads.All(t => t.Join(60000)), "a listing never ended");
+                Assert.IsNull(failure);
+            }
+        }
+
+        [Test]
         public void DesHelpersGiveTheTextBackOnlyWithTheRightKey()
         {
             // The saved sign-in token and the user file go through these calls with the user key.

@@ -85,6 +85,9 @@ namespace quameVik.Android
         /// </summary>
         private Dictionary<string, AndroidFileEntry> fileEntryCache = new Dictionary<string, AndroidFileEntry>();
 
+        /// <summary>Guards the two file caches above: a folder can be listed on several threads at once.</summary>
+        private readonly object fileCacheLock = new object();
+
         /// <summary>
         /// 相册缓存
         /// </summary>
@@ -719,19 +722,23 @@ namespace quameVik.Android
         {
             string strPath = string.IsNullOrEmpty(infoPath) || infoPath == "/" ? "/" : infoPath.TrimEnd('/');
             List<AndroidFileEntry> listEntries;
-            if (!isRefresh && this.fileEntriesDictionaries.TryGetValue(strPath, out listEntries) && listEntries != null)
-                return new ExecuteResult { Result = true, HasReturn = true, Value = listEntries };
+            lock (this.fileCacheLock)
+                if (!isRefresh && this.fileEntriesDictionaries.TryGetValue(strPath, out listEntries) && listEntries != null)
+                    return new ExecuteResult { Result = true, HasReturn = true, Value = listEntries };
             JsonObject jo = GetFileJson("/sdctl/file/list/?path=" + Uri.EscapeDataString(strPath), null, blnCanRetry);
             if (jo == null)
                 return ExecuteResult.Fail;
             listEntries = new List<AndroidFileEntry>();
-            foreach (JsonContainer item in (IEnumerable<JsonContainer>)jo.Get("files") ?? new JsonArray())
+            lock (this.fileCacheLock)
             {
-                AndroidFileEntry entry = ParseOneFile(strPath, item, this.fileEntryCache);
-                if (entry != null)
-                    listEntries.Add(entry);
+                foreach (JsonContainer item in (IEnumerable<JsonContainer>)jo.Get("files") ?? new JsonArray())
+                {
+                    AndroidFileEntry entry = ParseOneFile(strPath, item, this.fileEntryCache);
+                    if (entry != null)
+                        listEntries.Add(entry);
+                }
+                this.fileEntriesDictionaries[strPath] = listEntries;
             }
-            this.fileEntriesDictionaries[strPath] = listEntries;
             return new ExecuteResult { Result = true, HasReturn = true, Value = listEntries, Data = jo };
         }
 
@@ -744,40 +751,43 @@ namespace quameVik.Android
             if (string.IsNullOrWhiteSpace(strPathWithoutSplash))
                 return;
 
-            if (this.fileEntryCache.ContainsKey(strPathWithoutSplash))
-                this.fileEntryCache.Remove(strPathWithoutSplash);
-
-            // The key is expected without a trailing "/". For "/sdcard/a/b.txt", the parent is
-            // "/sdcard/a" and the name is "b.txt". A path with no "/" is removed only from the
-            // path cache.
-            int intSplashIndex = strPathWithoutSplash.LastIndexOf("/");
-
-            if (intSplashIndex == -1)
-                return;
-
-            string strParentPath = strPathWithoutSplash.Substring(0, intSplashIndex);
-            string strFileName = strPathWithoutSplash.Substring(intSplashIndex + 1);
-
-            if (this.fileEntriesDictionaries.ContainsKey(strParentPath) && this.fileEntriesDictionaries[strParentPath] != null)
+            lock (this.fileCacheLock)
             {
-                for (int i = 0; i < this.fileEntriesDictionaries[strParentPath].Count; i++)
+                if (this.fileEntryCache.ContainsKey(strPathWithoutSplash))
+                    this.fileEntryCache.Remove(strPathWithoutSplash);
+
+                // The key is expected without a trailing "/". For "/sdcard/a/b.txt", the parent is
+                // "/sdcard/a" and the name is "b.txt". A path with no "/" is removed only from the
+                // path cache.
+                int intSplashIndex = strPathWithoutSplash.LastIndexOf("/");
+
+                if (intSplashIndex == -1)
+                    return;
+
+                string strParentPath = strPathWithoutSplash.Substring(0, intSplashIndex);
+                string strFileName = strPathWithoutSplash.Substring(intSplashIndex + 1);
+
+                if (this.fileEntriesDictionaries.ContainsKey(strParentPath) && this.fileEntriesDictionaries[strParentPath] != null)
                 {
-                    AndroidFileEntry oldEntry = this.fileEntriesDictionaries[strParentPath][i];
+                    for (int i = 0; i < this.fileEntriesDictionaries[strParentPath].Count; i++)
+                    {
+                        AndroidFileEntry oldEntry = this.fileEntriesDictionaries[strParentPath][i];
 
-                    if (oldEntry == null || oldEntry.Name != strFileName)
-                        continue;
+                        if (oldEntry == null || oldEntry.Name != strFileName)
+                            continue;
 
-                    // Only the first entry with a matching name is removed, and the loop exits
-                    // straight away. This keeps the loop from running on after the list has
-                    // shrunk.
-                    this.fileEntriesDictionaries[strParentPath].Remove(oldEntry);
+                        // Only the first entry with a matching name is removed, and the loop exits
+                        // straight away. This keeps the loop from running on after the list has
+                        // shrunk.
+                        this.fileEntriesDictionaries[strParentPath].Remove(oldEntry);
 
-                    // The entry's FullPath key is removed too, in case the cache stored it under a
-                    // different spelling than the path passed in.
-                    if (this.fileEntryCache.ContainsKey(oldEntry.FullPath))
-                        this.fileEntryCache.Remove(oldEntry.FullPath);
+                        // The entry's FullPath key is removed too, in case the cache stored it under a
+                        // different spelling than the path passed in.
+                        if (this.fileEntryCache.ContainsKey(oldEntry.FullPath))
+                            this.fileEntryCache.Remove(oldEntry.FullPath);
 
-                    break;
+                        break;
+                    }
                 }
             }
         }
@@ -825,24 +835,27 @@ namespace quameVik.Android
             AndroidFileEntry info = null;
             listEntries = null;
 
-            // Returns null unless the path itself is a key of the per-directory list cache. So a
-            // file whose own path was never listed as a directory is not found here, even if its
-            // entry is in the path cache.
-            if (string.IsNullOrWhiteSpace(infoPath) || !this.fileEntriesDictionaries.ContainsKey(infoPath))
-                return null;
+            lock (this.fileCacheLock)
+            {
+                // Returns null unless the path itself is a key of the per-directory list cache. So a
+                // file whose own path was never listed as a directory is not found here, even if its
+                // entry is in the path cache.
+                if (string.IsNullOrWhiteSpace(infoPath) || !this.fileEntriesDictionaries.ContainsKey(infoPath))
+                    return null;
 
-            info = this.fileEntryCache.ContainsKey(infoPath) ? this.fileEntryCache[infoPath] : null;
+                info = this.fileEntryCache.ContainsKey(infoPath) ? this.fileEntryCache[infoPath] : null;
 
 
-            var blnIsExists = this.fileEntriesDictionaries.TryGetValue(infoPath, out listEntries);
+                var blnIsExists = this.fileEntriesDictionaries.TryGetValue(infoPath, out listEntries);
 
-            if (!blnIsExists || listEntries == null)
+                if (!blnIsExists || listEntries == null)
+                    return info;
+
+                // listEntries is narrowed to entries whose FullPath matches the queried path, ignoring
+                // case. Child entries normally have other paths, so this often leaves an empty list.
+                listEntries = listEntries.FindAll(m => m != null && string.Equals(m.FullPath, infoPath, StringComparison.CurrentCultureIgnoreCase));
                 return info;
-
-            // listEntries is narrowed to entries whose FullPath matches the queried path, ignoring
-            // case. Child entries normally have other paths, so this often leaves an empty list.
-            listEntries = listEntries.FindAll(m => m != null && string.Equals(m.FullPath, infoPath, StringComparison.CurrentCultureIgnoreCase));
-            return info;
+            }
         }
 
         public List<AndroidFileEntry> GetSingleFileInfo(string filePath, bool blnRefesh = false)
@@ -1369,7 +1382,8 @@ namespace quameVik.Android
                     progressCallback?.Invoke(this, args);
                 } while (lngOffset < lngTotal);
             }
-            this.fileEntriesDictionaries.Remove(strParent);
+            lock (this.fileCacheLock)
+                this.fileEntriesDictionaries.Remove(strParent);
             if (succeedListFile != null)
                 succeedListFile.Add(fileOnPhone);
             args.Success = true;
