@@ -122,7 +122,7 @@ Public Class RemoteSupportTests
             f.Controls.Find("txtUserName", True)(0).Text = "amy@example.com"
             f.Controls.Find("txtPassword", True)(0).Text = "amy-secret"
             CType(f.Controls.Find("btnLogin", True)(0), Button).PerformClick()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.frmPCSourceFrame.GetInstance() IsNot Nothing), "no share window opens")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.frmPCSourceFrame.GetInstance() IsNot Nothing AndAlso Not SoldeLia.frmPCSourceFrame.GetInstance().IsDisposed), "no share window opens")
             Dim frame As SoldeLia.frmPCSourceFrame = SoldeLia.frmPCSourceFrame.GetInstance()
             Assert.IsTrue(frame.Visible)
             Assert.IsTrue(frame.Controls.Find("btnCreate", True)(0).Visible, "the frame hosts no share window")
