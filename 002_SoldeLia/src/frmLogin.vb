@@ -191,10 +191,7 @@ Public Class frmLogin
             For Each owned As Form In main.OwnedForms
                 owned.Close()
             Next
-            ' A box open in the share window keeps it from closing (Mono closes no window a modal box disabled):
-            ' this PC's screen stops being shared all the same, as its stop button does, and the window goes.
-            Dim share As frmPCSourceFrame = frmPCSourceFrame.GetInstance()
-            If share IsNot Nothing AndAlso Not share.IsDisposed Then frmPCSource.GetInstance(Nothing).StopConnect() : share.Dispose()
+            frmPCSourceFrame.EndWithSession()
         End If
         Dim page As frmMsgCenter = frmMain.MsgCenter
         If page IsNot Nothing Then

@@ -468,10 +468,7 @@ Public Class frmMsgCenter
             For Each owned As Form In main.OwnedForms
                 owned.Close()
             Next
-            ' A box open in the share window keeps it from closing (Mono closes no window a modal box disabled):
-            ' this PC's screen stops being shared all the same, as its stop button does, and the window goes.
-            Dim share As frmPCSourceFrame = frmPCSourceFrame.GetInstance()
-            If share IsNot Nothing AndAlso Not share.IsDisposed Then frmPCSource.GetInstance(Nothing).StopConnect() : share.Dispose()
+            frmPCSourceFrame.EndWithSession()
             main.Dispose()
         End If
         AirServer.Login.ShowLoginForm()

@@ -86,4 +86,15 @@ Public Class frmPCSourceFrame
         If source IsNot Nothing Then source.StopConnect()
         mInstance = Nothing
     End Sub
+
+    ''' <summary>
+    ''' The session's end takes the frame and its sharing, also while a box is open in it: Mono closes no
+    ''' window that a modal box disabled, so closing the owner's windows leaves it, and the screen shared.
+    ''' </summary>
+    Public Shared Sub EndWithSession()
+        Dim frm As frmPCSourceFrame = GetInstance()
+        If frm Is Nothing OrElse frm.IsDisposed Then Return
+        frm.BeforeFormClose(False)
+        frm.Dispose()
+    End Sub
 End Class

@@ -122,7 +122,7 @@ Public Class RemoteSupportTests
             f.Controls.Find("txtUserName", True)(0).Text = "amy@example.com"
             f.Controls.Find("txtPassword", True)(0).Text = "amy-secret"
             CType(f.Controls.Find("btnLogin", True)(0), Button).PerformClick()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.frmPCSourceFrame.GetInstance() IsNot Nothing AndAlso Not SoldeLia.frmPCSourceFrame.GetInstance().IsDisposed), "no share window opens")
+            Assert.IsTrue(NearbyTests.WaitFor(Function() SoldeLia.frmPCSourceFrame.GetInstance() IsNot Nothing), "no share window opens")
             Dim frame As SoldeLia.frmPCSourceFrame = SoldeLia.frmPCSourceFrame.GetInstance()
             Assert.IsTrue(frame.Visible)
             Assert.IsTrue(frame.Controls.Find("btnCreate", True)(0).Visible, "the frame hosts no share window")
@@ -337,6 +337,31 @@ Public Class RemoteSupportTests
     ''' </summary>
     <Test>
     Public Sub SharingThisPCsScreenShowsTheLiveAddressWhereAViewerSeesIt()
+        WithShareHosts(
+            Sub(phone, port)
+                Dim frm As New SoldeLia.frmPCSource(Nothing)
+                Try
+                    AirSocket.Instance.Login("amy@example.com", "amy-secret")
+                    frm.Show()
+                    frm.Controls.Find("txtCode", True)(0).Text = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
+                    CType(frm.Controls.Find("btnCreate", True)(0), Button).PerformClick()
+                    Dim address As Control = frm.Controls.Find("lblCast_PClive_Content", True)(0)
+                    Assert.IsTrue(NearbyTests.WaitFor(Function() address.Visible AndAlso address.Text.StartsWith(MyLiving.LivingUrlHost & "/view/?id="), 30), "no live address shown")
+                    Assert.IsTrue(NearbyTests.WaitFor(Function() LiveStatus(address.Text) = 200, 20), "the address shows no frame")
+                    Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, New Bitmap(New IO.MemoryStream(New Net.WebClient().DownloadData(address.Text))).Size)
+                    CType(frm.Controls.Find("btnStop", True)(0), Button).PerformClick()
+                    Assert.IsTrue(NearbyTests.WaitFor(Function() LiveStatus(address.Text) = 404), "the room stays open after stop")
+                Finally
+                    frm.Close()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs body with what a share of this PC's screen meets: the account server's stand-in, whose live
+    ''' broadcasts the settings point at, the broker on port, and a stand-in phone; all stop after it.
+    ''' </summary>
+    Private Shared Sub WithShareHosts(body As Action(Of Phone.PhoneServer, Integer))
         Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
         Dim port As Integer
         Dim broker As Process = UseBroker(port)
@@ -345,28 +370,9 @@ Public Class RemoteSupportTests
         MyLiving.LivingUrlHost = "http://127.0.0.1:" & server.LivingPort
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
-        Dim frm As New SoldeLia.frmPCSource(Nothing)
-        Dim web As New Net.WebClient()
-        Dim status = Function(url As String) As Integer
-                         Try
-                             Return If(web.DownloadData(url).Length > 0, 200, 204)
-                         Catch ex As Net.WebException When ex.Response IsNot Nothing
-                             Return CType(ex.Response, Net.HttpWebResponse).StatusCode
-                         End Try
-                     End Function
         Try
-            AirSocket.Instance.Login("amy@example.com", "amy-secret")
-            frm.Show()
-            frm.Controls.Find("txtCode", True)(0).Text = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
-            CType(frm.Controls.Find("btnCreate", True)(0), Button).PerformClick()
-            Dim address As Control = frm.Controls.Find("lblCast_PClive_Content", True)(0)
-            Assert.IsTrue(NearbyTests.WaitFor(Function() address.Visible AndAlso address.Text.StartsWith(MyLiving.LivingUrlHost & "/view/?id="), 30), "no live address shown")
-            Assert.IsTrue(NearbyTests.WaitFor(Function() status(address.Text) = 200, 20), "the address shows no frame")
-            Assert.AreEqual(Screen.PrimaryScreen.Bounds.Size, New Bitmap(New IO.MemoryStream(web.DownloadData(address.Text))).Size)
-            CType(frm.Controls.Find("btnStop", True)(0), Button).PerformClick()
-            Assert.IsTrue(NearbyTests.WaitFor(Function() status(address.Text) = 404), "the room stays open after stop")
+            body(phone, port)
         Finally
-            frm.Close()
             phone.StopView()
             phone.Dispose()
             broker.Kill()
@@ -376,66 +382,57 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
+    ''' <summary>The HTTP status of a live address: 200 while it shows a frame.</summary>
+    Private Shared Function LiveStatus(url As String) As Integer
+        Try
+            Return If(New Net.WebClient().DownloadData(url).Length > 0, 200, 204)
+        Catch ex As Net.WebException When ex.Response IsNot Nothing
+            Return CType(ex.Response, Net.HttpWebResponse).StatusCode
+        End Try
+    End Function
+
     ''' <summary>
     ''' Knocked out while the share window's box is open (create with no code): the share ends all the
     ''' same, the live address closes, and the share window and its floating tool go.
     ''' </summary>
     <Test>
     Public Sub KnockOutWhileTheShareWindowsBoxIsOpenEndsTheShare()
-        Dim server = LoginTests.StartAccountServer(LoginTests.Amy.Replace("DEVICES", ""))
-        Dim port As Integer
-        Dim broker As Process = UseBroker(port)
-        Dim oldWss As String = MyLiving.LivingUrlWss, oldHost As String = MyLiving.LivingUrlHost
-        MyLiving.LivingUrlWss = "ws://127.0.0.1:" & server.LivingPort
-        MyLiving.LivingUrlHost = "http://127.0.0.1:" & server.LivingPort
-        Dim folder As String = Nothing
-        Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
-        Dim old As quameVik.CoreFoundation.RunType = quameVik.CoreFoundation.Folder.AppType
-        Dim f As SoldeLia.frmLogin = Nothing
-        Dim status = Function(url As String) As Integer
-                         Try
-                             Return If(New Net.WebClient().DownloadData(url).Length > 0, 200, 204)
-                         Catch ex As Net.WebException When ex.Response IsNot Nothing
-                             Return CType(ex.Response, Net.HttpWebResponse).StatusCode
-                         End Try
-                     End Function
-        ' While a box is open the same account signs in elsewhere; then the boxes are closed, the last first.
-        Dim closer As New Timer With {.Interval = 300}
-        AddHandler closer.Tick, Sub()
-                                    Dim boxes As List(Of Form) = Application.OpenForms.OfType(Of Form)().Where(Function(b) TypeOf b Is SoldeLia.tbMessageBox OrElse TypeOf b Is SoldeLia.frmKnockOut).ToList()
-                                    If boxes.Count = 0 Then Return
-                                    If AirSocket.Instance.User IsNot Nothing Then AirSocket.Instance.RecvRemote("{""type"": ""knockout"", ""code"": -1021000, ""msg"": ""signed in elsewhere""}") Else boxes.Last().Close()
-                                End Sub
-        Try
-            quameVik.CoreFoundation.Folder.AppType = quameVik.CoreFoundation.RunType.CastSender
-            f = LoginTests.SignInThroughTheWindow()
-            Dim frame As SoldeLia.frmPCSourceFrame = SoldeLia.frmPCSourceFrame.GetInstance()
-            Dim code As Control = frame.Controls.Find("txtCode", True)(0)
-            code.Text = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
-            Dim create As Button = CType(frame.Controls.Find("btnCreate", True)(0), Button)
-            create.PerformClick()
-            Dim address As Control = frame.Controls.Find("lblCast_PClive_Content", True)(0)
-            Assert.IsTrue(NearbyTests.WaitFor(Function() address.Visible AndAlso status(address.Text) = 200, 30), "the screen does not go live")
-            code.Text = ""
-            closer.Start()
-            create.PerformClick()
-            Assert.IsNull(AirSocket.Instance.User, "not knocked out")
-            Assert.IsTrue(NearbyTests.WaitFor(Function() status(address.Text) = 404), "the live address still answers after the knock-out")
-            Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmPCSourceTool)().Any(Function(t) t.Visible), "the floating tool stays")
-            Assert.IsTrue(frame.IsDisposed, "the share window stays")
-        Finally
-            closer.Stop()
-            quameVik.CoreFoundation.Folder.AppType = old
-            If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
-            If f IsNot Nothing Then f.Dispose()
-            SoldeLia.Master.User = Nothing
-            phone.StopView()
-            phone.Dispose()
-            broker.Kill()
-            LoginTests.StopAccountServer(server)
-            MyLiving.LivingUrlWss = oldWss
-            MyLiving.LivingUrlHost = oldHost
-        End Try
+        WithShareHosts(
+            Sub(phone, port)
+                Dim old As quameVik.CoreFoundation.RunType = quameVik.CoreFoundation.Folder.AppType
+                Dim f As SoldeLia.frmLogin = Nothing
+                ' While a box is open the same account signs in elsewhere; then the boxes are closed, the last first.
+                Dim closer As New Timer With {.Interval = 300}
+                AddHandler closer.Tick, Sub()
+                                            Dim boxes As List(Of Form) = Application.OpenForms.OfType(Of Form)().Where(Function(b) TypeOf b Is SoldeLia.tbMessageBox OrElse TypeOf b Is SoldeLia.frmKnockOut).ToList()
+                                            If boxes.Count = 0 Then Return
+                                            If AirSocket.Instance.User IsNot Nothing Then AirSocket.Instance.RecvRemote("{""type"": ""knockout"", ""code"": -1021000, ""msg"": ""signed in elsewhere""}") Else boxes.Last().Close()
+                                        End Sub
+                Try
+                    quameVik.CoreFoundation.Folder.AppType = quameVik.CoreFoundation.RunType.CastSender
+                    f = LoginTests.SignInThroughTheWindow()
+                    Dim frame As SoldeLia.frmPCSourceFrame = SoldeLia.frmPCSourceFrame.GetInstance()
+                    Dim code As Control = frame.Controls.Find("txtCode", True)(0)
+                    code.Text = phone.StartView(AirSetting.GetServerSetting("", "url_web_api"), "127.0.0.1:" & port)
+                    Dim create As Button = CType(frame.Controls.Find("btnCreate", True)(0), Button)
+                    create.PerformClick()
+                    Dim address As Control = frame.Controls.Find("lblCast_PClive_Content", True)(0)
+                    Assert.IsTrue(NearbyTests.WaitFor(Function() address.Visible AndAlso LiveStatus(address.Text) = 200, 30), "the screen does not go live")
+                    code.Text = ""
+                    closer.Start()
+                    create.PerformClick()
+                    Assert.IsNull(AirSocket.Instance.User, "not knocked out")
+                    Assert.IsTrue(NearbyTests.WaitFor(Function() LiveStatus(address.Text) = 404), "the live address still answers after the knock-out")
+                    Assert.IsFalse(Application.OpenForms.OfType(Of SoldeLia.frmPCSourceTool)().Any(Function(t) t.Visible), "the floating tool stays")
+                    Assert.IsTrue(frame.IsDisposed, "the share window stays")
+                Finally
+                    closer.Stop()
+                    quameVik.CoreFoundation.Folder.AppType = old
+                    If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
+                    If f IsNot Nothing Then f.Dispose()
+                    SoldeLia.Master.User = Nothing
+                End Try
+            End Sub)
     End Sub
 
 End Class
