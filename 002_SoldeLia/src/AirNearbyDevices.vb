@@ -136,10 +136,13 @@ Public Class AirNearbyDevices
         Next
     End Sub
 
+    ''' <summary>
+    ''' Says BYE and closes the ports in one step under the lock that Send takes, so nothing goes out after the BYE.
+    ''' </summary>
     Public Sub [Stop]()
-        If mClient Is Nothing Then Return
-        Send(New IPEndPoint(Address, Port), "BYE")
         SyncLock mLock
+            If mClient Is Nothing Then Return
+            Send(New IPEndPoint(Address, Port), "BYE")
             If mAskTimer IsNot Nothing Then mAskTimer.Dispose()
             mAskTimer = Nothing
             If mClient IsNot Nothing Then mClient.Close()
@@ -223,13 +226,14 @@ Public Class AirNearbyDevices
     End Sub
 
     Private Function Send(target As IPEndPoint, kind As String, ParamArray fields As String()) As Boolean
-        Dim client = mOwn
-        If client Is Nothing Then Return False
         Dim parts As New List(Of String) From {Magic, kind, LocalID, If(LocalName, "").Replace(vbTab, " ")}
         parts.AddRange(fields)
         Dim data = Encoding.UTF8.GetBytes(String.Join(vbTab, parts))
         Try
-            client.Send(data, data.Length, target)
+            SyncLock mLock
+                If mOwn Is Nothing Then Return False
+                mOwn.Send(data, data.Length, target)
+            End SyncLock
             Return True
         Catch ex As ObjectDisposedException
             Return False
