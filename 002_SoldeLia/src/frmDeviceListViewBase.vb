@@ -158,6 +158,8 @@ Public Class frmDeviceListViewBase
         CreateDeviceList()
 
         InitAllFont(Me)
+        ' The search box would take on the title panel's transparent text colour, which hid what was typed.
+        txtSearch.ForeColor = Color.Black
 
         mContentFont = New System.Drawing.Font("微软雅黑", 12)
         ' SetInterface runs before IntiData, so by the time IntiData runs every device in
@@ -589,16 +591,27 @@ Public Class frmDeviceListViewBase
 
     End Sub
 
-    Private Sub Search_TextChanged(sender As System.Object, e As System.EventArgs)
+    Protected Sub Search_TextChanged(sender As System.Object, e As System.EventArgs)
+        DoSearch(txtSearch.Text)
     End Sub
 
     Private Sub FilterListView(lvw As ObjectListView, strText As String)
+        FilterListViewColumn(lvw, strText, FILTER_COLUMN_INDEX)
     End Sub
 
+    ''' <summary>
+    ''' Shows the objects whose text in that column holds strText, all of them for an empty text. The
+    ''' filter stays on the list, so the objects it is given later are narrowed too.
+    ''' </summary>
     Private Sub FilterListViewColumn(lvw As ObjectListView, strText As String, intColumnIndex As Integer)
+        Dim col As OLVColumn = CType(lvw.Columns(intColumnIndex), OLVColumn)
+        lvw.ModelFilter = New ModelFilter(Function(o) InStr(col.GetStringValue(o) & "", strText, CompareMethod.Text) > 0)
+        lvw.UseFiltering = strText <> ""
     End Sub
 
     Private Sub DoSearch(strText As String)
+        FilterListView(lvwDev, strText)
+        OnSearch()
     End Sub
 
     Private Function MatchContact(contact As Contact, strText As String) As Boolean

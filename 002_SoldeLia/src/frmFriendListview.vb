@@ -53,8 +53,6 @@ Partial Public Class frmFriendListview
                                           Dim item As OLVListItem = lvwDev.GetItemAt(e.X, e.Y)
                                           If item IsNot Nothing AndAlso TypeOf item.RowObject Is AirDevice AndAlso CType(item.RowObject, AirDevice).IsAddFriend Then lvwDev.StartCellEdit(item, 0)
                                       End Sub
-        ' The search box would take on the title panel's transparent text colour, which hid what was typed.
-        txtSearch.ForeColor = Color.Black
         ' It narrows the list to the friends whose nickname holds its text; Back clears it.
         AddHandler txtSearch.TextChanged, Sub() OnSearch()
         AddHandler btnBack.Click, Sub() OnBack()

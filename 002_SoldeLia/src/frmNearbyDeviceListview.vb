@@ -41,6 +41,7 @@ Public Class frmNearbyDeviceListview
         HadNearby = NearbyHelper.HadPermission
         AddHandler NearbyHelper.OnNearbyItemsAdded, AddressOf OnNearbyItemAdded
         AddHandler lvwDev.DoubleClick, AddressOf picMessaging_Click
+        AddHandler txtSearch.TextChanged, AddressOf Search_TextChanged
         AddHandler NearbyHelper.Nearby.OnNearbyDevicesChanged, AddressOf OnNearbyDevicesChanged
     End Sub
     Dim mblnStop As Boolean

@@ -18,6 +18,8 @@ namespace BrightIdeasSoftware
         private int mRowHeight = -1;
         private OLVColumn mSortColumn;
         private SortOrder mSortOrder = SortOrder.None;
+        private IModelFilter mModelFilter;
+        private bool mUseFiltering;
         private TextBox mEditor;
         private OLVListItem mEditItem;
         private int mEditSubItem;
@@ -95,6 +97,20 @@ namespace BrightIdeasSoftware
         public IList Objects
         {
             get { return mObjects.AsReadOnly(); }
+        }
+
+        /// <summary>While UseFiltering is on, only the objects it passes have rows; Objects keeps them all.</summary>
+        [Browsable(false)]
+        public IModelFilter ModelFilter
+        {
+            get { return mModelFilter; }
+            set { mModelFilter = value; BuildList(); }
+        }
+
+        public bool UseFiltering
+        {
+            get { return mUseFiltering; }
+            set { mUseFiltering = value; BuildList(); }
         }
 
         /// <summary>The object of the first selected row, or null; setting it selects its row only.</summary>
@@ -227,6 +243,8 @@ namespace BrightIdeasSoftware
                 Items.Clear();
                 foreach (object obj in mObjects)
                 {
+                    if (mUseFiltering && mModelFilter != null && !mModelFilter.Filter(obj))
+                        continue;
                     OLVListItem item = new OLVListItem(obj);
                     FillItem(item);
                     Items.Add(item);

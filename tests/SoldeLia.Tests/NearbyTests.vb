@@ -196,6 +196,33 @@ Public Class NearbyTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' What is typed in the nearby list's search box narrows it to the computers whose name holds it;
+    ''' an emptied box lists them all again.
+    ''' </summary>
+    <Test>
+    Public Sub TheNearbyListsSearchKeepsTheNamesThatHoldItsText()
+        Dim other As New SoldeLia.AirNearbyDevices() With {.LocalName = "Other copy"}
+        Using f As New SoldeLia.frmNearbyDeviceListview(Nothing)
+            Try
+                f.Show()
+                Dim list As ListView = All(f).OfType(Of ListView)().Single()
+                Dim search As Control = f.Controls.Find("txtSearch", True)(0)
+                Assert.IsTrue(other.Start())
+                Assert.IsTrue(WaitFor(Function() Names(list).Contains("Other copy")))
+                search.Text = "r cop"
+                Assert.IsTrue(Names(list).Contains("Other copy"), "a name that holds the text is not listed")
+                search.Text = "zzz-nothing"
+                Assert.IsEmpty(Names(list), "a name that does not hold the text stays listed")
+                search.Text = ""
+                Assert.IsTrue(Names(list).Contains("Other copy"), "the emptied box does not list all again")
+            Finally
+                other.Stop()
+                SoldeLia.NearbyHelper.Nearby.Stop()
+            End Try
+        End Using
+    End Sub
+
     Private Shared Sub ClickReset(panel As Control)
         Dim link As LinkLabel = All(All(panel).OfType(Of SoldeLia.ucNearbyBottom)().First()).OfType(Of LinkLabel)().First()
         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
