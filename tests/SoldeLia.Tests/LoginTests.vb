@@ -35,17 +35,7 @@ Public Class LoginTests
 
     <Test>
     Public Sub SignInAgainstTheAccountServerOpensTheMainWindow()
-        Dim dir As String = TestContext.CurrentContext.TestDirectory
-        Dim cfg As String = IO.Path.Combine(dir, "xy2Cfg.xml")
-        Dim shipped As String = IO.File.ReadAllText(cfg)
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        IO.File.WriteAllText(cfg, shipped.Replace("</root>", "<url_web_api>http://127.0.0.1:" & port & "</url_web_api></root>"))
-        AirSetting.LoadDomainName(True)
-        Dim server As New AccountServer.AccountListener(port, IO.Path.Combine(dir, "accounts.json"))
-        server.Start()
+        Dim server = StartAccountServer(IO.File.ReadAllText(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "accounts.json")))
         Dim f As New SoldeLia.frmLogin()
         Try
             f.Show()
@@ -67,11 +57,8 @@ Public Class LoginTests
         Finally
             If SoldeLia.MainForm.Instance IsNot Nothing Then SoldeLia.MainForm.Instance.Dispose()
             f.Dispose()
-            server.Dispose()
             SoldeLia.Master.User = Nothing
-            AirSocket.Instance.User = Nothing
-            IO.File.WriteAllText(cfg, shipped)
-            AirSetting.LoadDomainName(True)
+            StopAccountServer(server)
         End Try
     End Sub
 
@@ -96,21 +83,28 @@ Public Class LoginTests
 
     ''' <summary>
     ''' An account server's stand-in on a free port with the accounts given (JSON), the settings
-    ''' pointed at it; undo with StopAccountServer.
+    ''' pointed at it once it listens (on another port when one of its own ports took the one picked);
+    ''' undo with StopAccountServer.
     ''' </summary>
     Friend Shared Function StartAccountServer(accounts As String) As AccountServer.AccountListener
-        Dim dir As String = TestContext.CurrentContext.TestDirectory
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        Dim cfg As String = IO.Path.Combine(dir, "xy2Cfg.xml")
+        Dim server As AccountServer.AccountListener = Nothing
+        Dim port As Integer
+        Do While server Is Nothing
+            port = FeedbackTests.FreePort()
+            IO.File.WriteAllText(AccountsFile(port), accounts)
+            server = New AccountServer.AccountListener(port, AccountsFile(port))
+            Try
+                server.Start()
+            Catch ex As Net.Sockets.SocketException
+                server.Dispose()
+                IO.File.Delete(AccountsFile(port))
+                server = Nothing
+            End Try
+        Loop
+        Dim cfg As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "xy2Cfg.xml")
         IO.File.Copy(cfg, cfg & ".shipped", True)
         IO.File.WriteAllText(cfg, IO.File.ReadAllText(cfg).Replace("127.0.0.1:18080", "127.0.0.1:" & port))
         AirSetting.LoadDomainName(True)
-        IO.File.WriteAllText(AccountsFile(port), accounts)
-        Dim server As New AccountServer.AccountListener(port, AccountsFile(port))
-        server.Start()
         Return server
     End Function
 

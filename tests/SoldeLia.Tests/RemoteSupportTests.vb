@@ -141,15 +141,19 @@ Public Class RemoteSupportTests
         End Try
     End Sub
 
-    ''' <summary>Debian's mosquitto on a free port of 127.0.0.1.</summary>
+    ''' <summary>Debian's mosquitto on a free port of 127.0.0.1, once it runs (on another port when the one picked was taken).</summary>
     Private Shared Function StartBroker(ByRef port As Integer) As Process
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        Dim broker As Process = Diagnostics.Process.Start(New ProcessStartInfo("mosquitto", "-p " & port) With {.UseShellExecute = False, .RedirectStandardError = True})
-        Threading.Thread.Sleep(300)
-        Return broker
+        Do
+            port = FeedbackTests.FreePort()
+            Dim broker As Process = Diagnostics.Process.Start(New ProcessStartInfo("mosquitto", "-p " & port) With {.UseShellExecute = False, .RedirectStandardError = True})
+            Dim log As String = "", line As String
+            Do
+                line = broker.StandardError.ReadLine()
+                log &= line & vbLf
+            Loop Until line Is Nothing OrElse line.EndsWith(" running")
+            If Not log.Contains("Address already in use") Then Return broker
+            broker.Kill()
+        Loop
     End Function
 
     ''' <summary>The broker, with the settings' MQTT address (url_mqtt) pointed at it.</summary>
