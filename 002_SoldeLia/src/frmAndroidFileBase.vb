@@ -136,13 +136,11 @@ Partial Public Class frmAndroidFileBase
         StartThread(Sub(o)
                         Dim result As ExecuteResult = Nothing
                         Dim files As List(Of AndroidFileEntry) = GetFiles(strPath, result, True)
-                        ' The ListView's own items (what it shows), not the item events of tbListView.
-                        Dim items As ListView.ListViewItemCollection = CType(mListView, ListView).Items
+                        Dim rows As List(Of ListViewItem) = files.Select(Function(f) CType(CreateListviewItem(f.Path, f, False, bIsFolder:=f.IsDirectory), ListViewItem)).ToList()
                         Me.BeginInvoke(New MethodInvoker(Sub()
-                                                             items.Clear()
-                                                             For Each f As AndroidFileEntry In files
-                                                                 items.Add(CreateListviewItem(f.Path, f, False, bIsFolder:=f.IsDirectory))
-                                                             Next
+                                                             ' The ListView's own items (what it shows), not the item events of tbListView.
+                                                             CType(mListView, ListView).Items.Clear()
+                                                             AddItemToListView(mListView, rows)
                                                              UpdateMainLableText(If(result.Result, strPath, strPath & " (" & GetMultiLanguage("file_list_failed", "not reached") & ")"))
                                                          End Sub))
                     End Sub, Nothing)
@@ -439,8 +437,12 @@ Partial Public Class frmAndroidFileBase
 
     End Sub
 
+    ''' <summary>Adds the rows in one go, the list redrawn once; blnCheckExist skips a row whose key (its path) is listed.</summary>
     Protected Overridable Sub AddItemToListView(ByVal lvw As ListView, ByVal itemList As List(Of ListViewItem), Optional ByVal blnCheckExist As Boolean = False)
-
+        Dim listed As New HashSet(Of String)(lvw.Items.Cast(Of ListViewItem).Select(Function(i) i.Name))
+        lvw.BeginUpdate()
+        lvw.Items.AddRange(itemList.Where(Function(i) Not blnCheckExist OrElse listed.Add(i.Name)).ToArray())
+        lvw.EndUpdate()
     End Sub
 
     Protected Overridable Function GetCurrentListView() As tbListView
