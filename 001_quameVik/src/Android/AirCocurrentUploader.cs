@@ -44,18 +44,18 @@ namespace quameVik.Android
                 foreach (var d in _DevicesToUpload)
                 {
                     // One background thread per registered device. Every thread puts the whole
-                    // task list into the single shared queue and then drains it, so a file may be
-                    // uploaded through whichever device's thread dequeues it first, and not once
-                    // per device.
+                    // task list into its own queue and then drains it, so each file is uploaded
+                    // once per device.
                     var t = new ThreadStart(() =>
                     {
+                        var queue = new ConcurrentQueue<AirFileArgs>();
                         foreach (var file in tasks)
                         {
-                            _QUploadeQueue.Enqueue(file);
+                            queue.Enqueue(file);
                         }
-                        while (_QUploadeQueue.Count > 0)
+                        while (queue.Count > 0)
                         {
-                            if (_QUploadeQueue.TryDequeue(out AirFileArgs file))
+                            if (queue.TryDequeue(out AirFileArgs file))
                             {
                                 // The dictionary entry is the value stored by AddTask, and AddTask
                                 // always stores null, so d.Value must be filled in before this
