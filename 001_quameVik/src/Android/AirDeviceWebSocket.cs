@@ -248,14 +248,14 @@ namespace quameVik.Android
                     //不带反馈，无需path
                     string strWebSocketURL = string.Format("ws://{0}:{1}/index?di={2}&mn={3}&cpv={4}&islan={5}&timestamp={6}&lan7bb={7}{8}",
                         //IP PORT DEVICE_ID 硬件版本号/air客户端/控制器版本号  islan timestamp 局域网token
-                        strBBServerIP, strBBServerPort, this.device.DeviceId, (int)this.device.DeviceModelKey % 10000, strDeviceCPVersionInfo.Replace("/", "%2F"), blnIsLAN ? 1 : 0, DateTime.Now.Ticks, strLAN7bbToken, this.hasOpened ? string.Empty : "&reconnect=true");
+                        strBBServerIP, strBBServerPort, this.device.DeviceId, (int)this.device.DeviceModelKey % 10000, strDeviceCPVersionInfo.Replace("/", "%2F"), blnIsLAN ? 1 : 0, DateTime.Now.Ticks, strLAN7bbToken, this.hasOpened ? "&reconnect=true" : string.Empty);
                     var extensions = new List<string>() { "permessage-deflate; client_max_window_bits=15" };
 
                     //2018-3-22 有的设备需要使用Draft10协议，如果使用Rfc6455时出现异常，重试时切换到Draft10
                     this.webSocket = new WebSocket(strWebSocketURL, "quameVikWebsocketServer", this.useDraft10 ? WebSocketVersion.DraftHybi10 : WebSocketVersion.Rfc6455);
                     // hasOpened is set only after the WebSocket object is built, so a constructor
                     // exception leaves it false, which the catch uses to choose the protocol for
-                    // the retry. It also drops "&reconnect=true" from every later URL.
+                    // the retry. It also adds "&reconnect=true" to every later URL.
                     this.hasOpened = true;
 
                     // The receive buffer is 5 MB (1024 * 1024 * 5 = 5,242,880 bytes) per link.
