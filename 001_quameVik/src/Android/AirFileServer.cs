@@ -235,7 +235,17 @@ namespace quameVik.Android
                 while (true)
                 {
                     Socket _local = _listener.AcceptSocket();
-                    ThreadSocketLoop(_local);
+                    new Thread(() =>
+                    {
+                        try
+                        {
+                            ThreadSocketLoop(_local);
+                        }
+                        catch (Exception ex2)
+                        {
+                            AirLogger.Log(AirModelKey.ERROR, AirLogLevel.Error, ex2);
+                        }
+                    }) { IsBackground = true }.Start();
                 }
             }
             catch (ObjectDisposedException ode)
@@ -275,7 +285,7 @@ namespace quameVik.Android
             AirLogger.Info("文件监听服务器的端口为{0}的线程已启动", _intFileTransferPort);
             //利用客户端套接字，去获取远端的数据
             int rcvLen;
-            while ((rcvLen = _local.Poll(AirServerConfig.TimeOut * 10, SelectMode.SelectWrite) ? _local.Receive(rcvBuf) : 0) > 0)
+            while ((rcvLen = _local.Poll(AirServerConfig.TimeOut * 10, SelectMode.SelectWrite) ? _local.Receive(rcvBuf, SocketFlags.Peek) : 0) > 0)
             {
                 receiveStream.SetLength(0);
                 //存储数据
@@ -327,7 +337,7 @@ namespace quameVik.Android
 
         public void SetVerifyResult(string strDeviceID, bool blnIsPassedVerify)
         {
-            new Thread(ThreadSendVerifyResult).Start(strDeviceID);
+            new Thread(() => ThreadSendVerifyResult(strDeviceID, blnIsPassedVerify)).Start();
         }
 
         public static JsonObject GetVerifyResp(bool blnIsPassedVerify, TaskSocketHeader header)
