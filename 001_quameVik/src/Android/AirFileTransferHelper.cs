@@ -92,8 +92,8 @@ namespace quameVik.Android
 			lock (m_Instances)
 			{
 				// One helper lives per DeviceID for the whole process. A reconnect reuses the
-				// existing helper and its queues, and only the socket is replaced, so pending work
-				// survives the new connection.
+				// existing helper and its queues; the socket and device are replaced and the stop
+				// flags cleared, so pending work survives the new connection.
 				if (m_Instances.ContainsKey(dev.DeviceID))
 				{
 					// get current socket.
@@ -102,6 +102,13 @@ namespace quameVik.Android
 					if (currentDeviceTransferHelper != null && currentDeviceTransferHelper.m_Socket != socket)
 					{
 						currentDeviceTransferHelper.m_Socket = socket;
+					}
+					if (currentDeviceTransferHelper != null)
+					{
+						currentDeviceTransferHelper.m_Device = dev;
+						currentDeviceTransferHelper.mHasEnd = false;
+						currentDeviceTransferHelper.mHasFailed = false;
+						currentDeviceTransferHelper.IsCancellAll = false;
 					}
 				}
 				else
@@ -427,13 +434,24 @@ namespace quameVik.Android
 			// Order matters: the message socket announces the write, waits for ready, and only
 			// then is a fresh data socket opened to write the text. The finish response is read
 			// last, before the message socket is stopped.
-			airFileMessageSocket.WaitForReady();
-			airMessage = airFileMessageSocket.CurrentAirSocketMessage;
-			AirSocket airSocket = new AirSocket(m_Device.DeviceID, 0);
-			airSocket.Connect();
-			airSocket.WriteText(type == 0 ? textData.Content : textData.SourceRow);
-			airFileMessageSocket.RecvFinishResponse(airMessage);
-			airFileMessageSocket.Stop();
+			AirSocket airSocket = null;
+			try
+			{
+				airFileMessageSocket.WaitForReady();
+				airMessage = airFileMessageSocket.CurrentAirSocketMessage;
+				airSocket = new AirSocket(m_Device.DeviceID, 0);
+				airSocket.Connect();
+				airSocket.WriteText(type == 0 ? textData.Content : textData.SourceRow);
+				airFileMessageSocket.RecvFinishResponse(airMessage);
+			}
+			finally
+			{
+				if (airSocket != null)
+				{
+					airSocket.Close();
+				}
+				airFileMessageSocket.Stop();
+			}
 		}
 
 		/// <summary>
@@ -467,6 +485,7 @@ namespace quameVik.Android
 			airSocket.Connect();
 			airSocket.WriteText(tip.Content);
 			airFileMessageSocket.RecvFinishResponse(airMessage);
+			airSocket.Close();
 			airFileMessageSocket.Stop();
 		}
 		#endregion
@@ -754,7 +773,7 @@ namespace quameVik.Android
 
 			}
 			// m_Device is cleared last because the steps above still read its DeviceID. After
-			// Stop, methods that read m_Device.DeviceID will throw.
+			// Stop, methods that read m_Device.DeviceID throw until Instances passes a device in.
 			m_Device = null;
 			if (LogManager.DevLogVerbose)
 			{
