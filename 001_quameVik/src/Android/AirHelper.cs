@@ -589,6 +589,7 @@ namespace quameVik.Android
                         }
                     }
                 }
+                responsePost.Close();
                 return strReturn;
             }
             catch (Exception ex)
@@ -629,7 +630,7 @@ namespace quameVik.Android
                 hash = HashAlgorithm.Create();
             }
 
-            using (FileStream fs = File.Open(strFileName, FileMode.Open, FileAccess.ReadWrite))
+            using (FileStream fs = File.Open(strFileName, FileMode.Open, FileAccess.Read, FileShare.Read))
             {
                 byte[] buffer = hash.ComputeHash(fs);
                 return BitConverter.ToString(buffer).Replace("-", "");
@@ -1626,7 +1627,7 @@ namespace quameVik.Android
                 {
                     int iRelease;
 
-                    if (int.TryParse(dev.OSVersion.Substring(0, 1), out iRelease))
+                    if (int.TryParse(dev.OSVersion.Split('.')[0], out iRelease))
                     {
                         if (iRelease >= 8)
                         {
@@ -1695,7 +1696,7 @@ namespace quameVik.Android
                 {
                     int iRelease;
 
-                    if (int.TryParse(dev.OSVersion.Substring(0, 1), out iRelease))
+                    if (int.TryParse(dev.OSVersion.Split('.')[0], out iRelease))
                     {
                         if (iRelease >= 10)
                         {
@@ -2453,6 +2454,9 @@ namespace quameVik.Android
             catch (IOException exception)
             {
                 open = true;
+            }
+            catch (UnauthorizedAccessException)
+            {
             }
 
             return (open || IsFileLocked(new Exception()));
