@@ -48,7 +48,13 @@ namespace quameVik.Android
             }
             catch (Exception e)
             {
-                throw new ApplicationException(string.Format("Observe that the Firefox AddOn is out of sync with this code in quameVik.exe \nMessageException={0}", e.Message));
+                Console.WriteLine("Observe that the Firefox AddOn is out of sync with this code in quameVik.exe \nMessageException={0}", e.Message);
+                listener.Close();
+                lock (padlock)
+                {
+                    running = false;
+                }
+                return;
             }
 
             Console.WriteLine("same/AirLocalHttpServer.StartListener m_port={0}", m_port);
