@@ -115,7 +115,7 @@ namespace quameVik.Android
         {
             get
             {
-                return true;
+                return this._HasSDCard;
             }
             set
             {
@@ -149,7 +149,7 @@ namespace quameVik.Android
         {
             get
             {
-                return true;
+                return this._HasExtSDCard;
             }
             set
             {
@@ -1127,9 +1127,12 @@ namespace quameVik.Android
                     this.DeleteImageThumbnails(info, lstEmptyGalleryIDs);
                 }
             }
-            // lstEmptyGalleryIDs is reassigned by the out parameter, so any IDs gathered by the
-            // thumbnail step above are replaced by the daemon result.
-            ExecuteResult ret = this.DeleteImageByDaemon(lstFiles, lstVideoes, out lstEmptyGalleryIDs);
+            // IDs gathered by the thumbnail step above are kept, and any IDs from the daemon
+            // result are added to them.
+            List<string> lstDaemonGalleryIDs;
+            ExecuteResult ret = this.DeleteImageByDaemon(lstFiles, lstVideoes, out lstDaemonGalleryIDs);
+            if (lstDaemonGalleryIDs != null)
+                lstEmptyGalleryIDs.AddRange(lstDaemonGalleryIDs);
 
             return ret;
         }
@@ -1186,9 +1189,9 @@ namespace quameVik.Android
             if (lstVideoes == null)
                 lstVideoes = new List<AndroidFileEntry>();
 
-            // Only the image paths are sent. Every entry must be non-null, or the Select throws.
-            // The video list is normalised but never sent.
-            ExecuteResult eRet = this.DeleteByDaemon(null, arrIDs.Select(m => m.Path).ToList(), null, null);
+            // The image paths are sent, followed by the video paths. Every image entry must be
+            // non-null, or the Select throws. Null video entries are skipped.
+            ExecuteResult eRet = this.DeleteByDaemon(null, arrIDs.Select(m => m.Path).Concat(lstVideoes.Where(m => m != null).Select(m => m.Path)).ToList(), null, null);
             return eRet;
         }
         #region 文件删除
