@@ -802,7 +802,7 @@ namespace quameVik.Android
                 IntPtr s = ec_.EncodeDataFromRawBGRA32(
                     i_frame,
                     f9.image_buf,
-                    (int)(width * height * 3),
+                    (int)img_buf_size,
                     out s_length,
                     x264_mode,
                     width,
@@ -957,8 +957,8 @@ namespace quameVik.Android
             {
                 if (m_LogicInstance != IntPtr.Zero)
                 {
-                    // True is passed as 1 to the mute entry point.
-                    DoSetMicrophoneMute(m_strConnectId, blnEnable ? (1) : 0);
+                    // True is passed as 0 (not muted) to the mute entry point.
+                    DoSetMicrophoneMute(m_strConnectId, blnEnable ? 0 : (1));
                 }
             }
             catch (Exception ex)
