@@ -304,11 +304,11 @@ namespace quameVik.Android
                 summary.network = device.Shell("getprop gsm.network.type");
                 summary.kernel = device.Shell("uname -r");
                 var memRaw = device.Shell("cat /proc/meminfo");
-                // Keeps the text from "MemTotal" up to the last "KB" followed by a newline, then
+                // Keeps the text from "MemTotal" up to the first "KB" on the same line, then
                 // strips the label, units, colons and all whitespace. For example, "MemTotal:
-                // 3801664 kB\n" becomes "3801664". The match is case-sensitive "KB", so a
-                // lowercase "kB" line gives an empty string.
-                summary.memory = Regex.Replace(string.Format("{0}", Regex.Match(memRaw, "MemTotal(?s).*(KB\n)").Value), @"memtotal|kb|\s|:|(\s*)", "", RegexOptions.IgnoreCase);
+                // 3801664 kB\n" becomes "3801664". The match ignores case, so a lowercase "kB"
+                // line is matched as well.
+                summary.memory = Regex.Replace(string.Format("{0}", Regex.Match(memRaw, "MemTotal.*?KB", RegexOptions.IgnoreCase).Value), @"memtotal|kb|\s|:|(\s*)", "", RegexOptions.IgnoreCase);
                 summary.imei = device.Shell("pcproxy get imei");
                 summary.imsi = device.Shell("pcproxy get imsi");
             }
@@ -357,11 +357,11 @@ namespace quameVik.Android
             }
 
             var batteryRaw = device.Shell("dumpsys battery");
-            // Takes everything from "level:" up to "scale: 100", then strips labels, colons,
-            // whitespace and the text "100". For example, "level: 85\n  scale: 100" gives "85".
+            // Takes everything from "level:" up to "scale: 100" and keeps the digits after
+            // "level:". For example, "level: 85\n  scale: 100" gives "85".
             // long.Parse throws if the scale is not 100 or the match is empty, and that exception
             // leaves this method.
-            summary.battery = long.Parse(Regex.Replace(string.Format("{0}", Regex.Match(batteryRaw, @"level:(([\s]+|.)*)scale: 100").Value), @"level|:|(\s*)|(s*)|scale|(100)", ""));
+            summary.battery = long.Parse(Regex.Match(batteryRaw, @"level:\s*([0-9]*)(([\s]+|.)*)scale: 100").Groups[1].Value);
 
             // 电池正在充电
             summary.batterycharging = device.Shell("dumpsys battery").Contains("AC powered: true");
@@ -381,16 +381,21 @@ namespace quameVik.Android
                 string dfRaw = device.Shell("df", 120);
 
                 // The first output line containing "data" is used, and its first field after the
-                // first space is taken as the size. A value in M, or with a decimal part, has the
-                // decimal dropped and is scaled by 1024*1024. For example, "5.8G" would keep its
-                // "G" and fail to parse, while "512M" becomes 536870912. Plain numbers are kept in
-                // df's own unit.
+                // first space is taken as the size. A value in G has the decimal dropped and is
+                // scaled by 1024*1024*1024; a value in M, or with a decimal part, has the decimal
+                // dropped and is scaled by 1024*1024. For example, "5.8G" becomes 5368709120,
+                // while "512M" becomes 536870912. Plain numbers are kept in df's own unit.
                 var value = Regex.Match(dfRaw, "(.*(data)).*(\n)").Value;
                 if (value.Contains(" "))
                     value = value.Substring(value.IndexOf(" ") + 1, value.Length - value.IndexOf(" ") - 1);
                 if (value.Contains(" "))
                     value = value.Substring(0, value.IndexOf(" "));
-                if (value.Contains(".") || value.Contains("M"))
+                if (value.Contains("G"))
+                {
+                    value = Regex.Replace(string.Format("{0}", value), @"GB|G|g|(\.)[0-9]+", "");
+                    value = (long.Parse(value) * 1024 * 1024 * 1024).ToString();
+                }
+                else if (value.Contains(".") || value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|MB|m|(\.)[0-9]+", "");
                     value = (long.Parse(value) * 1024 * 1024).ToString();
@@ -401,13 +406,16 @@ namespace quameVik.Android
                     value = "0";
                 summary.sd_size = long.Parse(value);
 
-                // This repeats the same column extraction, so sd_avail always equals sd_size.
+                // The fourth field of the same line, the free column, gives sd_avail.
                 value = Regex.Match(dfRaw, "(.*(data)).*(\n)").Value;
-                if (value.Contains(" "))
-                    value = value.Substring(value.IndexOf(" ") + 1, value.Length - value.IndexOf(" ") - 1);
-                if (value.Contains(" "))
-                    value = value.Substring(0, value.IndexOf(" "));
-                if (value.Contains(".") || value.Contains("M"))
+                var fields = value.Split((char[])null, StringSplitOptions.RemoveEmptyEntries);
+                value = fields.Length > 3 ? fields[3] : "";
+                if (value.Contains("G"))
+                {
+                    value = Regex.Replace(string.Format("{0}", value), @"GB|G|g|(\.)[0-9]+", "");
+                    value = (long.Parse(value) * 1024 * 1024 * 1024).ToString();
+                }
+                else if (value.Contains(".") || value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|MB|m|(\.)[0-9]+", "");
                     value = (long.Parse(value) * 1024 * 1024).ToString();
@@ -438,12 +446,10 @@ namespace quameVik.Android
                     value = "0";
                 summary.sys_size = long.Parse(value);
 
-                // The same extraction again, so sys_avail always equals sys_size.
+                // The fourth field of the same line, the free column, gives sys_avail.
                 value = Regex.Match(dfRaw, "(.*(root|system)).*(\n)").Value;
-                if (value.Contains(" "))
-                    value = value.Substring(value.IndexOf(" ") + 1, value.Length - value.IndexOf(" ") - 1);
-                if (value.Contains(" "))
-                    value = value.Substring(0, value.IndexOf(" "));
+                var fields = value.Split((char[])null, StringSplitOptions.RemoveEmptyEntries);
+                value = fields.Length > 3 ? fields[3] : "";
                 if (value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|m|(\.)[0-9]+", "");
@@ -587,8 +593,8 @@ namespace quameVik.Android
 
             //获取Bundle总大小/已使用大小
             {
-                // DataDisk is expected to hold raw df-style text, and it is parsed exactly as in
-                // the shell path. Available space again equals total size.
+                // DataDisk is expected to hold raw df-style text, and it is parsed much as in
+                // the shell path. Available space is read from the free column.
                 string dfRaw = device.DataDisk;
 
                 var value = Regex.Match(dfRaw, "(.*(data)).*(\n)").Value;
@@ -606,10 +612,8 @@ namespace quameVik.Android
                 summary.sd_size = long.Parse(value);
 
                 value = Regex.Match(dfRaw, "(.*(data)).*(\n)").Value;
-                if (value.Contains(" "))
-                    value = value.Substring(value.IndexOf(" ") + 1, value.Length - value.IndexOf(" ") - 1);
-                if (value.Contains(" "))
-                    value = value.Substring(0, value.IndexOf(" "));
+                var fields = value.Split((char[])null, StringSplitOptions.RemoveEmptyEntries);
+                value = fields.Length > 3 ? fields[3] : "";
                 if (value.Contains(".") || value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|MB|m|(\.)[0-9]+", "");
