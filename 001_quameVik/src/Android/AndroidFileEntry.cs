@@ -476,6 +476,9 @@ namespace quameVik.Android {
         protected void FillPathBuilder(StringBuilder pathBuilder, bool escapePath, bool resolveLinks) {
             if (this.Parent != null) {
                 this.Parent.FillPathBuilder(pathBuilder, escapePath, resolveLinks);
+                if (pathBuilder.Length > 0 && pathBuilder[pathBuilder.Length - 1] != '/') {
+                    pathBuilder.Append("/");
+                }
             }
             else {
                 pathBuilder.Append(this.Directory);
@@ -496,7 +499,7 @@ namespace quameVik.Android {
             else {
                 // Otherwise a '/' follows directories that are not application-package names and
                 // whose Uri is not "/". An entry sitting directly under "/" therefore gets no
-                // separator after it.
+                // separator after it; a child of it adds the separator above.
                 if (IsDirectory && !IsApplicationPackage && Uri != "/") {
                     pathBuilder.Append("/");
                 }
