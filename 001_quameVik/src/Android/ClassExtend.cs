@@ -257,9 +257,9 @@ namespace quameVik.Android
         public static T ToValue<T>(this JsonObject joJson, string strKey, T defaultValue)
         {
             T tResult = defaultValue;
-            // Starts as default(T), so a present key whose JSON type matches no branch below gives
-            // default(T), not defaultValue.
-            object objValue = default(T);
+            // Starts as defaultValue, so a present key whose JSON type matches no branch below
+            // keeps defaultValue.
+            object objValue = defaultValue;
             Type tName = typeof(T);
             if (joJson != null && joJson.ContainsKey(strKey))
             {
