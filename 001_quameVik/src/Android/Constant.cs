@@ -147,6 +147,9 @@ namespace quameVik.Android
                 Timer.AutoReset = false;
                 Timer.Start();
             }
+            //返回的字符里面包含urefresh_token
+            if (dict.ContainsKey(JREFRESHTOKEN))
+                JwtRefreshToken = ret.Item3;
             // 返回的字符里面包含urefresh_token_expired
             if (dict.ContainsKey(JREFRESH_TOKEN_EXPIRED))
                 JwtRefreshTokenExpire = ret.Item4;
