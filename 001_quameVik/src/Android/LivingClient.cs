@@ -369,7 +369,7 @@ namespace quameVik.Android
                 {
                     mWssUrl = wssUrl;
                     MyLog.LogFile(wssUrl, "Living", true, -1);
-                    mWebSocket = new WebSocket4Net.WebSocket(mWssUrl, mSubProtocol, mListCookies, mListCustomHeaderItems, mUserAgent, mOrigin, WebSocketVersion.Rfc6455, null, System.Security.Authentication.SslProtocols.Ssl2 | System.Security.Authentication.SslProtocols.Tls11 | System.Security.Authentication.SslProtocols.Tls12 | System.Security.Authentication.SslProtocols.Default, 0);
+                    mWebSocket = new WebSocket4Net.WebSocket(mWssUrl, mSubProtocol, mListCookies, mListCustomHeaderItems, mUserAgent, mOrigin, WebSocketVersion.Rfc6455, null, System.Security.Authentication.SslProtocols.Tls11 | System.Security.Authentication.SslProtocols.Tls12 | System.Security.Authentication.SslProtocols.Default, 0);
                     mWebSocket.Opened += mWebSocket_Opened;
                     mWebSocket.Closed += mWebSocket_Closed;
                     mWebSocket.DataReceived += mWebSocket_DataReceived;
@@ -480,7 +480,7 @@ namespace quameVik.Android
                         if (!mHasCalc)
                         {
                             mHasCalc = true;
-                            SendMessageQuit();
+                            SendMessageCalc();
                         }
                         break;
                 }
