@@ -501,22 +501,22 @@ namespace quameVik.Android
                 
                 var path = @"Software\Microsoft\Enrollments\";
                 var key = "DisableManualUnenrollment";
-                // A missing DisableManualUnenrollment value counts as 1, and only an explicit 0
+                // A missing DisableManualUnenrollment value counts as 0, and only an explicit 1
                 // causes a write. The value is read back afterwards to confirm the write took
                 // effect.
-                var val = GetRegisterValue<int>( path , key , 1 , e.Log );
+                var val = GetRegisterValue<int>( path , key , 0 , e.Log );
 
-                if( val == 0 )
+                if( val == 1 )
                 {
-                    SetRegisterValue( path , key , 1 , e.Log );
-                    val = GetRegisterValue<int>( path , key , 1 , e.Log );
-                    if(val != 1)
+                    SetRegisterValue( path , key , 0 , e.Log );
+                    val = GetRegisterValue<int>( path , key , 0 , e.Log );
+                    if(val != 0)
                     {
                         e.Log.AppendLine( "设置 允许手动解除MDM注册 失败" );
                     }
                 }
 
-                result = val == 1;
+                result = val == 0;
                 e.Log.AppendLine( "设置 允许手动解除MDM注册 返回：" + result.ToString() );
 
             }
@@ -554,8 +554,8 @@ namespace quameVik.Android
 
                 var upn = new StringBuilder( 256 );
 
-                // The buffer size passed is MaxCapacity. The UPN comes back in the builder.
-                mdm1.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.MaxCapacity , upn );
+                // The buffer size passed is Capacity. The UPN comes back in the builder.
+                mdm1.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.Capacity , upn );
 
                 if (mdm1.ErrorCode != MdmRegCode.ERROR_SUCCESS)
                 {
@@ -626,7 +626,7 @@ namespace quameVik.Android
 
                 upn = new StringBuilder( 256 );
 
-                mdm1.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.MaxCapacity , upn );
+                mdm1.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.Capacity , upn );
 
 
                 // A successful re-check decides the outcome directly. Result is true only when the
@@ -683,7 +683,7 @@ namespace quameVik.Android
 
                         upn = new StringBuilder( 256 );
 
-                        mdm1.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.MaxCapacity , upn );
+                        mdm1.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.Capacity , upn );
 
                         if (mdm1.ErrorCode == MdmRegCode.ERROR_SUCCESS)
                         {
@@ -785,7 +785,7 @@ namespace quameVik.Android
 
 
                 
-                result.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn_str.MaxCapacity , upn_str );
+                result.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn_str.Capacity , upn_str );
 
 
                 if (result.ErrorCode != MdmRegCode.ERROR_SUCCESS)// 获取失败
@@ -939,7 +939,7 @@ namespace quameVik.Android
 
                 var upn = new StringBuilder( 256 );
 
-                mdm.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.MaxCapacity , upn );
+                mdm.ErrorCode = (MdmRegCode)IsDeviceRegisteredWithManagement( out is_mdm , (uint)upn.Capacity , upn );
 
                 if (mdm.ErrorCode != MdmRegCode.ERROR_SUCCESS)
                 {
