@@ -248,6 +248,14 @@ namespace quameVik.Android
         /// </summary>
         public async void CloseMqttAsync()
         {
+            await CloseMqttCoreAsync();
+        }
+
+        /// <summary>
+        /// 取消订阅关闭Mqtt
+        /// </summary>
+        async Task CloseMqttCoreAsync()
+        {
             Log("MqttRTCClient::CloseMqttAsync", true);
 
             try
@@ -309,7 +317,7 @@ namespace quameVik.Android
                 }
                 else
                 {
-                    CloseMqttAsync();
+                    await CloseMqttCoreAsync();
 
                     TimeSpan t = DateTimeOffset.Now.Subtract(mMqttStartTime);
                     MyLog.LogAddByKey(DeviceKey, "OpenMqttAsync", t.TotalSeconds);
@@ -1076,7 +1084,7 @@ namespace quameVik.Android
                 //打开线程，发送对端连接
                 if (IsUseMqtt)
                 {
-                    var task = OpenMqttAsync(mMqttUrl);
+                    var task = Task.Run(() => OpenMqttAsync(mMqttUrl));
                     var mqttConnR = task.Result;
                     if (!mqttConnR)
                     {
