@@ -606,7 +606,7 @@ namespace quameVik.Android
                             {
                                 writer.Write(line.Substring(0, posSplit));
 
-                                string logCur = line.Substring(posSplit);
+                                string logCur = line.Substring(posSplit + logSplit.Length);
                                 JsonObject json = JsonParser.ParseString(logCur);
                                 if (json == null || !json.ContainsKey("Log"))
                                 {
@@ -616,11 +616,18 @@ namespace quameVik.Android
 
                                 if (json.ContainsKey("MyID") && !string.IsNullOrEmpty(json["MyID"].ToString()))
                                 {
-                                    var byteMyID = Common.DecryptDES(Common.FromHexString(json["MyID"].ToString()), GetUserIdKey(), GetUserIdKey(), CipherMode.ECB, PaddingMode.PKCS7);
-                                    string strMyID = Encoding.UTF8.GetString(byteMyID);
-                                    if (!string.IsNullOrEmpty(strMyID))
+                                    try
                                     {
-                                        writer.Write(string.Format("MyID=[{0}] ", strMyID));
+                                        var byteMyID = Common.DecryptDES(Common.FromHexString(json["MyID"].ToString()), GetUserIdKey(), GetUserIdKey(), CipherMode.ECB, PaddingMode.PKCS7);
+                                        string strMyID = Encoding.UTF8.GetString(byteMyID);
+                                        if (!string.IsNullOrEmpty(strMyID))
+                                        {
+                                            writer.Write(string.Format("MyID=[{0}] ", strMyID));
+                                        }
+                                    }
+                                    catch
+                                    {
+                                        writer.Write(string.Format("MyID=[{0}] ", json["MyID"].ToString()));
                                     }
                                 }
 
