@@ -394,9 +394,9 @@ namespace quameVik.Android
                     var data = UserAction(null);
                     if (data == null) break;
                     //发送数据
-                    var strData = "{\"x\":%d,\"y\":%d}";
-                    var ptrData = Marshal.StringToHGlobalAnsi(strData);
-                    SendData(data.DeviceID, (uint)data.Type, ptrData, (uint)strData.Length);
+                    var ptrData = Marshal.AllocHGlobal(data.Data.Length);
+                    Marshal.Copy(data.Data, 0, ptrData, data.Data.Length);
+                    SendData(data.DeviceID, (uint)data.Type, ptrData, (uint)data.Data.Length);
                 }
             }
             catch (System.Exception e)
