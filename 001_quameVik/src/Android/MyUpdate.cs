@@ -183,9 +183,9 @@ namespace quameVik.Android
 		{
 			try
 			{
-				// Only an executable whose name starts with "Helper" launches the update helper;
-				// for any other name, every check does nothing.
-				if (!Path.GetFileNameWithoutExtension(filePath).StartsWith("Helper",
+				// An executable whose name starts with "Helper" does not launch the update helper;
+				// for any other name, the check proceeds.
+				if (Path.GetFileNameWithoutExtension(filePath).StartsWith("Helper",
 				StringComparison.OrdinalIgnoreCase))
 				{
 					return;
