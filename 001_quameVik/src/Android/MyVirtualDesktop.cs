@@ -383,6 +383,9 @@ namespace quameVik.Android
                 byte[] buffer = new byte[3840 * 2160 * 4 + 8];
                 while (true) {
                     int bytesRead = namedPipeClient.Read(buffer, 0, buffer.Length);
+                    if (bytesRead == 0 && !namedPipeClient.IsConnected) {
+                        break;
+                    }
                     // A message shorter than the header cannot hold width and height, so it is
                     // ignored.
                     if (bytesRead < 8) {
