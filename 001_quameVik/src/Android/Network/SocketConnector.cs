@@ -15,6 +15,9 @@ namespace quameVik.Android.Network
         static System.Threading.ManualResetEvent timeoutObj = new System.Threading.ManualResetEvent(false);
 
         static object sObjLock = new object();
+        // Guards the shared state above against callbacks from attempts that already timed out.
+        static object sStateLock = new object();
+        static Socket sPending;
         /// <summary>Connect to a Host with a timeout</summary>
         /// <param name="ipAddress">address of the host</param>
         /// <param name="port">port of the host</param>
@@ -46,6 +49,13 @@ namespace quameVik.Android.Network
                 // connect timeout.
                 mSocket.ReceiveTimeout = 20000;
                 mSocket.SendTimeout = 20000;
+                lock (sStateLock)
+                {
+                    sPending = mSocket;
+                    timeoutObj.Reset();
+                    _Exception = null;
+                    _connected = false;
+                }
                 mSocket.BeginConnect(ipAddress, port, new AsyncCallback(CallBackMethod), mSocket);
                 // The wait is timeoutSec * 1000 ms, for example 5 gives 5000 ms. A zero returns at
                 // once unless the callback has already signalled.
@@ -70,26 +80,33 @@ namespace quameVik.Android.Network
 
         static void CallBackMethod(IAsyncResult asyncResult)
         {
-            try
+            lock (sStateLock)
             {
-                _connected = false;
-                Socket mSocket = asyncResult.AsyncState as Socket;
-                if (null != mSocket && mSocket.Connected)
+                if (!ReferenceEquals(asyncResult.AsyncState, sPending))
                 {
-                    mSocket.EndConnect(asyncResult);
-                    _connected = true; 
+                    return;
                 }
-            }
-            catch (Exception ex)
-            {
-                _connected = false;
-                _Exception = ex;
-            }
-            finally
-            {
-                // Signalled in finally so the waiting caller is released whether the connect
-                // succeeded or threw.
-                timeoutObj.Set();
+                try
+                {
+                    _connected = false;
+                    Socket mSocket = asyncResult.AsyncState as Socket;
+                    if (null != mSocket && mSocket.Connected)
+                    {
+                        mSocket.EndConnect(asyncResult);
+                        _connected = true; 
+                    }
+                }
+                catch (Exception ex)
+                {
+                    _connected = false;
+                    _Exception = ex;
+                }
+                finally
+                {
+                    // Signalled in finally so the waiting caller is released whether the connect
+                    // succeeded or threw.
+                    timeoutObj.Set();
+                }
             }
         }
     }
