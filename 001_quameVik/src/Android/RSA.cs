@@ -166,10 +166,17 @@ namespace quameVik.Android
                         {
                             string strValue = string.Empty;
 
-                            if (maxSize > 0 && clearText.Length > maxSize)
+                            int count = Math.Min(clearText.Length, maxSize);
+
+                            while (count > 1 && Encoding.UTF8.GetByteCount(clearText.Substring(0, count)) > rsa.KeySize / 8 - 11)
                             {
-                                strValue = clearText.Substring(0, maxSize);
-                                clearText = clearText.Substring(maxSize);
+                                count -= (count > 2 && char.IsLowSurrogate(clearText[count - 1])) ? 2 : 1;
+                            }
+
+                            if (maxSize > 0 && clearText.Length > count)
+                            {
+                                strValue = clearText.Substring(0, count);
+                                clearText = clearText.Substring(count);
                             }
                             else
                             {
