@@ -89,7 +89,7 @@ namespace quameVik.Android
 			} else {
 				if (Folder.IsAirDroidBusiness) product = isSOS ? RTCProduct.BusinessSOS : RTCProduct.Business;
 				else product = isSOS ? RTCProduct.PersonalSOS : RTCProduct.Personal;
-				if (featureType == MqttFeatureType.None && dev != null) {
+				if (featureType == MqttFeatureType.None && dev != null && dev.AirMirror != null) {
 					featureType = (MqttFeatureType)dev.AirMirror.MirrorRootMod;
 				}
 			}
@@ -243,7 +243,7 @@ namespace quameVik.Android
 			// The time is reset even when no log is cleared, so the next LogAddByKey measures from
 			// here.
 			timestampLast = DateTimeOffset.UtcNow;
-			if (!string.IsNullOrEmpty (LogKey)) {
+			if (string.IsNullOrEmpty (LogKey)) {
 				return;
 			}
 			MyLog.LogClearByKey (LogKey);
@@ -251,7 +251,7 @@ namespace quameVik.Android
 
 		public void LogAddByKey (string msg)
 		{
-			if (!string.IsNullOrEmpty (LogKey)) {
+			if (string.IsNullOrEmpty (LogKey)) {
 				return;
 			}
 			MyLog.LogAddByKey (LogKey, msg, DateTimeOffset.UtcNow.Subtract (timestampLast).TotalSeconds);
@@ -421,9 +421,9 @@ namespace quameVik.Android
 					fpsDictionary [61] += 1;
 				} else {
 					// This relies on the dictionary enumerating keys in ascending insertion order.
-					// The first key with Fps <= key + 4 takes the sample.
+					// The first key after 0 with Fps <= key + 4 takes the sample.
 					foreach (var item in fpsDictionary) {
-						if (e.Fps <= item.Key + 4) {
+						if (item.Key > 0 && e.Fps <= item.Key + 4) {
 							fpsDictionary [item.Key] += 1;
 							break;
 						}
