@@ -78,15 +78,17 @@ namespace quameVik.Android
                 throw new ArgumentException("Image data does not match the given dimensions.", nameof(data));
             // Bitmap wraps this memory without copying, so it must outlive bmp. It is freed only
             // after both bitmaps are disposed.
-            IntPtr hglbl = Marshal.AllocHGlobal(data.Length);
+            long paddedStride = (requiredStride + 3) & ~3L;
+            IntPtr hglbl = Marshal.AllocHGlobal(new IntPtr(paddedStride * height));
             try {
-                int stride = (int)requiredStride;
+                int stride = (int)paddedStride;
 
                 unsafe {
                     byte* ptr = (byte*)hglbl;
-                    for (int i = 0; i < data.Length; i += 2) {
-                        ptr[i] = data[i + 1];
-                        ptr[i + 1] = data[i];
+                    long total = requiredStride * height;
+                    for (long i = 0; i < total; i += 2) {
+                        ptr[i / requiredStride * stride + i % requiredStride] = data[i + 1];
+                        ptr[(i + 1) / requiredStride * stride + (i + 1) % requiredStride] = data[i];
                     }
                 }
 
@@ -142,7 +144,7 @@ namespace quameVik.Android
             if (stream != null)
                 stream.Close();
 
-            return true;
+            return false;
         }
 
         /// <summary>
