@@ -16,11 +16,14 @@ namespace quameVik.Android
         private static Exception mConnectException;
         private static ManualResetEvent mConnectDone;
         private static object mLock;
+        private static object mStateLock;
+        private static Socket mCurrentSocket;
 
         static SocketConnector()
         {
             mConnectDone = new ManualResetEvent(false);
             mLock = new object();
+            mStateLock = new object();
             mConnected = false;
         }
 
@@ -36,11 +39,15 @@ namespace quameVik.Android
             IPEndPoint endPoint = new IPEndPoint(address, port);
             lock (mLock)
             {
-                mConnected = false;
-                mConnectException = null;
-                // The event is reset under the lock so a Set left over from an earlier attempt
-                // cannot end this wait early.
-                mConnectDone.Reset();
+                lock (mStateLock)
+                {
+                    mCurrentSocket = socket;
+                    mConnected = false;
+                    mConnectException = null;
+                    // The event is reset under the lock so a Set left over from an earlier attempt
+                    // cannot end this wait early.
+                    mConnectDone.Reset();
+                }
                 socket.BeginConnect(endPoint, new AsyncCallback(ConnectCallback), socket);
                 // WaitOne returns on success, on failure, or when the timeout runs out. Only
                 // mConnected decides the result; the socket is closed and null returned in every
@@ -55,21 +62,26 @@ namespace quameVik.Android
 
         private static void ConnectCallback(IAsyncResult ar)
         {
-            try
+            Socket socket = (Socket)ar.AsyncState;
+            lock (mStateLock)
             {
-                Socket socket = (Socket)ar.AsyncState;
-                socket.EndConnect(ar);
-                // This runs on a thread-pool thread. It is set before the event in finally, so the
-                // waiting caller sees it.
-                mConnected = true;
-            }
-            catch (Exception ex)
-            {
-                mConnectException = ex;
-            }
-            finally
-            {
-                mConnectDone.Set();
+                if (socket != mCurrentSocket)
+                    return;
+                try
+                {
+                    socket.EndConnect(ar);
+                    // This runs on a thread-pool thread. It is set before the event in finally, so the
+                    // waiting caller sees it.
+                    mConnected = true;
+                }
+                catch (Exception ex)
+                {
+                    mConnectException = ex;
+                }
+                finally
+                {
+                    mConnectDone.Set();
+                }
             }
         }
     }
