@@ -189,13 +189,17 @@ namespace quameVik.Android{
                     lastCopyIndex = end+1;
                     if (escape) {
                         end++;
+                        int close = text.IndexOf("</" + tag, end);
+                        if (close < 0) {
+                            close = len;
+                        }
                         String escapeStart = codeEscape?"&lt;": RuntimeBootstrap.Bootstrap.TF6OIHeboFd(369468);
                         String escapeEnd = codeEscape?"&gt;": RuntimeBootstrap.Bootstrap.TF6OIHeboFd(369476);
-                        String escapedText = text.Substring(end, i-end).Replace("<", escapeStart).Replace(">", escapeEnd);
+                        String escapedText = text.Substring(end, close-end).Replace("<", escapeStart).Replace(">", escapeEnd);
                         result.Length=(0);
                         result.Append(escapedText);
                         i = result.Length;
-                        result.Append(text.Substring(end));
+                        result.Append(text.Substring(close));
                         text = result.ToString();
                         lastCopyIndex = 0;
                         len = text.Length;
@@ -234,6 +238,26 @@ namespace quameVik.Android{
             int offset = stringOffsets[index];
             if (strings == null || offset < 0 || offset > strings.Length - 2) {
                 return null;
+            }
+            if (m_isUtf8) {
+                int pos = offset + (((strings[offset] & 0x80) != 0) ? 2 : 1);
+                if (pos >= strings.Length) {
+                    return null;
+                }
+                int byteLen = strings[pos] & 0xFF;
+                if ((byteLen & 0x80) != 0) {
+                    if (pos + 1 >= strings.Length) {
+                        return null;
+                    }
+                    byteLen = ((byteLen & 0x7F) << 8) | (strings[pos + 1] & 0xFF);
+                    pos += 2;
+                } else {
+                    pos += 1;
+                }
+                if (byteLen > strings.Length - pos) {
+                    return null;
+                }
+                return Encoding.UTF8.GetString(strings, pos, byteLen);
             }
             int length = getShort(strings, offset);
             if (length * 2 > strings.Length - (offset + 2)) {
