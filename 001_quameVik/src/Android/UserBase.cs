@@ -409,7 +409,7 @@ namespace quameVik.Android
         /// </summary>
         public static string GetPushType(skDeviceType deviceType)
         {
-            var type = GetPushKey(deviceType, "").Split('-')[1];
+            var type = GetPushKey(deviceType, "").Split('-')[0];
             return type;
         }
         public static string Salt
@@ -555,7 +555,7 @@ namespace quameVik.Android
                 {
                     dictPost.Add("uri", GetPushKey(deviceType, deviceIdOrAccountId));
                 }
-                string url = ServerTool.CreateUrl(new Uri(AirSetting.UrlPushLB).Host, dictPost);
+                string url = ServerTool.CreateUrl(AirSetting.UrlPushLB, dictPost);
                 result = ServerTool.GetDataByType<skLbsInfo>(url, null, 15, null, DesVersion.v0);
             }
             catch (Exception ex)
