@@ -93,6 +93,8 @@ namespace quameVik.Components
 
         Font _titleFont = new Font("Times New Roman",10.5f , FontStyle.Bold);
 
+        Font _itemFont = new Font("Type writer", 12);
+
         int _lineStart = 1;
 
         /// <summary>
@@ -173,7 +175,7 @@ namespace quameVik.Components
             if (e.Item as ToolStripMenuItem != null)
             {
                 //  Set font with display content font
-                e.Item.Font = new Font("Type writer", 12);
+                if (e.Item.Font != _itemFont) e.Item.Font = _itemFont;
                 //  Render display content color
                 e.TextColor = TextColorOf(e.Item);
                 //  Print display content in center
