@@ -286,7 +286,7 @@ namespace quameVik.Components
                     g.DrawImage(imgCacheL,
                         new Rectangle(
                             clientRect.X + split.generalPadding,
-                            clientRect.Y + split.generalPadding + split.LittleLengthLow,
+                            clientRect.Y + split.generalPadding + split.LittleLengthRight,
                             split.LittleLengthLow,
                             clientRect.Height - split.generalPadding * 2 - split.LittleLengthRight - split.LittleLengthRight),
                         new Rectangle(
@@ -304,7 +304,7 @@ namespace quameVik.Components
                     // even-width condition used for the top edge.
                     if (split.LittleLengthLow * 2 < clientRect.Width)
                     {
-                        imgCacheB = CalculateImage(split.imgB, new Size(split.LittleLengthLow, 2));
+                        imgCacheB = CalculateImage(split.imgB, new Size(2, split.LittleLengthRight));
                     }
 
                     //下
@@ -326,14 +326,14 @@ namespace quameVik.Components
                     Image imgCacheR = split.imgR;
                     if (split.LittleLengthRight * 2 < clientRect.Height)
                     {
-                        imgCacheR = CalculateImage(split.imgR, new Size(2, split.LittleLengthRight));
+                        imgCacheR = CalculateImage(split.imgR, new Size(split.LittleLengthLow, 2));
                     }
 
                     //右
                     g.DrawImage(imgCacheR,
                         new Rectangle(
                             clientRect.X + clientRect.Width - split.generalPadding - split.LittleLengthLow,
-                            clientRect.Y + split.generalPadding + split.LittleLengthLow,
+                            clientRect.Y + split.generalPadding + split.LittleLengthRight,
                             split.LittleLengthLow,
                             clientRect.Height - split.generalPadding * 2 - split.LittleLengthRight - split.LittleLengthRight),
                         new Rectangle(
@@ -371,7 +371,7 @@ namespace quameVik.Components
                         g.DrawImage(imgCacheCenter,
                             new Rectangle(
                                 clientRect.X + split.generalPadding + split.LittleLengthLow,
-                                clientRect.Y + split.generalPadding + split.LittleLengthLow,
+                                clientRect.Y + split.generalPadding + split.LittleLengthRight,
                                 clientRect.Width - split.generalPadding * 2 - split.LittleLengthLow - split.LittleLengthLow,
                                 clientRect.Height - split.generalPadding * 2 - split.LittleLengthRight - split.LittleLengthRight),
                             new Rectangle(
@@ -503,7 +503,7 @@ namespace quameVik.Components
                 )
             {
                 // 有换行符的处理
-                string[] strarrRow = aText.Split(new string[] { "\r\n" }, StringSplitOptions.RemoveEmptyEntries);
+                string[] strarrRow = aText.Split(new string[] { "\r\n", "\r", "\n" }, StringSplitOptions.None);
 
                 for (int indexRow = 0; indexRow < strarrRow.Length; indexRow++)
                 {
