@@ -303,7 +303,7 @@ namespace quameVik.Components
         {
             if (this.mPNGForm != null && !this.mPNGForm.IsDisposed)
             {
-                this.mPNGForm.Visible = this.Visible;
+                this.mPNGForm.Visible = this.Visible && !this.HideFrame;
                 this.SetPngFormLocation();
             }
             base.OnLocationChanged(e);
@@ -402,9 +402,9 @@ namespace quameVik.Components
                         this.mPNGForm.WindowState = base.WindowState;
                     }
                 }
-                else if (m.Msg == 24 && this.mPNGForm.Visible != this.Visible)
+                else if (m.Msg == 24 && this.mPNGForm.Visible != (this.Visible && !this.HideFrame))
                 {
-                    this.mPNGForm.Visible = this.Visible;
+                    this.mPNGForm.Visible = this.Visible && !this.HideFrame;
                 }
             }
         }
