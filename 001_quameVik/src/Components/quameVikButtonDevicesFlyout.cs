@@ -95,6 +95,7 @@ namespace quameVik.Components
             {
                 navigatingProgressListASFF[pageName] = new List<tbNavigatingProgress>();
             }
+            Visible = true;
             navigatingProgressListASFF[pageName].Add(new tbNavigatingProgress()
             {
                 NowProgressNum = 0,
@@ -166,10 +167,10 @@ namespace quameVik.Components
 
                         var list = p.ListProgress;
 
-                        // Interpolates linearly between consecutive reported values by elapsed
+                        // Interpolates linearly between the last two reported values by elapsed
                         // time. Example: values 20 and 60, spans 0 and 1000 ms, 500 ms elapsed
                         // gives 20 + 40 * 0.5 = 40, rounded up.
-                        for (int i = 0; i < list.Count - 1; i++)
+                        for (int i = Math.Max(0, list.Count - 2); i < list.Count - 1; i++)
                         {
                             int minp = list[i];
                             int maxp = list[i + 1];
@@ -224,13 +225,13 @@ namespace quameVik.Components
                 }
             }
 
-            // Averaged over page names, not runs. Example: one page ended (100) and one at 40
+            // Averaged over runs. Example: one run ended (100) and one at 40
             // gives 140 / 2 = 70.
-            NowProgress = myProgress / navigatingProgressListASFF.Count;
+            NowProgress = myProgress / countPregressCount;
 
-            // Everything is dropped when the count of runs past the wait equals the page count;
+            // Everything is dropped when the count of runs past the wait equals the run count;
             // the next tick then hides the panel.
-            if (navigatingProgressListASFF.Count == endPregressCount)
+            if (countPregressCount == endPregressCount)
             {
                 navigatingProgressListASFF.Clear();
                 nowtagAndBYTESASFF.Clear();
