@@ -23,8 +23,8 @@ namespace quameVik.Components
 
         public string tbGradeText
         {
-            get { return m_Path; }
-            set { m_Path = value; }
+            get { return m_StrText; }
+            set { m_StrText = value; }
         }
 
         public tbGradeBar()
@@ -70,7 +70,7 @@ namespace quameVik.Components
                 DataBuffer.Instance.GetImage("star")
                 );
 
-            // m_StrText is never assigned in this class, so unless it is set elsewhere nothing
+            // m_StrText is assigned through tbGradeText; until it is set nothing
             // visible is drawn here.
             TextRenderer.DrawText(g, m_StrText, m_FontText
                 , m_PointText, m_FontColor);
