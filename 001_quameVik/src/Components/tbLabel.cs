@@ -318,14 +318,17 @@ namespace quameVik.Components
         }
 
         /// <summary>
-        /// Only active when tbAdriftWhenHover is on, and then every press is swallowed. The first
-        /// press records the grab point and returns without raising MouseDown. Nothing shown resets
+        /// When tbAdriftWhenHover is off, presses go straight to the base handler. When it is on, the
+        /// first press records the grab point and returns without raising MouseDown. Nothing shown resets
         /// _Adrift_MouseDown, so base.OnMouseDown runs only for later presses.
         /// </summary>
         protected override void OnMouseDown(MouseEventArgs e)
         {
             if (_Adrift == false)
+            {
+                base.OnMouseDown(e);
                 return;
+            }
             if (_Adrift_MouseDown == false)
             {
                 _Adrift_MouseDown = true;
@@ -338,10 +341,14 @@ namespace quameVik.Components
         //------------------------------------
         protected override void OnMouseMove(System.Windows.Forms.MouseEventArgs e)
         {
-            // With dragging off, MouseMove events are swallowed and the hover state is not updated
-            // here.
+            // With dragging off, the hover state is updated here and MouseMove is passed on.
             if (_Adrift == false)
+            {
+                if (MouseState != MouseStates.Hover)
+                    this.MouseState = MouseStates.Hover;
+                base.OnMouseMove(e);
                 return;
+            }
             if (_Adrift_MouseDown)
             {
                 if (_Adrift_Tracking == false)
@@ -393,10 +400,8 @@ namespace quameVik.Components
             // for a missing image.
             if (image == null || tbShowScrolling)//是否有文字滚动、限制整体布局一行
             {
-                // Once entered, this branch sets tbShowScrolling to true and nothing here clears
-                // it. After that, later paints take this branch even if an image is set, and the
-                // icon is drawn at the origin.
-                tbShowScrolling = true;
+                // This branch leaves tbShowScrolling as it was, so a later image gets its own
+                // icon area.
                 clientSize = this.ClientRectangle;
                 textBoxSize = new SizeF(Size.Empty.Width, Size.Empty.Height);
                 textLocation = new Rectangle(clientSize.X, clientSize.Y, clientSize.Width, clientSize.Height);
@@ -454,10 +459,9 @@ namespace quameVik.Components
 
                 //绘制现在的文字
                 TextFormatFlags flags = tbBase.ContentAlignmentToTextFormatFlags(this.TextAlign, false);
-                // The main text is laid out against the full ClientRectangle with flags taken from
-                // TextAlign. The shadow instead uses the narrowed text area and WordBreak, so the
-                // two can line up differently when an icon is shown.
-                TextRenderer.DrawText(g, buttonText, this.Font, this.ClientRectangle, this.getForeColor(), Color.Transparent, flags:flags);
+                // The main text is laid out against the same narrowed text area as the shadow, with
+                // flags taken from TextAlign. The shadow uses WordBreak instead.
+                TextRenderer.DrawText(g, buttonText, this.Font, textLocation, this.getForeColor(), Color.Transparent, flags:flags);
             }
             base.OnPaint(e);
         }
