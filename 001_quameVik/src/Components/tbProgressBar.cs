@@ -362,7 +362,10 @@ namespace quameVik.Components
                 if (wait1 == 20)
                 {
                     wait1 = 0;
-                    Invalidate();
+                    if (IsHandleCreated)
+                    {
+                        BeginInvoke(new MethodInvoker(Invalidate));
+                    }
 
                 }
                 else
