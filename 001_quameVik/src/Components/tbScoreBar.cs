@@ -28,7 +28,7 @@ namespace quameVik.Components
         public int tbScore
         {
             get { return m_Grade; }
-            set { m_Grade = value; }
+            set { m_Grade = value; m_FactFloat = GradeHelper.GetPersent(m_Grade); Invalidate(); }
         }
 
         public Image tbBarBg
