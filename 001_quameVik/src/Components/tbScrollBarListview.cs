@@ -70,9 +70,9 @@ namespace quameVik.Components
 
         private void OnMouseScroll(object sender, bool isDown)
         {
-            // Stops wheel scrolling once the list's top has passed below 0 while scrolling down,
-            // or once the shown window has gone beyond the list's full height while scrolling up.
-            if ((MainListView.Location.Y > 0 && isDown) || ((MainListView.Location.Y * -1 + MainListView.ClientSize.Height) > MainListView.Height && !isDown))
+            // Stops wheel scrolling once the list's top has passed below 0 while scrolling up,
+            // or once the shown window has gone beyond the list's full height while scrolling down.
+            if ((MainListView.Location.Y > 0 && !isDown) || ((MainListView.Location.Y * -1 + ClientSize.Height) > MainListView.Height && isDown))
             {
                 return;
             }
@@ -137,9 +137,9 @@ namespace quameVik.Components
             scroll.nMax = MainScrollbar.Maximum - MainScrollbar.Minimum;
             // Bar code 1 is passed together with the scroll info.
             NativeMethods.ShowScrollBar(srcollbarItem.Handle, 1, scroll);
-            // The overflow is the height beyond the list's client area; zero or less means nothing
+            // The overflow is the list's height beyond the host's client area; zero or less means nothing
             // is hidden and the scrollbar is disabled.
-            int maxHeight = MainListView.Height - MainListView.ClientSize.Height;
+            int maxHeight = MainListView.Height - ClientSize.Height;
 
             if (maxHeight <= 0)
             {
