@@ -434,9 +434,9 @@ namespace quameVik.Components
 
         public tbBarDeviceButtonStatus tbBarDeviceButtonStatus
         {
-            // The getter depends only on _isFindDevice, not on the stored value, so reading right
-            // after a set does not return what was assigned.
-            get { return _isFindDevice ? tbBarDeviceButtonStatus.Connected : tbBarDeviceButtonStatus.UnConnected; }
+            // The getter returns the stored value, so reading right after a set returns what was
+            // assigned.
+            get { return fTbBarDeviceButtonStatus; }
             set
             {
                 fTbBarDeviceButtonStatus = value;
