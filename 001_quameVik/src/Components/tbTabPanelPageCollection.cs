@@ -104,6 +104,7 @@ namespace quameVik.Components
 				// here.
 				base.InnerList.Clear();
 				_IsClrearPages = false;
+				owner.SelectedPageKey = "";
 				owner.Refresh();
 			}
 		}
