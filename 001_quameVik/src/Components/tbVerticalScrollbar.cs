@@ -146,9 +146,21 @@ namespace quameVik.Components
             }
             set
             {
-                // The value is stored as given, with no clamping to Minimum..Maximum and no
-                // raising of ValueChanged or Scroll.
-                mValue = value;
+                // The value is clamped to Minimum..Maximum; Scroll and ValueChanged are raised
+                // when it changes.
+                int newValue = Math.Max(mMinimum, Math.Min(mMaximum, value));
+                if (newValue != mValue)
+                {
+                    mValue = newValue;
+                    if (ScrollEvent != null)
+                    {
+                        ScrollEvent(this, EventArgs.Empty);
+                    }
+                    if (ValueChangedEvent != null)
+                    {
+                        ValueChangedEvent(this, EventArgs.Empty);
+                    }
+                }
             }
         }
 
@@ -224,12 +236,12 @@ namespace quameVik.Components
                 tmrMain.Start();
                 _mousePosition = e.Y;
 
-                // A click outside the thumb uses the thumb top as the drag offset; a click inside
+                // A click outside the thumb centres the thumb on the click; a click inside
                 // keeps the mouse near the thumb's middle, for example half of a 40-high thumb is
                 // 20.
                 if (!(_mousePosition > mThumbTop && _mousePosition < (mThumbTop + ScrollingThumbSize)))
                 {
-                    _mouseOffset = mThumbTop;
+                    _mouseOffset = ScrollingThumbSize / 2;
                 }
                 else
                 {
@@ -281,13 +293,13 @@ namespace quameVik.Components
 
         private void tmrMain_Tick(object sender, EventArgs e)
         {
-            // Every tick steps back by SmallChange, whichever side of the thumb was pressed.
-            Value -= SmallChange;
+            // Every tick steps by SmallChange towards the side of the thumb that was pressed; a
+            // press on the thumb itself steps nowhere.
+            Value += _mousePosition > mThumbTop + ScrollingThumbSize ? SmallChange : _mousePosition < mThumbTop ? -SmallChange : 0;
             if (_mousePosition > mThumbTop + ScrollingThumbSize && _bolMouseDown)
             {
-                // Auto-repeat stops only when Value exactly equals Maximum - LargeChange; a step
-                // that passes over it never matches.
-                if (Value == Maximum - LargeChange)
+                // Auto-repeat stops once Value reaches or passes Maximum - LargeChange.
+                if (Value >= Maximum - LargeChange)
                 {
                     _bolMouseDown = false;
                     tmrMain.Stop();
@@ -295,8 +307,8 @@ namespace quameVik.Components
             }
             else if (_mousePosition < mThumbTop && _bolMouseDown)
             {
-                // Auto-repeat above the thumb stops only when Value exactly equals Minimum.
-                if (Value == Minimum)
+                // Auto-repeat above the thumb stops once Value reaches or passes Minimum.
+                if (Value <= Minimum)
                 {
                     _bolMouseDown = false;
                     tmrMain.Stop();
