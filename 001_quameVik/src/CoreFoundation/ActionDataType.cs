@@ -1120,9 +1120,10 @@ namespace quameVik.CoreFoundation
     public interface IOleDropTarget
     {
         /// <summary>
-        /// Unlike the other three methods, this one has no PreserveSig, so a failing HRESULT is
-        /// thrown as an exception and the declared int return stays 0.
+        /// Like the other three methods, this one has PreserveSig, so the declared int return is
+        /// the HRESULT passed back to the native caller.
         /// </summary>
+        [PreserveSig]
         int OleDragEnter(
                 [MarshalAs(UnmanagedType.Interface)] object pDataObj,
                 [MarshalAs(UnmanagedType.U4)] int grfKeyState,
