@@ -58,7 +58,7 @@ namespace quameVik.CoreFoundation
                 var listPictures = new List<AttachedPictureFrame>();
                 foreach (var sKey in this.mOrders)
                 {
-                    listPictures.Add(this.mLoadPictures[sKey]);
+                    listPictures.Add(this.mLoadPictures.TryGetValue(sKey, out var frame) ? frame : ConvertToPictureFrame(this.mImages[sKey]));
                 }
                 return listPictures;
             }
@@ -78,8 +78,10 @@ namespace quameVik.CoreFoundation
 			if (a.PictureForm == PictureForms.Url || a.PictureForm == PictureForms.Link)
 			{
 				//链接或者Url 取出文件名稍作点修改当做key
-				Uri.TryCreate(a.MimeType, UriKind.Absolute, out Uri fileUrl);
-				sPictureKey = fileUrl.Segments[fileUrl.Segments.Length - 1].ToLower();
+				if (Uri.TryCreate(a.MimeType, UriKind.Absolute, out Uri fileUrl))
+					sPictureKey = fileUrl.Segments[fileUrl.Segments.Length - 1].ToLower();
+				else
+					sPictureKey = "#" + a.IndexOfID3v2Tag + "_PictureData";
 			}
 			else
 			{
