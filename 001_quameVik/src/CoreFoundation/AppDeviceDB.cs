@@ -189,7 +189,7 @@ namespace quameVik.CoreFoundation
 			bool result;
 			try
 			{
-				int count = this.CheckIdentifierExist(info.Identifier);
+				int count = this.CheckIdentifierExist(info.Identifier, strDeviceId);
 				SQLiteCommand command = new SQLiteCommand();
 				command.Connection = this.conn;
 				if (count == 0)
@@ -367,6 +367,30 @@ namespace quameVik.CoreFoundation
 			return result;
 		}
 
+		private int CheckIdentifierExist(string strIdentifier, string strDeviceId)
+		{
+			try
+			{
+				SQLiteCommand command = this.conn.CreateCommand();
+				command.CommandText = "SELECT COUNT(*) FROM tb_PackageInfo WHERE identifier=? AND device_id=?";
+				command.Parameters.Add(new SQLiteParameter
+				{
+					Value = strIdentifier,
+					DbType = DbType.String
+				});
+				command.Parameters.Add(new SQLiteParameter
+				{
+					Value = strDeviceId,
+					DbType = DbType.String
+				});
+				return Convert.ToInt32(command.ExecuteScalar());
+			}
+			catch (SQLiteException)
+			{
+				return 0;
+			}
+		}
+
 		public bool InsertDeviceInfo(string strDeviceId, bool blnCheckExist)
 		{
 			bool result;
@@ -537,7 +561,7 @@ namespace quameVik.CoreFoundation
 			bool result;
 			try
 			{
-				int count = this.CheckLogExist(strIdentifier);
+				int count = this.CheckLogExist(strIdentifier, strDeviceId);
 				SQLiteCommand command = new SQLiteCommand();
 				command.Connection = this.conn;
 				if (count == 0)
@@ -690,6 +714,30 @@ namespace quameVik.CoreFoundation
 				result = 0;
 			}
 			return result;
+		}
+
+		private int CheckLogExist(string strIdentifier, string strDeviceId)
+		{
+			try
+			{
+				SQLiteCommand command = this.conn.CreateCommand();
+				command.CommandText = "SELECT COUNT(*) FROM tb_RemovedInfo WHERE identifier=? AND device_id=?";
+				command.Parameters.Add(new SQLiteParameter
+				{
+					Value = strIdentifier,
+					DbType = DbType.String
+				});
+				command.Parameters.Add(new SQLiteParameter
+				{
+					Value = strDeviceId,
+					DbType = DbType.String
+				});
+				return Convert.ToInt32(command.ExecuteScalar());
+			}
+			catch (SQLiteException)
+			{
+				return 0;
+			}
 		}
 
 		public bool InsertIgnoreDeviceInfo(string strDeviceId)
