@@ -152,7 +152,14 @@ namespace quameVik.CoreFoundation
 		{
 			try
 			{
-				this.dt_LatestAccount.Rows.Find(id).Delete();
+				foreach (DataRow dataRow in this.dt_LatestAccount.Rows)
+				{
+					if (dataRow.RowState != DataRowState.Deleted && this.ConvertNull(dataRow["Id"]) == id)
+					{
+						dataRow.Delete();
+						break;
+					}
+				}
 			}
 			catch (Exception)
 			{
