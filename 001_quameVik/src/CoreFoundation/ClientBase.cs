@@ -170,11 +170,12 @@ namespace quameVik.CoreFoundation
                 string postparam = "";
                 foreach (WeiboParameter item in li)
                 {
-                    // Each field goes both into the form body and into a request header under the
-                    // same name, including the token secret.
+                    // Each field goes into the form body and, unless it holds a line break, into a
+                    // request header under the same name, including the token secret.
                     postparam += item.Name + "=" + HttpUtility.UrlEncode(item.Value);
                     postparam += "&";
-                    request.Headers.Add(item.Name, item.Value);
+                    if (item.Value.IndexOf('\r') < 0 && item.Value.IndexOf('\n') < 0)
+                        request.Headers.Add(item.Name, item.Value);
                 }
                 // Removes the trailing '&'; the list is never empty here because OAuth fields were
                 // added.
