@@ -44,15 +44,10 @@ namespace quameVik.CoreFoundation
                 checksum += item.Name + "=" + item.Value;
             checksum = OAuthBase.GenerateSignature(checksum);
 
-            // Removes the last entry after sorting, which is whichever name sorts last, not
-            // necessarily the session secret.
-            li.Remove(li[li.Count - 1]);
+            // Removes the session secret after signing so it is not sent.
+            li.RemoveAll(delegate(WeiboParameter p) { return p.Name == OAuthBase.SESSION_SECRET; });
             li.Add(new WeiboParameter(OAuthBase.SIGNATURE, checksum));
             li.Add(new WeiboParameter(OAuthBase.TIMESTAMP, mOAuth.GenerateTimestamp()));
-
-            // Removes the entry just before the timestamp, which is the signature appended on the
-            // line above.
-            li.Remove(li[li.Count - 2]);
 
             HttpWebRequest request = (HttpWebRequest)WebRequest.Create(BASE_URL + "method/" + command.Replace('/', '.') + ".json");
             request.Method = method == WebMethod.Get ? "GET" : "POST";
@@ -66,7 +61,8 @@ namespace quameVik.CoreFoundation
                 {
                     postparam += item.Name + "=" + HttpUtility.UrlEncode(item.Value);
                     postparam += "&";
-                    request.Headers.Add(item.Name, item.Value);
+                    if (item.Value.IndexOf('\r') < 0 && item.Value.IndexOf('\n') < 0)
+                        request.Headers.Add(item.Name, item.Value);
                 }
                 byte[] bs = Encoding.UTF8.GetBytes(postparam.Substring(0, postparam.Length - 1));
                 request.ContentLength = bs.Length;
@@ -89,8 +85,7 @@ namespace quameVik.CoreFoundation
                 }
                 else
                 {
-                    // The encoded text is sent only on the location branch, and form encoding then
-                    // encodes it a second time.
+                    // The raw text is sent on both branches; form encoding encodes it once.
                     string strTemp = System.Web.HttpUtility.UrlEncode(strText);
                     string strResult = string.Empty;
                     // 1000 in either coordinate means no location, as passed by the ClientBase
@@ -101,7 +96,7 @@ namespace quameVik.CoreFoundation
                         strResult = PostCommand("status.setStatus", new WeiboParameter("quick_mode", "1"),
                             new WeiboParameter("lat", latitude.ToString()),
                             new WeiboParameter("long", longitude.ToString()),
-                            new WeiboParameter("status", strTemp));
+                            new WeiboParameter("status", strText));
                     return true;
                 }
             }
