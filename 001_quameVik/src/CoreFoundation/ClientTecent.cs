@@ -56,7 +56,10 @@ namespace quameVik.CoreFoundation
 
             MemoryStream fs = new MemoryStream();
 
-            imgPicture.Save(fs, ImageFormat.Png);
+            if (imgPicture != null)
+            {
+                imgPicture.Save(fs, ImageFormat.Png);
+            }
 
             string url = BuildUrl("t/add_ht");
 
@@ -70,7 +73,7 @@ namespace quameVik.CoreFoundation
                     "&oauth_version=2.a",
                     "&openid=" + this.mAccessToken.UID,
                     "&openkey=" + this.mAccessToken.Token,
-                    "&pic=" + UrlEncode(ConvertImageToBase64Str(imgPicture))));
+                    imgPicture != null ? "&pic=" + UrlEncode(ConvertImageToBase64Str(imgPicture)) : ""));
 
                 return true;
             }
