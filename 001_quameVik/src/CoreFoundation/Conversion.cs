@@ -197,7 +197,7 @@ namespace quameVik.CoreFoundation
 						result = hexValue;
 					}
 				}
-				else if (double.TryParse(s, out parsed))
+				else if (double.TryParse(s, NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out parsed))
 				{
 					result = parsed;
 				}
