@@ -228,7 +228,8 @@ namespace quameVik.CoreFoundation
 
         public override bool Equals(object obj)
         {
-            return true;
+            SMSGroup other = obj as SMSGroup;
+            return other != null && other.GroupID == this.GroupID;
         }
     }
 
@@ -237,15 +238,10 @@ public class SMSGroupComparer : IComparer<SMSGroup>
 
         public int Compare(SMSGroup x, SMSGroup y)
         {
-            // SMSGroup.Equals returns true for any argument, so this branch decides every
-            // comparison and ordering rests only on GroupDate.
-            if (x.Equals(y))
-            {
-                // Newest first: GroupDate of y is compared against x, so a later date sorts ahead
-                // of an earlier one.
-                return DateTime.Compare(y.GroupDate, x.GroupDate);
-            }
-            return 0;
+            // Ordering rests only on GroupDate.
+            // Newest first: GroupDate of y is compared against x, so a later date sorts ahead
+            // of an earlier one.
+            return DateTime.Compare(y.GroupDate, x.GroupDate);
         }
     }
 }
