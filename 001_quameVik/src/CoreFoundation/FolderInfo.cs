@@ -167,8 +167,12 @@ namespace quameVik.CoreFoundation
 
         public int CompareTo( FolderInfo other )
         {
-            if ( this.MonitorState == MonitorState.Other || other.MonitorState == MonitorState.Other )
+            if ( this.MonitorState == MonitorState.Other && other.MonitorState == MonitorState.Other )
+                return 0;
+            if ( this.MonitorState == MonitorState.Other )
                 return 1;
+            if ( other.MonitorState == MonitorState.Other )
+                return -1;
             else 
                 return this.Category.CompareTo(Path.GetFileName(other.Category));
         }
