@@ -238,8 +238,8 @@ namespace quameVik.CoreFoundation
         }
 
         /// <summary>
-        /// Starts with -i and the quoted input path, then appends a quoted path for each known [..]
-        /// token in the template; unknown tokens are skipped.
+        /// Starts with -i and the quoted input path, then appends the template with each known [..]
+        /// token replaced by a quoted path; unknown tokens are skipped.
         /// </summary>
         private string BuildArguments(string inputPath, string options, string extra)
         {
@@ -248,8 +248,11 @@ namespace quameVik.CoreFoundation
             string template = string.Concat(options, " ", "[MediaName]", " ", extra);
             StringBuilder stringBuilder = new StringBuilder(string.Format("-i  \"{0}\"   ", inputPath));
             Match match = Regex.Match(template, "\\[.*?\\]");
+            int last = 0;
             while (match.Success)
             {
+                stringBuilder.Append(template.Substring(last, match.Index - last));
+                last = match.Index + match.Length;
                 switch (match.Value)
                 {
                     case "[MediaName]":
@@ -287,6 +290,7 @@ namespace quameVik.CoreFoundation
                 }
                 match = match.NextMatch();
             }
+            stringBuilder.Append(template.Substring(last));
             return stringBuilder.ToString();
         }
 
@@ -341,17 +345,17 @@ namespace quameVik.CoreFoundation
                     this.videoInfo.Height = int.Parse(size.Substring(size.IndexOf("x") + 1));
                     // Prefers the "tbr" figure for FPS and falls back to the first number in that
                     // field.
-                    if (Regex.Match(fields[4], "\\d+ tbr").Success)
+                    if (Regex.Match(fields[4], "\\d+(\\.\\d+)? tbr").Success)
                     {
-                        this.videoInfo.FPS = double.Parse(Regex.Match(fields[4], "\\d+\\s+tbr").Value.Replace("tbr", ""));
+                        this.videoInfo.FPS = double.Parse(Regex.Match(fields[4], "\\d+(\\.\\d+)?\\s+tbr").Value.Replace("tbr", ""), System.Globalization.CultureInfo.InvariantCulture);
                     }
                     else if (!Regex.Match(fields[3], "\\d+x\\d+").Success)
                     {
                         this.videoInfo.FPS = double.Parse(Regex.Match(fields[4], "\\d+").Value);
                     }
-                    else if (Regex.Match(fields[5], "\\d+ tbr").Success)
+                    else if (Regex.Match(fields[5], "\\d+(\\.\\d+)? tbr").Success)
                     {
-                        this.videoInfo.FPS = double.Parse(Regex.Match(fields[5], "\\d+\\s+tbr").Value.Replace("tbr", ""));
+                        this.videoInfo.FPS = double.Parse(Regex.Match(fields[5], "\\d+(\\.\\d+)?\\s+tbr").Value.Replace("tbr", ""), System.Globalization.CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -377,11 +381,10 @@ namespace quameVik.CoreFoundation
                 else
                 {
                     string[] audioFields = streamLine.Split(new char[] { ',' });
-                    // Only field 0 is read; a missing "Hz" there makes IndexOf return -1 and
-                    // Substring throws.
-                    for (int i = 0; i <= audioFields.Length; i++)
+                    // The field holding "Hz" gives the sample rate; other fields are skipped.
+                    for (int i = 0; i < audioFields.Length; i++)
                     {
-                        if (i != 0)
+                        if (!Regex.Match(audioFields[i], "\\d+ Hz").Success)
                         {
                             continue;
                         }
@@ -556,21 +559,20 @@ namespace quameVik.CoreFoundation
                 int[] secondBuffer = new int[16384];
                 int[] secondView = secondBuffer;
                 int[] firstView = firstBuffer;
-                for (int i = mMin(16384, data.Length); m + i >= data.Length; i--)
+                for (int i = mMin(16384, data.Length - m); i > 0; i--)
                 {
-                    samples[i] = new Complex();
-                    samples[i].x = (double)data[m + (i - 1)];
-                    samples[i].y = 0;
-                    firstView[i] = data[m + (i - 1)];
-                    secondView[i] = data[m + (i - 1)];
+                    samples[i - 1] = new Complex();
+                    samples[i - 1].x = (double)data[m + (i - 1)];
+                    samples[i - 1].y = 0;
+                    firstView[i - 1] = data[m + (i - 1)];
+                    secondView[i - 1] = data[m + (i - 1)];
                 }
                 int j = 14;
                 Convolution.ForwardFourierTransform(samples, j);
                 int count = 0;
-                for (int k = 1; k <= Math.Pow(2, (double)j); k++)
+                for (int k = 1; k + 1 < Math.Pow(2, (double)j); k++)
                 {
-                    // The index k + 1 goes up to 2^14 + 1, which lies past the 16384-element
-                    // array.
+                    // The index k + 1 stays below 2^14, within the 16384-element array.
                     if ((Math.Abs(samples[k + 1].x) >= 0.5 && Math.Abs(samples[k + 1].x) <= 500) || FLAG)
                     {
                         FFT_Sample.Add(new Point((int)samples[k + 1].x, k + 1));
