@@ -30,8 +30,9 @@ namespace quameVik.CoreFoundation
                 if (text[0] == '(')
                 {
                     int closePos = text.IndexOf(')');
-                    string idx = text.Substring(1, closePos - 1);
-                    result = int.Parse(idx);
+                    string idx = closePos > 0 ? text.Substring(1, closePos - 1) : string.Empty;
+                    if (!int.TryParse(idx, out result))
+                        result = -1;
                 }
                 else
                 {
@@ -51,7 +52,8 @@ namespace quameVik.CoreFoundation
 
         public static string GetStyleTextByValue(string value)
         {
-            return GenreTable[FindGenre(value)];
+            string genre;
+            return GenreTable.TryGetValue(FindGenre(value), out genre) ? genre : value;
         }
 
         public static string GetStyleIndexByText(string text)
