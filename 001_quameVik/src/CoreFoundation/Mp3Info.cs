@@ -142,10 +142,9 @@ namespace quameVik.CoreFoundation
                 year = t.Year.ToString();
                 diskNumber = t.Disc.ToString();
                 diskCount = t.DiscCount.ToString();
-                // This casts to the MPEG audio file type, so any other kind of file throws here.
-                // The exception is rewrapped below, LoadFormFile swallows it, and ReadMediaInfo is
-                // then not run for that file.
-                id3Version = new Version(((Taglib.Mpeg.AudioFile)tag).ID3v2Tag.Version, 0);
+                // The ID3v2 version is read only for an MPEG audio file that has an ID3v2 tag.
+                Taglib.Mpeg.AudioFile mpegFile = tag as Taglib.Mpeg.AudioFile;
+                if (mpegFile != null && mpegFile.ID3v2Tag != null) id3Version = new Version(mpegFile.ID3v2Tag.Version, 0);
                 bpm = t.BeatsPerMinute.ToString();
                 // Lyrics count as present if either the Lyrics property or GetLyrics() is
                 // non-empty, yet the lyrics field only ever takes the Lyrics property.
@@ -195,16 +194,16 @@ namespace quameVik.CoreFoundation
                 // non-null after a successful read even when the file has no such tag; they are
                 // filled only when the tag exists.
                 mp3TagV1 = new ID3v1();
-                if (((Taglib.Mpeg.AudioFile)tag).GetTag(Taglib.TagTypes.Id3v1) != null)
+                if (mpegFile != null && mpegFile.GetTag(Taglib.TagTypes.Id3v1) != null)
                 {
-                    mp3TagV1.Parse(((Taglib.Mpeg.AudioFile)tag));
+                    mp3TagV1.Parse(mpegFile);
                 }
 
 
                 mp3TagV2 = new ID3v2();
-                if (((Taglib.Mpeg.AudioFile)tag).GetTag(Taglib.TagTypes.Id3v2) != null)
+                if (mpegFile != null && mpegFile.GetTag(Taglib.TagTypes.Id3v2) != null)
                 {
-                    mp3TagV2.Parse(((Taglib.Mpeg.AudioFile)tag));
+                    mp3TagV2.Parse(mpegFile);
                 }
             }
             catch (Exception ex)
@@ -237,7 +236,7 @@ namespace quameVik.CoreFoundation
                     videoWidth = mpegInfo.VideoWidth;
                     videoHeight = mpegInfo.VideoHeight;
                 }
-                else mediaKind = Media_Kind.music_video;
+                else mediaKind = Media_Kind.music;
 
                 //读取MP3头信息
                 if (mpegInfo.Extension == "MP3" || mpegInfo.Extension == "M4A" || mpegInfo.Extension == "MP4" || mpegInfo.Extension == "M4P")
@@ -394,7 +393,7 @@ namespace quameVik.CoreFoundation
         {
             // FileMode.Open throws if the file is missing, and this method does not catch it;
             // ReadMediaInfo rewraps the exception.
-            using (FileStream filestream = new FileStream(filename, FileMode.Open))
+            using (FileStream filestream = new FileStream(filename, FileMode.Open, FileAccess.Read, FileShare.Read))
             {
                 filestream.Position = 0L;
                 MD5CryptoServiceProvider md5Hasher = new MD5CryptoServiceProvider();

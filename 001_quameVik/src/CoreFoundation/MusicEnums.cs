@@ -55,7 +55,8 @@ namespace quameVik.CoreFoundation
     {
         unknow,
         movie,
-        music_video
+        music_video,
+        music
     }
 
     /// <summary>
