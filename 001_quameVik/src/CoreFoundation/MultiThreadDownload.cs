@@ -262,6 +262,14 @@ namespace quameVik.CoreFoundation
                 MultiThreadDownloadInfo otherInfo = (MultiThreadDownloadInfo)item.SelfDefineInfomation.OtherInformation;
                 item.CoexisSaveDirectory = getCurrentItemCoexistSaveDic(otherInfo);
             }
+            if (item.State == TaskState.Waiting)
+            {
+                lock (nonstatic_locker)
+                {
+                    df_Ready_listWaiting.Add(item);
+                    df_Ready_listWaiting.Sort();
+                }
+            }
         }
 
         #region GetItems AirDroid相关
@@ -718,21 +726,20 @@ namespace quameVik.CoreFoundation
             //1. 从数据库里面找到已经下载成功的
             List<MultiThreadDownloadItem> listTasks = DatebaseInterface._Instance.getTasks();
             // Every task loaded from the database gets FinishedFlag cleared. Tasks that were
-            // Downloading are queued again as Waiting. Finished, interrupted and stopped tasks
-            // become StoringError. The two checks cannot both match, because the first one leaves
+            // Downloading or interrupted at exit are queued again as Waiting. Stopped tasks
+            // become StoringError, and finished tasks keep their state. The two checks cannot both match, because the first one leaves
             // the state at Waiting.
             foreach (MultiThreadDownloadItem item in listTasks)
             {
                 item.FinishedFlag = false;
-                if (item.State == TaskState.Downloading)
+                if (item.State == TaskState.Downloading || item.State == TaskState.UnlawfulTermination)
                 {
                     item.State = TaskState.Waiting;
                     AddtoRedyQuee(item);
                     UpdateItem(item);
                     DatebaseInterface._Instance.setDownloadSuccessfulProgress(item);
                 }
-                if (item.State == TaskState.DownloadSucceed || item.State == TaskState.UnlawfulTermination
-                    || item.State == TaskState.Stopped)
+                if (item.State == TaskState.Stopped)
                 {
                     item.State = TaskState.StoringError;
                     AddtoRedyQuee(item);
@@ -811,7 +818,7 @@ namespace quameVik.CoreFoundation
             List<MultiThreadDownloadItem> list_src = get_byExp(
                 (x) =>
                 {
-                    return (x.State == state && x.SelfDefineInfomation.EnumResourceClass == resource
+                    return (state == TaskState.Downloading && x.State == state && x.SelfDefineInfomation.EnumResourceClass == resource
                     && x.SelfDefineInfomation.EnumResourceType == type);
                 });
             return getConvertedItems(list_src);
@@ -821,7 +828,7 @@ namespace quameVik.CoreFoundation
             List<MultiThreadDownloadItem> list_src = get_byExp(
                 (x) =>
                 {
-                    return (x.State == state && x.SelfDefineInfomation.EnumResourceClass == resource && x.Categoryname == category
+                    return (state == TaskState.Downloading && x.State == state && x.SelfDefineInfomation.EnumResourceClass == resource && x.Categoryname == category
                     && x.SelfDefineInfomation.EnumResourceType == type);
                 });
             return getConvertedItems(list_src);
