@@ -37,6 +37,7 @@ namespace quameVik.CoreFoundation
         private BackgroundWorker _bwCreateWave;
 
         private List<string> _listAddRingTone = new List<string>();
+        private int _iCreateWaveCount = 0;
 
         private bool _bRestartSearch = false;
         private bool _bExitThread = false;
@@ -658,14 +659,19 @@ namespace quameVik.CoreFoundation
         }
 
         /// <summary>
-        /// Works on the live _listAddRingTone list, not a copy; paths added while this runs may or
-        /// may not be included, and the list is cleared only after completion.
+        /// Works on a copy of _listAddRingTone taken at the start; paths added while this runs
+        /// are left in the list for the next run.
         /// </summary>
         void _bwCreateWave_DoWork(object sender, DoWorkEventArgs e)
         {
             try
             {
-                List<string> listPath = _listAddRingTone;
+                List<string> listPath;
+                lock (_listAddRingTone)
+                {
+                    listPath = new List<string>(_listAddRingTone);
+                    _iCreateWaveCount = listPath.Count;
+                }
                 List<MusicInfo> listInfo = new List<MusicInfo>();
 
                 UploadWaveArgs uArgs = new UploadWaveArgs();
@@ -700,27 +706,46 @@ namespace quameVik.CoreFoundation
         }
 
         /// <summary>
-        /// Resets the restart, exit and error flags for the next run and empties the pending list,
-        /// including any paths added after the worker read it.
+        /// Resets the restart, exit and error flags for the next run and removes the paths the
+        /// worker took; paths added meanwhile start a new run.
         /// </summary>
         void _bwCreateWave_RunWorkerCompleted(object sender, System.ComponentModel.RunWorkerCompletedEventArgs e)
         {
+            bool bRestart = !e.Cancelled;
             InitMusicManageThread();
-            _listAddRingTone.Clear();
+            lock (_listAddRingTone)
+            {
+                if (bRestart)
+                {
+                    _listAddRingTone.RemoveRange(0, _iCreateWaveCount);
+                }
+                else
+                {
+                    _listAddRingTone.Clear();
+                }
+                bRestart = bRestart && _listAddRingTone.Count > 0;
+            }
+            if (bRestart)
+            {
+                StartCreateMp3Wave();
+            }
         }
         #endregion
 
         #region Public Function
         /// <summary>
         /// Appends the path and starts the worker; when it is already busy, the path waits in the
-        /// list but is cleared when the current run completes.
+        /// list and is handled by a run started when the current run completes.
         /// </summary>
         public void AddRingTones(string fileName)
         {
             try
             {
                 LogHelper.Log("AddRingTones");
-                _listAddRingTone.Add(fileName);
+                lock (_listAddRingTone)
+                {
+                    _listAddRingTone.Add(fileName);
+                }
 
                 StartCreateMp3Wave();
             }
@@ -734,7 +759,10 @@ namespace quameVik.CoreFoundation
         {
             LogHelper.Log("MusicMenager AddRingTones");
 
-            _listAddRingTone.AddRange(listFiles);
+            lock (_listAddRingTone)
+            {
+                _listAddRingTone.AddRange(listFiles);
+            }
 
             StartCreateMp3Wave();
         }
@@ -1068,14 +1096,20 @@ namespace quameVik.CoreFoundation
 
         public void AddWaves(string file)
         {
-            _listAddRingTone.Add(file);
+            lock (_listAddRingTone)
+            {
+                _listAddRingTone.Add(file);
+            }
 
             StartCreateMp3Wave();
         }
 
         public void AddWaves(List<string> listFiles)
         {
-            _listAddRingTone.AddRange(listFiles);
+            lock (_listAddRingTone)
+            {
+                _listAddRingTone.AddRange(listFiles);
+            }
 
             StartCreateMp3Wave();
         }
