@@ -227,11 +227,12 @@ namespace quameVik.CoreFoundation
 
             //判断是否需要验证码
             TokenResult token = TokenResult.ConvertToTokenResult(strResult);
-            // A non-empty url in the response means another verification step comes first. The
-            // result of that step is discarded, and Token is still built from the first response.
+            // A non-empty url in the response means another verification step comes first. After
+            // that step the exchange is posted again, and Token is built from the second response.
             if (!string.IsNullOrEmpty(token.url))
             {
                 this.VerifierAccessToken(token.url);
+                strResult = HttpRequest("https://api.weibo.com/oauth2/access_token", PostDataType.Normal, parameters);
             }
             Token = new AccessToken(strResult);
 
@@ -294,7 +295,7 @@ namespace quameVik.CoreFoundation
             parameters.Add("grant_type", "authorization_code");
             parameters.Add("redirect_uri", System.Web.HttpUtility.UrlEncode(this.CallbackUrl));
             parameters.Add("code", string.Empty);
-            parameters.Add("access_token", this.Token.Value);
+            parameters.Add("access_token", this.Token != null ? this.Token.Value : string.Empty);
             string strResult = HttpRequest(url, PostDataType.Normal, parameters);
 
             return TokenResult.ConvertToTokenResult(strResult);
