@@ -245,9 +245,9 @@ namespace quameVik.CoreFoundation
         {
             WeiboParameter sigParameter = this.BuilderHeadInfo(this.RequestTokenUrl, WebMethod.Get, this.AppSecret, string.Empty, string.Empty, string.Empty);
             this.AddHttpHeader(sigParameter);
-            // The callback is appended without encoding, while the signed value comes from
+            // The callback is appended percent-encoded, while the signed value comes from
             // CallbackUrl.
-            string url = this.RequestTokenUrl + "?oauth_callback=" + this.CallbackUrl;
+            string url = this.RequestTokenUrl + "?oauth_callback=" + OAuthBase.UrlEncode(this.CallbackUrl);
 
             // A null parameter set is passed, so the request carries only the Authorization header
             // that was added above.
