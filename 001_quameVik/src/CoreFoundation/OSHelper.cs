@@ -99,7 +99,7 @@ namespace quameVik.CoreFoundation
                 _type = OSType.Win7;
                 OverWin7 = true;
             }
-            else if (osInfo.Version.Major == 6 && osInfo.Version.Minor == 1
+            else if (osInfo.Version.Major == 6 && osInfo.Version.Minor == 0
                 && osInfo.Version.Build >= 5600 && osInfo.Version.Build <= 6000)
             {
                 _type = OSType.Vista;
@@ -140,15 +140,18 @@ namespace quameVik.CoreFoundation
                 ulong major = 0, minor = 0, buildNumber = 0;
                 RtlGetNtVersionNumbers(ref major, ref minor, ref buildNumber);
 
-                // Both 6.2 and 6.3 are reported as Win8. OverWin7 is not set on this path, so it
-                // stays false on Win8 and Win10.
+                // Both 6.2 and 6.3 are reported as Win8. Each newer version also sets the flags
+                // of the older ones.
                 if (major == 6 && (minor == 3 || minor == 2))
                 {
+                    OverWin7 = true;
                     OverWin8 = true;
                     _type = OSType.Win8;
                 }
                 else if (major >= 10)
                 {
+                    OverWin7 = true;
+                    OverWin8 = true;
                     OverWin10 = true;
                     _type = OSType.Win10;
 
@@ -175,9 +178,9 @@ namespace quameVik.CoreFoundation
                 return;
             }
 
-            // This tests Environment.OSVersion, not the ntdll numbers, so if that call reports an
-            // older version, both values stay unset.
-            if (Environment.OSVersion.Version.Major >= 10)
+            // This tests OverWin10, which comes from the ntdll numbers, so an older version
+            // reported by Environment.OSVersion does not matter here.
+            if (OverWin10)
             {
                 if (_DisplayVer == null)
                 {
