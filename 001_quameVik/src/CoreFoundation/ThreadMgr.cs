@@ -16,8 +16,7 @@ namespace quameVik.CoreFoundation
 
         /// <summary>
         /// Registry of managed threads keyed by thread name. Every read or write of it is meant to
-        /// happen under lockChess, except the name-collision checks in Start and StartWithPara,
-        /// which read it without the lock.
+        /// happen under lockChess.
         /// </summary>
         private static Dictionary<string, Thread> _DictThread = new Dictionary<string, Thread>();
 
@@ -433,8 +432,10 @@ namespace quameVik.CoreFoundation
                 }
                 // An empty name, or one already registered, is replaced by a generated one so that
                 // Add never overwrites another thread's entry. For example: "ClassName:MyNs.Worker
-                // MethodName:Run ID:" followed by 8 hex characters. The check is made outside
-                // lockChess, so two concurrent starts with the same name can still collide.
+                // MethodName:Run ID:" followed by 8 hex characters. The check and the Add below
+                // are made together under lockChess.
+                lock (lockChess)
+                {
                 if (string.IsNullOrEmpty(threadName) == true || _DictThread.ContainsKey(threadName) == true)
                 {
                     var className = string.Empty;
@@ -467,9 +468,16 @@ namespace quameVik.CoreFoundation
                     finally
                     {
                         // Runs on every exit, including an abort, so a finished thread always
-                        // leaves the registry. It removes by name, so if the name was later reused
-                        // it can remove the newer thread's entry.
-                        ThreadPoolOP(ThreadOP.Remove, threadName, null);
+                        // leaves the registry. It removes only an entry that still belongs to this
+                        // thread, so a newer thread reusing the name keeps its entry.
+                        lock (lockChess)
+                        {
+                            Thread curThd;
+                            if (_DictThread.TryGetValue(threadName, out curThd) == true && curThd == Thread.CurrentThread)
+                            {
+                                ThreadPoolOP(ThreadOP.Remove, threadName, null);
+                            }
+                        }
                     }
                 };
 
@@ -493,6 +501,7 @@ namespace quameVik.CoreFoundation
                 // before the Add. With autoStart false, the thread sits in the registry unstarted
                 // until the caller starts it.
                 ThreadPoolOP(ThreadOP.Add, threadName, thd);
+                }
                 if (autoStart == true)
                 {
                     thd.Start(para);
@@ -527,6 +536,8 @@ namespace quameVik.CoreFoundation
                     LogException("null == handle,start thread failed", "ThreadMgr.Start");
                     return thd;
                 }
+                lock (lockChess)
+                {
                 if (string.IsNullOrEmpty(threadName) == true || _DictThread.ContainsKey(threadName) == true)
                 {
                     var className = string.Empty;
@@ -559,7 +570,14 @@ namespace quameVik.CoreFoundation
                     {
                         // Removes this thread's registry entry whether the handle returned, threw,
                         // or was aborted.
-                        ThreadPoolOP(ThreadOP.Remove, threadName, null);
+                        lock (lockChess)
+                        {
+                            Thread curThd;
+                            if (_DictThread.TryGetValue(threadName, out curThd) == true && curThd == Thread.CurrentThread)
+                            {
+                                ThreadPoolOP(ThreadOP.Remove, threadName, null);
+                            }
+                        }
                     }
                 };
 
@@ -579,6 +597,7 @@ namespace quameVik.CoreFoundation
                 }
                 // Add comes before Start for the same reason as in StartWithPara.
                 ThreadPoolOP(ThreadOP.Add, threadName, thd);
+                }
                 if (autoStart == true)
                 {
                     thd.Start();
