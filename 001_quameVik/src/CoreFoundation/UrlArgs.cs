@@ -12,7 +12,7 @@ namespace quameVik.CoreFoundation
 
         public UrlArgs(string url)
         {
-            Regex regex = new Regex("^(http|https|ftp)/://([a-z0-9_./?/*#&=/\\-;~!@`'\\s%+$,<>()^|]+?/.([a-z0-9_/?/*#&=/\\-;~, ])*)/((\\d+)/:?)//d*)?($|//?.+?)$");
+            Regex regex = new Regex("^(http|https|ftp)\\://([a-z0-9_./?/*#&=/\\-;~!@`'\\s%+$,<>()^|]+?\\.([a-z0-9_/?/*#&=/\\-;~, ])*)(\\:(\\d+))?($|[/?].+?)$", RegexOptions.IgnoreCase);
             IList list = new ArrayList();
             // Each match's text is collected in order, and only the first is used.
             foreach (Match match in regex.Matches(url))
