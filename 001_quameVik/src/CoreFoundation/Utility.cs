@@ -155,7 +155,7 @@ namespace quameVik.CoreFoundation
             byte[] buffer;
             try
             {
-                using (System.IO.FileStream fs = new FileStream(imgFile, FileMode.Open))
+                using (System.IO.FileStream fs = new FileStream(imgFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
                 {
                     buffer = new byte[(long)fs.Length + 1L];
                     fs.Read(buffer, 0, Conversions.ToInteger(buffer.Length));
@@ -382,9 +382,13 @@ namespace quameVik.CoreFoundation
                 return "";
             }
             string strResult = "";
-            // The search uses the first ordinal occurrence of "key=". If it is absent, the result
-            // is "".
+            // The search uses the first ordinal occurrence of "key=" that starts a parameter. If it
+            // is absent, the result is "".
             int pos = url.IndexOf(key + "=", StringComparison.Ordinal);
+            while (pos > 0 && url[pos - 1] != '?' && url[pos - 1] != '&' && !(strSeparator != null && strSeparator != "" && url.Substring(0, pos).EndsWith(strSeparator, StringComparison.Ordinal)))
+            {
+                pos = url.IndexOf(key + "=", pos + 1, StringComparison.Ordinal);
+            }
             if (pos != -1)
             {
                 if (isToEnd)
@@ -576,9 +580,15 @@ namespace quameVik.CoreFoundation
         {
             FileStream fs;
             Encoding encoding;
-            fs = new FileStream(file, FileMode.Open);
-            encoding = CheckFileEncoding(fs);
-            fs.Close();
+            fs = new FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite);
+            try
+            {
+                encoding = CheckFileEncoding(fs);
+            }
+            finally
+            {
+                fs.Close();
+            }
             return encoding;
         }
 
