@@ -61,11 +61,16 @@ namespace quameVik.CoreFoundation
             double a1 = Math.Pow(10, 3);
             double num1 = Convert.ToDouble(segment);
             // A value with fewer than three trailing zeros never reaches a remainder of 0 here,
-            // and the loop does not end.
-            while (num1 % a1 != 0)
+            // so the loop stops once the divisor exceeds the value; such a value then keeps its
+            // digits unchanged, so "2019" stays below "2020".
+            while (num1 % a1 != 0 && a1 <= num1)
             {
                 num = num + 1;
                 a1 = Math.Pow(10, num + 3);
+            }
+            if (num1 % a1 != 0)
+            {
+                num = 0;
             }            
             for (int i = 0; i < (segment.Length) / 3; i++)
             {
