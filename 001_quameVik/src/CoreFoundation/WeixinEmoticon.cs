@@ -84,7 +84,16 @@ namespace quameVik.CoreFoundation
         [MethodImpl(MethodImplOptions.NoInlining)]
         public override bool Equals(object obj)
         {
-            return true;
+            WeixinEmoticon other = obj as WeixinEmoticon;
+            if (other == null)
+            {
+                return false;
+            }
+            if (ReferenceEquals(this, other))
+            {
+                return true;
+            }
+            return m_id != null && m_id == other.m_id;
         }
         /// <summary>
         /// Gets the fixed image.
