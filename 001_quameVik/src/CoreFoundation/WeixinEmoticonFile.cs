@@ -75,8 +75,8 @@ namespace quameVik.CoreFoundation
                 int len;
                 byte[] buffer;
 
-                // Image bytes start being written at byte 128.
-                binaryWriter.Seek(128, SeekOrigin.Begin);
+                // Image bytes start being written right after the table, at byte 152.
+                binaryWriter.Seek((int)totalSize, SeekOrigin.Begin);
                 int fileIndex = 0;
                 foreach (var emoticon in faces)
                 {
@@ -121,7 +121,7 @@ namespace quameVik.CoreFoundation
                 int len;
                 byte[] buffer;
 
-                binaryWriter.Seek(128, SeekOrigin.Begin);
+                binaryWriter.Seek((int)totalSize, SeekOrigin.Begin);
                 int fileIndex = 0;
                 foreach (var info in list)
                 {
@@ -235,9 +235,9 @@ namespace quameVik.CoreFoundation
                 }
                 for (int i = 0; i < filesCount; ++i)
                 {
-                    // Entries are read from 128 + 16 * i; for example, i = 2 gives 160. Each has
+                    // Entries are read from 8 + 16 * i; for example, i = 2 gives 40. Each has
                     // an 8-byte offset and a 4-byte size.
-                    var paddr = 128 + (long)i * 16;
+                    var paddr = 4 + 4 + (long)i * 16;
                     binaryReader.BaseStream.Seek(paddr, SeekOrigin.Begin);
                     //定位表情文件头位置
                     UInt64 faceFileOffset = binaryReader.ReadUInt64();
