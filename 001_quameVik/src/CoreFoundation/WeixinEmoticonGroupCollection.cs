@@ -31,13 +31,16 @@ namespace quameVik.CoreFoundation
 
         public WeixinEmoticonGroup Add(string key)
         {
-            base.Add(new WeixinEmoticonGroup(key));
+            if (this.IsNotFound(this.IndexOfKey(key)))
+            {
+                base.Add(new WeixinEmoticonGroup(key));
+            }
             if (this.lastIndex == -1 || this.IndexOfKey(key) != this.lastIndex)
             {
                 this.lastIndex = this.IndexOfKey(key);
             }
-            // IndexOfKey finds the first exact match, so an earlier group with this name is
-            // returned ahead of the one just added.
+            // IndexOfKey finds the first exact match, so an existing group with this name is
+            // returned and no new one is added.
             return this[this.IndexOfKey(key)];
         }
 
@@ -74,11 +77,18 @@ namespace quameVik.CoreFoundation
 
         public virtual bool Insert(int index, string key)
         {
-            if (this.Count != 0 && index >= 0 && index < this.Count && this.ContainsShortCutKey(key))
+            if (this.Count != 0 && this.ContainsShortCutKey(key))
             {
                 return false;
             }
-            base.Add(new WeixinEmoticonGroup(key, 0));
+            if (index >= 0 && index <= this.Count)
+            {
+                base.Insert(index, new WeixinEmoticonGroup(key, 0));
+            }
+            else
+            {
+                base.Add(new WeixinEmoticonGroup(key, 0));
+            }
             return true;
         }
 
