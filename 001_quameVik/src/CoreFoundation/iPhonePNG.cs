@@ -316,11 +316,15 @@ namespace quameVik.CoreFoundation
                 List<PngChunk> list = LoadChunks(srcImageFile);
                 if (list != null)
                 {
-                    // A non-PNG source writes nothing, yet the method still returns true.
+                    // A non-PNG source writes nothing, and the method returns false.
                     using (BinaryWriter writer = new BinaryWriter(File.Create(desImageFile)))
                     {
                         WritePng(list.ToArray(), writer);
                     }
+                }
+                else
+                {
+                    return false;
                 }
             }
             catch (Exception ex)
