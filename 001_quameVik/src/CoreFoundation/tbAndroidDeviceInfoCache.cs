@@ -232,6 +232,12 @@ namespace quameVik.CoreFoundation
                     // Example: the third device gets LinkState 3.
                     ANDDEV.LinkState = deviceInfos.IndexOf(t) + 1;
                     item.AndroidInfo = ANDDEV;
+                    item.Year = t.startTime.Year;
+                    item.Month = t.startTime.Month;
+                    item.Day = t.startTime.Day;
+                    item.Hour = t.startTime.Hour;
+                    item.Minute = t.startTime.Minute;
+                    item.Second = t.startTime.Second;
                     // Builds "yyyy/MM/dd HH:mm:ss" from item's date parts. Example: year 2021,
                     // month 3, day 7, hour 9, minute 5, second 0 gives "2021/03/07 09:05:00".
                     item.CreateTime = string.Format("{0}/{1}/{2} {3}:{4}:{5}", item.Year.ToString("00"), item.Month.ToString("00"), item.Day.ToString("00"), item.Hour.ToString("00"), item.Minute.ToString("00"), item.Second.ToString("00"));
@@ -282,9 +288,8 @@ namespace quameVik.CoreFoundation
                 // the uid, return false.
                 if (count == 1)
                 {
-                    // Intended to shift later uids down by one so they stay contiguous. The
-                    // subquery result is applied to every row in the table.
-                    string sql2 = string.Format("UPDATE tbAndroidDeviceInfoCache SET uid =(select cast(uid as int)-1 from tbAndroidDeviceInfoCache where uid > {0})", uid);
+                    // Shifts later uids down by one so they stay contiguous.
+                    string sql2 = string.Format("UPDATE tbAndroidDeviceInfoCache SET uid = cast(uid as int)-1 where cast(uid as int) > {0}", uid);
 
                     count = DataBase.Sqlite.SQLManager.ExecuteSQL(sql2);            
                     // Deleting the last uid leaves nothing to shift; the statement may then report
@@ -487,9 +492,8 @@ namespace quameVik.CoreFoundation
                     object ISDEVICEEXIST = Convert.ToString(item["ISDEVICEEXIST"]);
                     object SALESINFO = Convert.ToString(item["SALESINFO"]);
                     object SALESAREAVALUE = Convert.ToString(item["SALESAREAVALUE"]);
-                    // The blob is passed as a byte array into string.Format, so it is written as
-                    // the array's type name rather than the image bytes.
-                    object DEVICEIMAGE = item["DEVICEIMAGE"] != DBNull.Value ? (byte[])item["DEVICEIMAGE"] : null;
+                    // The blob is written as a hex blob literal; a missing image stays an empty value.
+                    object DEVICEIMAGE = item["DEVICEIMAGE"] != DBNull.Value ? "X'" + BitConverter.ToString((byte[])item["DEVICEIMAGE"]).Replace("-", "") + "'" : "''";
                     object CPUARCHITECTURE = Convert.ToString(item["CPUARCHITECTURE"]);
                     object USES24HOURCLOCK = Convert.ToString(item["USES24HOURCLOCK"]);
                     object TIMEZONEOFFSETFROMUTC = Convert.ToString(item["TIMEZONEOFFSETFROMUTC"]);
@@ -504,13 +508,12 @@ namespace quameVik.CoreFoundation
                     object hour = Convert.ToInt32(item["hour"]);
                     object minute = Convert.ToInt32(item["minute"]);
                     object second = Convert.ToInt32(item["second"]);
-                    // Values are embedded in double-quoted literals; EscapeSqlValues doubles any
-                    // embedded quote. There are 55 placeholders, {0} to {54}, matching the 55
-                    // columns.
-                    string sql = string.Format("insert into tbAndroidDeviceInfoCache values(\"{0}\",\"{1}\",\"{2}\",\"{3}\",\"{4}\",\"{5}\",\"{6}\",\"{7}\",\"{8}\",\"{9}\",\"{10}\",\"{11}\",\"{12}\",\"{13}\",\"{14}\",\"{15}\",\"{16}\",\"{17}\",\"{18}\",\"{19}\",\"{20}\",\"{21}\",\"{22}\",\"{23}\",\"{24}\",\"{25}\",\"{26}\",\"{27}\",\"{28}\",\"{29}\",\"{30}\",\"{31}\",\"{32}\",\"{33}\",\"{34}\",\"{35}\",\"{36}\",\"{37}\",\"{38}\",\"{39}\",\"{40}\",\"{41}\",\"{42}\",\"{43}\",\"{44}\",\"{45}\",\"{46}\",\"{47}\",\"{48}\",\"{49}\",\"{50}\",\"{51}\",\"{52}\",\"{53}\",\"{54}\")",
+                    // Values are embedded in double-quoted literals, except the image blob literal;
+                    // EscapeSqlValues doubles any embedded quote. There are 55 placeholders, {0} to
+                    // {54}, matching the 55 columns.
+                    string sql = string.Format("insert or replace into tbAndroidDeviceInfoCache values(\"{0}\",\"{1}\",\"{2}\",\"{3}\",\"{4}\",\"{5}\",\"{6}\",\"{7}\",\"{8}\",\"{9}\",\"{10}\",\"{11}\",\"{12}\",\"{13}\",\"{14}\",\"{15}\",\"{16}\",\"{17}\",\"{18}\",\"{19}\",\"{20}\",\"{21}\",\"{22}\",\"{23}\",\"{24}\",\"{25}\",\"{26}\",\"{27}\",\"{28}\",\"{29}\",\"{30}\",\"{31}\",\"{32}\",\"{33}\",\"{34}\",\"{35}\",\"{36}\",\"{37}\",\"{38}\",\"{39}\",{40},\"{41}\",\"{42}\",\"{43}\",\"{44}\",\"{45}\",\"{46}\",\"{47}\",\"{48}\",\"{49}\",\"{50}\",\"{51}\",\"{52}\",\"{53}\",\"{54}\")",
                         EscapeSqlValues(key, uid, serialNumber, macAddress, DEVICECOLOR, DEVICENAME, DEVICECLASS, MODELNUMBER, UNIQUEDEVICEID1, ICCID, IMEI, IMSI, ACTIVATION_STATE, BASEBANDBOOTLOADERVERSION, BASEBANDVERSION, SERIALNUMBER, BLUETOOTHADDRESS, MLBSERIALNUMBER, REGIONINFO, PRODUCTVERSION, PRODUCTTYPE, PASSWORDPROTECTED, BUILDVERSION, FIRMWAREVERSION, BASEBANDGOLDCERTID, BASEBANDSERIALNUMBER, HARDWAREPLATFORM, HARDWAREMODEL, KEYBOARD, JAILBREAKSTATUS, PHONENUMBER, WIFIADDRESS, UNIQUECHIPID, APPLEID, ISJAILBREAK, ISAPPSYNCINSTALLED, ISCYDIAINSTALLED, ISDEVICEEXIST, SALESINFO, SALESAREAVALUE, DEVICEIMAGE, CPUARCHITECTURE, USES24HOURCLOCK, TIMEZONEOFFSETFROMUTC, ISFROMAPPLEWEB, Identifier, advertisingIdentifier, identifierForVendor, tuitype, year, month, day, hour, minute, second));
-                    // key is the PRIMARY KEY, so a duplicate key or an existing row fails, and the
-                    // whole batch rolls back.
+                    // key is the PRIMARY KEY, so a row with the same key is replaced.
                     DataBase.Sqlite.SQLManager.ExecuteSQL(sql);
                 }
                 DataBase.Sqlite.SQLManager.ExecuteSQL("COMMIT");
@@ -529,8 +532,8 @@ namespace quameVik.CoreFoundation
         {
             for (int i = 0; i < values.Length; i++)
             {
-                // Only strings are escaped; the integer date parts, the byte array and nulls pass
-                // through unchanged.
+                // Only strings are escaped; the integer date parts and nulls pass through
+                // unchanged.
                 string text = values[i] as string;
                 if (text != null)
                 {
