@@ -279,6 +279,8 @@ namespace quameVik.CoreModule
             Rectangle ctrlNewRect = CalcWindowRectNewDpi(ctrlOldRect, oldDpi, newDpi);
             string sMsg = string.Format("control oldRect: x:{0} y:{1} width:{2} height:{3} name:{4} visible:{5}", ctrlOldRect.X, ctrlOldRect.Y, ctrlOldRect.Width, ctrlOldRect.Height, ctrl.Name, ctrl.Visible);
             Log(sMsg);
+            ctrl.Location = new Point(ctrlNewRect.X, ctrlNewRect.Y);
+            ctrl.Size = new Size(ctrlNewRect.Width, ctrlNewRect.Height);
             // Fonts are rescaled, and subscribers notified, only when the DPI really changed and
             // the caller asked for font work. OnControlSizeChanged receives the control as its
             // sender.
@@ -446,7 +448,7 @@ namespace quameVik.CoreModule
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public double GetCurrentDpiScaleFactor(out uint dpiX, out uint dpiY) {
-            IntPtr ptr = Process.GetCurrentProcess().Handle;
+            IntPtr ptr = Process.GetCurrentProcess().MainWindowHandle;
             // The zero flag asks for MONITOR_DEFAULTTONULL. The HRESULT from GetDpiForMonitor is
             // not checked, so dpiX and dpiY are only meaningful when it succeeds.
             IntPtr hMonitor = MonitorFromWindow(ptr, 0);
@@ -513,7 +515,7 @@ namespace quameVik.CoreModule
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private void ProcessUserControlFormChild(Control ctrl, uint oldDpi, uint newDpi)
         {
-            // Unlike ResetControlSize, this moves and resizes the children directly. Location and
+            // Like ResetControlSize, this moves and resizes the children, but without fonts. Location and
             // size are scaled by the same ratio, so relative placement is kept.
             if (ctrl.Controls.Count > 0)
             {
