@@ -332,9 +332,9 @@ namespace quameVik.CoreModule
 				case Keys.RControlKey:
 					return KeyCode.ControlLeft;
 				case Keys.LMenu:
-					return KeyCode.MetaLeft;
+					return KeyCode.AltLeft;
 				case Keys.RMenu:
-					return KeyCode.MetaLeft;
+					return KeyCode.AltLeft;
 				case Keys.BrowserBack:
 					return KeyCode.BrowserBack;
 				case Keys.BrowserForward:
@@ -842,9 +842,9 @@ namespace quameVik.CoreModule
 			AddKey(458876u, 133, 141, 57368, 65535, "AudioVolumeMute");
 			AddKey(458877u, 135, 143, 57354, 65535, "AudioVolumeUp");
 			AddKey(458878u, 136, 144, 0, 65535, "AudioVolumeDown");
-			AddKey(458879u, 113, 121, 57376, 74, "NumpadSubtract");
-			AddKey(458880u, 115, 123, 57392, 72, "NumpadMultiply");
-			AddKey(458881u, 114, 122, 57390, 73, "NumpadAdd");
+			AddKey(458879u, 113, 121, 57376, 74, "AudioVolumeMute");
+			AddKey(458880u, 115, 123, 57392, 72, "AudioVolumeUp");
+			AddKey(458881u, 114, 122, 57390, 73, "AudioVolumeDown");
 			AddKey(458885u, 121, 129, 126, 95, "NumpadComma");
 			AddKey(458887u, 89, 97, 115, 94, "IntlRo");
 			AddKey(458888u, 93, 101, 112, 104, "KanaMode");
@@ -868,14 +868,14 @@ namespace quameVik.CoreModule
 			AddKey(458964u, 0, 0, 0, 65535, "BrowserSearch");
 			AddKey(458968u, 0, 0, 0, 65535, "BrowserFavorites");
 			AddKey(458969u, 0, 0, 0, 65535, "BrowserHome");
-			AddKey(458976u, 29, 37, 29, 59, "AudioVolumeMute");
-			AddKey(458977u, 42, 50, 42, 56, "AudioVolumeUp");
-			AddKey(458978u, 56, 64, 56, 58, "AudioVolumeDown");
-			AddKey(458979u, 125, 133, 57435, 55, "MediaTrackNext");
-			AddKey(458980u, 97, 105, 57373, 62, "MediaTrackPrevious");
-			AddKey(458981u, 54, 62, 54, 60, "MediaStop");
-			AddKey(458982u, 100, 108, 57400, 61, "Eject");
-			AddKey(458983u, 126, 134, 57436, 54, "MediaPlayPause");
+			AddKey(458976u, 29, 37, 29, 59, "ControlLeft");
+			AddKey(458977u, 42, 50, 42, 56, "ShiftLeft");
+			AddKey(458978u, 56, 64, 56, 58, "AltLeft");
+			AddKey(458979u, 125, 133, 57435, 55, "MetaLeft");
+			AddKey(458980u, 97, 105, 57373, 62, "ControlRight");
+			AddKey(458981u, 54, 62, 54, 60, "ShiftRight");
+			AddKey(458982u, 100, 108, 57400, 61, "AltRight");
+			AddKey(458983u, 126, 134, 57436, 54, "MetaRight");
 		}
     }
 }
