@@ -369,10 +369,9 @@ namespace quameVik.CoreModule
             GraphicsPath gp = new GraphicsPath();
             gp.FillMode = FillMode.Winding;
             Rectangle rectToolbar = new Rectangle(new Point(0, 0), new Size(sizePhone.Width, sizeToolBar.Height - 5));
-            // The phone area starts at sizePhone.Height - 3, measured from the phone height and
-            // not from the toolbar bottom, and its height is the phone height minus the toolbar
-            // height.
-            Rectangle rectPhone = new Rectangle(new Point(0, sizePhone.Height - 3), new Size(sizePhone.Width, sizePhone.Height - sizeToolBar.Height));
+            // The phone area starts at sizeToolBar.Height - 3, just under the toolbar, and its
+            // height is the phone height minus the toolbar height.
+            Rectangle rectPhone = new Rectangle(new Point(0, sizeToolBar.Height - 3), new Size(sizePhone.Width, sizePhone.Height - sizeToolBar.Height));
 
             RoundedRectangle(gp, rectToolbar, radius, 90);
             gp.AddRectangle(rectPhone);
@@ -626,12 +625,15 @@ namespace quameVik.CoreModule
         /// <param name="objValue"></param>
         public static void SetClipboardData(object objValue)
         {
-            // The clipboard call runs on a pool thread so the UI does not block while it retries.
-            ThreadPool.QueueUserWorkItem(OnSetClipboardData, objValue);
+            // The clipboard call runs on a background STA thread so the UI does not block while it retries.
+            Thread thread = new Thread(OnSetClipboardData);
+            thread.IsBackground = true;
+            thread.SetApartmentState(ApartmentState.STA);
+            thread.Start(objValue);
         }
         /// <summary>
-        /// This attribute only affects an entry point; pool threads are MTA, and Clipboard needs
-        /// STA, so the call can fail and is handled below.
+        /// This attribute only affects an entry point; the caller starts this on an STA thread,
+        /// which Clipboard needs. Failures are handled below.
         /// </summary>
         [STAThread]
         public static void OnSetClipboardData(object state)
@@ -650,7 +652,7 @@ namespace quameVik.CoreModule
                     try
                     {
                         // Any failure to show the message is swallowed so it never escapes the
-                        // pool thread.
+                        // worker thread.
                         skMessageBox.Show(quameVik.CoreFoundation.LanguageInterface.Instance().GetString("剪贴板非线程安全，操作失败"));
                     }
                     catch { }
