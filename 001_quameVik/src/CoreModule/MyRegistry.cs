@@ -86,13 +86,13 @@ namespace quameVik.CoreModule
                 string path = string.Empty;
                 string name = Application.ExecutablePath;
 
-                path = @"Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Layers";
+                path = @"HKEY_CURRENT_USER\Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Layers";
                 if (Registry.GetValue(path, name, null) != null)
                 {
                     Registry.SetValue(path, name, value2);
                 }
 
-                path = @"Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Compatibility Assistant\Store";
+                path = @"HKEY_CURRENT_USER\Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Compatibility Assistant\Store";
                 if (Registry.GetValue(path, name, null) != null)
                 {
                     Registry.SetValue(path, name, value2);
