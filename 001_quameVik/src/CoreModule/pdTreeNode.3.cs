@@ -72,7 +72,7 @@ namespace quameVik.CoreModule
                     isChecked = true;
                 foreach (pdTreeNode node in ChildNodes)
                     node.RemoveNode(ref isChecked);
-                Parent.ChildNodes.Remove(this);
+                Parent.ChildNodes.FCUwO9A8ajs(this);
                 if (!b)
                 {
                     if (this.TreeView.Rows.Contains(this))
@@ -95,7 +95,7 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
-        /// Returns the area the rename text box may use: left padding to the right padding, less
+        /// Returns the area the rename text box may use: left padding to the row width less the right padding, less
         /// the badge and icon widths.
         /// </summary>
         private Rectangle GetTextRectangle()
@@ -103,8 +103,8 @@ namespace quameVik.CoreModule
             Padding padding = GetPadding();
             int Left = 0;
             Left += padding.Left;
-            int Right = 0;
-            Right += padding.Right;
+            int Right = Width;
+            Right -= padding.Right;
             Graphics g = DataGridView.CreateGraphics();
             // A non-empty badge reserves its measured text width plus 3 pixels of margin on each
             // side, then a further 3-pixel gap; e.g. text measuring 20 pixels takes 29 pixels from
@@ -131,9 +131,9 @@ namespace quameVik.CoreModule
 
             g.Dispose();
 
-            // Right starts at the right padding value and is only reduced, so the width is Right
-            // minus Left and can be zero or negative when padding is small or the badge and icon
-            // are wide.
+            // Right starts at the row width less the right padding and is only reduced, so the
+            // width is Right minus Left and can be zero or negative when the row is narrow or the
+            // badge and icon are wide.
             return new Rectangle(Left, 0, Right - Left, Height);
         }
 
@@ -179,9 +179,10 @@ namespace quameVik.CoreModule
             }
 
             Rectangle textRect = GetTextRectangle();
+            Rectangle rowRect = ClientRectangle;
             // The box is half the row height and is centred vertically in the text area.
             cmTextBox.Size = new Size(textRect.Width, Height/2);
-            cmTextBox.Location = new Point(textRect.Left, ((textRect.Height - cmTextBox.Height) / 2));
+            cmTextBox.Location = new Point(rowRect.Left + textRect.Left, rowRect.Top + ((textRect.Height - cmTextBox.Height) / 2));
             cmTextBox.Text = mText;
             cmTextBox.Visible = true;
             cmTextBox.BringToFront();
