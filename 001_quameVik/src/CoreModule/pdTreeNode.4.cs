@@ -276,6 +276,7 @@ namespace quameVik.CoreModule
 		public virtual void OnMouseUp1(MouseEventArgs e)
 		{
 			bool isClickEvent = false;
+			mIsMouseDown = false;   //表示当前鼠标没有按下
 
 			// A click needs the release at exactly the stored position and the row to be enabled.
 			if (mMousePosition == e.Location)
@@ -500,9 +501,9 @@ namespace quameVik.CoreModule
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		protected virtual void DrawBackgroundImage1(Graphics g, Rectangle rectClient)
 		{
-			// A border type of zero or more draws no background image here, so only negative
-			// border types show the image or the shadow colour.
-			if (skBorderType >= 0)
+			// A positive border type draws no background image here, so only border types of
+			// zero or less show the image or the shadow colour.
+			if (skBorderType > 0)
 			{
 				return;
 			}
