@@ -250,11 +250,15 @@ namespace quameVik.CoreModule
 							disposable.Dispose();
 						}
 					}
-					// With the owner at grid row 4 and index 2, rowIndex becomes 4 + 1 + 2 = 7,
-					// right under the parent. If the owner row is never found, the count runs to
-					// RowCount - 1 and the clamp below turns the insert into an append.
+					// With the owner at grid row 4 and index 2, rowIndex becomes 4 + 1 plus the rows
+					// of the first two children and all their descendants. If the owner row is never
+					// found, the count runs to RowCount - 1 and the clamp below turns the insert into
+					// an append.
 					rowIndex = ownerRowIndex + 1;
-					rowIndex += index;
+					for (int i = 0; i < index; i++)
+					{
+						rowIndex += this.CountRows(this[i]);
+					}
 				}
 				// An explicit rowIndex is only limited from above. The clamp keeps Rows.Insert
 				// within range, because inserting at RowCount is the largest allowed position.
@@ -367,6 +371,20 @@ namespace quameVik.CoreModule
 			{
 				this.ownerNode.TreeView.UnregisterNode(node);
 			}
+		}
+		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+		private int CountRows(pdTreeNode node)
+		{
+			int count = 1;
+			if (node != null)
+			{
+				IEnumerator enumerator = node.ChildNodes.GetEnumerator();
+				while (enumerator.MoveNext())
+				{
+					count += this.CountRows((pdTreeNode)enumerator.Current);
+				}
+			}
+			return count;
 		}
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
 		private bool IsValidIndex(int index)
