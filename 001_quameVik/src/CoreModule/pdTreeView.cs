@@ -197,6 +197,7 @@ namespace quameVik.CoreModule
             if (this.Rows.Contains(node))
             {
                 this.Rows.Remove(node);
+                this.UnregisterNode(node);
             }
             this.Rows.Insert(index, node);
         }
@@ -411,15 +412,17 @@ namespace quameVik.CoreModule
         {
             try
             {
-                // Only the row at RowIndex is wired, so when several rows are added at once the
-                // rest receive no handlers; a non-node row makes the cast throw, which is logged.
-                pdTreeNode node = (pdTreeNode)this.Rows[e.RowIndex];
-                node.CheckedChanged += this.OnNodeCheckedChanged;
-                node.ButtonClick += this.OnNodeButtonClick;
-                node.BeforeExpand += this.OnNodeBeforeExpand;
-                node.AfterExpand += this.OnNodeAfterExpand;
-                node.BeforeCollapse += this.OnNodeBeforeCollapse;
-                node.AfterCollapse += this.OnNodeAfterCollapse;
+                // Every added row is wired; a non-node row makes the cast throw, which is logged.
+                for (int i = e.RowIndex; i < e.RowIndex + e.RowCount; i++)
+                {
+                    pdTreeNode node = (pdTreeNode)this.Rows[i];
+                    node.CheckedChanged += this.OnNodeCheckedChanged;
+                    node.ButtonClick += this.OnNodeButtonClick;
+                    node.BeforeExpand += this.OnNodeBeforeExpand;
+                    node.AfterExpand += this.OnNodeAfterExpand;
+                    node.BeforeCollapse += this.OnNodeBeforeCollapse;
+                    node.AfterCollapse += this.OnNodeAfterCollapse;
+                }
             }
             catch (Exception ex)
             {
