@@ -3093,7 +3093,7 @@ namespace quameVik.CoreModule
                     int radius = System.Convert.ToInt32(rectBg.Height / 2);
                     skGuiHelper.FillRoundRect(g, rectBg, skBorderType.Round, new skBorderRadius(radius), 1, this.mToolTipBackgroundColor, this.mToolTipBackgroundColor);
                 }
-                skGuiHelper.DrawString(g, mToolTip, mToolTipColor, mToolTipFont, toolTipRect, mToolTipAlign);
+                skGuiHelper.DrawString(g, tip, mToolTipColor, mToolTipFont, toolTipRect, mToolTipAlign);
                 // Once the tip has taken the bottom slice, the text is limited to the top
                 // textRectH pixels.
                 textRect = new Rectangle(textRect.Left, textRect.Top, textRect.Width, textRectH);      //文字显示区。
@@ -3712,7 +3712,7 @@ namespace quameVik.CoreModule
                 // skIconRect is assigned further down.
                 textRect = new Rectangle(btn.skIconRect.Left, textRect.Top, btn.skIconRect.Width, textRect.Height);
             }
-            skGuiHelper.DrawString(g, btn.skText, btn.skTextColor, btn.skTextFont, textRect, btn.skTextAlign);
+            skGuiHelper.DrawString(g, btn.skText, textColor, btn.skTextFont, textRect, btn.skTextAlign);
             //根据mIconAlign、mIconPlaceText返回图标显示区的左上原点。
             Point iconOrigin = skGuiHelper.CalcImageOrigin(rectBg, iconSize, btn.skIconAlign, btn.Padding, sizeTextAndTip, btn.skIconPlaceText, btn.skUpToDownWhenCenter, btn.skIconBeforeText);
             if (!iconSize.IsEmpty)
