@@ -568,7 +568,7 @@ namespace quameVik.CoreModule
             path.Dispose();
 
             mBarRectValue = mBarRect;
-            // The filled length is value * length / (max - min). Example: value 30, range 0..100,
+            // The filled length is (value - min) * length / (max - min). Example: value 30, range 0..100,
             // width 80 gives 24 px. A span of zero or less draws no fill, which avoids dividing by
             // zero.
             Double dif = mMaxValue - mMinValue;
@@ -577,7 +577,7 @@ namespace quameVik.CoreModule
             {
                 if (dif > 0)
                 {
-                    mBarRectValue.Width = (int)(mValue * mBarRect.Width / dif);
+                    mBarRectValue.Width = (int)((mValue - mMinValue) * mBarRect.Width / dif);
                 }
                 else
                 {
@@ -913,13 +913,13 @@ namespace quameVik.CoreModule
         {
             if (mDirectory == skBarDirection.Horizontal)
             {
-                mValue = ((skMaxValue - skMinValue) * (mp.X - this.Padding.Left) / (Frame.Width - this.Padding.Horizontal));
+                mValue = skMinValue + ((skMaxValue - skMinValue) * (mp.X - this.Padding.Left) / (Frame.Width - this.Padding.Horizontal));
             }
             else
             {
                 // Vertical bars grow upward, so the distance is measured from the bottom padding
                 // edge, not from the top.
-                mValue = ((skMaxValue - skMinValue) * (Height - Padding.Bottom - mp.Y) / (Height - Padding.Vertical));
+                mValue = skMinValue + ((skMaxValue - skMinValue) * (Height - Padding.Bottom - mp.Y) / (Height - Padding.Vertical));
             }
             // Clamping keeps the value inside the range even when the pointer is dragged past
             // either end of the bar.
