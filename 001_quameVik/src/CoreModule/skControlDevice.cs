@@ -331,6 +331,7 @@ namespace quameVik.CoreModule
             this._picturebox_selected_icon.skViewParas = null;
             this._picturebox_selected_icon.skViewTypes = null;
             this._picturebox_selected_icon.TabIndex = 2;
+            this._picturebox_selected_icon.Visible = false;
             this._picturebox_selected_icon.Text = "";
             this._button_title.Anchor = (System.Windows.Forms.AnchorStyles.Top | (System.Windows.Forms.AnchorStyles.Left | System.Windows.Forms.AnchorStyles.Right));
             this._button_title.BackColor = System.Drawing.Color.Transparent;
