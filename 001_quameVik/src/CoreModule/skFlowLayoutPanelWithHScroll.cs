@@ -25,9 +25,9 @@ namespace quameVik.CoreModule
 
         protected override void OnFlowLayoutPanel_MouseWheel(object sender, MouseEventArgs e)
         {
-            // Wheel up adds nothing, so it leaves the position where it is; wheel down moves one
+            // Wheel up moves one LargeChange to the left and wheel down moves one
             // LargeChange to the right of the current HorizontalScroll value.
-            Scrollbar.SetValueWithNoEvent(flpContent.HorizontalScroll.LargeChange * (e.Delta > 0 ? 0 : 1) + flpContent.HorizontalScroll.Value);
+            Scrollbar.SetValueWithNoEvent(flpContent.HorizontalScroll.LargeChange * (e.Delta > 0 ? -1 : 1) + flpContent.HorizontalScroll.Value);
         }
 
         protected override void OnScrollBar_ValueChanged(object sender, EventArgs e)
@@ -82,7 +82,7 @@ namespace quameVik.CoreModule
             Scrollbar.skMinValue = flpContent.HorizontalScroll.Minimum;
             Scrollbar.skLargeChange = flpContent.HorizontalScroll.LargeChange;
             Scrollbar.skSmallChange = flpContent.HorizontalScroll.SmallChange;
-            Scrollbar.Visible = flpContent.GetActualWidth() <= Width;
+            Scrollbar.Visible = flpContent.GetActualWidth() > Width;
             Scrollbar.skBackgroundColor = flpContent.skBackgroundColor;
             Scrollbar.BringToFront();
         }
