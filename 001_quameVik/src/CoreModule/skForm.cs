@@ -405,10 +405,9 @@ namespace quameVik.CoreModule
                 case FormWindowState.Minimized:
                     break;
                 default:
-                    // If the width is within 20 pixels of the working area, the method returns
-                    // before base.OnResize. Buttons are not repositioned and Resize handlers are
-                    // not raised.
-                    if (this.Width > SystemInformation.WorkingArea.Width - 20) return;
+                    // If the width is within 20 pixels of the working area, buttons are not
+                    // repositioned here, but base.OnResize still runs.
+                    if (this.Width > SystemInformation.WorkingArea.Width - 20) break;
                     InitButtonLocation();
                     break;
             }
