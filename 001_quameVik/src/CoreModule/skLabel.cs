@@ -50,9 +50,9 @@ namespace quameVik.CoreModule
             {
                 mText = value;
 
-                mAutoHeight = false;
                 AutoLayout();
                 mAutoHeight = true;
+                Invalidate();
             }
             get { return mText; }
         }
@@ -133,8 +133,7 @@ namespace quameVik.CoreModule
 
         /// <summary>
         /// Maps each phrase's first position in strText to the phrase. If two phrases start at the
-        /// same position, Dictionary.Add throws an ArgumentException. A null strText throws as
-        /// well.
+        /// same position, only the first one found is kept. A null strText throws.
         /// </summary>
         protected virtual Dictionary<int, string> FindText(string strText)
         {
@@ -142,7 +141,7 @@ namespace quameVik.CoreModule
             foreach (KeyValuePair<string, skItemInfo> item in mDictSpecial)
             {
                 int index = strText.IndexOf(item.Key);
-                if (index >= 0)
+                if (index >= 0 && !dictIndex.ContainsKey(index))
                 {
                     dictIndex.Add(index, item.Key);
                 }
@@ -395,10 +394,10 @@ namespace quameVik.CoreModule
 
                             if (!String.IsNullOrEmpty(info.LinkUrl))
                             {
-                                // y is overwritten to place the underline near the bottom edge,
-                                // and every plain segment drawn after this link uses that y.
-                                y = this.Height - info.Font.Height - 4;
-                                g.DrawLine(new Pen(brushTemp), info.X, y, info.X + (int)size.Width, y);
+                                // The underline is placed near the bottom edge, while plain
+                                // segments drawn after this link keep the text row y.
+                                int lineY = this.Height - info.Font.Height - 4;
+                                g.DrawLine(new Pen(brushTemp), info.X, lineY, info.X + (int)size.Width, lineY);
                             }
                         }
                         else
@@ -412,9 +411,12 @@ namespace quameVik.CoreModule
                         index += info.Text.Length;
                         if (i + 1 < plist.Count)
                         {
-                            g.DrawString(mText.Substring(index, plist[i + 1] - index), this.mTextFont, brush, new Rectangle(x, y, ClientSize.Width - x * 2, ClientSize.Height), drawFormat);
-                            SizeF size = g.MeasureString(mText.Substring(index, plist[i + 1] - index), this.mTextFont);
-                            x += Convert.ToInt32(size.Width);
+                            if (plist[i + 1] > index)
+                            {
+                                g.DrawString(mText.Substring(index, plist[i + 1] - index), this.mTextFont, brush, new Rectangle(x, y, ClientSize.Width - x - mRowDiff, ClientSize.Height), drawFormat);
+                                SizeF size = g.MeasureString(mText.Substring(index, plist[i + 1] - index), this.mTextFont);
+                                x += Convert.ToInt32(size.Width);
+                            }
                         }
                         else
                         {
