@@ -53,7 +53,7 @@ namespace quameVik.CoreModule
 					}
 					return flag.HasValue;
 				}
-				return true;
+				return false;
 			}
 			set
 			{
@@ -172,8 +172,8 @@ namespace quameVik.CoreModule
 			mTimer = new Timer();
 			mTimer.Elapsed += OnTimerElapsed;
 			mTimer.Interval = 1.0;
-			// With AutoReset false, Elapsed fires once each time Enabled is set to true.
-			mTimer.AutoReset = false;
+			// With AutoReset true, Elapsed keeps firing until Enabled is set to false.
+			mTimer.AutoReset = true;
 			mTimer.Enabled = true;
 		}
 
