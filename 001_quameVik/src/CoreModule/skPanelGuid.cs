@@ -176,9 +176,16 @@ namespace quameVik.CoreModule
         // 设置图片列表 [注意:会清空之前的图片]
         public void SetListImage(List<Image> list)
         {
-            // The list is stored as given and nothing is redrawn or reset here. A null list is
-            // accepted, because UpdateLocation and OnPaint both check for null.
+            // The list is stored as given; a selection past its end is cleared and the panel is
+            // redrawn. A null list is accepted, because UpdateLocation and OnPaint both check for null.
             mListImage = list;
+            if (mListImage == null || ImageIndexSelect >= mListImage.Count)
+            {
+                ImageIndexSelect = -1;
+                picImage.Image = null;
+            }
+            UpdateLocation();
+            Invalidate();
         }
 
         #endregion
@@ -360,10 +367,10 @@ namespace quameVik.CoreModule
         virtual public void UpdateUI()
         {
             // 方向按钮
-            btnPrev.Location = new Point(DirectionPlaceImage, (Height - DotSize.Height) / 2);
+            btnPrev.Location = new Point(DirectionPlaceImage, (Height - btnPrev.Height) / 2);
             // Mirrors btnPrev: the same DirectionPlaceImage offset from the right edge. Both
             // buttons use btnPrev.Width, so they are assumed to be the same width.
-            btnNext.Location = new Point(Width - DirectionPlaceImage - btnPrev.Width, (Height - DotSize.Height) / 2);
+            btnNext.Location = new Point(Width - DirectionPlaceImage - btnPrev.Width, (Height - btnNext.Height) / 2);
 
             // 切换图片同时触发事件
             if (SelectChanged != null)
@@ -540,8 +547,7 @@ namespace quameVik.CoreModule
 
             //绘图主要方向,和方向的反向
             Point Master = new Point(DotPlaceImage + btnPrev.Width, 0);
-            // Slave mirrors Master across the panel width; dots before the selection step from one
-            // side and later dots from the other.
+            // Slave mirrors Master across the panel width; every dot steps one place further along.
             Point Slave = new Point(Width - Master.X, 0);
 
             // Cleared before the empty-list return would leave old rectangles behind; here it is
@@ -583,7 +589,7 @@ namespace quameVik.CoreModule
 
                 {
                     // 计算坐标
-                    int width = x2 - x1;
+                    int width = DotSize.Width;
 
                     int DotWidth = DotSize.Width;
                     int DotHeight = DotSize.Height;
@@ -637,8 +643,8 @@ namespace quameVik.CoreModule
                     }
                     else
                     {
-                        Master.X -= x_w;
-                        Slave.X += x_w;
+                        Master.X += x_w;
+                        Slave.X -= x_w;
                     }
                 }
 
