@@ -202,22 +202,25 @@ namespace quameVik.CoreModule
                     mode = PictureBoxSizeMode.Normal;
                 }
 
+                if (mSizeMode == PictureBoxSizeMode.StretchImage || mSizeMode == PictureBoxSizeMode.Zoom)
+                {
+                    mode = mSizeMode;
+                }
+
                 //设置图片背景
                 mCurrImage = image;
-                // This overwrites the field directly, so the mode chosen in OnPaint replaces
-                // whatever was set through SizeMode, without another Invalidate.
-                mSizeMode = mode;
+                // The mode chosen here is used for this paint only; SizeMode keeps its setting.
 
                 //如果不透明,必需要在这里绘制 背景 图片
                 if (!IsTransparent && !(mTransParentWhenMouseOver && mMouseState == skMouseState.MouseHover))
                 {
-                    skWindow.DrawingImageBackGround(e.Graphics, image, BackGndColor, SizeMode);
+                    skWindow.DrawingImageBackGround(e.Graphics, image, BackGndColor, mode);
                 }
                 else
                 {
                     // A transparent box draws only the picture, over what the parent painted;
                     // while hovered with TransParentWhenMouseOver it is drawn half transparent.
-                    Rectangle rect = CalcRect(SizeMode);
+                    Rectangle rect = CalcRect(mode);
                     if (mTransParentWhenMouseOver && mMouseState == skMouseState.MouseHover)
                     {
                         using (System.Drawing.Imaging.ImageAttributes attributes = new System.Drawing.Imaging.ImageAttributes())
