@@ -108,6 +108,7 @@ namespace quameVik.CoreModule
             // press handling.
             if (mShowIconClose && mCloseClick != null && mIconCloseRect.Contains(location))
             {
+                mMouseDownPosition = Point.Empty;
                 mCloseClick(this, EventArgs.Empty);
             }
             else
