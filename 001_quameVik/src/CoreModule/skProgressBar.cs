@@ -481,10 +481,8 @@ namespace quameVik.CoreModule
             try
             {
                 mWaitingImageIndex++;
-                // The index only wraps back to 1 while mValue is 0 or less. Otherwise it keeps
-                // growing, and getWaitingImage falls back to frame 001 once no resource exists for
-                // that number.
-                if (mWaitingImageIndex > 8 && mValue <= 0)
+                // The index wraps back to 1 after frame 8, so the animation keeps cycling.
+                if (mWaitingImageIndex > 8)
                 {
                     mWaitingImageIndex = 1;
                 }
@@ -693,8 +691,7 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
-        /// Automatic text divides mValue by the range without subtracting the min. It therefore
-        /// matches the fill only when min is 0.
+        /// Automatic text divides the value above the min by the range, so it matches the fill.
         /// </summary>
         protected void DrawStateText(Graphics g)
         {
@@ -714,13 +711,13 @@ namespace quameVik.CoreModule
                 {
                     if (skShowDecimal)
                     {
-                        var percent = mValue * 100 / size;
+                        var percent = (mValue - mMinValue) * 100 / size;
                         text = percent.ToString("0.0") + "%";
                     }
                     else
                     {
                         // Convert.ToInt64 rounds half to even, so 12.5% shows as "12%".
-                        var percent = Convert.ToInt64(mValue * 100 / size);
+                        var percent = Convert.ToInt64((mValue - mMinValue) * 100 / size);
                         text = percent.ToString() + "%";
                     }
                    
@@ -913,10 +910,10 @@ namespace quameVik.CoreModule
             }
             else
             {
-                // The vertical value grows downward from Padding.Top, while InitRect fills a
+                // The vertical value grows upward from Height - Padding.Bottom, as InitRect fills a
                 // vertical bar upward from the bottom. Changing either direction means changing
                 // both.
-                mValue = (mMaxValue - mMinValue) * (pos.Y - Padding.Top) / (Height - Padding.Vertical) + mMinValue;
+                mValue = (mMaxValue - mMinValue) * (Height - Padding.Bottom - pos.Y) / (Height - Padding.Vertical) + mMinValue;
             }
             // This clamp does not rely on the position clamp above, because Frame.Width may differ
             // from Width and push the ratio outside 0 to 1.
