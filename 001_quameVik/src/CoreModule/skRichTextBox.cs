@@ -73,8 +73,8 @@ public class skRichTextBox : RichTextBox
 		// spacing.
 		paraFormat.bLineSpacingRule = 4;
 		// Line spacing is taken in points and stored in twips; 1 point is 20 twips, so the factor
-		// 30 gives 1.5 twips-per-point units, e.g. 10 becomes 300.
-		paraFormat.dyLineSpacing = dyLineSpacing * 30;
+		// 20 converts points to twips, e.g. 10 becomes 200.
+		paraFormat.dyLineSpacing = dyLineSpacing * 20;
 		paraFormat.dwMask = 256u;
 		try
 		{
