@@ -123,10 +123,12 @@ public class skScrollbar : skProgressBar
 				if (mIconSlider == mVBackgroundImageSlider && mDirectory == skBarDirection.Horizontal)
 				{
 					SetSliderImage(mHBackgroundImageSlider);
+					mIconSliderSplit = mHBackgroundImageSliderSplit;
 				}
 				else if (mIconSlider == mHBackgroundImageSlider && mDirectory == skBarDirection.Vertical)
 				{
 					SetSliderImage(mVBackgroundImageSlider);
+					mIconSliderSplit = mVBackgroundImageSliderSplit;
 				}
 			}
 			else
@@ -266,7 +268,7 @@ public class skScrollbar : skProgressBar
 		mHBackgroundImage = MyResource.GetImage("ControlImages.Scrollbar.scrollbar_h_btn_n.png", RotateFlipType.RotateNoneFlipNone, false);
 		mHBackgroundImageSlider = MyResource.GetImage("ControlImages.Scrollbar.scrollbar_h_slider_down.png", RotateFlipType.RotateNoneFlipNone, false);
 		// Thumb slices for the horizontal images.
-		mVBackgroundImageSliderSplit = new skSplit(0, 3, 0, 3);
+		mHBackgroundImageSliderSplit = new skSplit(0, 3, 0, 3);
 		mValue = 0.0;
 		mMinValue = 0.0;
 		mMaxValue = 100.0;
