@@ -340,11 +340,6 @@ namespace quameVik.CoreModule
                         break;
                 }
             }
-            // The tooltip height is added again here, on top of the amount already included in ret
-            // above.
-            if (this.skShowToolTipOnButton && this.skToolTip.Length > 0) {
-                height2 += this.skTextPlaceTip + sizeToolTip.Height;
-            }
             // Max is checked before Min, so when both apply, Max wins.
             if (this.MaxSize.Width > 0 && width2 > this.MaxSize.Width) {
                 width2 = this.MaxSize.Width;
@@ -419,7 +414,7 @@ namespace quameVik.CoreModule
                 return this.iProgressBarHeight;
             }
             set {
-                if (value < 50) value = 50;
+                if (value < 0) value = 0;
                 if (this.iProgressBarHeight == value) return;
                 this.iProgressBarHeight = value;
                 mSize = Size.Empty;
@@ -462,6 +457,7 @@ namespace quameVik.CoreModule
                         this.oIsWaitingTimer.Interval = 100;
                         this.oIsWaitingTimer.Elapsed += new ElapsedEventHandler(oIsWaitingTimer_Elapsed);
                     }
+                    this.oIsWaitingTimer.SynchronizingObject = this.DataGridView;
                     this.skProgressWaitingImage = GetProgressWaitingImage();
                     this.oIsWaitingTimer.Start();
                 } else {
@@ -475,7 +471,8 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
-        /// This handler runs on a thread-pool thread, because it uses System.Timers. The timer is
+        /// This handler runs on the grid's thread, because the grid is the timer's synchronizing
+        /// object; without a grid it runs on a thread-pool thread. The timer is
         /// stopped while the frame is built so that ticks do not overlap. It restarts only while
         /// still waiting, so clearing skIsWaiting ends the loop after the current tick. Exceptions
         /// are logged so they do not escape on the timer thread.
@@ -490,10 +487,11 @@ namespace quameVik.CoreModule
                 if (WaitingImageSequence > 8 && this.skProgressValue <= 0) WaitingImageSequence = 1;
                 this.skProgressWaitingImage = GetProgressWaitingImage();
                 Invalidate();
-                if (this.bIsWaiting)
-                    this.oIsWaitingTimer.Start();
             } catch (Exception ex) {
                 Common.LogException(ex.ToString(), "skTableCellProgressBar::oIsWaitingTimer_Elapsed");
+            } finally {
+                if (this.bIsWaiting)
+                    this.oIsWaitingTimer.Start();
             }
         }
 
@@ -628,12 +626,11 @@ namespace quameVik.CoreModule
             }
         }
         /// <summary>
-        /// The parameter is not read here; the column's display index is set from this cell's own
-        /// ColumnIndex.
+        /// The column's display index is set from the given index.
         /// </summary>
         public void SetColumnIndex(int cloumnIndex) {
             if (Column != null) {
-                Column.DisplayIndex = this.ColumnIndex;
+                Column.DisplayIndex = cloumnIndex;
             }
         }
 
