@@ -25,8 +25,8 @@ namespace quameVik.CoreModule
             if (range > 0)
             {
                 // Fill width is the value scaled against the range; with min 0, max 200, value 50
-                // and a 100-pixel bar this gives 25. The value is not offset by skMinValue.
-                rectProgress.Width = (int)(cellData.skProgressValue * rect.Width / range);
+                // and a 100-pixel bar this gives 25. The value is offset by skMinValue.
+                rectProgress.Width = (int)((cellData.skProgressValue - cellData.skMinValue) * rect.Width / range);
             }
             else
             {
