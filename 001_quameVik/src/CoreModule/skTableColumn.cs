@@ -87,9 +87,9 @@ namespace quameVik.CoreModule
         private ContentAlignment mTextAlign;
         public ContentAlignment skTextAlign {
             get {
-                // When a cell style exists its alignment wins over the stored field, so a change
+                // When a cell style has an alignment set it wins over the stored field, so a change
                 // made on DefaultCellStyle directly is what this returns.
-                if (this.DefaultCellStyle != null) {
+                if (this.DefaultCellStyle != null && this.DefaultCellStyle.Alignment != DataGridViewContentAlignment.NotSet) {
                     // The cast relies on ContentAlignment and DataGridViewContentAlignment sharing
                     // the same numeric values for each position.
                     return (ContentAlignment)this.DefaultCellStyle.Alignment;
@@ -168,6 +168,7 @@ namespace quameVik.CoreModule
             this.mPadding = new Padding(1, 0, 5, 0);
             this.mTextPlaceSort = 5;
             this.CellTemplate = new skTableCell();
+            this.HeaderCell = new skTableCellHeader();
         }
         public skTableColumn(Type cellType)
         {
@@ -184,7 +185,7 @@ namespace quameVik.CoreModule
             // The cell type is built through its parameterless constructor, public or not; it must
             // derive from DataGridViewCell or the cast throws.
             this.CellTemplate = (DataGridViewCell)Activator.CreateInstance(cellType, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.CreateInstance, null, null, null);
-            // Only this overload swaps in skTableCellHeader; the parameterless one keeps the stock
+            // Like the parameterless constructor, this overload swaps in skTableCellHeader for the
             // header cell.
             this.HeaderCell = new skTableCellHeader();
         }
