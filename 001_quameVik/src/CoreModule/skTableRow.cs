@@ -78,16 +78,16 @@ namespace quameVik.CoreModule
             }
             set {
                 // An empty key stands for "had no group"; if DictGroup also holds a row under the
-                // empty key, that entry is the one cleared.
+                // empty key, that entry is the one looked up.
                 string k = "";
                 if (mGroup != null) {
                     k = mGroup.GroupKey;
                 }
                 mGroup = value;
-                // Order matters: the key table is updated first, then SetIndex takes the row out
-                // of the old group's Items and moves it under the new group.
-                SetGroupIndex(k);
+                // Order matters: SetIndex first takes the row out of the old group's Items and
+                // moves it under the new group, then the key table is updated.
                 SetIndex(k);
+                SetGroupIndex(k);
             }
         }
 
@@ -149,12 +149,16 @@ namespace quameVik.CoreModule
             if (this.Table == null) {
                 return;
             }
-            if (Table.DictGroup.ContainsKey(pOldKey)) {
+            if (Table.DictGroup.ContainsKey(pOldKey) && Table.DictGroup[pOldKey] == this) {
                 Table.DictGroup.Remove(pOldKey);
             }
-            // The indexer overwrites, so a second row with the same GroupKey replaces the first in
+            // The indexer overwrites, so a second header with the same GroupKey replaces the first in
             // DictGroup.
-            Table.DictGroup[GroupKey] = this;
+            if (mIsGroup) {
+                Table.DictGroup[GroupKey] = this;
+            } else if (Table.DictGroup.ContainsKey(GroupKey) && Table.DictGroup[GroupKey] == this) {
+                Table.DictGroup.Remove(GroupKey);
+            }
         }
 
         /// <summary>
@@ -177,7 +181,9 @@ namespace quameVik.CoreModule
             if (this.Group == null) {
                 return;
             }
+            bool m_Above = false;
             if (rowIndex<0) {
+                m_Above = this.Index >= 0 && this.Index < this.Group.Index;
                 // Target is the header index plus the item count, one more if the row is not yet
                 // listed. Header at 4 with 3 items, row not listed, gives 8.
                 rowIndex = this.Group.Index + this.Group.Items.Count;
@@ -192,6 +198,9 @@ namespace quameVik.CoreModule
             }
             if (m_Table.Rows.Contains(this)) {
                 m_Table.Rows.Remove(this);
+            }
+            if (m_Above) {
+                rowIndex--;
             }
             // After the remove the count drops by one, so the target is clamped to append at the
             // end instead of throwing.
