@@ -574,13 +574,13 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
-        /// Removes the row from the grid first. The group lookup below uses the row's GroupText as
+        /// Removes the row from the grid first. The group lookup below uses the row's GroupKey as
         /// the key, and a group row whose item list becomes empty is removed from the grid and the
         /// dictionary.
         /// </summary>
         public void RemoveGroupItem(skTableRow row)
         {
-            var groupKey = row.GroupText;
+            var groupKey = row.GroupKey;
 
             Rows.Remove(row);
 
@@ -1363,13 +1363,14 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
-        /// A click counts as "reload" only when headers are hidden and the no-data view is enabled.
+        /// A click counts as "reload" only when the grid is empty, headers are hidden and the
+        /// no-data view is enabled.
         /// That is the state OnPaint sets for an empty grid.
         /// </summary>
         protected override void OnClick(EventArgs e)
         {
             base.OnClick(e);
-            if (!ColumnHeadersVisible && mShowNoData)
+            if (!ColumnHeadersVisible && mShowNoData && RowCount == 0)
             {
                 ReloadClick?.Invoke(this, EventArgs.Empty);
             }
@@ -1495,7 +1496,7 @@ namespace quameVik.CoreModule
                                     if (containerCell != null && containerCell.Value != null && !string.IsNullOrEmpty(containerCell.Value.ToString()))
                                     {
                                         //将复制的值写入 StringBuilder
-                                        sb.Append(containerCell.skToolTip + "\t");
+                                        sb.Append(containerCell.Value + "\t");
                                     }
                                 }
                             }
@@ -2078,7 +2079,12 @@ namespace quameVik.CoreModule
 
             // Removals run before sorts, so a sort never orders a row that is about to be taken
             // out.
-            foreach (var row in mListRowRemove)
+            var pendingRemove = mListRowRemove.ToArray();
+            var pendingSort = mListColumnSort.ToArray();
+            mListRowRemove.Clear();
+            mListColumnSort.Clear();
+
+            foreach (var row in pendingRemove)
             {
                 try
                 {
@@ -2098,7 +2104,7 @@ namespace quameVik.CoreModule
                 }
             }
 
-            foreach (var sort in mListColumnSort)
+            foreach (var sort in pendingSort)
             {
                 try
                 {
@@ -2111,8 +2117,8 @@ namespace quameVik.CoreModule
             }
 
             ResumeLayout();
-            // Both queues are cleared only after every entry has been tried. A failed entry is
-            // logged and dropped; it is not retried.
+            // Both queues are emptied before their entries are tried, so a nested call does not
+            // see them again. A failed entry is logged and dropped; it is not retried.
             mListColumnSort.Clear();
             mListRowRemove.Clear();
         }
