@@ -979,7 +979,7 @@ namespace quameVik.CoreModule
 		{
 			Padding padding = GetPadding();
 			int left = padding.Left;
-			int right = padding.Right;
+			int right = Width - padding.Right;
 			// The rename box width leaves out the badge text plus 3 px of spacing on each side and
 			// a 3 px gap, and the icon's single-frame width plus 3 px, so neither is covered while
 			// editing.
