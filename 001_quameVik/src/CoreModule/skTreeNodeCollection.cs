@@ -331,7 +331,7 @@ namespace quameVik.CoreModule
             }
 
             // Add to child nodes
-            if (index > -1)
+            if (index > -1 && index <= List.Count)
             {
                 // The node enters the list only after the controls are placed. That keeps every
                 // count and index lookup above based on the existing children.
