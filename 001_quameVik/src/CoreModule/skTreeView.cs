@@ -677,18 +677,27 @@ namespace quameVik.CoreModule
 					endNode = startNode.ChildNodes[startNode.ChildNodes.Count - 1];
 					int index = 1;
 					// Walks back from the last child until a visible one is found; if every child
-					// is hidden the index runs past the start of the list.
-					while (!endNode.Visible)
+					// is hidden the drag root itself ends the area.
+					while (!endNode.Visible && index < startNode.ChildNodes.Count)
 					{// 至少有一个节点要可见
 						index++;
 						endNode = startNode.ChildNodes[startNode.ChildNodes.Count - index];
 					}
-
-					// Descends through the last child at each level to reach the deepest trailing
-					// node, whose Bottom ends the highlighted area.
-					while (endNode.ChildNodes.Count != 0)
+					if (!endNode.Visible)
 					{
-						endNode = endNode.ChildNodes[endNode.ChildNodes.Count - 1];
+						endNode = startNode;
+					}
+
+					// Descends through the last visible child at each level to reach the deepest
+					// trailing node, whose Bottom ends the highlighted area.
+					while (endNode.ChildNodes.Count != 0 && endNode.IsExpanded)
+					{
+						skTreeNode lastVisible = LastVisibleChild(endNode);
+						if (lastVisible == null)
+						{
+							break;
+						}
+						endNode = lastVisible;
 					}
 					index = 1;
 					while (!endNode.Visible)
@@ -712,7 +721,23 @@ namespace quameVik.CoreModule
 		private void node_DragDrop(object sender, DragEventArgs e)
 		{
 			mDragNode = false;
+			mDragLastNode = null;
 			this.Invalidate(mDragRect);
+		}
+
+		/// <summary>
+		/// 获取最后一个可见的子节点
+		/// </summary>
+		private skTreeNode LastVisibleChild(skTreeNode parent)
+		{
+			for (int i = parent.ChildNodes.Count - 1; i >= 0; i--)
+			{
+				if (parent.ChildNodes[i].Visible)
+				{
+					return parent.ChildNodes[i];
+				}
+			}
+			return null;
 		}
 
 
