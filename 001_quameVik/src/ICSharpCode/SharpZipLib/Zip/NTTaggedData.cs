@@ -34,11 +34,11 @@ namespace ICSharpCode.SharpZipLib.Zip {
           if (length != 24)
             throw new ZipException("Invalid tag length for NT data");
           long ticks = reader.ReadLELong();
-          lastModificationTime_ = new DateTime(ticks);
+          lastModificationTime_ = DateTime.FromFileTimeUtc(ticks);
           ticks = reader.ReadLELong();
-          createTime_ = new DateTime(ticks);
+          createTime_ = DateTime.FromFileTimeUtc(ticks);
           ticks = reader.ReadLELong();
-          lastAccessTime_ = new DateTime(ticks);
+          lastAccessTime_ = DateTime.FromFileTimeUtc(ticks);
         }
       }
     }
@@ -54,9 +54,9 @@ namespace ICSharpCode.SharpZipLib.Zip {
           helperStream.WriteLEShort(24);
           // The times are written in the same order SetData reads them. Output is always 34 bytes:
           // 4 + 3 × 2 + 3 × 8.
-          helperStream.WriteLELong(lastModificationTime_.Ticks);
-          helperStream.WriteLELong(createTime_.Ticks);
-          helperStream.WriteLELong(lastAccessTime_.Ticks);
+          helperStream.WriteLELong(lastModificationTime_.ToFileTime());
+          helperStream.WriteLELong(createTime_.ToFileTime());
+          helperStream.WriteLELong(lastAccessTime_.ToFileTime());
           return memoryStream.ToArray();
         }
       }
@@ -71,7 +71,7 @@ namespace ICSharpCode.SharpZipLib.Zip {
           value.ToUniversalTime() >= DateTime.FromFileTimeUtc(0) &&
           value.ToUniversalTime() <= DateTime.MaxValue;
     }
-    DateTime lastModificationTime_;
+    DateTime lastModificationTime_ = DateTime.FromFileTimeUtc(0);
 
     public DateTime LastModificationTime {
       get {
@@ -83,7 +83,7 @@ namespace ICSharpCode.SharpZipLib.Zip {
         lastModificationTime_ = value;
       }
     }
-    DateTime createTime_;
+    DateTime createTime_ = DateTime.FromFileTimeUtc(0);
 
     public DateTime CreateTime {
       get {
@@ -95,7 +95,7 @@ namespace ICSharpCode.SharpZipLib.Zip {
         createTime_ = value;
       }
     }
-    DateTime lastAccessTime_;
+    DateTime lastAccessTime_ = DateTime.FromFileTimeUtc(0);
 
     public DateTime LastAccessTime {
       get {
