@@ -254,6 +254,12 @@ namespace SuperSocket.ClientEngine.Proxy
 
                     // The method reply needs two bytes (version, chosen method). Anything shorter
                     // is not parsed, and another receive is posted.
+                    if (e.SocketError != SocketError.Success || e.BytesTransferred == 0)
+                    {
+                        OnException(new SocketException((int)(e.SocketError != SocketError.Success ? e.SocketError : SocketError.ConnectionReset)));
+                        return;
+                    }
+
                     if (e.BytesTransferred < 2)
                     {
                         if (!socket.ReceiveAsync(e))
@@ -286,6 +292,12 @@ namespace SuperSocket.ClientEngine.Proxy
                 case IProxyState.SendingConnectionRequest:
 
                     // The connect reply is not parsed until at least two bytes have arrived.
+                    if (e.SocketError != SocketError.Success || e.BytesTransferred == 0)
+                    {
+                        OnException(new SocketException((int)(e.SocketError != SocketError.Success ? e.SocketError : SocketError.ConnectionReset)));
+                        return;
+                    }
+
                     if (e.BytesTransferred < 2)
                     {
                         if (!socket.ReceiveAsync(e))
@@ -402,9 +414,10 @@ namespace SuperSocket.ClientEngine.Proxy
             sourceState.State = IProxyState.SendingConnectionRequest;
             sourceState.SetSocket(socket);
 
-            // Exactly 10 bytes are sent, the size of a SOCKS5 connect request for an IPv4 target:
-            // 4 header bytes, 4 address bytes and 2 port bytes.
-            e.SetBuffer(ByteUtil.CreateConnectionRequest(sourceState.GetRemoteEndPoint()), 0, 10);
+            // The whole connect request is sent: 4 header bytes, the target address and 2 port
+            // bytes.
+            var connectionRequest = ByteUtil.CreateConnectionRequest(sourceState.GetRemoteEndPoint());
+            e.SetBuffer(connectionRequest, 0, connectionRequest.Length);
 
             if (!socket.SendAsync(e))
                 ProcessSend(e);
