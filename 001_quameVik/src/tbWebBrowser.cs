@@ -188,7 +188,9 @@ namespace quameVik
                 {
                     // The native status code and URL are cast directly, so a value of another type
                     // throws here.
-                    parent.OnNavigateError(new WebBrowserNavigateErrorEventArgs((string)URL, (string)TargetFrameName, (int)StatusCode, Cancel));
+                    WebBrowserNavigateErrorEventArgs e = new WebBrowserNavigateErrorEventArgs((string)URL, (string)TargetFrameName, (int)StatusCode, Cancel);
+                    parent.OnNavigateError(e);
+                    Cancel = e.Cancel;
                 }
 
                 public void NewWindow3(object pDisp, ref bool Cancel, ref object dwFlags, ref object bstrUrlContext, ref object bstrUrl)
