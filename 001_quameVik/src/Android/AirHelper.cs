@@ -2401,7 +2401,7 @@ namespace quameVik.Android
         {
             HashAlgorithm hash = HashAlgorithm.Create(AirDictionary.HashAlgorithmName);
 
-            FileStream fs = File.Open(strFilePath, FileMode.Open, FileAccess.ReadWrite);
+            FileStream fs = File.Open(strFilePath, FileMode.Open, FileAccess.Read, FileShare.Read);
 
             byte[] buffer = hash.ComputeHash(fs);
 
