@@ -1663,7 +1663,7 @@ namespace quameVik.Android
                 {
                     int iRelease;
 
-                    if (int.TryParse(dev.OSVersion.Substring(0, 1), out iRelease))
+                    if (int.TryParse(dev.OSVersion.Split('.')[0], out iRelease))
                     {
                         if (iRelease >= 8)
                         {
@@ -1739,7 +1739,7 @@ namespace quameVik.Android
                 {
                     int iRelease;
 
-                    if (int.TryParse(dev.OSVersion.Substring(0, 1), out iRelease))
+                    if (int.TryParse(dev.OSVersion.Split('.')[0], out iRelease))
                     {
                         if (iRelease >= 9)
                         {
@@ -1891,7 +1891,7 @@ namespace quameVik.Android
                 {
                     int iRelease;
 
-                    if (int.TryParse(dev.OSVersion.Substring(0, 1), out iRelease))
+                    if (int.TryParse(dev.OSVersion.Split('.')[0], out iRelease))
                     {
                         if (iRelease >= 5)
                         {
