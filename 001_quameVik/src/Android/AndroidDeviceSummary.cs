@@ -644,10 +644,8 @@ namespace quameVik.Android
                 summary.sys_size = long.Parse(value);
 
                 value = Regex.Match(dfRaw, "(.*(root|system)).*(\n)").Value;
-                if (value.Contains(" "))
-                    value = value.Substring(value.IndexOf(" ") + 1, value.Length - value.IndexOf(" ") - 1);
-                if (value.Contains(" "))
-                    value = value.Substring(0, value.IndexOf(" "));
+                var fields = value.Split((char[])null, StringSplitOptions.RemoveEmptyEntries);
+                value = fields.Length > 3 ? fields[3] : "";
                 if (value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|m|(\.)[0-9]+", "");
