@@ -602,7 +602,12 @@ namespace quameVik.Android
                     value = value.Substring(value.IndexOf(" ") + 1, value.Length - value.IndexOf(" ") - 1);
                 if (value.Contains(" "))
                     value = value.Substring(0, value.IndexOf(" "));
-                if (value.Contains(".") || value.Contains("M"))
+                if (value.Contains("G"))
+                {
+                    value = Regex.Replace(string.Format("{0}", value), @"GB|G|g|(\.)[0-9]+", "");
+                    value = (long.Parse(value) * 1024 * 1024 * 1024).ToString();
+                }
+                else if (value.Contains(".") || value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|MB|m|(\.)[0-9]+", "");
                     value = (long.Parse(value) * 1024 * 1024).ToString();
@@ -614,7 +619,12 @@ namespace quameVik.Android
                 value = Regex.Match(dfRaw, "(.*(data)).*(\n)").Value;
                 var fields = value.Split((char[])null, StringSplitOptions.RemoveEmptyEntries);
                 value = fields.Length > 3 ? fields[3] : "";
-                if (value.Contains(".") || value.Contains("M"))
+                if (value.Contains("G"))
+                {
+                    value = Regex.Replace(string.Format("{0}", value), @"GB|G|g|(\.)[0-9]+", "");
+                    value = (long.Parse(value) * 1024 * 1024 * 1024).ToString();
+                }
+                else if (value.Contains(".") || value.Contains("M"))
                 {
                     value = Regex.Replace(string.Format("{0}", value), @"M|MB|m|(\.)[0-9]+", "");
                     value = (long.Parse(value) * 1024 * 1024).ToString();
