@@ -134,6 +134,11 @@ namespace quameVik.Android{
                 int offset = stringOffsets[i];
                 if (strings == null || offset < 0 || offset > strings.Length - 2)
                     continue;
+                if (m_isUtf8) {
+                    if (str.Equals(getString(i)))
+                        return i;
+                    continue;
+                }
                 int length = getShort(strings, offset);
                 if (length != str.Length)
                     continue;
