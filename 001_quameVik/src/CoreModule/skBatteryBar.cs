@@ -163,9 +163,9 @@ namespace quameVik.CoreModule
 			{
 				if (num > 0.0)
 				{
-					// Width is value times bar width divided by span, without subtracting
-					// mMinValue. For example, 50 on a 0–100 range with a 12 px bar gives 6 px.
-					this.mBarRectValue.Width = (int)(this.mValue * (double)this.mBarRect.Width / num);
+					// Width is the value above mMinValue times bar width divided by span. For
+					// example, 50 on a 0–100 range with a 12 px bar gives 6 px.
+					this.mBarRectValue.Width = (int)((this.mValue - this.mMinValue) * (double)this.mBarRect.Width / num);
 				}
 				else
 				{
@@ -178,7 +178,7 @@ namespace quameVik.CoreModule
 			{
 				if (num > 0.0)
 				{
-					this.mBarRectValue.Height = (int)(this.mValue * (double)this.mBarRect.Height / num);
+					this.mBarRectValue.Height = (int)((this.mValue - this.mMinValue) * (double)this.mBarRect.Height / num);
 				}
 				else
 				{
