@@ -179,10 +179,9 @@ namespace quameVik.CoreModule
 				// collapses to nothing instead.
 				if (_s > 0)
 				{
-					// Fill length is proportional to the raw value over the range width; the
-					// minimum is not subtracted first. With range 0..100, value 50 and a 14-pixel
-					// bar, the fill is 7 pixels.
-					mBarRectValue.Width = (int)(mValue * (mBarRect.Width) / _s);
+					// Fill length is proportional to the value above the minimum over the range
+					// width. With range 0..100, value 50 and a 14-pixel bar, the fill is 7 pixels.
+					mBarRectValue.Width = (int)((mValue - mMinValue) * (mBarRect.Width) / _s);
 				}
 				else
 				{
@@ -195,7 +194,7 @@ namespace quameVik.CoreModule
 			{
 				if (_s > 0)
 				{
-					mBarRectValue.Height = (int)(mValue * (mBarRect.Height) / _s);
+					mBarRectValue.Height = (int)((mValue - mMinValue) * (mBarRect.Height) / _s);
 				}
 				else
 				{
