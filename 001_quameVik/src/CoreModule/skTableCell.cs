@@ -481,10 +481,8 @@ namespace quameVik.CoreModule
             try {
                 this.oIsWaitingTimer.Stop();
                 WaitingImageSequence = WaitingImageSequence + 1;
-                // Frames go past 8 and wrap back to 1 only while there is no progress. Once
-                // progress is above zero the count keeps rising and the lookup falls back to the
-                // begin image.
-                if (WaitingImageSequence > 8 && this.skProgressValue <= 0) WaitingImageSequence = 1;
+                // Frames wrap back to 1 after frame 8, so the animation keeps cycling.
+                if (WaitingImageSequence > 8) WaitingImageSequence = 1;
                 this.skProgressWaitingImage = GetProgressWaitingImage();
                 Invalidate();
             } catch (Exception ex) {
