@@ -405,7 +405,7 @@ namespace quameVik.CoreModule
             {
                 radius = 0;
                 rectToolbar = new Rectangle(new Point(padding.Horizontal / 2, padding.Bottom / 2), new Size(sizeToolBar.Width - padding.Horizontal, sizeToolBar.Height - 5));
-                rectPhone = new Rectangle(new Point(padding.Horizontal / 2, sizePhone.Height - 3), new Size(sizePhone.Width - padding.Horizontal, sizePhone.Height - sizeToolBar.Height - padding.Bottom));
+                rectPhone = new Rectangle(new Point(padding.Horizontal / 2, sizeToolBar.Height - 3), new Size(sizePhone.Width - padding.Horizontal, sizePhone.Height - sizeToolBar.Height - padding.Bottom));
 
                 gp.AddRectangle(rectToolbar);
                 gp.AddRectangle(rectPhone);
@@ -426,7 +426,7 @@ namespace quameVik.CoreModule
             {
                 padding.Top = 0;
                 rectToolbar = new Rectangle(new Point(padding.Horizontal / 2, padding.Bottom / 2), new Size(sizeToolBar.Width - padding.Horizontal, sizeToolBar.Height - 5));
-                rectPhone = new Rectangle(new Point(padding.Horizontal / 2, sizePhone.Height - 3), new Size(sizePhone.Width - padding.Horizontal, sizePhone.Height - sizeToolBar.Height - padding.Bottom));
+                rectPhone = new Rectangle(new Point(padding.Horizontal / 2, sizeToolBar.Height - 3), new Size(sizePhone.Width - padding.Horizontal, sizePhone.Height - sizeToolBar.Height - padding.Bottom));
 
                 gp.AddRectangle(rectToolbar);
                 gp.AddRectangle(rectPhone);
