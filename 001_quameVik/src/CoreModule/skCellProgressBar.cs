@@ -592,7 +592,7 @@ namespace quameVik.CoreModule
             {
                 if (dif > 0)
                 {
-                    mBarRectValue.Height = (int)(mValue * mBarRect.Height / dif);
+                    mBarRectValue.Height = (int)((mValue - mMinValue) * mBarRect.Height / dif);
                 }
                 else
                 {
@@ -700,10 +700,10 @@ namespace quameVik.CoreModule
             if(String.IsNullOrEmpty(text)) {
                 if (dif > 0){
                     if (m_showdecimal) {
-                        text = ((Double)(mValue * 100 / dif)).ToString("F") + "%";
+                        text = ((Double)((mValue - mMinValue) * 100 / dif)).ToString("F") + "%";
                     }
                     else {
-                        text = Convert.ToInt64(mValue * 100 / dif) + "%";
+                        text = Convert.ToInt64((mValue - mMinValue) * 100 / dif) + "%";
                     }
                 }
                 else {
@@ -717,7 +717,7 @@ namespace quameVik.CoreModule
             {
                 if (dif > 0)
                 {
-                    width = Convert.ToInt32(width * mValue / dif);
+                    width = Convert.ToInt32(width * (mValue - mMinValue) / dif);
                 }
                 else
                 {
