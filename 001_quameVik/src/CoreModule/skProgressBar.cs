@@ -473,8 +473,8 @@ namespace quameVik.CoreModule
         }
 
         /// <summary>
-        /// Runs on a thread-pool thread of System.Timers.Timer, not the UI thread. Invalidate is
-        /// the only control call made here.
+        /// Runs on a thread-pool thread of System.Timers.Timer, not the UI thread; the repaint is
+        /// handed to the UI thread.
         /// </summary>
         void mTimerWaiting_Elapsed(object sender, System.Timers.ElapsedEventArgs e)
         {
@@ -487,7 +487,10 @@ namespace quameVik.CoreModule
                     mWaitingImageIndex = 1;
                 }
                 mProgressWaitingImage = getWaitingImage();
-                Invalidate();
+                if (IsHandleCreated)
+                {
+                    BeginInvoke(new MethodInvoker(Invalidate));
+                }
             }
             catch (Exception ex)
             {
