@@ -487,10 +487,8 @@ namespace quameVik.CoreModule
             try
             {
                 mWaitingImageIndex += 1;
-                // Wraps to frame 1 only while mValue is zero or below. Otherwise the index keeps
-                // growing, and once the numbered image is missing, getProgressWaitingImage falls
-                // back to the default image.
-                if (mWaitingImageIndex > 8 && mValue <= 0)
+                // The index wraps back to 1 after frame 8, so the animation keeps cycling.
+                if (mWaitingImageIndex > 8)
                 {
                     mWaitingImageIndex = 1;
                 }
