@@ -90,7 +90,7 @@ namespace quameVik.CoreModule
                 {
                     // Default text is the percentage of the range with two decimals, such as
                     // "25.00%"; a non-empty skProgressValueText is shown as is.
-                    double cur = cellData.skProgressValue * 100 / range;
+                    double cur = (cellData.skProgressValue - cellData.skMinValue) * 100 / range;
                     text = cur.ToString("0.00") + "%";
                 }
                 else
