@@ -432,9 +432,16 @@ namespace quameVik.CoreFoundation
 
         public static bool CheckIsUTF8(string file)
         {
-            FileStream fs = new FileStream(file, FileMode.Open);
-            bool blnResult = CheckIsUTF8(fs);
-            fs.Close();
+            FileStream fs = new FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite);
+            bool blnResult;
+            try
+            {
+                blnResult = CheckIsUTF8(fs);
+            }
+            finally
+            {
+                fs.Close();
+            }
             return blnResult;
         }
 
