@@ -841,7 +841,7 @@ namespace quameVik.CoreFoundation
         {
             if (System.IO.File.Exists(filePath))
             {
-                using (var stream = new FileStream(filePath, FileMode.Open))
+                using (var stream = new FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read))
                 {
                     stream.Position = 0L;
 
