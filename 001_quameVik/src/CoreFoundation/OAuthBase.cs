@@ -255,7 +255,7 @@ namespace quameVik.CoreFoundation
 
             try
             {
-                string strUrl = this.AccessTokenUrl + "?client_id=" + EscapeQueryValue(this.AppKey) + "&client_secret=" + EscapeQueryValue(this.AppSecret) + "&grant_type=authorization_code" + "&code=" + EscapeQueryValue(code) + "&redirect_uri=" + this.CallbackUrl;
+                string strUrl = this.AccessTokenUrl + "?client_id=" + EscapeQueryValue(this.AppKey) + "&client_secret=" + EscapeQueryValue(this.AppSecret) + "&grant_type=authorization_code" + "&code=" + EscapeQueryValue(code) + "&redirect_uri=" + EscapeQueryValue(this.CallbackUrl);
                 string json = this.Http(strUrl, WebMethod.POST);
                 accessToken = JsonObject.Parse(json).Load<AccessToken>();
             }
