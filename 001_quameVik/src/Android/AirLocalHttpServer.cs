@@ -293,7 +293,7 @@ namespace quameVik.Android
 
                                 try
                                 {
-                                    using (FileStream fs = new FileStream(loadPath, FileMode.Open))
+                                    using (FileStream fs = new FileStream(loadPath, FileMode.Open, FileAccess.Read, FileShare.Read))
                                     {
                                         fs.CopyTo(response.OutputStream);
                                     }
@@ -318,7 +318,7 @@ namespace quameVik.Android
                                     {
                                         if (_isInsideDirectory(cacheDirectory, loadPath) && File.Exists(loadPath))
                                         {
-                                            using (FileStream fs = new FileStream(loadPath, FileMode.Open))
+                                            using (FileStream fs = new FileStream(loadPath, FileMode.Open, FileAccess.Read, FileShare.Read))
                                             {
                                                 fs.CopyTo(response.OutputStream);
                                             }
