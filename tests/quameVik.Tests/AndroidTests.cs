@@ -133,7 +133,7 @@ namespace quameVik.Tests
         [Test]
         public void FoldersListedOnSeveralThreadsAtOnceAllArrive()
         {
-            // A drop on a phone row lists the folder while its file window lists it too (issue 27).
+            // A drop on a phone row lists the folder while its file window lists it too.
             string files = string.Join(",", Enumerable.Range(0, 3000).Select(i => "{\"name\":\"f" + i + "\",\"size\":1,\"dir\":0,\"time\":0}"));
             using (TinyHttpServer phone = new TinyHttpServer(Encoding.UTF8.GetBytes("{\"result\":1,\"files\":[" + files + "]}")))
             {
