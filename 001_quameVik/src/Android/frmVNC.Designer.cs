@@ -11,7 +11,8 @@ namespace quameVik.Android
 {
     /// <summary>
     /// The layout of the mirror window (its controls are declared in frmVNC.cs) and the members
-    /// that the viewer part (frmVNC.2), the sharer part (frmVNC.3) and the handlers (frmVNC.4) share.
+    /// that the viewer part (frmVNC.Viewer), the sharer part (frmVNC.Sharer) and the handlers
+    /// (frmVNC.Handlers) share.
     /// </summary>
     public partial class frmVNC
     {
@@ -136,13 +137,13 @@ namespace quameVik.Android
         }
 
         #region Session
-        /// <summary>Shares this PC's screen (frmVNC.3) on a worker thread.</summary>
+        /// <summary>Shares this PC's screen (frmVNC.Sharer) on a worker thread.</summary>
         private void StartScreenShare(bool blnForce)
         {
             ThreadPool.QueueUserWorkItem(ConnectAsync, blnForce);
         }
 
-        /// <summary>Views the device's screen (frmVNC.2) on a worker thread.</summary>
+        /// <summary>Views the device's screen (frmVNC.Viewer) on a worker thread.</summary>
         private void ConnectDevice(AirDevice dev)
         {
             ThreadPool.QueueUserWorkItem(StartWebRTCVNC, dev);
