@@ -6,7 +6,7 @@ using pjsxWBE2UUYYrLUlI7a;
 
 namespace System.Drawing.IconLib.EncodingFormats
 {
-	[vA1vtd9Dl28cY2m2jH8("Doe, Jordan")]
+	[Author("Doe, Jordan")]
 	internal class BmpEncoder : xCyIC0EkKbMgnVMGsmd
 	{
 		public BmpEncoder()
