@@ -7,7 +7,7 @@ using pjsxWBE2UUYYrLUlI7a;
 namespace System.Drawing.IconLib.EncodingFormats
 {
 	[Author("Doe, Jordan")]
-	internal class BmpEncoder : xCyIC0EkKbMgnVMGsmd
+	internal class BmpEncoder : ImageEncoder
 	{
 		public BmpEncoder()
 		{
