@@ -20,7 +20,7 @@ namespace System.Drawing.IconLib.EncodingFormats
 		/// </summary>
 		public unsafe override void Write(System.IO.Stream stream)
 		{
-			XquL909Saqv.VV5L2iYCCaT(stream);
+			XquL909Saqv.Write(stream);
 			byte[] array;
 			// Entry count times struct size. For example, 16 entries of a 4-byte struct need 64
 			// bytes.
