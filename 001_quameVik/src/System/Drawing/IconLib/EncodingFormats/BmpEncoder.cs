@@ -15,7 +15,7 @@ namespace System.Drawing.IconLib.EncodingFormats
 		}
 
 		/// <summary>
-		/// Writes n5eTRhTA61m() entries of edCL9c28h06 as raw bytes, then wTvL92OcdO3, then
+		/// Writes ColorsInPalette() entries of edCL9c28h06 as raw bytes, then wTvL92OcdO3, then
 		/// qrvL9xAMcay, in that order.
 		/// </summary>
 		public unsafe override void Write(System.IO.Stream stream)
@@ -24,7 +24,7 @@ namespace System.Drawing.IconLib.EncodingFormats
 			byte[] array;
 			// Entry count times struct size. For example, 16 entries of a 4-byte struct need 64
 			// bytes.
-			array = new byte[n5eTRhTA61m() * sizeof(AnSW4MEoJan2rAyCKcR.RGBQUAD)];
+			array = new byte[ColorsInPalette() * sizeof(AnSW4MEoJan2rAyCKcR.RGBQUAD)];
 			// Pinned so the address stays fixed during Marshal.Copy. It is freed right after.
 			GCHandle gCHandle = GCHandle.Alloc(edCL9c28h06, GCHandleType.Pinned);
 			Marshal.Copy(gCHandle.AddrOfPinnedObject(), array, 0, array.Length);
