@@ -15,8 +15,8 @@ namespace System.Drawing.IconLib.EncodingFormats
 		}
 
 		/// <summary>
-		/// Writes ColorsInPalette() entries of edCL9c28h06 as raw bytes, then wTvL92OcdO3, then
-		/// qrvL9xAMcay, in that order.
+		/// Writes ColorsInPalette() entries of mColors as raw bytes, then mXOR, then
+		/// mAND, in that order.
 		/// </summary>
 		public unsafe override void Write(System.IO.Stream stream)
 		{
@@ -26,12 +26,12 @@ namespace System.Drawing.IconLib.EncodingFormats
 			// bytes.
 			array = new byte[ColorsInPalette() * sizeof(AnSW4MEoJan2rAyCKcR.RGBQUAD)];
 			// Pinned so the address stays fixed during Marshal.Copy. It is freed right after.
-			GCHandle gCHandle = GCHandle.Alloc(edCL9c28h06, GCHandleType.Pinned);
+			GCHandle gCHandle = GCHandle.Alloc(mColors, GCHandleType.Pinned);
 			Marshal.Copy(gCHandle.AddrOfPinnedObject(), array, 0, array.Length);
 			gCHandle.Free();
 			stream.Write(array, 0, array.Length);
-			stream.Write(wTvL92OcdO3, 0, wTvL92OcdO3.Length);
-			stream.Write(qrvL9xAMcay, 0, qrvL9xAMcay.Length);
+			stream.Write(mXOR, 0, mXOR.Length);
+			stream.Write(mAND, 0, mAND.Length);
 		}
 
 		public override IconImageFormat tSDTRsfkh31()
