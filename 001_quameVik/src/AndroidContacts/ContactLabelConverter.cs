@@ -12,15 +12,15 @@ namespace AndroidContacts
 internal class ContactLabelConverter
 {
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static quameVik.CoreFoundation.LabelType FromPhoneLabel(NuXU1cgvZvLFW0eYdTl.CgHxRXgkHxdKC0yZJ1U value)
+    public static quameVik.CoreFoundation.LabelType FromPhoneLabel(Phone.Label value)
     {
         return default(quameVik.CoreFoundation.LabelType);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static NuXU1cgvZvLFW0eYdTl.CgHxRXgkHxdKC0yZJ1U ToPhoneLabel(quameVik.CoreFoundation.LabelType value)
+    public static Phone.Label ToPhoneLabel(quameVik.CoreFoundation.LabelType value)
     {
-        return default(NuXU1cgvZvLFW0eYdTl.CgHxRXgkHxdKC0yZJ1U);
+        return default(Phone.Label);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
