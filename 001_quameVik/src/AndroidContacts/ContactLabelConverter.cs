@@ -24,15 +24,15 @@ internal class ContactLabelConverter
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static quameVik.CoreFoundation.LabelType FromEmailLabel(MbAFnZg1VeykHuy7lxM.YVLebagTAkbcAd8VK5g value)
+    public static quameVik.CoreFoundation.LabelType FromEmailLabel(Email.Label value)
     {
         return default(quameVik.CoreFoundation.LabelType);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static MbAFnZg1VeykHuy7lxM.YVLebagTAkbcAd8VK5g ToEmailLabel(quameVik.CoreFoundation.LabelType value)
+    public static Email.Label ToEmailLabel(quameVik.CoreFoundation.LabelType value)
     {
-        return default(MbAFnZg1VeykHuy7lxM.YVLebagTAkbcAd8VK5g);
+        return default(Email.Label);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
