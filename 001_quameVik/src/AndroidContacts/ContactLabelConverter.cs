@@ -36,15 +36,15 @@ internal class ContactLabelConverter
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static quameVik.CoreFoundation.LabelType FromAddressLabel(HrYX20gDf4Wsep4yELB.CbvEIdgwAj1Yg63NewS value)
+    public static quameVik.CoreFoundation.LabelType FromAddressLabel(Address.Label value)
     {
         return default(quameVik.CoreFoundation.LabelType);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static HrYX20gDf4Wsep4yELB.CbvEIdgwAj1Yg63NewS ToAddressLabel(quameVik.CoreFoundation.LabelType value)
+    public static Address.Label ToAddressLabel(quameVik.CoreFoundation.LabelType value)
     {
-        return default(HrYX20gDf4Wsep4yELB.CbvEIdgwAj1Yg63NewS);
+        return default(Address.Label);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
