@@ -48,15 +48,15 @@ internal class ContactLabelConverter
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static quameVik.CoreFoundation.IMType FromImProtocol(twQeZ6gUALSgLYIHXa6.SqyHdXgQIlFL71S5cpS value)
+    public static quameVik.CoreFoundation.IMType FromImProtocol(Im.Protocol value)
     {
         return default(quameVik.CoreFoundation.IMType);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static twQeZ6gUALSgLYIHXa6.SqyHdXgQIlFL71S5cpS ToImProtocol(quameVik.CoreFoundation.IMType value)
+    public static Im.Protocol ToImProtocol(quameVik.CoreFoundation.IMType value)
     {
-        return default(twQeZ6gUALSgLYIHXa6.SqyHdXgQIlFL71S5cpS);
+        return default(Im.Protocol);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
