@@ -60,15 +60,15 @@ internal class ContactLabelConverter
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static quameVik.CoreFoundation.LabelType FromEventLabel(MdB2xyrYVvAoWFT0Oak.IPjg0Ygzlylj365PcOE value)
+    public static quameVik.CoreFoundation.LabelType FromEventLabel(Event.Label value)
     {
         return default(quameVik.CoreFoundation.LabelType);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static MdB2xyrYVvAoWFT0Oak.IPjg0Ygzlylj365PcOE ToEventLabel(quameVik.CoreFoundation.LabelType value)
+    public static Event.Label ToEventLabel(quameVik.CoreFoundation.LabelType value)
     {
-        return default(MdB2xyrYVvAoWFT0Oak.IPjg0Ygzlylj365PcOE);
+        return default(Event.Label);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
