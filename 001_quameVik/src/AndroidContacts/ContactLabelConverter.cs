@@ -72,15 +72,15 @@ internal class ContactLabelConverter
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static quameVik.CoreFoundation.LabelType FromRelationLabel(b5MD8ArJ7idrVPu8gMK.UnTyiPr2v9MuCOywPJR value)
+    public static quameVik.CoreFoundation.LabelType FromRelationLabel(Relation.Label value)
     {
         return default(quameVik.CoreFoundation.LabelType);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public static b5MD8ArJ7idrVPu8gMK.UnTyiPr2v9MuCOywPJR ToRelationLabel(quameVik.CoreFoundation.LabelType value)
+    public static Relation.Label ToRelationLabel(quameVik.CoreFoundation.LabelType value)
     {
-        return default(b5MD8ArJ7idrVPu8gMK.UnTyiPr2v9MuCOywPJR);
+        return default(Relation.Label);
     }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
