@@ -20,7 +20,7 @@ namespace System.Drawing.IconLib.EncodingFormats
 		/// </summary>
 		public unsafe override void Write(System.IO.Stream stream)
 		{
-			XquL909Saqv.Write(stream);
+			mHeader.Write(stream);
 			byte[] array;
 			// Entry count times struct size. For example, 16 entries of a 4-byte struct need 64
 			// bytes.
@@ -34,7 +34,7 @@ namespace System.Drawing.IconLib.EncodingFormats
 			stream.Write(mAND, 0, mAND.Length);
 		}
 
-		public override IconImageFormat tSDTRsfkh31()
+		public override IconImageFormat GetImageFormat()
 		{
 			return System.Drawing.IconLib.IconImageFormat.BMP;
 		}
