@@ -59,10 +59,10 @@ Public Class frmThirdPartyLogin
 
         ' These are added on every call, so a reused instance raises each handler once per earlier
         ' call.
-        AddHandler wbLogin.DOM.IompO8geKt, AddressOf wbLogin_Navigating
-        AddHandler wbLogin.DOM.S13gxfFiOK, AddressOf lblInfo_LinkClicked
+        AddHandler wbLogin.DOM.Navigating, AddressOf wbLogin_Navigating
+        AddHandler wbLogin.DOM.LinkClicked, AddressOf lblInfo_LinkClicked
         AddHandler wbLogin.DOM.HkAgx8yVvn, AddressOf ShowLoadingMask
-        AddHandler wbLogin.DOM.GX1kLlpuXf, AddressOf wbLogin_LoadCompleted
+        AddHandler wbLogin.DOM.LoadCompleted, AddressOf wbLogin_LoadCompleted
         AddHandler wbLogin.DOM.UwVgxw9xpx, AddressOf wbLogin_Navigated
 
         ' Only google sets a page; any other type leaves wbLogin empty.
