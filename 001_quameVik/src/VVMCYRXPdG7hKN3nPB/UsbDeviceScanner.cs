@@ -681,7 +681,7 @@ namespace VVMCYRXPdG7hKN3nPB
             var IPhoneKeysSearch = new List<string>();
             IntPtr deviceInfoSet = SetupApi.SetupDiGetClassDevs(ref classGuid, null, IntPtr.Zero, SetupApi.UIrCvR2JihI | SetupApi.FYcCvOKoxCA);
             // Null is returned, not an empty list, when the class list cannot be opened.
-            if (Common.GetIntPtrValue(deviceInfoSet) == SetupApi.xh3CN1VUISG)
+            if (Common.GetIntPtrValue(deviceInfoSet) == SetupApi.INVALID_HANDLE_VALUE)
             {
                 return null;
             }
@@ -745,7 +745,7 @@ namespace VVMCYRXPdG7hKN3nPB
                 int status = 0;
                 int problem = 0;
                 // A failed status call counts as Disabled, and an exception leaves Unknown.
-                var ret = ConfigManagerApi.B8VCvwHttH2(ref status, ref problem, info.DevInst, 0);
+                var ret = ConfigManagerApi.CM_Get_DevNode_Status(ref status, ref problem, info.DevInst, 0);
                 if (ret != ConfigManagerApi.XgXCveos6VY)
                 {
                     return DeviceStatus.Disabled;
@@ -910,7 +910,7 @@ namespace VVMCYRXPdG7hKN3nPB
             try
             {
                 IntPtr deviceInfoSet = SetupApi.SetupDiGetClassDevs(ref classGuid, null, IntPtr.Zero, flags);
-                if (Common.GetIntPtrValue(deviceInfoSet) != SetupApi.xh3CN1VUISG)
+                if (Common.GetIntPtrValue(deviceInfoSet) != SetupApi.INVALID_HANDLE_VALUE)
                 {
                     uint index = 0;
                     while (true)
@@ -977,10 +977,10 @@ namespace VVMCYRXPdG7hKN3nPB
                 {
                     IntPtr machine;
                     machine = new IntPtr();
-                    result = ConfigManagerApi.mrvCvX3XBx6(ref machine, null, ConfigManagerApi.HfqCvlTtsY4);
+                    result = ConfigManagerApi.CM_Locate_DevNode(ref machine, null, ConfigManagerApi.HfqCvlTtsY4);
                     if (result == ConfigManagerApi.XgXCveos6VY)
                     {
-                        result = ConfigManagerApi.n1UCvpWi6mC(machine, ConfigManagerApi.i7eCvdYvbU8);
+                        result = ConfigManagerApi.CM_Reenumerate_DevNode(machine, ConfigManagerApi.i7eCvdYvbU8);
                     }
                 }
                 catch (System.Exception)
@@ -1066,7 +1066,7 @@ namespace VVMCYRXPdG7hKN3nPB
                 try
                 {
                     IntPtr deviceInfoSet = SetupApi.SetupDiGetClassDevs(ref classGuid, null, IntPtr.Zero, flags);
-                    if (Common.GetIntPtrValue(deviceInfoSet) != SetupApi.xh3CN1VUISG)
+                    if (Common.GetIntPtrValue(deviceInfoSet) != SetupApi.INVALID_HANDLE_VALUE)
                     {
                         List<UsbDevice> debugDevices = new List<UsbDevice>();
                         SetupApi.SP_DEVINFO_DATA info;
