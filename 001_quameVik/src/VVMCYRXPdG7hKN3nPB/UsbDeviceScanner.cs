@@ -922,7 +922,7 @@ namespace VVMCYRXPdG7hKN3nPB
                         {
                             break;
                         }
-                        UsbDevice usb = UsbDevice.Instance.K2PCbK4R00G(deviceInfoSet, info);
+                        UsbDevice usb = UsbDevice.Instance.CreateFromDeviceInfo(deviceInfoSet, info);
                         if (usb != null)
                         {
                             string hardwareId = usb.HardwareId.Trim();
@@ -1077,7 +1077,7 @@ namespace VVMCYRXPdG7hKN3nPB
                         uint index = 0;
                         while (SetupApi.SetupDiEnumDeviceInfo(deviceInfoSet, index, ref info))
                         {
-                            UsbDevice usb = UsbDevice.Instance.K2PCbK4R00G(deviceInfoSet, info);//构造usbdevice信息
+                            UsbDevice usb = UsbDevice.Instance.CreateFromDeviceInfo(deviceInfoSet, info);//构造usbdevice信息
                             if (usb != null)
                             {
                                 DeviceType deviceType = usb.DeviceType;
@@ -1213,7 +1213,7 @@ namespace VVMCYRXPdG7hKN3nPB
                         if (presentDevices.Count == 0 && connectMode == UsbNotification.USB_DEVICE_CONNECTED_MODE.Connected)
                         {
                             androidRetries = 0;
-                            AndroidDeviceMonitor.Instance.t70CCAK7wMf();//关闭定时器
+                            AndroidDeviceMonitor.Instance.StopTimer();//关闭定时器
                             break;
                         }
                         if (debugDevices.Count > 0)
@@ -1312,7 +1312,7 @@ namespace VVMCYRXPdG7hKN3nPB
                         {
                             RegisterAndroidDevices();
                         }
-                        installing = AndroidDriverManager.Instance.V3HCoihKgxP();
+                        installing = AndroidDriverManager.Instance.GetInstallingDriverDictionary();
                         snapshot = usbDevices.ToArray();
                         foreach (var x in snapshot)
                         {
@@ -1327,7 +1327,7 @@ namespace VVMCYRXPdG7hKN3nPB
                             }
                             if (x.DeviceType == DeviceType.Android && installing.ContainsKey(sddmdev) && x.ConnectMode != ConnectMode.USB_None_Driver)
                             {
-                                AndroidDriverManager.Instance.V3HCoihKgxP().Remove(sddmdev);
+                                AndroidDriverManager.Instance.GetInstallingDriverDictionary().Remove(sddmdev);
                             }
                         }
                     }
@@ -1478,7 +1478,7 @@ namespace VVMCYRXPdG7hKN3nPB
                             // notification carries USB rather than USB_None_Debug.
                             usb.ConnectMode = ConnectMode.USB;
                             UsbDeviceScanner.LogDeviceDetails(StringDecoder.vyXGK203wmd(232408), usb);
-                            monitor.cdeCC5H0PfU(new UsbDeviceEventArgs(usb, ConnectionType.USBConnected));
+                            monitor.RaiseUsbChanged(new UsbDeviceEventArgs(usb, ConnectionType.USBConnected));
                         }
                         else if (staticInt < maxRetryCount)
                         {
@@ -1498,7 +1498,7 @@ namespace VVMCYRXPdG7hKN3nPB
                             AndroidDeviceMonitor monitor = AndroidDeviceMonitor.Instance;
                             usb.ConnectMode = ConnectMode.USB_None_Debug;
                             UsbDeviceScanner.LogDeviceDetails(StringDecoder.vyXGK203wmd(232658), usb);
-                            monitor.cdeCC5H0PfU(new UsbDeviceEventArgs(usb, ConnectionType.USBDebugConnected));
+                            monitor.RaiseUsbChanged(new UsbDeviceEventArgs(usb, ConnectionType.USBDebugConnected));
                             retry = false;
                         }
                         // Other devices in USB_None_Debug are left for later calls.
