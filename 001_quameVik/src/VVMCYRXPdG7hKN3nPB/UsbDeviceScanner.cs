@@ -338,7 +338,7 @@ namespace VVMCYRXPdG7hKN3nPB
             bool matched = deviceDesc.Contains(StringDecoder.vyXGK203wmd(231936)) || (deviceDesc.Contains(StringDecoder.vyXGK203wmd(231946)) && !hardwareId.Contains(AndroidDeviceVendors.TNpCgEVFB2q())) || (hardwareId.Contains(AndroidDeviceVendors.Huawei1031) && service.Contains(StringDecoder.vyXGK203wmd(229162)));
             if (!matched)
             {
-                foreach (var vendor in AndroidDeviceVendors.Instance.bD7CgdqA4I9())
+                foreach (var vendor in AndroidDeviceVendors.Instance.GetPortVendors())
                 {
                     if (hardwareId.Contains(vendor.ToLowerInvariant()))
                     {
@@ -415,7 +415,7 @@ namespace VVMCYRXPdG7hKN3nPB
         private bool IsDebugVidPid(string hardwareId)
         {
             bool debugStatus = false;
-            var debugList = AndroidDeviceVendors.Instance.jXLCgwnX8mU();
+            var debugList = AndroidDeviceVendors.Instance.GetDebugVidPids();
             // The VID/PID is the second ';' entry. Replace strips every occurrence of the prefix,
             // not only the leading one. A hardware ID with one entry is never treated as debug.
             string[] temp = hardwareId.ToLowerInvariant().Split(new char[] { ';' }, StringSplitOptions.RemoveEmptyEntries);
