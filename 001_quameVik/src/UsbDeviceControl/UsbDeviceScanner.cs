@@ -11,7 +11,7 @@ using quameVik.CoreFoundation;
 using NativeConfigManager;
 using ResourceKeys;
 
-namespace VVMCYRXPdG7hKN3nPB
+namespace UsbDeviceControl
 {
     /// <summary>
     /// An USB device Monitor instance.
