@@ -63,7 +63,7 @@ Public Class frmThirdPartyLogin
         AddHandler wbLogin.DOM.LinkClicked, AddressOf lblInfo_LinkClicked
         AddHandler wbLogin.DOM.HkAgx8yVvn, AddressOf ShowLoadingMask
         AddHandler wbLogin.DOM.LoadCompleted, AddressOf wbLogin_LoadCompleted
-        AddHandler wbLogin.DOM.UwVgxw9xpx, AddressOf wbLogin_Navigated
+        AddHandler wbLogin.DOM.Navigated, AddressOf wbLogin_Navigated
 
         ' Only google sets a page; any other type leaves wbLogin empty.
         If loginType = ThirdPartyType.google Then
