@@ -746,7 +746,7 @@ namespace UsbDeviceControl
                 int problem = 0;
                 // A failed status call counts as Disabled, and an exception leaves Unknown.
                 var ret = ConfigManagerApi.CM_Get_DevNode_Status(ref status, ref problem, info.DevInst, 0);
-                if (ret != ConfigManagerApi.XgXCveos6VY)
+                if (ret != ConfigManagerApi.CR_SUCCESS)
                 {
                     return DeviceStatus.Disabled;
                 }
@@ -978,7 +978,7 @@ namespace UsbDeviceControl
                     IntPtr machine;
                     machine = new IntPtr();
                     result = ConfigManagerApi.CM_Locate_DevNode(ref machine, null, ConfigManagerApi.HfqCvlTtsY4);
-                    if (result == ConfigManagerApi.XgXCveos6VY)
+                    if (result == ConfigManagerApi.CR_SUCCESS)
                     {
                         result = ConfigManagerApi.CM_Reenumerate_DevNode(machine, ConfigManagerApi.i7eCvdYvbU8);
                     }
@@ -988,13 +988,13 @@ namespace UsbDeviceControl
                     // Exceptions count as a failed attempt.
                     result = -1;
                 }
-                if (result != ConfigManagerApi.XgXCveos6VY)
+                if (result != ConfigManagerApi.CR_SUCCESS)
                 {
                     Utility.WaitSeconds(1);
                 }
                 if (maxAttempts == 0)
                 {
-                    if (result != ConfigManagerApi.XgXCveos6VY && attempts <= 2)
+                    if (result != ConfigManagerApi.CR_SUCCESS && attempts <= 2)
                     {
                         continue;
                     }
