@@ -72,7 +72,7 @@ namespace quameVik.CoreModule
                     isChecked = true;
                 foreach (pdTreeNode node in ChildNodes)
                     node.RemoveNode(ref isChecked);
-                Parent.ChildNodes.FCUwO9A8ajs(this);
+                Parent.ChildNodes.RemoveSilent(this);
                 if (!b)
                 {
                     if (this.TreeView.Rows.Contains(this))

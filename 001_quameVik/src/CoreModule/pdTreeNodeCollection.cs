@@ -361,7 +361,7 @@ namespace quameVik.CoreModule
 			}
 		}
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
-		internal void FCUwO9A8ajs(pdTreeNode node)
+		internal void RemoveSilent(pdTreeNode node)
 		{
 			if (base.List.Contains(node))
 			{
