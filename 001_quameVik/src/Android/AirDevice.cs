@@ -679,7 +679,7 @@ namespace quameVik.Android
         }
 
         /// <summary>Records the checksum of a file the device's transfer has verified.</summary>
-        public void fab2LYB0E5JUn7zQ0BUL5lQA(string strPath, byte[] checksum)
+        public void SetVerifiedFile(string strPath, byte[] checksum)
         {
             lock (m_VerifiedFiles)
                 m_VerifiedFiles[strPath] = checksum;

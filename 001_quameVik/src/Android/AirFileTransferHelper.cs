@@ -890,7 +890,7 @@ namespace quameVik.Android
 					// own array.
 					var hashCode = Convert.ToBase64String(args.SourceChecksum);
 					var checksum = Convert.FromBase64String(hashCode);
-					dev.fab2LYB0E5JUn7zQ0BUL5lQA(path, checksum);
+					dev.SetVerifiedFile(path, checksum);
 				}
 				else
 				{
