@@ -6,7 +6,7 @@ namespace quameVik.Android
     /// The framing of the clipboard link: a message goes as its UTF-8 length (4 bytes) and then
     /// its UTF-8 bytes; the receiver reads that many bytes back into text.
     /// </summary>
-    public static class GSWFk7qqekLI3i0c1tAc
+    public static class AirClipboardFrame
     {
         /// <summary>The length that goes before the text.</summary>
         public static uint Y1fqhPrXXOl(string strMsg)
