@@ -79,7 +79,7 @@ namespace quameVik.Android
 				if (this.sendQueue.Count > 0)
 				{
 					AirClipboardArgs airClipboardArgs = this.sendQueue.Dequeue();
-					uint num = AirClipboardFrame.Y1fqhPrXXOl(airClipboardArgs.Msg);
+					uint num = AirClipboardFrame.GetLength(airClipboardArgs.Msg);
 					this.socket.SendBytes(BitConverter.GetBytes(num));
 					this.OnClipboardProcessing(new AirClipboardArgs
 					{
@@ -149,7 +149,7 @@ namespace quameVik.Android
 						State = AirClipboardState.Sending,
 						IsSend = false
 					});
-					Len d = AirClipboardFrame.kZNYWKF0MAcIu(this.socket, num2);
+					Len d = AirClipboardFrame.ReadText(this.socket, num2);
 					this.recvQueue.Enqueue(new AirClipboardArgs
 					{
 						ID = num2.ToString(),

@@ -9,13 +9,13 @@ namespace quameVik.Android
     public static class AirClipboardFrame
     {
         /// <summary>The length that goes before the text.</summary>
-        public static uint Y1fqhPrXXOl(string strMsg)
+        public static uint GetLength(string strMsg)
         {
             return (uint)Encoding.UTF8.GetByteCount(strMsg ?? string.Empty);
         }
 
         /// <summary>Reads uintLength bytes of text from the link.</summary>
-        public static Len kZNYWKF0MAcIu(AirSocket socket, uint uintLength)
+        public static Len ReadText(AirSocket socket, uint uintLength)
         {
             byte[] buffer = new byte[uintLength];
             int read = 0;
