@@ -1140,7 +1140,7 @@ namespace quameVik.CoreModule
 					return;
 				}
 			} catch (Exception e2) {
-				Common.LogException(e2.ToString(),"TGjnjRTzVooMlX6OUMY");
+				Common.LogException(e2.ToString(),"OnKeyDown");
 			}
 		}
 
