@@ -53,7 +53,7 @@ namespace quameVik.CoreFoundation
             }
         }
 
-        /// <summary>Queues a new task, or hands back the queued task for the same ItemID and FileGuid (raising TaskExist).</summary>
+        /// <summary>Registers a new task and starts the worker (NewTask then puts it on the ready list through AddtoRedyQuee), or hands back the queued task for the same ItemID and FileGuid (raising TaskExist).</summary>
         private MultiThreadDownloadItem ComItemFromInfo(MultiThreadDownloadItemInfo info)
         {
             MultiThreadDownloadItem existing = getDownloadingItem(info.ItemID, info.FileGuid);
@@ -71,7 +71,7 @@ namespace quameVik.CoreFoundation
             item.Save();
             OnTaskAdd(item);
             if (item.State == TaskState.Waiting)
-                Start(item);
+                StartWorker();
             return item;
         }
 
