@@ -18,6 +18,7 @@ Public Class AirAudioPlayer
     Private Shared _Message As MemoryStream = New MemoryStream()
     Private Shared _Call As MemoryStream = New MemoryStream()
     Private Shared _pend As New Dictionary(Of String, Media.SoundPlayer)
+    Private Shared ReadOnly _PlayLock As New Object()
     ''' <summary>
     ''' Resource bytes are copied once. Each stream is left positioned at its end, so every play
     ''' seeks to 0 first.
@@ -48,7 +49,8 @@ Public Class AirAudioPlayer
             If Not File.Exists(strFileName) Then
                 Exit Sub
             End If
-            Dim _p As New Media.SoundPlayer(CType(My.Resources.ResourceManager.GetObject(Path.GetFileNameWithoutExtension(strFileName)), IO.Stream))
+            Dim _res As Object = My.Resources.ResourceManager.GetObject(Path.GetFileNameWithoutExtension(strFileName))
+            Dim _p As New Media.SoundPlayer(If(TypeOf _res Is Byte(), New MemoryStream(DirectCast(_res, Byte())), TryCast(_res, IO.Stream)))
             ThreadPool.QueueUserWorkItem(Sub(state)
                                              _p.Play()
                                          End Sub)
@@ -60,31 +62,39 @@ Public Class AirAudioPlayer
     Shared Sub PlayFileBlock(ByVal strFileName As String)
         ThreadPool.QueueUserWorkItem(Sub(state)
                                          ' Rewind, or the player reads from the end of the stream.
-                                         _StartTransfile.Seek(0, SeekOrigin.Begin)
-                                         _MediaPlayer.Stream = _StartTransfile
-                                         _MediaPlayer.Play()
+                                         SyncLock _PlayLock
+                                             _StartTransfile.Seek(0, SeekOrigin.Begin)
+                                             _MediaPlayer.Stream = _StartTransfile
+                                             _MediaPlayer.Play()
+                                         End SyncLock
                                      End Sub)
     End Sub
     Shared Sub PlayEndTransfile()
         ThreadPool.QueueUserWorkItem(Sub(state)
-                                         _EndTransfile.Seek(0, SeekOrigin.Begin)
-                                         _MediaPlayer.Stream = _EndTransfile
-                                         _MediaPlayer.Play()
+                                         SyncLock _PlayLock
+                                             _EndTransfile.Seek(0, SeekOrigin.Begin)
+                                             _MediaPlayer.Stream = _EndTransfile
+                                             _MediaPlayer.Play()
+                                         End SyncLock
                                      End Sub)
 
     End Sub
     Shared Sub PlayMessage()
         ThreadPool.QueueUserWorkItem(Sub(state)
-                                         _Message.Seek(0, SeekOrigin.Begin)
-                                         _MediaPlayer.Stream = _Message
-                                         _MediaPlayer.Play()
+                                         SyncLock _PlayLock
+                                             _Message.Seek(0, SeekOrigin.Begin)
+                                             _MediaPlayer.Stream = _Message
+                                             _MediaPlayer.Play()
+                                         End SyncLock
                                      End Sub)
     End Sub
     Shared Sub PlayCall()
         ThreadPool.QueueUserWorkItem(Sub(state)
-                                         _Call.Seek(0, SeekOrigin.Begin)
-                                         _MediaPlayer.Stream = _Call
-                                         _MediaPlayer.Play()
+                                         SyncLock _PlayLock
+                                             _Call.Seek(0, SeekOrigin.Begin)
+                                             _MediaPlayer.Stream = _Call
+                                             _MediaPlayer.Play()
+                                         End SyncLock
                                      End Sub)
     End Sub
     ''' <summary>
