@@ -167,11 +167,11 @@ Public Class AirTabControl
         mGr.Clear(mBackColor)
         Dim mBounds As Rectangle = Me.ClientRectangle
 
-        ' The first tab is marked selected on every paint, which raises its SelectedChanged each
-        ' time.
-        If m_ltButtons.Count > 0 Then
-            m_ltButtons(0).Selected = True
-        End If
+        ' The tab matching SelectedButtonType is marked selected and the others cleared on every
+        ' paint, which raises their SelectedChanged each time.
+        For Each mButton In m_ltButtons
+            mButton.Selected = (mButton.Type = m_btCurrentButtonType)
+        Next
 
         For Each mButton In m_ltButtons
             mButton.Paint(mGr)
