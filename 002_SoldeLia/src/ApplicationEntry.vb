@@ -1,7 +1,7 @@
 Imports quameVik.Android
 
 Module ApplicationEntry
-    <MTAThread>
+    <STAThread>
     Public Sub Main(ByVal arg() As String)
         ' A second launch only signals the running copy, then returns without opening any window.
         If AirHelper.CheckExistOtherInstance(Application.ExecutablePath) Then
