@@ -24,24 +24,24 @@ Public Class CtrlFaceItem
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
         If Not String.IsNullOrEmpty(Text_) Then
-            ' The text and the border are drawn only while the mouse is over the control.
-            ' Otherwise only the base paint runs.
+            ' The text is always drawn; the border is drawn only while the mouse is over the control.
+            e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+            e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
+            e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+
+            Using sf As New StringFormat()
+                sf.Alignment = StringAlignment.Center
+                sf.LineAlignment = StringAlignment.Center
+                e.Graphics.DrawString(Text_, fFont, Brushes.AliceBlue, Me.ClientRectangle, sf)
+            End Using
+
             If IsMouseOver Then
-                e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-                e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
-                e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
-
-                e.Graphics.DrawString(Text_, fFont, Brushes.AliceBlue, Me.ClientRectangle,
-                                      New StringFormat() With {.Alignment = StringAlignment.Center,
-                                      .LineAlignment = StringAlignment.Center})
-
                 If Me.IsMouseDown Then
-                    ' The border follows ClipRectangle; 2 is taken off so the right and bottom
-                    ' edges stay inside. On a partial repaint the border matches the clipped area,
-                    ' not the whole control.
-                    e.Graphics.DrawRectangle(Pens.BlueViolet, New Rectangle(e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 2, e.ClipRectangle.Height - 2))
+                    ' The border follows ClientRectangle; 2 is taken off so the right and bottom
+                    ' edges stay inside.
+                    e.Graphics.DrawRectangle(Pens.BlueViolet, New Rectangle(Me.ClientRectangle.X, Me.ClientRectangle.Y, Me.ClientRectangle.Width - 2, Me.ClientRectangle.Height - 2))
                 Else
-                    e.Graphics.DrawRectangle(Pens.Aqua, New Rectangle(e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 2, e.ClipRectangle.Height - 2))
+                    e.Graphics.DrawRectangle(Pens.Aqua, New Rectangle(Me.ClientRectangle.X, Me.ClientRectangle.Y, Me.ClientRectangle.Width - 2, Me.ClientRectangle.Height - 2))
                 End If
 
             End If
