@@ -32,6 +32,7 @@ Public Class FileUtility
 
         ' There is no timeout, so the caller waits for as long as the prompt takes.
         errArg.DoneEvent.WaitOne()
+        errArg.DoneEvent.Dispose()
         Return errArg.Result
     End Function
 
