@@ -19,9 +19,9 @@ Public Class NewMessageContact
         Try
             If Not String.IsNullOrEmpty(strContactId) OrElse Not String.IsNullOrEmpty(strContactName) OrElse Not String.IsNullOrEmpty(strContactPhone) Then
                 listContact = New List(Of NewMessageContact)
-                Dim listId = strContactId.Split(";"c)
-                Dim listName = strContactName.Split(";"c)
-                Dim listPhone = strContactPhone.Split(";"c)
+                Dim listId = If(strContactId, "").Split(";"c)
+                Dim listName = If(strContactName, "").Split(";"c)
+                Dim listPhone = If(strContactPhone, "").Split(";"c)
                 ' The id count sets the list length; extra names or phones are dropped and missing
                 ' ones stay Nothing.
                 For i = 0 To listId.Count - 1
