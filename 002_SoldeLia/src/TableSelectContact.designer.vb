@@ -36,13 +36,13 @@ Partial Class TableSelectContact
         Me.CellBorderStyle = System.Windows.Forms.TableLayoutPanelCellBorderStyle.[Single]
         Me.ColumnCount = 1
         Me.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.Controls.Add(Me.mTxtInputBox)
-        Me.Controls.Add(Me.pnlContracts)
+        Me.Controls.Add(Me.mTxtInputBox, 0, 1)
+        Me.Controls.Add(Me.pnlContracts, 0, 0)
         Me.Margin = New System.Windows.Forms.Padding(0)
         Me.Name = "TableSelectContact"
         Me.Padding = New System.Windows.Forms.Padding(1)
         Me.RowCount = 2
-        Me.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 5.0!))
+        Me.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.AutoSize))
         Me.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
         Me.ResumeLayout(False)
 
