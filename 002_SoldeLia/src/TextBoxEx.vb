@@ -63,6 +63,7 @@ Public Class TextBoxEx
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
     End Sub
 
     Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
