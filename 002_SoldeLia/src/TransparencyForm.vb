@@ -32,20 +32,22 @@ Public Class TransparencyForm
         '创建一张显示于上的位图
         Dim pnlBackground As IntPtr = Interop.tbWinGDI.CreateCompatibleDC(hDC)
         '将显示于另一张图片的显示到我们的位图上，以方便使用
-        Dim oldBits As IntPtr = SelectObject(pnlBackground, hDC)
+        Dim hBitmap As IntPtr = bitmap.GetHbitmap(Color.FromArgb(0))
+        Dim oldBits As IntPtr = SelectObject(pnlBackground, hBitmap)
         '定义混合模式
         Dim Blend As New BLENDFUNCTION
         ' A constant alpha applied to the whole window: 255 is opaque, 0 is invisible.
         Blend.SourceConstantAlpha = opacity
         ' 0 is AC_SRC_OVER, the only blend operation Win32 defines.
         Blend.BlendOp = 0
-        Blend.BlendFlags = 1
+        Blend.BlendFlags = 0
         '调用UpdateLayeredWindow
         UpdateLayeredWindow(hwnd, hDC, NewLocation, Nothing, pnlBackground, Location, 0, Blend, 2)
         '清理资源
         ReleaseDC(IntPtr.Zero, hDC)
-        DeleteObject(pnlBackground)
-        Interop.tbWinGDI.DeleteDC(hDC)
+        SelectObject(pnlBackground, oldBits)
+        DeleteObject(hBitmap)
+        Interop.tbWinGDI.DeleteDC(pnlBackground)
     End Sub
 
     Protected Overrides ReadOnly Property CreateParams As CreateParams
