@@ -50,7 +50,9 @@ Public Class TransparentButton
         Dim btNa As Bitmap = New Bitmap(sd, sd1)
         ' Copies the parent pixels under the button, shifted by one pixel. A button at Left
         ' 10, Top 20, sized 80x30 copies the source rectangle (11, 21, 79, 29).
-        System.Drawing.Graphics.FromImage(btNa).DrawImage(btMp, 0, 0, New Rectangle(sge.Left + 1, sge.Top + 1, sge.Width - 1, sge.Height - 1), GraphicsUnit.Pixel)
+        Using gNa As Graphics = System.Drawing.Graphics.FromImage(btNa)
+            gNa.DrawImage(btMp, 0, 0, New Rectangle(sge.Left + 1, sge.Top + 1, sge.Width - 1, sge.Height - 1), GraphicsUnit.Pixel)
+        End Using
         btMp.Dispose()
         g.DrawImage(btNa, 0, 0)
         btNa.Dispose()
