@@ -389,9 +389,9 @@ Public Class frmActionMenu
     End Sub
 
     Private Sub BtnMenu_Click(sender As Object, e As EventArgs) Handles btnMenu.Click
-        ' With zero padding, btnMenu.Right is 357. A narrower bar grows to 367. Otherwise it
-        ' becomes 488 when btnFull is visible, or 357 when it is not.
-        If Me.Width < btnMenu.Right + Me.Padding.Right Then
+        ' With zero padding, btnMenu.Right is 357. A bar at any width other than 367 becomes 367.
+        ' A bar at 367 becomes 488 when btnFull is visible, or 357 when it is not.
+        If Me.Width <> btnMenu.Right + 10 + Me.Padding.Right Then
             Me.Width = btnMenu.Right + 10 + Me.Padding.Right
             btnMenu.IconImage = Global.SoldeLia.My.Resources.Resources.action_close
             ' MenuClick is raised after the resize, so handlers see the new width.
