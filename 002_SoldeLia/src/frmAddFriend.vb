@@ -19,6 +19,7 @@ Partial Public Class frmAddFriend
     Public Property Mail As String
         Set(value As String)
             _mail = value
+            If stType = AirAddFriendType.ADD_FRIENDS_INVITE Then txtMail.Text = value
         End Set
         Get
             Return _mail
@@ -165,11 +166,10 @@ Partial Public Class frmAddFriend
         Dim xmlKeyCollection As XmlKeyCollection = xmlType.GetCollection()
         xmlKeyCollection.GetKey("ID").Value = CommonFuntions.GetAirId()
         ' The address is trimmed for the request, but OnOK validated the untrimmed text.
-        xmlKeyCollection.GetKey("MAIL").Value = txtMail.Text.Trim
+        xmlKeyCollection.GetKey("MAIL").Value = CStr(Me.Invoke(New Func(Of String)(Function() txtMail.Text.Trim)))
         Dim strResXml As String = CommonFuntions.SendAirdroidPostServer(CommonFuntions.GetXMLParamByKey(xmlParent, xmlType))
         Dim dic As Dictionary(Of String, String) = CommonFuntions.ParsingQueryString(strResXml)
-        ' An unparsed reply counts as a failure here, while the invite path counts it as a
-        ' success.
+        ' An unparsed reply counts as a failure here, as it does on the invite path.
         If dic Is Nothing Then
             OnAddFailed(Localization.Words.sAdd)
         ElseIf dic.ContainsKey("result") Then
@@ -198,9 +198,9 @@ Partial Public Class frmAddFriend
         Dim strResXml As String = CommonFuntions.SendAirdroidPostServer(CommonFuntions.GetXMLParamByKey(xmlParent, xmlType))
         Dim dic As Dictionary(Of String, String) = CommonFuntions.ParsingQueryString(strResXml)
         Controller.MyDebug(strResXml)
-        ' For invites, a reply that cannot be parsed closes the dialog with OK.
+        ' For invites, a reply that cannot be parsed is reported as a failure.
         If dic Is Nothing Then
-            OnSuccessClose()
+            OnAddFailed(Localization.Words.sInviteFailed)
         ElseIf dic.ContainsKey("result") Then
             If dic("result") = "error" Then
                 If dic.ContainsKey("msg") Then
