@@ -28,6 +28,7 @@ Public Class frmAirMirrorGuide
         ' Reading Me.Handle here creates the window handle inside the constructor, so the style
         ' bits can be applied before the form is first shown.
         Me.SetPenetrate()
+        Me.LoadPictures()
 
     End Sub
 
@@ -167,9 +168,11 @@ Public Class frmAirMirrorGuide
     End Sub
 
     Private Sub frmAirMirrorGuide_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        Server.AirMirror.CancelStartCapture()
-        Server.AirMirror.CancelStopCapture()
-        Server.AirMirror.CancelBringArrow()
+        If m_IsClosingWindow Then
+            Server.AirMirror.CancelStartCapture()
+            Server.AirMirror.CancelStopCapture()
+            Server.AirMirror.CancelBringArrow()
+        End If
     End Sub
 
     Private Sub tmrRelayout_Tick(sender As Object, e As EventArgs)
@@ -177,21 +180,21 @@ Public Class frmAirMirrorGuide
 
     Public Sub ShowPointOnRight()
         Me.StartPosition = FormStartPosition.Manual
+        Me.BindPictures(imgleft)
         ' Centres the form vertically. With a working height of 1040 and a window height of 100,
         ' Top is 470.
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
         Me.Left = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
-        Me.BindPictures(imgleft)
         Me.m_SupportedTouchDevice = True
     End Sub
 
     Public Sub ShowPointOnLeft()
         ' arrow如果指向边缘，位置是不自己定的。
         Me.StartPosition = FormStartPosition.Manual
+        Me.BindPictures(imgupright)
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
         Me.Left = 0
 
-        Me.BindPictures(imgupright)
         Me.m_SupportedTouchDevice = True
     End Sub
 
