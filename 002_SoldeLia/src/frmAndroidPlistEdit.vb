@@ -270,11 +270,13 @@ Err_GetColIndex:
                 If e.Control Then
                     Me.txtLookUp.WaterMark = LangManager.GetLangByKey(PLangKey.Hint_LookUP)
                     Me.btnCloseLookUp.Image = Global.SoldeLia.My.Resources.Resources.searchclosehover
+                    RemoveHandler Me.btnCloseLookUp.Click, AddressOf Me.btnCloseLookUp_Click
                     AddHandler Me.btnCloseLookUp.Click, AddressOf Me.btnCloseLookUp_Click
                     SetLookUpPanelVisible(True)
                 ElseIf e.Alt Then
                     Me.txtLookUp.WaterMark = LangManager.GetLangByKey(PLangKey.Hint_ReplaceWith)
                     Me.btnCloseLookUp.Image = Global.SoldeLia.My.Resources.Resources.searchclosehover
+                    RemoveHandler Me.btnCloseLookUp.Click, AddressOf Me.btnCloseLookUp_Click
                     AddHandler Me.btnCloseLookUp.Click, AddressOf Me.btnCloseLookUp_Click
                     SetLookUpPanelVisible(True)
                 End If
@@ -297,7 +299,7 @@ Err_GetColIndex:
     ''' </summary>
     Private Sub DownloadFile()
         If DataTransferManager.CurrentDataTransferring = True Then
-            If Me.ParentForm.IsDisposed Then
+            If m_parent Is Nothing OrElse m_parent.IsDisposed Then
                 ShowSaveFailed()
             Else
                 Exit Sub
@@ -332,6 +334,7 @@ Err_GetColIndex:
 
         Else
             ' A non-empty computer path skips the device entirely and loads the local file.
+            DataTransferManager.CurrentDataTransferring = False
             LoadFileInForm(_strFileOnPC)
         End If
     End Sub
