@@ -69,22 +69,16 @@ Public Class frmBlueToothGuide
     End Sub
 
     Private Sub lnkSystemTitle_LinkClicked() Handles lnkSystemTitle.LinkClicked
-        Dim path As String = Environment.CurrentDirectory
-        ' The first three characters are taken as the drive root, so "C:\App" gives "C:\".
-        ' This relies on the current directory starting with a drive letter.
-        Dim driver = path.Substring(0, 3)
         ' Shell starts RunDll32 to open the Bluetooth settings panel and returns without
         ' waiting for it.
-        Shell(driver & "windows\system32\RunDll32.exe shell32.dll,Control_RunDLL bthprops.cpl")
+        Shell("""" & Environment.GetFolderPath(Environment.SpecialFolder.System) & "\RunDll32.exe"" shell32.dll,Control_RunDLL bthprops.cpl")
 
     End Sub
 
     Private Sub lnkSystemText_LinkClicked() Handles lnkSystemText.LinkClicked
-        Dim path As String = Environment.CurrentDirectory
-        Dim driver = path.Substring(0, 3)
         ' This does the same as the title link, so both links open the same panel and should
         ' be changed together.
-        Shell(driver & "windows\system32\RunDll32.exe shell32.dll,Control_RunDLL bthprops.cpl")
+        Shell("""" & Environment.GetFolderPath(Environment.SpecialFolder.System) & "\RunDll32.exe"" shell32.dll,Control_RunDLL bthprops.cpl")
     End Sub
 
 #End Region
