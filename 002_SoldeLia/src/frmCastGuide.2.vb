@@ -15,6 +15,7 @@ Public Class frmCastGuide : Inherits frmPngBase
     Private Shared mDebugModeGuide As New frmCastGuide
 
     Public Shared Sub ShowGuide()
+        If mDebugModeGuide Is Nothing OrElse mDebugModeGuide.IsDisposed Then mDebugModeGuide = New frmCastGuide
         ExecOnUI(mDebugModeGuide,
                  Sub()
                      If mDebugModeGuide IsNot Nothing Then
