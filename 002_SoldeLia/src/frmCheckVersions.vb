@@ -51,6 +51,14 @@ Public Class frmCheckVersions
         End If
     End Sub
 
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        RemoveHandler VersionChecker.OnCheckVersion, AddressOf CheckVersion
+        If mPhoneSocket IsNot Nothing Then
+            RemoveHandler mPhoneSocket.OnDisconnected, AddressOf SocketDisconnected
+        End If
+        MyBase.OnFormClosed(e)
+    End Sub
+
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
         ' With the close button hidden, the form is left by skipping, downloading or a disconnect.
