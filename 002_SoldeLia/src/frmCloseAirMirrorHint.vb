@@ -80,14 +80,14 @@ Public Class frmCloseAirMirrorHint
 
     Private Sub btnDirectClose_MouseDown(sender As Object, e As MouseEventArgs)
         If Me.DialogResult = System.Windows.Forms.DialogResult.None Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = System.Windows.Forms.DialogResult.Yes
         End If
     End Sub
 
 
     Private Sub btnKeepAlive_MouseDown(sender As Object, e As MouseEventArgs)
         If Me.DialogResult = System.Windows.Forms.DialogResult.None Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = System.Windows.Forms.DialogResult.Ignore
         End If
     End Sub
 End Class
