@@ -43,6 +43,8 @@ Public Class frmColorAndWidthSetting
                 Return Color.FromArgb(&HFF9A9A9A)
             ElseIf rdbBlack.Checked Then
                 Return Color.FromArgb(&HFF000000)
+            ElseIf rdbCustomize.Checked AndAlso TypeOf rdbCustomize.Tag Is Color Then
+                Return CType(rdbCustomize.Tag, Color)
             Else
                 Return Color.FromArgb(&HFFFF0000)
             End If
