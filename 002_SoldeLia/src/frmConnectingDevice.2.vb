@@ -108,7 +108,7 @@ Partial Public Class frmConnectingDevice
 
     Private Sub OnSkipGuide()
 
-        Me.SwitchView(ViewStyle.ShowShareCode)
+        Me.ShowShareCode()
 
     End Sub
 
@@ -215,16 +215,24 @@ Partial Public Class frmConnectingDevice
 
     Public Sub ShowManualAuthFailed()
 
-        ' This needs mCtlSign and mCtlError, which ShowConnecting creates.
-        Me.mCtlSign.Visible = False
-        Me.mCtlError.Text = _Lang.g("ConnectingFailed")
+        ' mCtlSign and mCtlError exist only after ShowConnecting has run.
+        If Not Me.mCtlSign Is Nothing Then
+            Me.mCtlSign.Visible = False
+        End If
+        If Not Me.mCtlError Is Nothing Then
+            Me.mCtlError.Text = _Lang.g("ConnectingFailed")
+        End If
         Me.SwitchView(ViewStyle.ShowFailed)
     End Sub
 
     Public Sub ShowInUsed()
 
-        Me.mCtlSign.Visible = False
-        Me.mCtlError.Text = _Lang.g("ConnectInUsed")
+        If Not Me.mCtlSign Is Nothing Then
+            Me.mCtlSign.Visible = False
+        End If
+        If Not Me.mCtlError Is Nothing Then
+            Me.mCtlError.Text = _Lang.g("ConnectInUsed")
+        End If
         Me.SwitchView(ViewStyle.ShowFailed)
     End Sub
 
