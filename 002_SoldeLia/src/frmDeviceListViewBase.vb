@@ -373,15 +373,11 @@ Public Class frmDeviceListViewBase
     End Sub
 
     ''' <summary>
-    ''' mouseLocation is in screen coordinates. It is converted to list client coordinates and then
-    ''' shifted by the scroll position. For example, client (50, 30) with scroll (0, 120) becomes
-    ''' (50, 150).
+    ''' mouseLocation is in screen coordinates. It is converted to list client coordinates, which
+    ''' the hit test uses as they are.
     ''' </summary>
     Protected Sub OnClickItem(mouseLocation As Point)
         Dim pntnew As Point = lvwDev.PointToClient(mouseLocation)
-        Dim pntScrollPos As Point = NativeMethod.GetScrollPos(lvwDev.Handle)
-        pntnew.X += pntScrollPos.X
-        pntnew.Y += pntScrollPos.Y
         Dim item As OLVListItem = lvwDev.GetItemAt(pntnew.X, pntnew.Y)
 
         If item IsNot Nothing Then
@@ -527,7 +523,7 @@ Public Class frmDeviceListViewBase
     ''' </summary>
     Public Sub ClearDevices()
         mDevices.Clear()
-        lvwDev.Items.Clear()
+        lvwDev.SetObjects(Nothing)
     End Sub
 
 
