@@ -55,6 +55,7 @@ Public Class frmDriver
 
 	Public Sub New(ByVal dev As UsbDevice)
 		InitializeComponent()
+		mDevice = dev
 
 		' Each label keeps its designer size but takes the font tbLanguage picks for the current
 		' language.
@@ -101,9 +102,10 @@ Public Class DriverProgress
 
         ' TileFlipXY mirrors alternate tiles, so the track fills any control size without hard
         ' seams.
-        Dim t = New System.Drawing.TextureBrush(imgBack, Drawing2D.WrapMode.TileFlipXY)
-        t.ScaleTransform(1.0F, 1.0F)
-        e.Graphics.FillRectangle(t, New Rectangle(0, 0, Me.Size.Width, Me.Size.Height))
+        Using t As New System.Drawing.TextureBrush(imgBack, Drawing2D.WrapMode.TileFlipXY)
+            t.ScaleTransform(1.0F, 1.0F)
+            e.Graphics.FillRectangle(t, New Rectangle(0, 0, Me.Size.Width, Me.Size.Height))
+        End Using
 
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         ' Source and destination rectangles match, so the bar image is cropped, not stretched; 45
