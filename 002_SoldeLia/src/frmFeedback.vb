@@ -6,8 +6,8 @@ Public Class frmFeedback
 
     ''' <summary>
     ''' Opens the window only when UI.Language is set. Any exception, such as
-    ''' CultureNotFoundException for an unknown culture name, is swallowed and then no window
-    ''' appears.
+    ''' CultureNotFoundException for an unknown culture name, is written to the log and then
+    ''' no window appears.
     ''' </summary>
     Public Shared Sub ShowFeedback(ByVal strEmail As String)
         If Not String.IsNullOrEmpty(UI.Language) Then
@@ -28,6 +28,7 @@ Public Class frmFeedback
                 Dim frm As New frmFeedback(strEmail)
                 frm.Show()
             Catch ex As System.Exception
+                quameVik.CoreFoundation.Common.Log(ex.ToString())
             End Try
         End If
     End Sub
