@@ -19,6 +19,8 @@ Public Class frmFeedbackWithTransfer
     Private _dicDownloadInfos As New Dictionary(Of String, MultiThreadDownloadCompletedEventArgs)
 
     Private _defaultNotice As String = ""  '默认30天，超过后链接失效
+    Private _pnlContentHeight As Integer
+    Private _pnlWebHeight As Integer
 
 #Region "Window Style"
     Private _key As AirModelKey = AirModelKey.Test
@@ -308,6 +310,7 @@ Public Class frmFeedbackWithTransfer
     End Sub
 
     Private Sub btnSend_Click(sender As Object, e As EventArgs) Handles btnSend.Click
+        RemoveHandler AirCenter.Instance.DeviceChanged, AddressOf OnDeviceChanged
         AddHandler AirCenter.Instance.DeviceChanged, AddressOf OnDeviceChanged
         SendEmail()
     End Sub
@@ -317,9 +320,9 @@ Public Class frmFeedbackWithTransfer
     '邮件发送主要流程
     Private Sub SendEmail()
 
-        ' Stops before the view switch and before the thread starts when the cached address is
-        ' null or empty, so the form stays in its current view.
-        If (String.IsNullOrEmpty(quameVik.CoreFoundation.DataCache.Current.Email)) Then
+        ' Stops before the view switch and before the thread starts when the recipient box is
+        ' empty or still shows the placeholder, so the form stays in its current view.
+        If (String.IsNullOrEmpty(txtEmail.Text) OrElse txtEmail.Text = GetMultiLanguage("RecipientsEmails", "Recipient's Email Address")) Then
             ShowMessage(GetMultiLanguage("SendInvalidEmail", "Please input a valid email address as receiver."), lblStatus, MessageLevel.Error)
             Return
         End If
@@ -329,7 +332,7 @@ Public Class frmFeedbackWithTransfer
         ' The send runs off the UI thread so the window stays responsive. Its results come back
         ' only through Invoke in ThreadSendFeedback.
         Dim t1 As New Thread(AddressOf ThreadSendFeedback)
-        t1.Start()
+        t1.Start(New String() {txtEmail.Text, txtSubject.Text, rtxtContent.Text})
 
     End Sub
 
@@ -339,7 +342,8 @@ Public Class frmFeedbackWithTransfer
         WriteLog("0 Feedback Step ThreadSendFeedback")
         ' Runs on the thread started in SendEmail. The outcome is decided only by comparing the
         ' returned code with AirErrorCode.NoError.
-        Dim isSuccess As Integer = Apis.Instance.SendFeedback(txtEmail.Text, txtSubject.Text, rtxtContent.Text, _defaultNotice, Nothing, False)
+        Dim arrText As String() = CType(obj, String())
+        Dim isSuccess As Integer = Apis.Instance.SendFeedback(arrText(0), arrText(1), arrText(2), _defaultNotice, Nothing, False)
 
 
         If (isSuccess = AirErrorCode.NoError) Then
@@ -347,19 +351,29 @@ Public Class frmFeedbackWithTransfer
 
             ' Any view change must go back to the UI thread through Invoke, because this method
             ' runs on the worker thread.
-            Invoke(New MethodInvoker(Sub()
-                                         OnSuccess()
-                                     End Sub))
+            InvokeIfAlive(New MethodInvoker(Sub()
+                                                OnSuccess()
+                                            End Sub))
         Else
             WriteLog("2 Feedback Step ThreadSendFeedback")
 
             ShowMessage(GetMultiLanguage("ErrorSendFeedback", "Sent Failed."), lblStatus, MessageLevel.Error)
             ' On failure the form returns to the Normal view and btnNew is shown, so the user can
             ' start over.
-            Invoke(New MethodInvoker(Sub() OnUpLoadInfo(isSuccess)))
-            Invoke(New MethodInvoker(Sub() btnNew.Visible = True))
+            InvokeIfAlive(New MethodInvoker(Sub() OnUpLoadInfo(isSuccess)))
+            InvokeIfAlive(New MethodInvoker(Sub() btnNew.Visible = True))
         End If
 
+    End Sub
+
+    Private Sub InvokeIfAlive(action As MethodInvoker)
+        Try
+            If Not IsDisposed AndAlso IsHandleCreated Then
+                Invoke(action)
+            End If
+        Catch ex As ObjectDisposedException
+        Catch ex As InvalidOperationException
+        End Try
     End Sub
 
     Private Sub ThreadSendPhonelog(obj As Object)
@@ -439,11 +453,14 @@ Public Class frmFeedbackWithTransfer
     Private Sub SwitchView(view As ViewStyle)
 
         Select Case view
-            ' Normal only makes pnlMain visible again. tlpMain, btnSend, btnCancel and the panel
-            ' heights keep whatever the previous view set.
+            ' Normal makes pnlMain and btnSend visible again and restores the panel heights saved
+            ' by Send. tlpMain and btnCancel keep whatever the previous view set.
             Case ViewStyle.Normal
 
                 pnlMain.Visible = True
+                btnSend.Visible = True
+                If _pnlContentHeight > 0 Then pnlContent.Height = _pnlContentHeight
+                If _pnlWebHeight > 0 Then pnlWeb.Height = _pnlWebHeight
 
                 '1.加载传文件界面；
             Case ViewStyle.Send
@@ -459,6 +476,8 @@ Public Class frmFeedbackWithTransfer
                 btnSend.Visible = False
                 ' Setting the heights to zero collapses the input panels without hiding them.
                 ' Other code that reads these heights sees 0 while in the Send view.
+                If pnlContent.Height > 0 Then _pnlContentHeight = pnlContent.Height
+                If pnlWeb.Height > 0 Then _pnlWebHeight = pnlWeb.Height
                 pnlContent.Height = 0
                 pnlWeb.Height = 0
 
@@ -575,6 +594,10 @@ Public Class frmFeedbackWithTransfer
     End Sub
 
 #End Region
+
+    Private Sub frmFeedbackWithTransfer_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler AirCenter.Instance.DeviceChanged, AddressOf OnDeviceChanged
+    End Sub
 
     Private Sub OnDeviceChanged(sender As Object, e As AirEventArgs)
 
