@@ -37,6 +37,7 @@ Public Class frmFullScreenCastTool
     Private blnKeyPressed As Boolean
     Private mLanguage As quameVik.CoreFoundation.LanguageInterface
     Public mHasEnter As Boolean
+    Private mDevice As quameVik.Android.AirDevice
 
     ''' <summary>
     ''' Tool width covers five button slots of btnFit.Width plus 15 spacing, offset by btnFit.Left.
@@ -55,6 +56,7 @@ Public Class frmFullScreenCastTool
         ' Subscribed through the type, not through dev, so settings changes arrive whichever
         ' device is shown.
         AddHandler quameVik.Android.AirSetting.SettingsChanged, AddressOf OnSettingsChanged
+        AddHandler Me.Disposed, AddressOf OnToolDisposed
         ' Runs after InitializeComponent so the buttons the tooltip describes already exist.
         RefreshShortcutToolTip()
         RefreshShortcutMenu()
@@ -64,10 +66,16 @@ Public Class frmFullScreenCastTool
     Public Sub SwitchDevice(ByVal dev As quameVik.Android.AirDevice)
         ' RemoveHandler before AddHandler keeps a single subscription when SwitchDevice is called
         ' again with the same device. Removing a handler that was never added does nothing.
-        RemoveHandler dev.ShortcutKeyChanged, AddressOf OnSettingsChanged
+        If mDevice IsNot Nothing Then RemoveHandler mDevice.ShortcutKeyChanged, AddressOf OnSettingsChanged
+        mDevice = dev
         AddHandler dev.ShortcutKeyChanged, AddressOf OnSettingsChanged
         RefreshShortcutToolTip()
 
+    End Sub
+
+    Private Sub OnToolDisposed(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler quameVik.Android.AirSetting.SettingsChanged, AddressOf OnSettingsChanged
+        If mDevice IsNot Nothing Then RemoveHandler mDevice.ShortcutKeyChanged, AddressOf OnSettingsChanged
     End Sub
 
     ''' <summary>
