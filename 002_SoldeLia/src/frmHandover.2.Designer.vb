@@ -5,7 +5,7 @@ Partial Class frmHandover
     '窗体重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-
+        MyBase.Dispose(disposing)
     End Sub
 
     'Windows 窗体设计器所必需的
