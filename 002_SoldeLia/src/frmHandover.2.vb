@@ -127,7 +127,7 @@ Public Class frmHandover
 #Region "重写方法"
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
-        Location = New Point(0, 0)
+        Location = SystemInformation.VirtualScreen.Location
         Size = New Size(SystemInformation.VirtualScreen.Width, SystemInformation.VirtualScreen.Height)
 
     End Sub
@@ -135,7 +135,13 @@ Public Class frmHandover
         ' Clears thumbnails named btn_0 to btn_10 from an earlier call, so reopening does not add
         ' them twice.
         For k As Integer = 0 To 10
-            pnlScreen.Controls.Remove(GetControl("btn_" & k))
+            Dim ctl = GetControl("btn_" & k)
+            pnlScreen.Controls.Remove(ctl)
+            Dim oldBtn As tbImageButton = TryCast(ctl, tbImageButton)
+            If oldBtn IsNot Nothing Then
+                If oldBtn.Image IsNot Nothing Then oldBtn.Image.Dispose()
+                oldBtn.Dispose()
+            End If
         Next
 
 
@@ -180,18 +186,24 @@ Public Class frmHandover
     End Sub
     Private kTotal As Integer
     Private Function GetScreenImage(ByVal item As Screen) As Image
-        ' Thumbnails shrink the virtual desktop by an integer factor. Example: a 1000x600 panel
-        ' gives a 450x520 slot (234000). A 3840x1080 desktop divided by 10 each way is 384x108
-        ' (41472). The ratio of about 5.64 rounds to 6.
-        kTotal = CInt(((pnlScreen.Size.Width / 2.0F - 50.0F) * (pnlScreen.Size.Height - 80.0F)) / (SystemInformation.VirtualScreen.Width / 10.0F * (SystemInformation.VirtualScreen.Height / 10.0F)))
-        ' With a factor of 6, a 3840x1080 desktop gives a 640x180 bitmap.
+        ' Thumbnails shrink the virtual desktop by an integer factor so it fits the slot. Example: a
+        ' 1000x600 panel gives a 450x520 slot. A 3840x1080 desktop needs 3840/450 (about 8.53) and
+        ' 1080/520 (about 2.08); the larger rounds up to 9.
+        Dim slotW As Single = Math.Max(1.0F, pnlScreen.Size.Width / 2.0F - 50.0F)
+        Dim slotH As Single = Math.Max(1.0F, pnlScreen.Size.Height - 80.0F)
+        kTotal = CInt(Math.Ceiling(Math.Max(SystemInformation.VirtualScreen.Width / slotW, SystemInformation.VirtualScreen.Height / slotH)))
+        ' With a factor of 9, a 3840x1080 desktop gives a 427x120 bitmap.
         Dim img As Bitmap = New Bitmap(CInt(SystemInformation.VirtualScreen.Width / kTotal * 1.0F), CInt(SystemInformation.VirtualScreen.Height / kTotal * 1.0F))
         Dim g As Graphics = Graphics.FromImage(img)
-        g.DrawImage(DirectCast(My.Resources.blackscreen.Clone(), Bitmap), 0, 0, img.Size.Width, img.Height)
+        Using res As Bitmap = My.Resources.blackscreen, src As Bitmap = DirectCast(res.Clone(), Bitmap)
+            g.DrawImage(src, 0, 0, img.Size.Width, img.Height)
+        End Using
         g.Dispose()
 
 
-        Return DirectCast(img.Clone(), Bitmap)
+        Dim result As Bitmap = DirectCast(img.Clone(), Bitmap)
+        img.Dispose()
+        Return result
     End Function
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Close()
@@ -208,7 +220,13 @@ Public Class frmHandover
     End Sub
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
         For k As Integer = 0 To 10
-            pnlScreen.Controls.Remove(GetControl("btn_" & k))
+            Dim ctl = GetControl("btn_" & k)
+            pnlScreen.Controls.Remove(ctl)
+            Dim oldBtn As tbImageButton = TryCast(ctl, tbImageButton)
+            If oldBtn IsNot Nothing Then
+                If oldBtn.Image IsNot Nothing Then oldBtn.Image.Dispose()
+                oldBtn.Dispose()
+            End If
         Next
         MyBase.BeforeFormClose(pblnCancelClose)
     End Sub
