@@ -90,10 +90,13 @@ Public Class frmKnockOut
             path.AddArc(rectangle4.X, rectangle4.Y + rectangle4.Height - f, f, f, 90.0F, 90.0F)
             path.CloseAllFigures()
             ' Replaces the plain rectangle region built above.
+            crc.Dispose()
             crc = New Region(path)
         End Using
 
+        Dim oldRegion As Region = Me.btnOK.Region
         Me.btnOK.Region = crc
+        If oldRegion IsNot Nothing AndAlso oldRegion IsNot crc Then oldRegion.Dispose()
 
     End Sub
 End Class
