@@ -14,6 +14,7 @@ Partial Public Class frmMessageBox
 
         ' Add any initialization after the InitializeComponent() call.
         InitMinimizeBox()
+        InitMouseMove()
     End Sub
 
     Public Property tbMinimizeBox As Boolean = True
