@@ -74,6 +74,7 @@ Public Class frmNearbyDeviceListview
         CreateTip()
         mGuide.Visible = False
         mTip.Visible = False
+        mblnSetedInterFace = True
     End Sub
 
     Private _isshown As Boolean
