@@ -341,6 +341,10 @@ Public Class frmNewVersionInfo
 
     '下载回调函数.
     Private Sub DownloadCallBack(ByVal sender As Object, ByVal e As DownLoadEventArgs)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of Object, DownLoadEventArgs)(AddressOf DownloadCallBack), sender, e)
+            Exit Sub
+        End If
         Me.prgDownload.Value = e.Percent
 
         SetUpdateMsg(lang.getText("NewVersion_Downloading_Tip"))
