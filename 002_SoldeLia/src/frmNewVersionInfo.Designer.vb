@@ -37,6 +37,7 @@ Partial Class frmNewVersionInfo
         Me.pnlMain.BorderStyle = System.Drawing.Drawing2D.DashStyle.Solid
         Me.pnlMain.BorderWidth = 0
         Me.pnlMain.Controls.Add(Me.btnCancel)
+        Me.pnlMain.Controls.Add(Me.btnDownload)
         Me.pnlMain.Controls.Add(Me.prgDownload)
         Me.pnlMain.Controls.Add(Me.lblMessage)
         Me.pnlMain.Controls.Add(Me.btnIgnore)
