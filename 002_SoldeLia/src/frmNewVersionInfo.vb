@@ -84,6 +84,9 @@ Public Class frmNewVersionInfo
             RaiseEvent OnEndDownload(Me, EventArgs.Empty)
         End If
         MyBase.OnFormClosing(e)
+        If Not e.Cancel AndAlso bgwDownload.IsBusy Then
+            bgwDownload.CancelAsync()
+        End If
     End Sub
     Private Function IsAuthorizeReleaseUrl() As Boolean
         Return True
@@ -113,20 +116,27 @@ Public Class frmNewVersionInfo
     Public Sub StartToCheckUpdate()
         ' RunWorkerAsync throws if the worker is still busy, so this must not be called again
         ' while a check is running.
+        bgwDownload.WorkerSupportsCancellation = True
         bgwDownload.RunWorkerAsync()
         lblMessage.Text = Lang.GetText("WaitingForNewVersion")
     End Sub
 
     Private Sub bgwDownload_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwDownload.DoWork
-        ' Polls once a second and only finishes when GetLatestVersion returns True.
-        While (Not SoldeLia.Common.UpdateEngine.GetLatestVersion(Me._user))
+        ' Polls once a second and finishes when GetLatestVersion returns True or the form closes.
+        While (Not bgwDownload.CancellationPending AndAlso Not SoldeLia.Common.UpdateEngine.GetLatestVersion(Me._user))
             System.Threading.Thread.Sleep(TimeSpan.FromSeconds(1))
             GC.Collect()
         End While
+        If bgwDownload.CancellationPending Then
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub bgwDownload_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwDownload.RunWorkerCompleted
         ' Only a launch from the command line acts on the result. Any other launch ignores it.
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            Return
+        End If
         If Me._IsFromCommandline Then
             Config.IsSkipVersion = False
             If Not SoldeLia.Common.UpdateEngine.NewReleaseManual Then
