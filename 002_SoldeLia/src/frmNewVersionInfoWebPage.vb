@@ -99,7 +99,7 @@ Public Class frmNewVersionInfoWebPage
     ''' </summary>
     Private Sub ChangeCursor(ByVal browser As tbWebBrowser, ByVal nm As String)
         browser.Document.Body.Style =
-        String.Format("-moz-user-select:{0};cursor:{1};", nm, Cursors.Arrow)
+        String.Format("-moz-user-select:{0};cursor:{1};", nm, "default")
     End Sub
 
     Private Sub StartThread(ByVal start As ParameterizedThreadStart, ByVal state As Object)
@@ -113,7 +113,9 @@ Public Class frmNewVersionInfoWebPage
     Private Sub web_Navigated(ByVal sender As Object, ByVal e As EventArgs) Handles web.Navigated
 
         SyncLock Me
-            ChangeCursor(web, "none")
+            If web.Document IsNot Nothing AndAlso web.Document.Body IsNot Nothing Then
+                ChangeCursor(web, "none")
+            End If
         End SyncLock
     End Sub
 
@@ -133,10 +135,15 @@ Public Class frmNewVersionInfoWebPage
         ' only if the page is still neither Interactive nor Complete.
         Dim checkThread As New Thread(Sub()
                                           Thread.Sleep(1000)
-                                          If Not web.Url Is Nothing AndAlso web.ReadyState <> WebBrowserReadyState.Complete AndAlso web.ReadyState <> WebBrowserReadyState.Interactive Then
-
-                                              Me.InfoDialog(MultiLanguageManager.GetString("lblErrUpdateFailed"), True)
+                                          If Me.IsDisposed OrElse Not Me.IsHandleCreated Then
+                                              Return
                                           End If
+                                          Me.BeginInvoke(New MethodInvoker(Sub()
+                                                                               If Not web.Url Is Nothing AndAlso web.ReadyState <> WebBrowserReadyState.Complete AndAlso web.ReadyState <> WebBrowserReadyState.Interactive Then
+
+                                                                                   Me.InfoDialog(MultiLanguageManager.GetString("lblErrUpdateFailed"), True)
+                                                                               End If
+                                                                           End Sub))
                                       End Sub)
         ' Background, so a pending check cannot keep the process alive.
         checkThread.IsBackground = True
