@@ -37,9 +37,12 @@ Public Class frmOpenNotyGuidance
     Private Shared mOpenNotyGuidanceFrom As frmOpenNotyGuidance = Nothing
     Public Shared Sub ShowOpenNotyGuidance(mApplication As IApplication, dev As AirDevice)
         ' Only builds a new form when none exists or the last one was disposed, so one dialog is
-        ' shared and the device is applied only at construction.
+        ' shared; a reused form takes the current application and device on each call.
         If mOpenNotyGuidanceFrom Is Nothing OrElse mOpenNotyGuidanceFrom.IsDisposed Then
             mOpenNotyGuidanceFrom = New frmOpenNotyGuidance(mApplication, dev)
+        Else
+            mOpenNotyGuidanceFrom.mApplication = mApplication
+            mOpenNotyGuidanceFrom.RiseHandler_DevicesInfoChanged(dev)
         End If
         mOpenNotyGuidanceFrom.Activate()
         mOpenNotyGuidanceFrom.ShowDialog()
