@@ -105,9 +105,11 @@ Public Class frmPCSourceToolEx
     End Function
 
     Protected Overrides Sub OnShown(ByVal e As EventArgs)
+        MyBase.OnShown(e)
     End Sub
 
     Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
+        MyBase.OnClosing(e)
     End Sub
 
     Private Sub ShowWaiting()
