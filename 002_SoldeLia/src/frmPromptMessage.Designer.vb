@@ -4,7 +4,18 @@ Partial Class frmPromptMessage
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-
+        Try
+            If disposing Then
+                If components IsNot Nothing Then
+                    components.Dispose()
+                End If
+                If timHide IsNot Nothing Then
+                    timHide.Dispose()
+                End If
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
     End Sub
 
     'Windows 窗体设计器要求此过程
