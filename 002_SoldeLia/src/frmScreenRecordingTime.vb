@@ -54,10 +54,11 @@ Public Class frmScreenRecordingTime
     End Sub
 
     ''' <summary>
-    ''' The base method is not called, so the Closing event is not raised, and closing is not
+    ''' The base method is called, so the Closing event is raised, and closing is not
     ''' cancelled here.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnClosing(e)
     End Sub
 
     Private Sub RefreshBackground()
