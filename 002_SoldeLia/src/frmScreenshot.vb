@@ -1,8 +1,8 @@
 Imports quameVik.Components
 
 ''' <summary>
-''' Overlay form with Copy and Cancel buttons. It can be dragged with the mouse, and once Cancel is
-''' clicked it refuses to close.
+''' Overlay form with Copy and Cancel buttons. It can be dragged with the mouse, and clicking Cancel
+''' closes it with a Cancel result.
 ''' </summary>
 Public Class frmScreenshot
     Private mCurImage, mImage As Image 'copied image
@@ -61,7 +61,9 @@ Public Class frmScreenshot
     Protected Overrides Sub OnPaint(e As System.Windows.Forms.PaintEventArgs)
         ' Width - 1 and Height - 1 keep the right and bottom edges on the form, because
         ' DrawRectangle covers one extra pixel.
-        e.Graphics.DrawRectangle(New Pen(Brushes.Blue, 1), 0, 0, Me.Width - 1, Me.Height - 1)
+        Using borderPen As New Pen(Brushes.Blue, 1)
+            e.Graphics.DrawRectangle(borderPen, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
 
     End Sub
 
@@ -90,11 +92,9 @@ Public Class frmScreenshot
 
 
     Protected Overrides Sub OnClosing(e As System.ComponentModel.CancelEventArgs)
-        ' After Cancel sets mCancel, every later close is refused, and the images are not
-        ' disposed.
+        ' After Cancel sets mCancel, the form closes with a Cancel result.
         If mCancel Then
-            e.Cancel = True
-            Exit Sub
+            Me.DialogResult = DialogResult.Cancel
         End If
         MyBase.OnClosing(e)
         mImage?.Dispose()
