@@ -44,6 +44,7 @@ Public Class frmSite
         Me.wbWeb.Url = New Uri(strUrl)
 
         Me.Controls.Add(Me.wbWeb)
+        Me.wbWeb.BringToFront()
         Me.Refresh()
     End Sub
 
