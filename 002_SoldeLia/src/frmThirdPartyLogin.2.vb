@@ -23,7 +23,7 @@ Public Class frmThirdPartyLogin
 
         Me.BackgroundImage = My.Resources.Form_thirdpartylogin
         ' Sizing to the background image makes the artwork fill the form exactly.
-        Me.Size = My.Resources.Form_thirdpartylogin.Size
+        Me.Size = Me.BackgroundImage.Size
 
         Me.lblInfo.ForeColor = If(tbUICommon.IsProVersion, Color.FromArgb(3, 146, 225), Color.FromArgb(160, 190, 36))
     End Sub
