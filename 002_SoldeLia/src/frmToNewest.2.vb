@@ -42,6 +42,7 @@ Public Class frmToNewest
         Dim frmInstance As frmToNewest = New frmToNewest(type, device)
         frmInstance.TopMost = True
         frmInstance.ShowDialog()
+        frmInstance.Dispose()
     End Sub
 
     Private Sub btnGooglePlay_Click(sender As Object, e As EventArgs) Handles btnGooglePlay.Click
