@@ -71,6 +71,7 @@ Public Class frmUSBConnectFailGuide
         Else
             frmHow = New frmUSBHowAuthorization()
             frmHow.ShowDialog()
+            frmHow.Dispose()
             frmHow = Nothing
         End If
 
