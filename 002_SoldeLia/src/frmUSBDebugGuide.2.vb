@@ -30,8 +30,8 @@ Public Class frmUSBDebugGuide
     End Sub
     Protected Overrides Sub SetInterface()
         Me.lnkBottom.Visible = True
-        ' After reparenting, lnkBottom.Location is relative to lblBottomTitle, not to pnlBottom.
-        Me.lnkBottom.Parent = Me.lblBottomTitle
+        ' After reparenting, lnkBottom.Location is in the same coordinates as lblBottomTitle.Location.
+        Me.lnkBottom.Parent = Me.lblBottomTitle.Parent
         Me.lnkBottom.Location = New Point(Me.lblBottomTitle.Location.X + Me.lblBottomTitle.Width, Me.lnkBottom.Location.Y)
     End Sub
     Private Sub btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnclose.Click
@@ -104,14 +104,15 @@ Public Class frmUSBDebugGuide
             Dim h As Integer = fullImg.Height
             Dim dot_count As Integer = NUM_DOT
             ' Strips are div pixels wide and start every div + 4 pixels, leaving 4-pixel gaps. For
-            ' example, a width of 800 gives div 196, with strips starting at x = 0, 200, 400, 600
-            ' and 800.
+            ' example, a width of 800 gives div 196, with strips starting at x = 0, 200, 400
+            ' and 600.
             Dim div As Integer = w \ (dot_count) - 4
             Dim count As Integer = 0
-            For i As Integer = 0 To w Step div + 4
+            For i As Integer = 0 To w - div Step div + 4
                 Dim imgpart As Bitmap = New Bitmap(div, h)
                 Dim dimgpart As Graphics = Graphics.FromImage(imgpart)
                 dimgpart.DrawImage(fullImg, New Rectangle(0, 0, div, h), New Rectangle(i, 0, div, h), GraphicsUnit.Pixel)
+                dimgpart.Dispose()
                 Me.images.Add(imgpart)
                 count += 1
                 numLeftRight += 1
