@@ -64,7 +64,7 @@ Public Class frmUSBDebugGuide
         lblBottom.Text = LanguageTextHelper.GetText("UserGuide0002")
         lnkBottom.Links(0).LinkData = LanguageTextHelper.GetText("UserGuideHyperlinkView")
         lnkBottom.Text = LanguageTextHelper.GetText("UserGuide0003")
-        lnkBottom.Links(0).Start = lblBottom.Text.Length + 1
+        lnkBottom.Links(0).Start = 0
         lnkBottom.Links(0).Length = LanguageTextHelper.GetText("UserGuide0003").Length
 
 #If DEBUG = True Then
