@@ -4,7 +4,7 @@ Partial Class frmUSBDeviceControl
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-
+        MyBase.Dispose(disposing)
     End Sub
 
     '注意: 以下过程是 Windows 窗体设计器所必需的
