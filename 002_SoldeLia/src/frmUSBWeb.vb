@@ -281,7 +281,7 @@ Public Class frmUSBWeb
                 For Each d As AirDevice In e.UsbDevice.AirDevices
                     'ainda chưa kết nối tới thiết bị
                     If d.State = AirDeviceState.Offline OrElse d.SessionState = SessionState.Complete Then
-                        ConnectDevice(d.UDID, True, d)
+                        ConnectDevice(d.UDID, False, d)
                         LoggerService.Info("[" & d.UDID & "] OnUsbChangedInvoke Add")
                     End If
                 Next
@@ -292,7 +292,7 @@ Public Class frmUSBWeb
                 For Each d As AirDevice In e.UsbDevice.AirDevices
                     'ainda chưa kết nối tới thiết bị
                     If d.State = AirDeviceState.Offline Then
-                        ConnectDevice(d.UDID, True, d)
+                        ConnectDevice(d.UDID, False, d)
                         LoggerService.Info("[" & d.UDID & "] OnUsbChangedInvoke Move")
                     End If
                 Next
