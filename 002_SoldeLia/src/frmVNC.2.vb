@@ -170,16 +170,13 @@ Partial Public Class frmVNC
 
         Dim success As Boolean = False
 
-        ' If StartUSBDebugMode throws, the box is closed on its own thread and neither the success
-        ' view nor the failure view is shown.
+        ' If StartUSBDebugMode throws, the failure view is shown.
         Try
             success = m_Socket.StartUSBDebugMode()
         Catch
             ' The Invoke calls marshal to the message box's UI thread, because this method runs on
             ' the worker thread started in btnRetry_Click.
-            msgBox.Invoke(New Action(Sub()
-                                         msgBox.Close()
-                                     End Sub))
+            ShowFailed(msgBox)
             Exit Sub
         End Try
 
