@@ -4,6 +4,8 @@ Imports System.Threading
 
 Public Class frmVerifyEmail
     Inherits SoldeLia.frmPngBase
+    Private mblnPolling As Boolean = False
+    Private mblnClosed As Boolean = False
     Public Sub New()
         ' 此调用是 Windows 窗体设计器所必需的。
         InitializeComponent()
@@ -20,6 +22,7 @@ Public Class frmVerifyEmail
         BindProperties()
 
         '注册事件
+        mblnPolling = True
         Helper.Timer.setTimeout(AddressOf ThreadGetVerifyStatet, 1000)
         Helper.Timer.setTimeout(AddressOf SetButtonLocation, 500)
         SetInterface()
@@ -28,6 +31,7 @@ Public Class frmVerifyEmail
 
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
         MyBase.BeforeFormClose(pblnCancelClose)
+        If Not pblnCancelClose Then mblnClosed = True
 
     End Sub
 
@@ -78,6 +82,8 @@ Public Class frmVerifyEmail
         lblErrInfo.Text = ""
 
         ' Clears the old failure message and resumes polling after one second.
+        If mblnPolling Then Return
+        mblnPolling = True
         Helper.Timer.setTimeout(AddressOf ThreadGetVerifyStatet, 1000)
     End Sub
 
@@ -104,9 +110,18 @@ Public Class frmVerifyEmail
     ''' </summary>
     Private Sub ThreadGetVerifyStatet()
 
+        If mblnClosed OrElse Me.IsDisposed Then
+            mblnPolling = False
+            Return
+        End If
         Dim state As String = AccountService.Current.checkAccountVerifyState()
+        If mblnClosed OrElse Me.IsDisposed Then
+            mblnPolling = False
+            Return
+        End If
         Select Case state
             Case "活体检测失败", "未通过验证"
+                mblnPolling = False
                 picLoading.Visible = False
                 ' On failure the state text itself is the language key for the message, and
                 ' polling stops until OK is pressed.
@@ -114,6 +129,7 @@ Public Class frmVerifyEmail
             Case "已通过验证"
                 ' On success reminders are turned off before the device is marked verified.
                 ' OnUserInfoRefresh then closes the form.
+                mblnPolling = False
                 UserSettings.Instance().ShowVerifyTipsDialog = False
                 DeviceController.Instance().curDeviceManage.SetAccountVerifyState(True)
                 OnUserInfoRefresh()
