@@ -102,7 +102,9 @@ Public Class tbAirMirrorContextMenuStrip
                 ' RowRectangle, so while a row is hovered, OnMouseMove hit-tests against the
                 ' smaller area.
                 rtItem = New Rectangle(New Point(0, intY + 1), New Size(intItemWidth, intItemHeight - 1))
-                g.FillRectangle(New SolidBrush(clHilited), rtItem)
+                Using brHilited As New SolidBrush(clHilited)
+                    g.FillRectangle(brHilited, rtItem)
+                End Using
             Else
                 rtItem = New Rectangle(New Point(0, intY), New Size(intItemWidth, intItemHeight))
             End If
@@ -127,7 +129,7 @@ Public Class tbAirMirrorContextMenuStrip
 
             'Draw Line
             Dim imgBorderColorBack As Image = My.Resources.ResourceSharp240.bg_rows_mirror_choice_divide_45x1
-            g.DrawImage(imgBorderColorBack, New Point(intY * 96 \ 240, 0))
+            g.DrawImage(imgBorderColorBack, New Point(0, intY + intItemHeight))
 
             intY += intItemHeight
         Next
@@ -181,7 +183,7 @@ Public Class tbAirMirrorContextMenuStrip
     Public Sub AddRow(row As FunctionRow)
         ' Rows are not checked for duplicates, so the same row added twice is painted twice.
         Me.itemList.Add(row)
-        MyBase.Height = intItemHeight * MyBase.Items.Count + intEdge * 2
+        MyBase.Height = intItemHeight * Me.itemList.Count + intEdge * 2
     End Sub
 
 End Class
