@@ -98,6 +98,11 @@ Public Class tbDataFileTransferListRow : Inherits tbProcessRow
             ' painted.
             DataGridView.Tag = Me
 
+            RemoveHandler Me.DataGridView.MouseMove, AddressOf DataGridView_MouseMove
+            RemoveHandler Me.DataGridView.MouseDown, AddressOf DataGridView_MouseDown
+            RemoveHandler Me.DataGridView.MouseUp, AddressOf DataGridView_MouseUp
+            RemoveHandler Me.DataGridView.ShowToolTip, AddressOf DataGridView_ShowToolTip
+            RemoveHandler Me.DataGridView.DoubleClick, AddressOf DataGridView_DoubleClick
             AddHandler Me.DataGridView.MouseMove, AddressOf DataGridView_MouseMove
             AddHandler Me.DataGridView.MouseDown, AddressOf DataGridView_MouseDown
             AddHandler Me.DataGridView.MouseUp, AddressOf DataGridView_MouseUp
