@@ -32,6 +32,7 @@ Public Class tbDataGridShowMoreViewRow
         st.LineAlignment = StringAlignment.Center
         st.Trimming = StringTrimming.EllipsisCharacter
         st.FormatFlags = StringFormatFlags.NoWrap
+        st.Dispose()
 
     End Sub
 
