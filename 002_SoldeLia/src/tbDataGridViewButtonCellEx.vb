@@ -11,8 +11,8 @@ Public Class tbDataGridViewButtonCellEx
 
 
     Public Overrides Function Clone() As Object
-        ' Returns a fresh cell with none of this cell's state copied.
-        Return New tbDataGridViewButtonCellEx
+        ' Returns a copy of this cell, keeping its configured state.
+        Return MyBase.Clone()
     End Function
 
 
