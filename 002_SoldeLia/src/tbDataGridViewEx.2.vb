@@ -1,8 +1,7 @@
 Imports quameVik.Components
 
 ''' <summary>
-''' Every command key is reported as handled, so Tab, Enter and the arrow keys never move the
-''' current cell.
+''' Command keys are passed to the base grid for processing.
 ''' </summary>
 Public Class tbDataGridViewEx
     Inherits tbDataGridView
@@ -34,7 +33,7 @@ Public Class tbDataGridViewEx
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, keyData As System.Windows.Forms.Keys) As Boolean
-        Return True
+        Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 End Class
 
