@@ -162,7 +162,9 @@ Public Class tbDeviceSelectContextMenuStrip
                     End Select
                 Else
                     If mnu.Hilited Then
-                        g.FillRectangle(New SolidBrush(clHilited), rtItem)
+                        Using brHilited As New SolidBrush(clHilited)
+                            g.FillRectangle(brHilited, rtItem)
+                        End Using
                     Else
                         g.FillRectangle(Brushes.Black, rtItem)
                         g.DrawImage(img5, rtItem)
@@ -226,7 +228,7 @@ Public Class tbDeviceSelectContextMenuStrip
 
                 'Draw Line
                 Dim imgBorderColorBack As Image = My.Resources.ResourceSharp240.bg_rows_device_choice_divide_43x1_dark
-                g.DrawImage(imgBorderColorBack, New Point(intY * 96 \ 240, 0))
+                g.DrawImage(imgBorderColorBack, New Point(0, intY + intItemHeight - 1))
 
             End If
             ' Advances for every item, so an entry that is not a tbMenuStripItem leaves an empty
