@@ -140,7 +140,7 @@ Partial Public Class tbMessageBox
 
     Private Sub CountDownTimer_tick(sender As Object, e As EventArgs)
         ' The timer is stopped and disposed before Close, so no later tick can call Close again.
-        ' Once the form is disposed the count only keeps rising.
+        ' OnClosed also disposes the timer when the form closes before the countdown ends.
         If Me.intFormTimerCount >= Me.intCountDownSecs AndAlso Not Me.IsDisposed Then
             ' 关闭消息
 
@@ -234,6 +234,7 @@ Partial Public Class tbMessageBox
                 buttonFore = Color.FromArgb(&H31, &H82, &HF7)
                 myButton.ImageState = ImageState.Three
             End If
+            myButton.ForeColor = buttonFore
 
             ' A width is used only when the width array has exactly one entry per button text and
             ' that entry is above 0. Otherwise the column sizes itself. For texts {"OK","Cancel"}
@@ -262,9 +263,9 @@ Partial Public Class tbMessageBox
 
     Private Sub InitCheckBox(strCheckText As String, blnChecked As Boolean)
 
-        ' AutoSize is off, so the checkbox keeps the fixed 40 px width used for centring below.
+        ' AutoSize is on, and the width is set from the preferred size before centring below.
         Me.cb = New CheckBox With {
-            .AutoSize = False,
+            .AutoSize = True,
             .BackColor = Color.Transparent,
             .Text = "     " + strCheckText,
             .CheckAlign = ContentAlignment.MiddleLeft,
@@ -275,8 +276,9 @@ Partial Public Class tbMessageBox
             .Size = New Size(40, &H1C),
             .TextAlign = ContentAlignment.MiddleLeft
         }
+        Me.cb.Width = Me.cb.PreferredSize.Width
         ' Centred in pnlButtons, 5 px from the top. The division yields a Double that is rounded
-        ' to an even integer. A 401 px panel gives (401 − 40) / 2 = 180.5, which becomes 180.
+        ' to an even integer. A 401 px panel and a 40 px checkbox give (401 − 40) / 2 = 180.5, which becomes 180.
         Me.cb.Location = New Point((Me.pnlButtons.Width - Me.cb.Width) / 2, 5)
         Me.pnlButtons.Controls.Add(Me.cb)
         AddHandler Me.cb.CheckedChanged, New EventHandler(AddressOf OnCheckChanged)
@@ -400,6 +402,11 @@ Partial Public Class tbMessageBox
 
         If Me.tmp IsNot Nothing Then
             Me.tmp.Dispose()
+        End If
+
+        If Me.CountDownTimer IsNot Nothing Then
+            Me.CountDownTimer.Stop()
+            Me.CountDownTimer.Dispose()
         End If
 
         MyBase.OnClosed(e)
@@ -576,6 +583,9 @@ Partial Public Class tbMessageBox
             ' Setting DialogResult on a modal form ends its ShowDialog loop, and ShowDialog
             ' returns Cancel. A Nothing tag or an unknown tag does nothing.
             f.DialogResult = DialogResult.Cancel
+            If Not f.Modal Then
+                f.Close()
+            End If
         End If
 
     End Sub
@@ -597,6 +607,12 @@ Partial Public Class tbMessageBox
             ' Registered before the form is shown, so CloseForm can reach it while ShowDialog is
             ' still running. A second dialog with the same tag replaces the first entry.
             TagForms(tag) = frm
+            AddHandler frm.FormClosed, Sub(s, args)
+                                           Dim cur As tbMessageBox = Nothing
+                                           If TagForms.TryGetValue(tag, cur) AndAlso cur Is frm Then
+                                               TagForms.Remove(tag)
+                                           End If
+                                       End Sub
         End If
 
         If OnCloseHandler IsNot Nothing Then
