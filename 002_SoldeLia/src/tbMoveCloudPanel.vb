@@ -69,7 +69,9 @@ Public Class tbMoveCloudPanel
 
         Dim left_mvoe As Integer = 0
 
-        e.Graphics.DrawImage(New Bitmap(Img_Move_Cloud_.Width, Img_bg_fill_disabled_.Height), New Rectangle(New Point(left_mvoe, 5), New Bitmap(Img_Move_Cloud_.Width, Img_bg_fill_disabled_.Height).Size))
+        Using cloud_bmp As New Bitmap(Img_Move_Cloud_.Width, Img_bg_fill_disabled_.Height)
+            e.Graphics.DrawImage(cloud_bmp, New Rectangle(New Point(left_mvoe, 5), cloud_bmp.Size))
+        End Using
 
     End Sub
 
