@@ -183,8 +183,8 @@ Public Class tbRichTextBoxMenu
         Return Nothing
     End Function
     Private Function IsChineseMatch(ByVal text As String) As Boolean
-        ' True whenever text is at least as long as Chinese.Text; the contents are not compared.
-        Return (Chinese.Text.Length <= text.Length)
+        ' True when Chinese.Text is non-empty and text starts with it.
+        Return (Chinese.Text.Length > 0 AndAlso Chinese.Text.Length <= text.Length AndAlso text.StartsWith(Chinese.Text))
     End Function
     '参数：text：截取的字符串
     '返回：true：text中的内容为英文，并且长度大于英文的的长度
