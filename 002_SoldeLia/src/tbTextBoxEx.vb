@@ -275,9 +275,12 @@ Public Class tbTextBoxEx
     End Sub
 
     ''' <summary>
-    ''' Call ShowPrompt first; until then the label field is Nothing.
+    ''' Does nothing until ShowPrompt has created the label.
     ''' </summary>
     Public Sub HidePrompt()
+        If PromptLabel_ Is Nothing Then
+            Return
+        End If
         Me.PromptLabel_.Visible = False
     End Sub
 
@@ -293,9 +296,12 @@ Public Class tbTextBoxEx
 #End Region
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' &H5 is WM_SIZE. It is not passed to the base class; the prompt is refreshed instead.
+        ' &H5 is WM_SIZE. It is passed to the base class; the prompt is refreshed while the box is empty.
         If m.Msg = &H5 Then
-            Prompt()
+            MyBase.WndProc(m)
+            If String.IsNullOrEmpty(Me.Text) Then
+                Prompt()
+            End If
         Else
             MyBase.WndProc(m)
         End If
