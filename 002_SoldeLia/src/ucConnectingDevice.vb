@@ -52,6 +52,7 @@ Public Class ucConnectingDevice
     ''' so ten ticks make one second.
     ''' </summary>
     Dim iCounter As Integer
+    Private bShrunk As Boolean
     Sub ResetTimer()
         tmrCountDown.Enabled = True
         tmrCountDown.Start()
@@ -66,9 +67,10 @@ Public Class ucConnectingDevice
     End Sub
 
     Private Sub _Tick(sender As Object, e As EventArgs) Handles tmrCountDown.Tick
-        ' The first tick after each reset shrinks the panel to Width − 10 and sizes the control to
+        ' The first tick after the first reset shrinks the panel to Width − 10 and sizes the control to
         ' match. For example, 233 becomes 223.
-        If iCounter = 0 Then
+        If iCounter = 0 AndAlso Not bShrunk Then
+            bShrunk = True
             pnlMain.Width = Width - 10
             Width = pnlMain.Width
             pnlMain.Dock = DockStyle.None
