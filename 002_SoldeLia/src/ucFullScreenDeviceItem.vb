@@ -44,10 +44,12 @@ Public Class ucFullScreenDeviceItem
 
     Public Property Device As AirDevice
     Private Sub _MouseClick(sender As Object, e As MouseEventArgs)
-        ' A click that checks the tile raises CheckChanged twice. A click that unchecks it raises
-        ' it once.
+        ' A click that checks the tile raises CheckChanged from the setter. A click that unchecks it
+        ' raises it here.
         Checked = Not Checked
-        RaiseEvent CheckChanged(Me, Nothing)
+        If Not Checked Then
+            RaiseEvent CheckChanged(Me, Nothing)
+        End If
     End Sub
 
 End Class
