@@ -124,6 +124,9 @@ Public Class ucImeMirrorSelect
         ElseIf SelectedType = ImeMirrorSelectType.Camera Then
             picCamera.Image = My.Resources.radio_selected
             btnCamera.Select = True
+        ElseIf SelectedType = ImeMirrorSelectType.ScreenShot Then
+            picScreenshot.Image = My.Resources.radio_selected
+            btnScreenShot.Select = True
         Else
             picMirror.Image = My.Resources.radio_selected
             btnMirror.Select = True
