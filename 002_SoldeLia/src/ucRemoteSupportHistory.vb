@@ -41,9 +41,9 @@ Public Class ucRemoteSupportHistory
 
         ' Code must have at least 3 characters or Substring throws; "123456" shows as "123 456".
         Me.lblCode.Text = history.Code.Substring(0, 3) & " " & history.Code.Substring(3)
-        ' The stored remark is HTML-encoded before display; Edit decodes it again for the edit
-        ' box.
-        Me.txtRemark.Value = Web.HttpUtility.HtmlEncode(history.Remark)
+        ' The stored remark is HTML-encoded; it is decoded for display, as Edit decodes it for the
+        ' edit box.
+        Me.txtRemark.Value = Web.HttpUtility.HtmlDecode(history.Remark)
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         txtRemark.GradientColor = False
         pnlMain.ColorTop = Color.White
@@ -82,8 +82,8 @@ Public Class ucRemoteSupportHistory
 
         ' Remove first so repeated Edit clicks attach one handler only; moving the form cancels
         ' the edit.
-        RemoveHandler Me.ParentForm.Move, AddressOf Me.CancelEditing
-        AddHandler Me.ParentForm.Move, AddressOf Me.CancelEditing
+        RemoveHandler Me.ParentForm.Move, AddressOf Me.ParentForm_Move
+        AddHandler Me.ParentForm.Move, AddressOf Me.ParentForm_Move
     End Sub
 
     Private Sub txtRemark_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles txtRemark.MouseDown
@@ -100,7 +100,7 @@ Public Class ucRemoteSupportHistory
     ''' </summary>
     Public Sub FinishEditing()
         If Me.txtRemarkEx.Visible Then
-            Me.txtRemark.Value = Web.HttpUtility.HtmlEncode(Me.txtRemarkEx.Text)
+            Me.txtRemark.Value = Me.txtRemarkEx.Text
             Me.ShowEditBox(False)
             Me.mREState = RemarkEditState.Normal
             History.Remark = _EncodeTextForPattern(Me.txtRemarkEx.Text)
@@ -108,14 +108,18 @@ Public Class ucRemoteSupportHistory
         End If
 
         Me.btnEdit.Checked = False
-        RemoveHandler Me.ParentForm.Move, AddressOf Me.CancelEditing
+        RemoveHandler Me.ParentForm.Move, AddressOf Me.ParentForm_Move
     End Sub
 
     Public Sub CancelEditing()
         Me.ShowEditBox(False)
         Me.mREState = RemarkEditState.Normal
 
-        RemoveHandler Me.ParentForm.Move, AddressOf Me.CancelEditing
+        RemoveHandler Me.ParentForm.Move, AddressOf Me.ParentForm_Move
+    End Sub
+
+    Private Sub ParentForm_Move(sender As Object, e As System.EventArgs)
+        Call CancelEditing()
     End Sub
 
     Private Sub txtRemarkEx_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRemarkEx.KeyDown
