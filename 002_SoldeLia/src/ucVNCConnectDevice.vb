@@ -26,10 +26,10 @@ Public Class ucVNCConnectDevice
         Me.tmrCountDown.Enabled = False
         picConnecting.Visible = True
 
-        ' An unset LoadingImageTop or LoadingTextTop is 0, which moves the image or text to the
-        ' top edge.
-        Me.picGifConnecting2.Top = Me.LoadingImageTop
-        Me.lblLoading.Top = Me.LoadingTextTop
+        ' An unset LoadingImageTop or LoadingTextTop is 0, which leaves the image or text at its
+        ' designed position.
+        If Me.LoadingImageTop <> 0 Then Me.picGifConnecting2.Top = Me.LoadingImageTop
+        If Me.LoadingTextTop <> 0 Then Me.lblLoading.Top = Me.LoadingTextTop
     End Sub
 
     Public Sub ResetTimer()
