@@ -5,6 +5,7 @@ Partial Class frmAirMirrorSwitchQuality
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
     End Sub
 
     'Windows 窗体设计器所必需的
