@@ -10,7 +10,7 @@ Module Program
     ''' <summary>
     ''' 应用程序的主入口点。
     ''' </summary>
-    <MTAThread()> _
+    <STAThread()> _
     Sub Main(ByVal args As String())
 
         CoreModule.MyRegistry.SetDpiAwareness(CoreModule.DpiAwareness.System_Aware)
