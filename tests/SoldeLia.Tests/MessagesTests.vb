@@ -24,6 +24,19 @@ Public Class MessagesTests
     End Sub
 
     <Test>
+    Public Sub FacePickerShowsItsFacesBeforeTheyAreHovered()
+        Using f As New SoldeLia.frmAndroidSMSFaces()
+            f.InitialFaces()
+            Dim item As Control = All(f).First(Function(c) TypeOf c Is SoldeLia.CtrlFaceItem)
+            Using bmp As New Bitmap(item.Width, item.Height)
+                item.DrawToBitmap(bmp, item.ClientRectangle)
+                Dim back As Integer = bmp.GetPixel(0, 0).ToArgb()
+                Assert.IsTrue(Enumerable.Range(0, bmp.Width * bmp.Height).Any(Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).ToArgb() <> back), "the face is not drawn")
+            End Using
+        End Using
+    End Sub
+
+    <Test>
     Public Sub EmojiPickerHandsOnTheClickedEmoji()
         Using f As New SoldeLia.frmEmoji()
             f.Show()
