@@ -199,6 +199,8 @@ Public Class MirrorTests
         Raise(button("btnExit"), "OnClick", EventArgs.Empty)
         Assert.IsFalse(mVnc.IsFullScreen)
         Assert.AreSame(mVnc, mVnc.AirMirrorControl.Parent)
+        Dim listeners = CType(GetType(AirSetting).GetField("SettingsChanged", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), [Delegate])
+        Assert.IsFalse(listeners IsNot Nothing AndAlso listeners.GetInvocationList().Any(Function(d) d.Target Is tool), "the closed tool still listens to the settings")
     End Sub
 
     <Test>
