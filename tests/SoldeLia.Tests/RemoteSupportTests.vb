@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Job 10, remote support: a row of the access-code history shows its code in two halves, and a
-''' remark edited in the row is kept in the history file.
+''' remark edited in the row is kept in the history file and shows as typed, also when loaded.
 ''' </summary>
 <TestFixture>
 Public Class RemoteSupportTests
@@ -28,6 +28,12 @@ Public Class RemoteSupportTests
             CType(row.Controls.Find("btnSave", True)(0), Button).PerformClick()
             Assert.IsFalse(edit.Visible, "Save leaves the box open")
             Assert.AreEqual("Work", AirSetting.GetPCCastShareCodeName("123456"), "the remark is not kept")
+            CType(row.Controls.Find("btnEdit", True)(0), Button).PerformClick()
+            edit.Text = "Tom & Amy"
+            CType(row.Controls.Find("btnSave", True)(0), Button).PerformClick()
+            Assert.AreEqual("Tom & Amy", row.Controls.Find("txtRemark", True)(0).Text, "an ampersand after Save")
+            Dim loaded As New SoldeLia.ucRemoteSupportHistory(AirSetting.GetPCCastShareCode().First(Function(h) h.Code = "123456"))
+            Assert.AreEqual("Tom & Amy", loaded.Controls.Find("txtRemark", True)(0).Text, "an ampersand loaded from the history")
         Finally
             host.Close()
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", old)
