@@ -16,7 +16,7 @@ Public Class frmMsgBase
     ''' </summary>
     Public Shared IsShowWindow As Boolean = False
 
-    Private Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Long) As Boolean
+    Private Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As IntPtr) As Boolean
 
     ''' <summary>
     ''' The List, Dictionary and Queue fields here are not thread-safe, so any access from more than
