@@ -76,6 +76,7 @@ Public Class frmFullScreenBalloonTip
     ''' be shown again.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnClosing(e)
     End Sub
 
     Private Sub mem()
