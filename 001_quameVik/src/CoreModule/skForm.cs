@@ -621,8 +621,8 @@ namespace quameVik.CoreModule
                     g.FillRectangle(brush, ClientRectangle.X + 2, y1 + 2, width - 4, y2 + 2);
                 }
 
-                g.DrawLine(new Pen(Color.FromArgb(255, 96, 96, 96)),
-                    new Point(ClientRectangle.X, y2 + 2), new Point(width, y2 + 2));
+                using (Pen pen = new Pen(Color.FromArgb(255, 96, 96, 96)))
+                    g.DrawLine(pen, new Point(ClientRectangle.X, y2 + 2), new Point(width, y2 + 2));
             }
 
             skButton btnFooterBg = new skButton();
