@@ -397,7 +397,8 @@ namespace quameVik.CoreModule
                                 // The underline is placed near the bottom edge, while plain
                                 // segments drawn after this link keep the text row y.
                                 int lineY = this.Height - info.Font.Height - 4;
-                                g.DrawLine(new Pen(brushTemp), info.X, lineY, info.X + (int)size.Width, lineY);
+                                using (Pen pen = new Pen(brushTemp))
+                                    g.DrawLine(pen, info.X, lineY, info.X + (int)size.Width, lineY);
                             }
                         }
                         else
