@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 4, connecting a phone, through a real link to the stand-in phone (stubs/Phone) on free ports:
+''' Connecting a phone, through a real link to the stand-in phone (stubs/Phone) on free ports:
 ''' the connecting window links the device over the LAN (the phone sees the WebSocket open) and
 ''' reports a stopped phone as a failure; a device without a LAN address goes through the relay of the
 ''' settings; what the phone pushes reaches the socket's events; data requests reach the phone.

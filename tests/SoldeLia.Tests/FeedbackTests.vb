@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 11, feedback: one feedback window at a time, whose page address carries the account and
+''' Feedback: one feedback window at a time, whose page address carries the account and
 ''' the language; its close button closes it. The page's server is a setting (service_server in the
 ''' server settings file), pointed here at a port of 127.0.0.1 where nothing listens.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 5, file transfer, with the stand-in phone (stubs/Phone) on free ports: files sent to a
+''' File transfer, with the stand-in phone (stubs/Phone) on free ports: files sent to a
 ''' device land in the phone's storage byte for byte with their rows in the transfer list; a text
 ''' arrives; the phone's files are listed and one fetched; a file already on the phone is asked
 ''' about and each answer applied; a file the phone offers is received and saved; the file-exists

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 2, the account: a sign-in that the account socket does not grant shows an error and gives
+''' The account: a sign-in that the account socket does not grant shows an error and gives
 ''' the fields back; empty fields start no sign-in. Against the account server's stand-in (its address
 ''' is the url_web_api server setting), the sample account opens the main window with that account.
 ''' </summary>

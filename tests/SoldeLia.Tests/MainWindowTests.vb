@@ -1,7 +1,7 @@
 Imports quameVik.Android
 
 ''' <summary>
-''' Job 3: after sign-in the main window shows the account with its devices, and follows the
+''' After sign-in the main window shows the account with its devices, and follows the
 ''' account's device list as it changes.
 ''' </summary>
 <TestFixture>
@@ -36,7 +36,7 @@ Public Class MainWindowTests
         Return list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r, SoldeLia.tbDataGridViewDeviceRow).tbTitle).ToList()
     End Function
 
-    ' The main window's own frame (job 11): each of its jobs opened by a click on the message center.
+    ' The main window's own frame: each of its jobs opened by a click on the message center.
 
     ''' <summary>The message center of a new main window; close with Done.</summary>
     Friend Shared Function OpenMain() As SoldeLia.frmMsgCenter

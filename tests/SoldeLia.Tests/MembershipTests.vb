@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 11, membership: the device limit window's Go Premium opens the membership window, which shows
+''' Membership: the device limit window's Go Premium opens the membership window, which shows
 ''' the account's membership as the account server's stand-in answers it (always unpaid) with the
 ''' account's device limit; getting a membership goes the purchase path and stays unpaid, so a bought
 ''' function stays refused. Without a signed-in account nothing is read and none can be asked for.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 7, messages: the message editor's face picker offers the faces and hands the clicked one
+''' Messages: the message editor's face picker offers the faces and hands the clicked one
 ''' on, closing as OK.
 ''' </summary>
 <TestFixture>

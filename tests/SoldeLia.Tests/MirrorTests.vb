@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 9, screen mirroring, through the mirror window (frmVNC) linked to the stand-in phone: frames
+''' Screen mirroring, through the mirror window (frmVNC) linked to the stand-in phone: frames
 ''' drawn, taps and keys applied, the phone's keys, quality, pause while hidden, full screen, an annotated
 ''' screenshot and a recording.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 Imports quameVik.Android
 
 ''' <summary>
-''' Job 6, nearby devices. The program's discovery (NearbyHelper.Nearby) meets a second copy of
+''' Nearby devices. The program's discovery (NearbyHelper.Nearby) meets a second copy of
 ''' AirNearbyDevices started in the test, as a second copy of the program on this machine would.
 ''' </summary>
 <TestFixture>

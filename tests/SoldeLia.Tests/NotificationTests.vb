@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 8, notifications and calls: the floating notification belongs to one phone link and closes
+''' Notifications and calls: the floating notification belongs to one phone link and closes
 ''' when the phone drops the link (the phone is the test's own listener on 127.0.0.1); what the
 ''' stand-in phone posts floats, opens and goes when removed; a call rings, then shows as missed.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 2, the account beyond the password: registering from the sign-in window, and the third-party
+''' The account beyond the password: registering from the sign-in window, and the third-party
 ''' sign-in it opens, against the account server's stand-in (LoginTests.StartAccountServer).
 ''' </summary>
 <TestFixture>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 10, remote support: a row of the access-code history shows its code in two halves, and a
+''' Remote support: a row of the access-code history shows its code in two halves, and a
 ''' remark edited in the row is kept in the history file and shows as typed, also when loaded.
 ''' </summary>
 <TestFixture>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 11: the settings window's pages (about, trusted devices, device name, receive folder) and
+''' The settings window's pages (about, trusted devices, device name, receive folder) and
 ''' the dimming it raises over the main window.
 ''' </summary>
 <TestFixture>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Threading
 
 ''' <summary>
-''' Job 1, the start: the program opens its sign-in window, and a second copy only signals the first.
+''' The start: the program opens its sign-in window, and a second copy only signals the first.
 ''' </summary>
 <TestFixture>
 Public Class StartTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 2, the account: e-mail verification. An account whose address is not verified is asked to
+''' The account: e-mail verification. An account whose address is not verified is asked to
 ''' verify it after signing in (frmVerifyEmail, the home page not yet open); its button has the
 ''' account server's stand-in mail the link again, and once that link is opened the window goes and
 ''' the home page opens. Cancel signs out an account that may not skip the verification.
