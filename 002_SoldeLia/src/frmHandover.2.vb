@@ -134,15 +134,7 @@ Public Class frmHandover
     Public Sub LoadScreen()
         ' Clears thumbnails named btn_0 to btn_10 from an earlier call, so reopening does not add
         ' them twice.
-        For k As Integer = 0 To 10
-            Dim ctl = GetControl("btn_" & k)
-            pnlScreen.Controls.Remove(ctl)
-            Dim oldBtn As tbImageButton = TryCast(ctl, tbImageButton)
-            If oldBtn IsNot Nothing Then
-                If oldBtn.Image IsNot Nothing Then oldBtn.Image.Dispose()
-                oldBtn.Dispose()
-            End If
-        Next
+        RemoveScreenButtons()
 
 
         For i As Integer = 0 To Screen.AllScreens.Count - 1
@@ -195,15 +187,13 @@ Public Class frmHandover
         ' With a factor of 9, a 3840x1080 desktop gives a 427x120 bitmap.
         Dim img As Bitmap = New Bitmap(CInt(SystemInformation.VirtualScreen.Width / kTotal * 1.0F), CInt(SystemInformation.VirtualScreen.Height / kTotal * 1.0F))
         Dim g As Graphics = Graphics.FromImage(img)
-        Using res As Bitmap = My.Resources.blackscreen, src As Bitmap = DirectCast(res.Clone(), Bitmap)
-            g.DrawImage(src, 0, 0, img.Size.Width, img.Height)
+        Using res As Bitmap = My.Resources.blackscreen
+            g.DrawImage(res, 0, 0, img.Size.Width, img.Height)
         End Using
         g.Dispose()
 
 
-        Dim result As Bitmap = DirectCast(img.Clone(), Bitmap)
-        img.Dispose()
-        Return result
+        Return img
     End Function
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Close()
@@ -219,6 +209,13 @@ Public Class frmHandover
 
     End Sub
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
+        RemoveScreenButtons()
+        MyBase.BeforeFormClose(pblnCancelClose)
+    End Sub
+    ''' <summary>
+    ''' Removes the thumbnails btn_0 to btn_10 and disposes them with their images.
+    ''' </summary>
+    Private Sub RemoveScreenButtons()
         For k As Integer = 0 To 10
             Dim ctl = GetControl("btn_" & k)
             pnlScreen.Controls.Remove(ctl)
@@ -228,7 +225,6 @@ Public Class frmHandover
                 oldBtn.Dispose()
             End If
         Next
-        MyBase.BeforeFormClose(pblnCancelClose)
     End Sub
 #End Region
 
