@@ -297,13 +297,9 @@ Public Class tbTextBoxEx
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' &H5 is WM_SIZE. It is passed to the base class; the prompt is refreshed while the box is empty.
-        If m.Msg = &H5 Then
-            MyBase.WndProc(m)
-            If String.IsNullOrEmpty(Me.Text) Then
-                Prompt()
-            End If
-        Else
-            MyBase.WndProc(m)
+        MyBase.WndProc(m)
+        If m.Msg = &H5 AndAlso String.IsNullOrEmpty(Me.Text) Then
+            Prompt()
         End If
     End Sub
 
