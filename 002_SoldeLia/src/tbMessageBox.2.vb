@@ -278,7 +278,7 @@ Partial Public Class tbMessageBox
         }
         Me.cb.Width = Me.cb.PreferredSize.Width
         ' Centred in pnlButtons, 5 px from the top. The division yields a Double that is rounded
-        ' to an even integer. A 401 px panel and a 40 px checkbox give (401 − 40) / 2 = 180.5, which becomes 180.
+        ' to an even integer. A 401 px panel and a 176 px checkbox give (401 − 176) / 2 = 112.5, which becomes 112.
         Me.cb.Location = New Point((Me.pnlButtons.Width - Me.cb.Width) / 2, 5)
         Me.pnlButtons.Controls.Add(Me.cb)
         AddHandler Me.cb.CheckedChanged, New EventHandler(AddressOf OnCheckChanged)
