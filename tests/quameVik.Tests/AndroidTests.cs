@@ -36,6 +36,7 @@ namespace quameVik.Tests
             Assert.AreEqual(3, user.MaxDeviceCount);
 
             Assert.IsNull(AirSignIn.Convert(JsonParser.ParseString("{\"code\":\"-1\",\"msg\":\"bad password\"}")).User);
+            Assert.AreEqual("amy_lee", AirSignIn.Convert(JsonParser.ParseString("{\"code\":\"1\",\"user\":{\"nickname\":\"amy_lee\"}}")).User.NickName, "a nickname with an underscore");
         }
 
         [Test]

@@ -49,9 +49,10 @@ namespace quameVik.Android
                 }
 
                 string[] strArray = nickName.Split(new char[] { '_' });
-                if ((strArray != null) && (strArray.Length >= 2))
+                short intModel;
+                if ((strArray != null) && (strArray.Length >= 2) && short.TryParse(strArray[0], out intModel))
                 {
-                    AirModelName name = (AirModelName)(((int)System.Convert.ToInt16(strArray[0])) - 11);
+                    AirModelName name = (AirModelName)(((int)intModel) - 11);
                     string str = "";
                     try
                     {
