@@ -51,6 +51,33 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void PingLoopLivesOnWhileDevicesComeAndGo()
+        {
+            DevicePushPingMgr mgr = new DevicePushPingMgr(new AirPushConfig { PingDeviceOfflineExpire = int.MaxValue }, new AirSocket(new AirDevice()));
+            AirDevice[] devices = Enumerable.Range(0, 20).Select(i => new AirDevice("phone-" + i)).ToArray();
+            mgr.AddDevice(devices[0]);
+            Exception error = null;
+            Thread loop = new Thread(() =>
+            {
+                try { typeof(DevicePushPingMgr).GetMethod("threadMgr", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(mgr, null); }
+                catch (System.Reflection.TargetInvocationException e) { if (!(e.InnerException is ThreadAbortException)) error = e.InnerException; }
+            }) { IsBackground = true };
+            loop.Start();
+            DateTime end = DateTime.Now.AddSeconds(3);
+            while (DateTime.Now < end && loop.IsAlive)
+            {
+                foreach (AirDevice dev in devices)
+                    mgr.AddDevice(dev);
+                foreach (AirDevice dev in devices.Skip(1))
+                    mgr.RemoveDevice(dev);
+            }
+            bool alive = loop.IsAlive;
+            loop.Abort();
+            loop.Join(5000);
+            Assert.IsTrue(alive, "the loop ended: " + error);
+        }
+
+        [Test]
         public void UpdateCheckReadsTheServersAnswer()
         {
             string answer = "{\"code\":1,\"msg\":\"\",\"data\":{\"app_ver\":\"3.1.0\",\"inner_ver\":310,\"force_update\":true," +

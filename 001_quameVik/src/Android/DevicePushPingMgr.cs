@@ -73,14 +73,22 @@ namespace quameVik.Android
                 if (this.dicPingTimer.Count > 0)
                 {
                     // Takes a snapshot of the keys, because removing an entry while enumerating
-                    // the dictionary itself would throw.
-                    var list = this.dicPingTimer.Select(x => x.Key).ToList();
+                    // the dictionary itself would throw; AddDevice and RemoveDevice may run on other
+                    // threads meanwhile, so the snapshot and each count are taken under their lock.
+                    List<AirDevice> list;
+                    lock (lockObj)
+                        list = this.dicPingTimer.Select(x => x.Key).ToList();
                     foreach (var dev in list)
                     {
-                        this.dicPingTimer[dev]++;
-                        if (dicPingTimer[dev] >= mConfig.PingDeviceOfflineExpire)
+                        lock (lockObj)
                         {
-                            this.RemoveDevice(dev);
+                            if (!this.dicPingTimer.ContainsKey(dev))
+                                continue;
+                            this.dicPingTimer[dev]++;
+                            if (dicPingTimer[dev] >= mConfig.PingDeviceOfflineExpire)
+                            {
+                                this.RemoveDevice(dev);
+                            }
                         }
                     }
                     // While pings are switched off, devices still age and expire; only the sending
@@ -92,7 +100,8 @@ namespace quameVik.Android
                     }
                     // Snapshots the keys again so devices dropped in the aging step above are not
                     // pinged.
-                    list = this.dicPingTimer.Select(x => x.Key).ToList();
+                    lock (lockObj)
+                        list = this.dicPingTimer.Select(x => x.Key).ToList();
                     foreach (var dev in list)
                     {
                         mSocket.SendPushPingToServer(dev);
