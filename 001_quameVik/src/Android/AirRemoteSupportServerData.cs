@@ -63,9 +63,10 @@ namespace quameVik.Android
                     string strUrl = UrlSharecodeVerifypwd;
                     string strData = NLogRef.LogMsg.PasswordkEncode64StrData;
                     System.IO.MemoryStream strReturn = this._webHelper.GetData(strUrl, 10, Encoding.UTF8.GetBytes(strData));
-                    // GetData always returns a stream, even an empty one on failure, so this null
-                    // test always passes and the result is Success.
-                    if (strReturn != null)
+                    // GetData returns a stream, an empty one on failure, so the server's reply code tells.
+                    JsonObject reply = new JsonObject();
+                    DynamicJsonConverter.BuildJsonObject(Encoding.UTF8.GetString(strReturn.ToArray()), reply);
+                    if (reply.getInt("code") == 1)
                     {
                         return ExecuteResult.Success;
                     }
