@@ -29,7 +29,7 @@ namespace quameVik.Android
                 // The key is the device ID with the platform number appended, compared ignoring
                 // case. Adding the same device twice on the same platform makes Dictionary.Add
                 // throw ArgumentException.
-                _DevicesToUpload.Add(strDeviceID + AirGlobal._intPlatform.ToString(), null);
+                _DevicesToUpload.Add(strDeviceID + AirGlobal._intPlatform.ToString(), new AirDevice(strDeviceID));
             }
         }
 
@@ -57,9 +57,8 @@ namespace quameVik.Android
                         {
                             if (queue.TryDequeue(out AirFileArgs file))
                             {
-                                // The dictionary entry is the value stored by AddTask, and AddTask
-                                // always stores null, so d.Value must be filled in before this
-                                // point.
+                                // The dictionary entry is the device that AddTask stored; its
+                                // transfer server is made on first use.
                                 if (d.Value.FileTransferServer == null)
                                 {
                                     d.Value.FileTransferServer = new AirFileTransferServer();
