@@ -113,10 +113,9 @@ Public Class frmActionMenu
     End Sub
 
     ''' <summary>
-    ''' btnMenu.Click is also handled by btnKeyboard_MouseClick, so each menu click raises both
-    ''' InputClick and MenuClick.
+    ''' Raises InputClick; the menu button's click is handled by btnKeyboard_MouseClick alone.
     ''' </summary>
-    Private Sub btnClick_MouseClick(sender As Object, e As EventArgs) Handles btnMenu.Click
+    Private Sub btnClick_MouseClick(sender As Object, e As EventArgs)
         RaiseEvent InputClick(sender, Nothing)
     End Sub
 

@@ -1658,7 +1658,7 @@ Partial Public Class frmVNC
 
     ''' <summary>
     ''' The action menu of the device, under the mirror window: screenshot, recording, quality,
-    ''' the phone's volume and lock keys, input, full screen.
+    ''' the phone's volume, lock and menu keys, full screen.
     ''' </summary>
     Private Sub InitActionMenu()
         Dim actionMenu As frmActionMenu = frmActionMenu.NewActionMenu(mDevice)

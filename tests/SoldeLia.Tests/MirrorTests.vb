@@ -147,6 +147,18 @@ Public Class MirrorTests
     End Sub
 
     <Test>
+    Public Sub ActionMenusMenuButtonPressesThePhonesMenuKeyOnly()
+        Dim log As New System.Collections.Concurrent.ConcurrentQueue(Of String)
+        AddHandler mPhone.Logged, Sub(line) log.Enqueue(line)
+        Dim menu = SoldeLia.frmActionMenu.GetActionMenu(mDevice)
+        Raise(menu.Controls.Find("btnMenu", True)(0), "OnClick", EventArgs.Empty)
+        Dim keyboards = Application.OpenForms.OfType(Of SoldeLia.frmKeyboardInput)().ToList()
+        keyboards.ForEach(Sub(k) k.Close())
+        Assert.IsEmpty(keyboards, "the menu button opened the keyboard window")
+        Assert.IsTrue(NearbyTests.WaitFor(Function() log.Any(Function(l) l.EndsWith("key 82"))), "the menu key did not reach the phone")
+    End Sub
+
+    <Test>
     Public Sub ClosingAsksAndKeepsTheMirrorInTheBackground()
         Try
             mVnc.BeginInvoke(New Action(Sub()
