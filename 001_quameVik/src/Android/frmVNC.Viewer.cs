@@ -42,9 +42,7 @@ namespace quameVik.Android
 				}
 				else
 				{
-					// The statistics reset runs before _Device is replaced on the next line, so
-					// it is keyed on the device this form held before the call.
-					this._Statistics = RTCStatistics.ResetStatistics(this._Device, this._Device.share_code, true, (MqttFeatureType)this.RealAirMirrorMode, false);
+					this._Statistics = RTCStatistics.ResetStatistics(device, device.share_code, true, (MqttFeatureType)this.RealAirMirrorMode, false);
 					this._Device = device;
 					bool isRS = this._Device.IsRS;
 					if (isRS)
