@@ -76,6 +76,18 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void TextBoxDrawsItsLineBorderFadingToWhite()
+        {
+            using (tbTextBox box = new tbTextBox { Size = new Size(100, 24), BorderStyle = tbBorderStyle.FixedLine, BorderColor = Color.Red, BackColor = Color.Black })
+            using (Bitmap bmp = new Bitmap(100, 24))
+            {
+                box.DrawToBitmap(bmp, new Rectangle(0, 0, 100, 24));
+                Assert.AreEqual(Color.Red.ToArgb(), bmp.GetPixel(30, 23).ToArgb(), "the colour holds up to 40%");
+                Assert.AreEqual(Color.White.ToArgb(), bmp.GetPixel(60, 23).ToArgb(), "white from 50%");
+            }
+        }
+
+        [Test]
         public void BorderRadiusRoundTripsThroughItsConverter()
         {
             TypeConverter conv = TypeDescriptor.GetConverter(typeof(skBorderRadius));
