@@ -36,6 +36,7 @@ namespace quameVik.CoreFoundation
 
 		private AppDeviceDB()
 		{
+			this.dbPath = Path.Combine(Folder.UserAppDataEx, "DB", "AppDevice.db");
 		}
 
 		public void Dispose()
