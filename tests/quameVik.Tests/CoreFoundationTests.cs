@@ -264,6 +264,17 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void MediaInfoTimesAVbrStreamByItsFrames()
+        {
+            // MPEG-1 layer III, 64 kbit/s, 44100 Hz, padded, joint stereo, with a Xing header.
+            byte[] stream = new byte[4096];
+            stream[0] = 0xFF; stream[1] = 0xFB; stream[2] = 0x52; stream[3] = 0x40;
+            Encoding.ASCII.GetBytes("Xing").CopyTo(stream, 36);
+            MediaInfo info = new MediaInfo(stream);
+            Assert.AreEqual((info.FrameLength - 1) * 1152 * 1000.0 / 44100, info.GetMp3Duration(ref stream), 1, "1152 samples a frame at 44100 Hz");
+        }
+
+        [Test]
         public void ExifReaderFindsTheExifSegment()
         {
             // SOI, APP1 "Exif" with a little-endian TIFF header and one entry (orientation 1), EOI.

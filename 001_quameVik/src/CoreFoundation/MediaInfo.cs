@@ -407,15 +407,18 @@ namespace quameVik.CoreFoundation
             FindFrameSync(ref info);
             if (IsFrameHeader(ref info, mMp3Begin))
             {
-                // mp3 = MPEG Layer 3; mp2 = MPEG Layer 2; mp1 = MPEG Layer 1; mp0 = MPEG Layer 0
+                // Version bits 11 = MPEG-1 ("1"); 10 = MPEG-2, 01 = reserved and 00 = MPEG-2.5 ("0",
+                // half the samples in a layer III frame). The two bits after them give the layer:
+                // 01 = III, 10 = II, 11 = I.
+                string layer = (4 - ((info[mMp3Begin + 1] >> 1) & 3)).ToString();
                 if ((info[mMp3Begin + 1] & 24 & 255) == 24)
-                    samplePerFrame = GetSamplePerFrame("mp3", null);
+                    samplePerFrame = GetSamplePerFrame("1", layer);
                 else if ((info[mMp3Begin + 1] & 16 & 255) == 16)
-                    samplePerFrame = GetSamplePerFrame("mp2", null);
+                    samplePerFrame = GetSamplePerFrame("0", layer);
                 else if ((info[mMp3Begin + 1] & 8 & 255) == 8)
-                    samplePerFrame = GetSamplePerFrame("mp1", null);
+                    samplePerFrame = GetSamplePerFrame("0", layer);
                 else if ((info[mMp3Begin + 1] & 0 & 255) == 0)
-                    samplePerFrame = GetSamplePerFrame("mp0", null);
+                    samplePerFrame = GetSamplePerFrame("0", layer);
                 mBitRate = GetBitRate(ref info, mMp3Begin);
             }
 
@@ -431,14 +434,14 @@ namespace quameVik.CoreFoundation
                 {
                     // The Xing Frame count is not very reliable. This can be used for variable encoding files to calc length
                     mMp3XingFrames = GetXingFrames(ref info, mframeHead);
-                    mPlayTime = (double)(mMp3XingFrames - 1) * samplePerFrame * 1000 * BitRate;
+                    mPlayTime = (double)(mMp3XingFrames - 1) * samplePerFrame * 1000 / Sampling;
                     return mPlayTime;
                 }
 
                 if (VBRiHead)
                 {
                     mVBRiFrames = GetVBRiFrames(ref info, mframeHead);
-                    mPlayTime = (double)(mVBRiFrames - 1) * samplePerFrame * 1000 * BitRate;
+                    mPlayTime = (double)(mVBRiFrames - 1) * samplePerFrame * 1000 / Sampling;
                     return mPlayTime;
                 }
             }
