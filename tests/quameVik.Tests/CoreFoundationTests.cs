@@ -275,6 +275,31 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void MediaMasterConvertsATaskOnce()
+        {
+            // 0.1 s of silence, 8000 Hz, mono, 16-bit PCM.
+            byte[] pcm = new byte[1600];
+            byte[] wav = Encoding.ASCII.GetBytes("RIFF").Concat(BitConverter.GetBytes(36 + pcm.Length)).Concat(Encoding.ASCII.GetBytes("WAVEfmt "))
+                .Concat(BitConverter.GetBytes(16)).Concat(BitConverter.GetBytes((short)1)).Concat(BitConverter.GetBytes((short)1))
+                .Concat(BitConverter.GetBytes(8000)).Concat(BitConverter.GetBytes(16000)).Concat(BitConverter.GetBytes((short)2))
+                .Concat(BitConverter.GetBytes((short)16)).Concat(Encoding.ASCII.GetBytes("data")).Concat(BitConverter.GetBytes(pcm.Length)).Concat(pcm).ToArray();
+            string path = Path.Combine(_dir, "tone.wav");
+            File.WriteAllBytes(path, wav);
+            MediaMaster master = new MediaMaster();
+            int ends = 0;
+            using (ManualResetEvent ended = new ManualResetEvent(false))
+            {
+                master.ConvertEnd += (s, e) => { Interlocked.Increment(ref ends); ended.Set(); };
+                master.CreateM4r(path, false, "u");
+                Assert.IsTrue(ended.WaitOne(10000), "the timer converts the task");
+                Thread.Sleep(3000);
+                master.Dispose();
+            }
+            Assert.AreEqual(1, ends, "a converted task is not converted again on the next tick");
+            Assert.IsTrue(File.Exists(Path.ChangeExtension(path, ".m4r")), "the ringtone is written beside the source");
+        }
+
+        [Test]
         public void ExifReaderFindsTheExifSegment()
         {
             // SOI, APP1 "Exif" with a little-endian TIFF header and one entry (orientation 1), EOI.

@@ -212,6 +212,9 @@ namespace quameVik.CoreFoundation
 								FFmpeg.Handle().Duration = mediaTask.MediaInfo.Duration;
 							}
 							FFmpeg.Handle().ConvertFile2(string.Join(" ", (string[])arrayList.ToArray(typeof(string))), mediaTask.InputFile);
+							// The converted task leaves the list, so the next tick takes the next task
+							// instead of converting this one again.
+							this.Delete(mediaTask);
 							mediaTask.State = MediaTaskState.Waiting;
 						}
 						num++;
@@ -379,6 +382,7 @@ namespace quameVik.CoreFoundation
 				// The ringtone is written next to the source file with its extension changed to
 				// .m4r.
 				mediaTask2.OutputFile = Path.ChangeExtension(strFilePath, ".m4r");
+				mediaTask2.ConvertMediaType = ConvertMediaType.Ringtone;
 				// A task is queued as pending only when MaxConvertCount is at least 3, it should
 				// start immediately, and another task is converting; otherwise it joins the active
 				// list at once. With the default limit of 2 it always joins the active list.
