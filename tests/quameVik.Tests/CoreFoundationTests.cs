@@ -299,6 +299,24 @@ namespace quameVik.Tests
             Assert.IsTrue(File.Exists(Path.ChangeExtension(path, ".m4r")), "the ringtone is written beside the source");
         }
 
+        [Test, Timeout(10000)]
+        public void MusicManageDisposeOnTheWindowThreadReturns()
+        {
+            // A worker's completion is posted to the window thread that started it, here this one.
+            SynchronizationContext old = SynchronizationContext.Current;
+            SynchronizationContext.SetSynchronizationContext(new System.Windows.Forms.WindowsFormsSynchronizationContext());
+            try
+            {
+                MusicManage music = MusicManage.Instance();
+                music.DeleteAnalysisFolder(new List<string>());
+                music.Dispose();
+            }
+            finally
+            {
+                SynchronizationContext.SetSynchronizationContext(old);
+            }
+        }
+
         [Test]
         public void ExifReaderFindsTheExifSegment()
         {

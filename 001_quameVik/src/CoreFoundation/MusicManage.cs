@@ -1019,8 +1019,8 @@ namespace quameVik.CoreFoundation
 
         /// <summary>
         /// Sets the exit flag and then blocks, polling every 100 ms, until every worker stops.
-        /// Called on the UI thread, this can wait forever when a worker needs the UI thread to
-        /// finish, since RunWorkerCompleted is posted there.
+        /// Each poll also runs the thread's pending messages, since a worker started on the UI
+        /// thread posts its RunWorkerCompleted there, and only that clears IsBusy.
         /// </summary>
         public void Dispose()
         {
@@ -1034,6 +1034,7 @@ namespace quameVik.CoreFoundation
                     _bwImport.IsBusy ||
                     _bwCreateWave.IsBusy)
                 {
+                    System.Windows.Forms.Application.DoEvents();
                     Thread.Sleep(100);
                 }
 
