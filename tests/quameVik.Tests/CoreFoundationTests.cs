@@ -100,6 +100,14 @@ namespace quameVik.Tests
             Assert.AreEqual(2, ((Dictionary<object, object>)dict["b"])["c"]);
             Assert.IsNull(MyJson.DeserializeFromJsonString<Sample>("not json"));
         }
+
+        [Test]
+        public void PlistBooleanReadsTheTrueAndFalseElements()
+        {
+            string plist = "<?xml version=\"1.0\"?><plist version=\"1.0\"><dict><key>On</key><true/><key>Off</key><false/></dict></plist>";
+            Assert.IsTrue(Utility.SearchXmlByKeyAsBoolean(plist, "On"));
+            Assert.IsFalse(Utility.SearchXmlByKeyAsBoolean(plist, "Off"));
+        }
         #endregion
 
         #region Downloads

@@ -214,9 +214,9 @@ namespace quameVik.CoreFoundation
                         XmlNode valueNode = node2.NextSibling;
                         if (valueNode != null)
                         {
-                            // An empty element such as <true/> has empty InnerText, so its value
-                            // comes back as "".
-                            return valueNode.InnerText;
+                            // A boolean is the empty element <true/> or <false/>, so its name is
+                            // its value.
+                            return valueNode.Name == "true" || valueNode.Name == "false" ? valueNode.Name : valueNode.InnerText;
                         }
                     }
                 }
@@ -226,9 +226,9 @@ namespace quameVik.CoreFoundation
 
         public static bool SearchXmlByKeyAsBoolean(string strPlist, string strKey)
         {
-            // This is true only when the value is exactly "t". The comparison is case-sensitive
+            // This is true only when the value is exactly "true". The comparison is case-sensitive
             // because ignoreCase is false.
-            if (Operators.CompareString(SearchXmlByKey(strPlist, strKey), "t", false) == 0)
+            if (Operators.CompareString(SearchXmlByKey(strPlist, strKey), "true", false) == 0)
             {
                 return true;
             }
