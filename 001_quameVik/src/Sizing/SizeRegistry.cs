@@ -13,8 +13,8 @@ namespace Sizing
         static readonly SizeRegistry _shared = new SizeRegistry();
 
         public Dictionary<int, Size> SizesByKey = new Dictionary<int, Size>() {
-            {589824,new Size(1024,576)},
             {786432,new Size(1024,768)},
+            {589824,new Size(1024,576)},
             {435456,new Size(669,650)},
             {204800,new Size(640,320)},
             { 384480,new Size(256,250)},
@@ -29,7 +29,7 @@ namespace Sizing
         {
             // A count at or above the first key gets the first size, at or below the last key gets
             // the last size. Counts in between need an exact key; anything else gives an empty
-            // Size. 1000000 gives 1024x576.
+            // Size. 1000000 gives 1024x768.
             if (imgResoliutionSize >= SizesByKey.First().Key)
                 return SizesByKey.First().Value;
             else if (imgResoliutionSize <= SizesByKey.Last().Key)
