@@ -114,6 +114,24 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void LabelOfOneCharacterTakesOneRow()
+        {
+            int height = 0, lineHeight = 0;
+            System.Threading.Thread t = new System.Threading.Thread(() =>
+            {
+                using (skLabel label = new skLabel { Width = 100 })
+                {
+                    label.skText = "A";
+                    height = label.ClientSize.Height;
+                    lineHeight = label.skTextFont.Height;
+                }
+            }) { IsBackground = true };
+            t.Start();
+            Assert.IsTrue(t.Join(10000), "measuring the label never ended");
+            Assert.Less(height, 2 * lineHeight);
+        }
+
+        [Test]
         public void TreeNodeExpandsAndCollapsesItsChildren()
         {
             using (Form form = new Form())

@@ -1334,8 +1334,9 @@ namespace quameVik.CoreModule
 			SizeF tmpSize = sizeT;
 			// When the text is narrower than one row, the width is narrowed in 5 px steps until
 			// GDI+ wraps it onto two lines. The loop below then keeps narrowing while it stays on
-			// one line; the last one-line width becomes the row limit.
-			if (intRows == 0)
+			// one line; the last one-line width becomes the row limit. Text that stays on one line
+			// even 1 px wide (empty, or a single character) never wraps and keeps one row.
+			if (intRows == 0 && g.MeasureString(strText, textFont, 1, sf).Height > textFont.Height + 5)
 			{
 				tmpSize = g.MeasureString(strText, textFont, maxWidth, sf);
 				//扩充到最大宽度
