@@ -132,6 +132,21 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void FlowPanelKeepsItsScrollbarAtTheRightEdgeWhenResized()
+        {
+            using (Form form = new Form { Size = new Size(600, 400) })
+            using (skFlowLayoutPanelWithScroll panel = new skFlowLayoutPanelWithScroll { Size = new Size(200, 150) })
+            {
+                form.Controls.Add(panel);
+                form.Show();
+                Control bar = panel.Controls.Find("Scrollbar", false)[0];
+                Size gap = new Size(panel.Width - bar.Right, panel.Height - bar.Bottom);
+                panel.Size = new Size(300, 250);
+                Assert.AreEqual(gap, new Size(panel.Width - bar.Right, panel.Height - bar.Bottom));
+            }
+        }
+
+        [Test]
         public void TreeNodeExpandsAndCollapsesItsChildren()
         {
             using (Form form = new Form())

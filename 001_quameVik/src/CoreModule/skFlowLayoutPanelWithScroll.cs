@@ -856,6 +856,7 @@ namespace quameVik.CoreModule
             this.pnlSplit.skViewParas = null;
             this.pnlSplit.skViewTypes = null;
             this.pnlSplit.TabIndex = 3;
+            this.flpContent.Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right;
             this.flpContent.AutoScroll = true;
             this.flpContent.BackColor = Color.White;
             this.flpContent.Frame = new Rectangle(0, 18, 307, 156);
