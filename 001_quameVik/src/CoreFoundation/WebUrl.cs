@@ -88,6 +88,106 @@ namespace quameVik.CoreFoundation
                 ProjectData.SetProjectError(exception2);
                 ProjectData.ClearProjectError();
             }
+            // Each URL property takes the entry named after it; one the table lacks stays null.
+            AndroidAppEditor = GetUrl(nameof(AndroidAppEditor));
+            AndroidAppInfoPage = GetUrl(nameof(AndroidAppInfoPage));
+            AndroidAppUpdate = GetUrl(nameof(AndroidAppUpdate));
+            AndroidDaemon = GetUrl(nameof(AndroidDaemon));
+            AndroidDetail = GetUrl(nameof(AndroidDetail));
+            AndroidDriver = GetUrl(nameof(AndroidDriver));
+            AndroidMarket = GetUrl(nameof(AndroidMarket));
+            AndroidVendors = GetUrl(nameof(AndroidVendors));
+            AppDetail = GetUrl(nameof(AppDetail));
+            AppDownloadInfo = GetUrl(nameof(AppDownloadInfo));
+            AppInfoPage = GetUrl(nameof(AppInfoPage));
+            ChinaAppDetail = GetUrl(nameof(ChinaAppDetail));
+            ChinaCarrierHelper = GetUrl(nameof(ChinaCarrierHelper));
+            ChinaCarrierNotVaild = GetUrl(nameof(ChinaCarrierNotVaild));
+            ChinaCarrierTheme = GetUrl(nameof(ChinaCarrierTheme));
+            ChinaGetAppData = GetUrl(nameof(ChinaGetAppData));
+            ChinaGetAppUrl = GetUrl(nameof(ChinaGetAppUrl));
+            ChinaMoreApp = GetUrl(nameof(ChinaMoreApp));
+            ChinaMoreHome = GetUrl(nameof(ChinaMoreHome));
+            ChinaMoreTui = GetUrl(nameof(ChinaMoreTui));
+            ChinaMusicSearchKey = GetUrl(nameof(ChinaMusicSearchKey));
+            ChinaRubbishUnClearApp = GetUrl(nameof(ChinaRubbishUnClearApp));
+            ChinaRubbishUserCount = GetUrl(nameof(ChinaRubbishUserCount));
+            ChinaYueYuZhuShou = GetUrl(nameof(ChinaYueYuZhuShou));
+            DebDownloadCenter = GetUrl(nameof(DebDownloadCenter));
+            iOSAppEditor = GetUrl(nameof(iOSAppEditor));
+            quameVikHonePage = GetUrl(nameof(quameVikHonePage));
+            quameVikWeiBo = GetUrl(nameof(quameVikWeiBo));
+            iTunesIsTooLow = GetUrl(nameof(iTunesIsTooLow));
+            PageAuthroizeHelper = GetUrl(nameof(PageAuthroizeHelper));
+            PageFAQ = GetUrl(nameof(PageFAQ));
+            PageFeedback = GetUrl(nameof(PageFeedback));
+            PageHome = GetUrl(nameof(PageHome));
+            PageInstalliTunes = GetUrl(nameof(PageInstalliTunes));
+            PageInstalliTunesFailed = GetUrl(nameof(PageInstalliTunesFailed));
+            PageInstallFailed = GetUrl(nameof(PageInstallFailed));
+            PageJailbreak = GetUrl(nameof(PageJailbreak));
+            PageNote = GetUrl(nameof(PageNote));
+            PageNoDevice = GetUrl(nameof(PageNoDevice));
+            PagePhotoRepair = GetUrl(nameof(PagePhotoRepair));
+            PageRegisterAppleID = GetUrl(nameof(PageRegisterAppleID));
+            PageTuiPhotoHelp = GetUrl(nameof(PageTuiPhotoHelp));
+            PageUnInstalliTunes = GetUrl(nameof(PageUnInstalliTunes));
+            PageWelcome = GetUrl(nameof(PageWelcome));
+            PostActionData = GetUrl(nameof(PostActionData));
+            PostAndroidDeviceInfo = GetUrl(nameof(PostAndroidDeviceInfo));
+            PostAssistantInfo = GetUrl(nameof(PostAssistantInfo));
+            PostAuthroizeResult = GetUrl(nameof(PostAuthroizeResult));
+            PostDeviceInfo = GetUrl(nameof(PostDeviceInfo));
+            PostDownloadStatus = GetUrl(nameof(PostDownloadStatus));
+            PostInstalledSoft = GetUrl(nameof(PostInstalledSoft));
+            ResourceAppAPI = GetUrl(nameof(ResourceAppAPI));
+            ResourceAppDetailCSS = GetUrl(nameof(ResourceAppDetailCSS));
+            ResourceAppDetailJS = GetUrl(nameof(ResourceAppDetailJS));
+            ResourceAppDetailjQuery = GetUrl(nameof(ResourceAppDetailjQuery));
+            ResourceAppPayment = GetUrl(nameof(ResourceAppPayment));
+            ResourceDownHeader = GetUrl(nameof(ResourceDownHeader));
+            ResourceRegular = GetUrl(nameof(ResourceRegular));
+            ResourceScreenShotDevice = GetUrl(nameof(ResourceScreenShotDevice));
+            ResourceScreenShotMounterIni = GetUrl(nameof(ResourceScreenShotMounterIni));
+            ResourceScreenShotShell = GetUrl(nameof(ResourceScreenShotShell));
+            ResourceSitePlist = GetUrl(nameof(ResourceSitePlist));
+            ResourceSitePlistV3 = GetUrl(nameof(ResourceSitePlistV3));
+            ResourceVendors = GetUrl(nameof(ResourceVendors));
+            SalesInfoUrl = GetUrl(nameof(SalesInfoUrl));
+            ServerAssitantUpdate = GetUrl(nameof(ServerAssitantUpdate));
+            ServerAssitantUpdateLog = GetUrl(nameof(ServerAssitantUpdateLog));
+            ServerAssitantUpdateLogKK = GetUrl(nameof(ServerAssitantUpdateLogKK));
+            ServerAssitantUpdateLogV3 = GetUrl(nameof(ServerAssitantUpdateLogV3));
+            ServerAssitantUpdateLogWXEmoticon = GetUrl(nameof(ServerAssitantUpdateLogWXEmoticon));
+            ServerAuthorize = GetUrl(nameof(ServerAuthorize));
+            ServerAuthorizePhone = GetUrl(nameof(ServerAuthorizePhone));
+            ServerAuthorizeReset = GetUrl(nameof(ServerAuthorizeReset));
+            ServerAuthorizeSecond = GetUrl(nameof(ServerAuthorizeSecond));
+            ServerCheckCosignOverdue = GetUrl(nameof(ServerCheckCosignOverdue));
+            ServerGrappaData = GetUrl(nameof(ServerGrappaData));
+            ServerInstall = GetUrl(nameof(ServerInstall));
+            ServerLookupAppInfo = GetUrl(nameof(ServerLookupAppInfo));
+            ServeriTunesOffset = GetUrl(nameof(ServeriTunesOffset));
+            ServeriTunesOffsetCig = GetUrl(nameof(ServeriTunesOffsetCig));
+            ServeriTunesOffsetSCInfo = GetUrl(nameof(ServeriTunesOffsetSCInfo));
+            ServerOneKeyAPI = GetUrl(nameof(ServerOneKeyAPI));
+            ServerPopMsg = GetUrl(nameof(ServerPopMsg));
+            ServerPush = GetUrl(nameof(ServerPush));
+            ServerSettings = GetUrl(nameof(ServerSettings));
+            ServerSoftInfo = GetUrl(nameof(ServerSoftInfo));
+            ServerSoftRepair = GetUrl(nameof(ServerSoftRepair));
+            ServerSoftUpdate = GetUrl(nameof(ServerSoftUpdate));
+            ServerTui = GetUrl(nameof(ServerTui));
+            SupportWebSite = GetUrl(nameof(SupportWebSite));
+            UnrecognizeDevicePage = GetUrl(nameof(UnrecognizeDevicePage));
+            WeixinEmoticon = GetUrl(nameof(WeixinEmoticon));
+        }
+
+        private static string GetUrl(string key)
+        {
+            string url;
+            m_DictUrl.TryGetValue(key, out url);
+            return url;
         }
 
         public static string AndroidAppEditor { get; }
