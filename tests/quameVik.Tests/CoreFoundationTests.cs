@@ -268,6 +268,7 @@ namespace quameVik.Tests
                 Assert.AreEqual("3", mp3.LayerVersion);
                 Assert.AreEqual(44100, mp3.Sampling);
                 Assert.AreEqual(128000, mp3.BitRate);
+                Assert.AreEqual(20 * 1152 * 1000.0 / 44100, mp3.Duration, 10, "a constant-bitrate file plays for its bytes at its bitrate");
             }
         }
 

@@ -690,7 +690,8 @@ namespace quameVik.CoreFoundation
 
         public double getCBRTime(ref byte[] info, int frameHead)
         {
-            return ((long)(mMp3XingFrames - 1) * GetCurrentSamplePerFrame() * 1000 / 128000);
+            long size = mFile != null ? new FileInfo(mFile).Length : info.Length;
+            return mBitRate > 0 ? (double)(size - frameHead) * 8 * 1000 / mBitRate : 0;
         }
 
         public bool GetVBRorCBR(ref byte[] Info)
