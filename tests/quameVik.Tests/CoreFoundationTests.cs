@@ -299,6 +299,8 @@ namespace quameVik.Tests
             using (ManualResetEvent ended = new ManualResetEvent(false))
             {
                 master.ConvertEnd += (s, e) => { Interlocked.Increment(ref ends); ended.Set(); };
+                // A task ahead of it that is not waiting does not hold up the list.
+                master.CreateMp4(Path.Combine(_dir, "busy.wav"), "u").State = MediaTaskState.Converting;
                 master.CreateM4r(path, false, "u");
                 Assert.IsTrue(ended.WaitOne(10000), "the timer converts the task");
                 Thread.Sleep(3000);

@@ -216,11 +216,10 @@ namespace quameVik.CoreFoundation
 							// instead of converting this one again.
 							this.Delete(mediaTask);
 							mediaTask.State = MediaTaskState.Waiting;
+							// One task a tick: the first Waiting one in the list.
+							break;
 						}
 						num++;
-						// This break ends the loop after the first list entry, so each tick looks
-						// only at convertTasks[0].
-						break;
 					}
 					while (true);
 				}
