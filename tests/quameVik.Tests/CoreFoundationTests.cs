@@ -310,6 +310,15 @@ namespace quameVik.Tests
             Assert.IsTrue(File.Exists(Path.ChangeExtension(path, ".m4r")), "the ringtone is written beside the source");
         }
 
+        [Test]
+        public void VersionCompareWeighsEveryDottedNumber()
+        {
+            Assert.AreEqual("-1", VersionCompare.CompareVersion("1.2.3_5", "1.2.4_5"));
+            Assert.AreEqual("1", VersionCompare.CompareVersion("1.3.0_1", "1.2.9_7"));
+            Assert.AreEqual("1", VersionCompare.CompareVersion("1.2.4", "1.2.3"));
+            Assert.AreEqual("-1", VersionCompare.CompareVersion("3.7_7", "3.7_12"), "equal numbers leave it to the tag");
+        }
+
         [Test, Timeout(10000)]
         public void MusicManageDisposeOnTheWindowThreadReturns()
         {

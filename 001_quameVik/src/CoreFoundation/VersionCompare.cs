@@ -114,15 +114,16 @@ namespace quameVik.CoreFoundation
 
             string[] tokens1 = new string[3];
             string[] tokens2 = new string[3];
-            string[] parts1 = ver1.Split(new char[] { '_', '.' });
-            string[] parts2 = ver2.Split(new char[] { '_', '.' });
+            string[] parts1 = ver1.Split(new char[] { '_' });
+            string[] parts2 = ver2.Split(new char[] { '_' });
             tokens1[0] = parts1[0];
-            tokens1[1] = parts1[1];
+            tokens1[1] = parts1.Length > 1 ? parts1[1] : "0";
             // The third token is always "0", so the second and third numbers are always 0. In
-            // effect only parts[0] and then the tag decide the result.
+            // effect the dotted version before the "_" (one number by FormatVersion) and then the
+            // tag after it (0 when there is none) decide the result.
             tokens1[2] = "0";
             tokens2[0] = parts2[0];
-            tokens2[1] = parts2[1];
+            tokens2[1] = parts2.Length > 1 ? parts2[1] : "0";
             tokens2[2] = "0";
             regularString.tokenize(ref tokens1, ref versionNumbers);
             otherString.tokenize(ref tokens2, ref otherNumbers);
