@@ -66,8 +66,9 @@ namespace quameVik.CoreFoundation
                 //文件数
                 binaryWriter.Write(filesCount);
 
-                // 4 + 4 + 9 * 16 = 152, the starting data offset stored in the table.
-                Int64 totalSize = 4 + 4 + 9 * 16;
+                // 4 + 4 + 9 * 16 = 152, the starting data offset stored in the table; more than nine
+                // files get a table of their own length, so no entry lands on image data.
+                Int64 totalSize = 4 + 4 + Math.Max(9, filesCount) * 16;
 
                 //文件偏移指针
                 Int64 offset = totalSize;
@@ -75,7 +76,7 @@ namespace quameVik.CoreFoundation
                 int len;
                 byte[] buffer;
 
-                // Image bytes start being written right after the table, at byte 152.
+                // Image bytes start being written right after the table.
                 binaryWriter.Seek((int)totalSize, SeekOrigin.Begin);
                 int fileIndex = 0;
                 foreach (var emoticon in faces)
@@ -113,7 +114,7 @@ namespace quameVik.CoreFoundation
                 //文件数
                 binaryWriter.Write(list.Count());
 
-                Int64 totalSize = 4 + 4 + 9 * 16;
+                Int64 totalSize = 4 + 4 + Math.Max(9, list.Count()) * 16;
 
                 //文件偏移指针
                 Int64 offset = totalSize;
