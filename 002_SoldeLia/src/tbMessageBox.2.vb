@@ -185,7 +185,7 @@ Partial Public Class tbMessageBox
         Me.Close()
     End Sub
 
-    Private Sub InitButtons(arrText() As String, arrButtonWidth() As Integer)
+    Private Sub InitButtons(arrText() As String, arrButtonWidth() As Integer, arrResult() As String)
         Me.panelCustomButtons = New Panel() With {
             .Name = "panelCustomButtons",
             .AutoSize = True,
@@ -214,10 +214,11 @@ Partial Public Class tbMessageBox
             Dim buttonFore As Color
             Dim tbButtonBackIMG As Image
 
-            ' Each button text is parsed as a DialogResult member name and stored in the button's
-            ' Tag, so entries must be names such as "OK" or "Cancel". Enum.Parse is case-sensitive
-            ' here and throws ArgumentException for any other text.
-            Dim myButton As tbButton = Me.CreateButton(strText, buttonFore, tbButtonBackIMG, ImageState.Two, DirectCast([Enum].Parse(GetType(DialogResult), (arrText(num2) + "")), DialogResult))
+            ' A button text that names a DialogResult member, such as "OK" or "Cancel", is that
+            ' result; any other caption takes the result of the button at its place in arrResult.
+            Dim result As DialogResult
+            If Not [Enum].TryParse(arrText(num2) + "", result) Then result = DirectCast([Enum].Parse(GetType(DialogResult), arrResult(Math.Min(num2, arrResult.Length - 1))), DialogResult)
+            Dim myButton As tbButton = Me.CreateButton(strText, buttonFore, tbButtonBackIMG, ImageState.Two, result)
             myButton.BackColor = Color.Transparent
             ' After the loop this holds the ForeColor of the last button created.
             Me.tbttoncolor = myButton.ForeColor
@@ -306,17 +307,17 @@ Partial Public Class tbMessageBox
 
         Me.btnOK.Visible = False
         Me.btnCancel.Visible = False
-        If arrButtonText Is Nothing Then
-            Select Case buttons
-                Case MessageBoxButtons.OKCancel : arrButtonText = {"OK", "Cancel"}
-                Case MessageBoxButtons.YesNo : arrButtonText = {"Yes", "No"}
-                Case MessageBoxButtons.YesNoCancel : arrButtonText = {"Yes", "No", "Cancel"}
-                Case MessageBoxButtons.RetryCancel : arrButtonText = {"Retry", "Cancel"}
-                Case MessageBoxButtons.AbortRetryIgnore : arrButtonText = {"Abort", "Retry", "Ignore"}
-                Case Else : arrButtonText = {"OK"}
-            End Select
-        End If
-        Me.InitButtons(arrButtonText, arrButtonWidth)
+        Dim arrResult() As String
+        Select Case buttons
+            Case MessageBoxButtons.OKCancel : arrResult = {"OK", "Cancel"}
+            Case MessageBoxButtons.YesNo : arrResult = {"Yes", "No"}
+            Case MessageBoxButtons.YesNoCancel : arrResult = {"Yes", "No", "Cancel"}
+            Case MessageBoxButtons.RetryCancel : arrResult = {"Retry", "Cancel"}
+            Case MessageBoxButtons.AbortRetryIgnore : arrResult = {"Abort", "Retry", "Ignore"}
+            Case Else : arrResult = {"OK"}
+        End Select
+        If arrButtonText Is Nothing Then arrButtonText = arrResult
+        Me.InitButtons(arrButtonText, arrButtonWidth, arrResult)
         Dim intDefault As Integer = Math.Min(CInt(defaultButton) \ &H100, arrButtonText.Length - 1)
         Dim table As Control = Me.panelCustomButtons.Controls(0)
         If table.Controls.Count > intDefault Then Me.AcceptButton = TryCast(table.Controls(intDefault), IButtonControl)

@@ -344,6 +344,19 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub MessageBoxWithItsOwnCaptionsAnswersAsItsButtons()
+        Dim checked As Boolean = False
+        Dim box As New SoldeLia.tbMessageBox("Delete the file?", "Files", MessageBoxButtons.YesNo, SoldeLia.tbMessageBoxIcon.None, MessageBoxDefaultButton.Button1, "", checked, {"Delete", "Keep"})
+        Try
+            box.Show()
+            box.Controls.Find("panelCustomButtons", True)(0).Controls(0).Controls.OfType(Of Button)().Single(Function(b) b.Text = "Keep").PerformClick()
+            Assert.AreEqual(DialogResult.No, box.DialogResult)
+        Finally
+            box.Dispose()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SecondLaunchBringsTheRunningCopyForward()
         ' A window name of its own, so that no other copy running on this machine answers.
         Dim shipped As String = SoldeLia.frmLogin.BroadcastWindowName
