@@ -71,11 +71,8 @@ Public Class frmOpenNotyGuidance
                                                              End Sub
         End If
 
-        AddHandler mFormOpennotyGuidance.Load, Sub()
-                                                   ' Show is modeless, unlike the login dialog, so
-                                                   ' nothing waits on it.
-                                                   mFormOpennotyGuidance.Show()
-                                               End Sub
+        ' Show is modeless, unlike the login dialog, so nothing waits on it.
+        mFormOpennotyGuidance.Show()
     End Sub
 
     Private Sub BindMouseEvents(ByVal parent As System.Windows.Forms.Control)

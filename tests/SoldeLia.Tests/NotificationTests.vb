@@ -179,6 +179,17 @@ Public Class NotificationTests
     End Sub
 
     <Test>
+    Public Sub GuideToOpenTheNotificationsShows()
+        SoldeLia.frmOpenNotyGuidance.ShowOpenNotyGuidance(Nothing, New AirDevice With {.Name = "Phone A"})
+        Dim guide As SoldeLia.frmOpenNotyGuidance = Application.OpenForms.OfType(Of SoldeLia.frmOpenNotyGuidance)().FirstOrDefault()
+        Try
+            Assert.IsTrue(guide IsNot Nothing AndAlso guide.Visible, "the guide is not shown")
+        Finally
+            guide?.Dispose()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SignOutClosesTheFloatingNotifications()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = ConnectTests.StartPhone(folder)
