@@ -83,7 +83,8 @@ Partial Public Class frmAvatorEdit : Inherits frmPngBase
         ' Any failure is swallowed and the current image stays as it was.
         Try
             Dim strdataurl = Me.mApplication.Client.GetCurrentUserAvatar()
-            Me.wbAvator.SetImageSource(New Bitmap(strdataurl))
+            Me._Avatar = New Bitmap(strdataurl)
+            Me.wbAvator.SetImageSource(Me._Avatar)
         Catch ex As Exception
         End Try
     End Sub

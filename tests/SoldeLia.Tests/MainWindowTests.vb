@@ -406,4 +406,30 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub ProfilePhotoWindowHandsOnTheDownloadedPhoto()
+        Dim png As String = IO.Path.GetTempFileName()
+        Using bmp As New Bitmap(3, 2)
+            bmp.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Dim user As New AirUser() With {.AvatarInfo = New AirAvatar With {.URL = New Uri(png).AbsoluteUri, .LocalImgPath = png & ".png"}}
+        Dim before As AirUser = AirSocket.Instance.User
+        AirSocket.Instance.User = user
+        SoldeLia.Master.User = user
+        SoldeLia.Master.Socket = AirSocket.Instance
+        Dim center As SoldeLia.frmMsgCenter = OpenMain()
+        Try
+            Using f As New SoldeLia.frmAvatorEdit(center, "")
+                Dim handle As IntPtr = f.Handle
+                user.UserAvatorDownloader.Download()
+                Assert.IsNotNull(f.Avatar, "the photo is lost")
+                Assert.AreEqual(New Size(3, 2), f.Avatar.Size)
+            End Using
+        Finally
+            Done(center)
+            AirSocket.Instance.User = before
+            IO.File.Delete(png) : IO.File.Delete(png & ".png")
+        End Try
+    End Sub
+
 End Class
