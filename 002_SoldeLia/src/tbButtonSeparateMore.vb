@@ -543,6 +543,7 @@ Public Class tbButtonSeparateMore
             ' therefore does not call SetToolTip.
             If Me._tbToolTip <> value Then
                 Me._tbToolTip = value
+                If Me._toolTip Is Nothing Then Me._toolTip = New ToolTip()
                 Me._toolTip.SetToolTip(Me, value)
             End If
         End Set

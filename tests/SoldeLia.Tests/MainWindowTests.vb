@@ -432,4 +432,11 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub MoreButtonTakesATooltip()
+        Using b As New SoldeLia.tbButtonSeparateMore()
+            Assert.DoesNotThrow(Sub() b.tbToolTip = "More")
+        End Using
+    End Sub
+
 End Class
