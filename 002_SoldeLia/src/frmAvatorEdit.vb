@@ -97,6 +97,7 @@ Public Class frmAvatorEdit
     End Sub
     Private Sub ShowAvatorSize()
         Dim avatorImage = Me.AirUser.UserAvatorDownloader.ReadContentFromStream(Nothing)
+        Me.NewImage = avatorImage
         MsgBox(avatorImage.Width & ", " & avatorImage.Height)
     End Sub
 End Class
