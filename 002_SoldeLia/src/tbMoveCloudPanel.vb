@@ -67,9 +67,14 @@ Public Class tbMoveCloudPanel
 
         e.Graphics.DrawImage(Img_bg_right_disabled_, New Rectangle(New Point(left_x, 7), Img_bg_right_disabled_.Size))
 
-        Dim left_mvoe As Integer = 0
+        ' The cloud, cut to the fill's height, moves left by mTimer and starts again once it has
+        ' moved its own width.
+        Dim left_mvoe As Integer = -(mTimer Mod Img_Move_Cloud_.Width)
 
         Using cloud_bmp As New Bitmap(Img_Move_Cloud_.Width, Img_bg_fill_disabled_.Height)
+            Using g As Graphics = Graphics.FromImage(cloud_bmp)
+                g.DrawImage(Img_Move_Cloud_, New Rectangle(Point.Empty, Img_Move_Cloud_.Size))
+            End Using
             e.Graphics.DrawImage(cloud_bmp, New Rectangle(New Point(left_mvoe, 5), cloud_bmp.Size))
         End Using
 
