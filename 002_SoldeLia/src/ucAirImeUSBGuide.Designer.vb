@@ -8,6 +8,10 @@ Partial Class ucAirImeUSBGuide
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        If disposing Then
+            RemoveHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
+            RemoveHandler UsbManager.Manager.OnUsbStateChanged, AddressOf OnUsbStateChanged
+        End If
         MyBase.Dispose(disposing)
     End Sub
 

@@ -30,7 +30,7 @@ Public Class ucAirImeUSBGuide
         InitializeComponent()
         langInstance = quameVik.CoreFoundation.CultureLanguge.GetLang("SoldeLia.ucAirH5ImeUSBGuide")
         ' Subscribes to the device's USB manager, which keeps a reference to this control while
-        ' the handlers are attached.
+        ' the handlers are attached (Dispose removes them).
         AddHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
         AddHandler UsbManager.Manager.OnUsbStateChanged, AddressOf OnUsbStateChanged
         ' 自适应高DPI
