@@ -9,6 +9,10 @@ Partial Class frmUSBDevice
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing Then
+                RemoveHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
+                RemoveHandler UsbManager.Manager.OnUsbStateChanged, AddressOf OnUsbStateChanged
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try
