@@ -5,6 +5,10 @@ Partial Class frmUSBDeviceControl
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            RemoveHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
+            RemoveHandler UsbManager.Manager.OnAndroidNeedEnableUsbDebug, AddressOf OnAndroidDeviceNeedEnableUsbDebug
+        End If
         MyBase.Dispose(disposing)
     End Sub
 
