@@ -96,6 +96,22 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void ServerRepliesStayReadable()
+        {
+            using (TinyHttpServer server = new TinyHttpServer(Encoding.UTF8.GetBytes("busy"), 500))
+            {
+                AirServerRequestErrorArgs err = new AirServerRequestErrorArgs();
+                MemoryStream ms = new WebHelperImpl(null).GetData(server.Url, 10, err);
+                Assert.AreEqual(-5, err.ErrCode);
+                Assert.AreEqual("busy", err.ErrMsg);
+                Assert.AreEqual(4, ms.Length, "an error status's body");
+            }
+            string refused = "{\"error_code\":7,\"msg\":\"no\"}";
+            using (TinyHttpServer server = new TinyHttpServer(Encoding.UTF8.GetBytes(refused)))
+                Assert.AreEqual(refused, new WebHelperImpl(null).PostData(server.Url, 10, new byte[] { 1 }, new AirServerRequestErrorArgs()), "a server-defined error");
+        }
+
+        [Test]
         public void DeviceListAnswerFillsTheUsersDevices()
         {
             AirUser user = new AirUser();
@@ -201,11 +217,13 @@ namespace quameVik.Tests
     {
         private readonly HttpListener _listener = new HttpListener();
         private readonly byte[] _body;
+        private readonly int _status;
         public readonly string Url;
 
-        public TinyHttpServer(byte[] body)
+        public TinyHttpServer(byte[] body, int status = 200)
         {
             _body = body;
+            _status = status;
             Url = "http://127.0.0.1:" + FreePort() + "/";
             _listener.Prefixes.Add(Url);
             _listener.Start();
@@ -219,6 +237,7 @@ namespace quameVik.Tests
                 while (_listener.IsListening)
                 {
                     HttpListenerContext ctx = _listener.GetContext();
+                    ctx.Response.StatusCode = _status;
                     ctx.Response.ContentLength64 = _body.Length;
                     ctx.Response.OutputStream.Write(_body, 0, _body.Length);
                     ctx.Response.Close();

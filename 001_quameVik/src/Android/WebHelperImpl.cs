@@ -69,9 +69,8 @@ namespace quameVik.Android
                 {
                     string strString;
                     ms.Position = 0;
-                    // Disposing the StreamReader also disposes ms, so any later ms.Length or read
-                    // on the returned stream throws ObjectDisposedException.
-                    using (StreamReader sr = new StreamReader(ms))
+                    // The StreamReader leaves ms open, so it is returned readable.
+                    using (StreamReader sr = new StreamReader(ms, Encoding.UTF8, true, 1024, true))
                     {
                         strString = sr.ReadToEnd();
                     }
@@ -227,20 +226,20 @@ namespace quameVik.Android
                             {
                                 webMS.Write(buffer, 0, iread);
                             }
-                            msReturn = DecompressGZipStream(webMS, we.Response);
+                            msReturn = DecompressGZipStream(new MemoryStream(webMS.ToArray()), we.Response);
                         }
                     }
                 }
 
                 // An error status with a body yields -5 and the body text as the message. The
-                // StreamReader disposes msReturn, so the caller receives a closed stream.
+                // StreamReader leaves msReturn open for the caller.
                 if (msReturn != null && msReturn.Length > 0)
                 {
                     err.ErrCode = -5;
                     msReturn.Position = 0;
                     try
                     {
-                        using (StreamReader sr = new StreamReader(msReturn))
+                        using (StreamReader sr = new StreamReader(msReturn, Encoding.UTF8, true, 1024, true))
                         {
                             err.ErrMsg = sr.ReadToEnd();
                         }
@@ -342,7 +341,7 @@ namespace quameVik.Android
                                 {
                                     webMS.Write(buffer, 0, iread);
                                 }
-                                msReturn = DecompressGZipStream(webMS, webResponse);
+                                msReturn = DecompressGZipStream(new MemoryStream(webMS.ToArray()), webResponse);
                             }
                         }
                     }
