@@ -112,6 +112,14 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void StatisticsKeysEachHaveTheirOwnNumber()
+        {
+            string[] shared = Enum.GetNames(typeof(AirModelKey)).GroupBy(n => (int)Enum.Parse(typeof(AirModelKey), n))
+                .Where(g => g.Count() > 1).Select(g => string.Join("/", g)).ToArray();
+            Assert.IsEmpty(shared);
+        }
+
+        [Test]
         public void DeviceListAnswerFillsTheUsersDevices()
         {
             AirUser user = new AirUser();

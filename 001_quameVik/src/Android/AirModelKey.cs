@@ -270,11 +270,7 @@ namespace quameVik.Android
         SaveScreenShotAs = 63100002,
         OpenScreenShotFolder = 63100003,
         SwitchInput = 63100008,
-        PressMenu = 63100009,
-        /// <summary>
-        /// PressMenu and NotSupportAirMirror share 63100009. The number sent to the server is the
-        /// same for both, and converting that number back to a name yields only one of them.
-        /// </summary>
+        PressMenu = 63100012,
         NotSupportAirMirror = 63100009,
 
         StillTryAirMirror = 63100010,
@@ -766,8 +762,8 @@ namespace quameVik.Android
         //Push buttons of control
         PressHome = 63310021,
         /// <summary>
-        /// The task-list keys are written in the 631000xx range, not 63310xxx like their
-        /// neighbours. Queries on these buttons must use the values as written.
+        /// The task-list key is written in the 631000xx range, not 63310xxx like its
+        /// neighbours. Queries on this button must use the value as written.
         /// </summary>
         PressTaskList = 63100022,
         PressBack = 63310023,
@@ -781,7 +777,7 @@ namespace quameVik.Android
         ToAirPlaySetting= 63310031,
 
         FullScreenPressHome = 63310032,
-        FullScreenPressTaskList = 63100033,
+        FullScreenPressTaskList = 63310033,
         FullScreenPressBack = 63310034,
         FullScreenPressControlCenter = 63310035,
         FullScreenPressNotification = 63310036,
