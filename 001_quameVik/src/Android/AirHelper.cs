@@ -37,6 +37,9 @@ namespace quameVik.Android
 
         [DllImport("Kernel32.dll", CharSet = CharSet.Auto, SetLastError = true)]
         static extern SafeFileHandle CreateFile(string lpFileName, FileSystemRights dwDesiredAccess, System.IO.FileShare dwShareMode, IntPtr SecurityAttributes_MustBeZero, System.IO.FileMode dwCreationDisposition, System.IO.FileOptions dwFlagsAndAttributes, IntPtr hTemplateFile);
+
+        [DllImport("Kernel32.dll", SetLastError = true)]
+        static extern bool DeviceIoControl(SafeFileHandle hDevice, uint dwIoControlCode, byte[] lpInBuffer, int nInBufferSize, [Out] byte[] lpOutBuffer, int nOutBufferSize, out int lpBytesReturned, IntPtr lpOverlapped);
         static Dictionary<string, Dictionary<string, string>> dictCookies = new Dictionary<string, Dictionary<string, string>>();
         static List<string> lstIMEPackage = new List<string>();
         static string httpURL = string.Empty;
@@ -2219,6 +2222,10 @@ namespace quameVik.Android
             if (devHandle != null && !devHandle.IsInvalid)
             {
                 Byte[] buffer = new byte[10000];
+                // IOCTL_STORAGE_QUERY_PROPERTY with a zeroed query (StorageDeviceProperty, standard
+                // query) fills the buffer with the disk's descriptor, its serial number among it.
+                int intReturned;
+                DeviceIoControl(devHandle, 0x2D1400, new byte[12], 12, buffer, buffer.Length, out intReturned, IntPtr.Zero);
 
                 string serialNumber = Convert.ToBase64String(buffer);
                 return serialNumber;
