@@ -180,5 +180,22 @@ namespace quameVik.Tests
                 Assert.IsTrue(child.Visible, "a cancelled collapse hides nothing");
             }
         }
+
+        [Test]
+        public void TextDrawnOnABackgroundStaysVisible()
+        {
+            using (Bitmap bmp = new Bitmap(200, 60))
+            using (Graphics g = Graphics.FromImage(bmp))
+            using (Font font = new Font(FontFamily.GenericSansSerif, 28, FontStyle.Bold))
+            {
+                g.Clear(Color.White);
+                Rectangle drawn = skGuiHelper.DrawString(g, "WWW", Color.Black, font, new Rectangle(0, 0, 200, 60), ContentAlignment.MiddleCenter, Padding.Empty, Color.Red);
+                bool textSeen = false;
+                for (int x = drawn.Left; x < drawn.Right && !textSeen; x++)
+                    for (int y = drawn.Top; y < drawn.Bottom && !textSeen; y++)
+                        textSeen = bmp.GetPixel(x, y).R < 64;
+                Assert.IsTrue(textSeen, "the background covers the text");
+            }
+        }
     }
 }

@@ -1049,7 +1049,6 @@ namespace quameVik.CoreModule
 		{
 			Rectangle textRectDraw = new Rectangle();
 			StringFormat sft = CreateStringFormat(textAlign, noWarp);
-			DrawString(g, strText, textColor, textFont, textRect, sft);
 			//重新生成字符的区域
 			SizeF size = g.MeasureString(strText, textFont);
 
@@ -1064,6 +1063,7 @@ namespace quameVik.CoreModule
 				GraphicsPath textPath = CreateRoundPath(new Rectangle(textRectDraw.X - textPadding.Left, textRectDraw.Y - textPadding.Top, textRectDraw.Width + textPadding.Right, textRectDraw.Height + textPadding.Bottom), new skBorderRadius(radius));
 				g.FillPath(GetBrush(textBackColor), textPath);
 			}
+			DrawString(g, strText, textColor, textFont, textRect, sft);
 			return textRectDraw;
 		}
 
