@@ -197,5 +197,22 @@ namespace quameVik.Tests
                 Assert.IsTrue(textSeen, "the background covers the text");
             }
         }
+
+        [Test, Timeout(10000)]
+        public void TreeNodeAddedTwiceUnderOneKeyIsListedOnce()
+        {
+            using (Form form = new Form())
+            using (skTreeView tree = new skTreeView())
+            {
+                form.Controls.Add(tree);
+                form.Show();
+                skTreeNode first = tree.Nodes.Add("a", "First");
+                skTreeNode other = tree.Nodes.Add("b", "Other");
+                Assert.AreSame(first, tree.Nodes.Add("a", "Again"));
+                Assert.AreSame(first, other.ChildNodes.Add("a", "Elsewhere"));
+                Assert.AreEqual(2, tree.Nodes.Count);
+                Assert.AreEqual(0, other.ChildNodes.Count);
+            }
+        }
     }
 }

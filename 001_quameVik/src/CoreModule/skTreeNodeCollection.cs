@@ -205,10 +205,9 @@ namespace quameVik.CoreModule
             //check for existing node in collection, return exisitng node instead of adding node new node
             if (node.Name!=null && node.Name.Length > 0 && _mOwner.TreeView.Controls.ContainsKey(node.Name))
             {
-                // A control with the same non-empty Name already in the tree view is reused in
-                // place of the node passed in. That existing control is what gets set up, added
-                // and returned.
-                node = (skTreeNode) _mOwner.TreeView.Controls[node.Name];
+                // A control with the same non-empty Name already in the tree view is returned in
+                // place of the node passed in, and stays where it is.
+                return (skTreeNode) _mOwner.TreeView.Controls[node.Name];
             }
 
             // Determine height of the node
