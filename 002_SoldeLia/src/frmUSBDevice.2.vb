@@ -221,12 +221,8 @@ Public Class frmUSBDevice
 
     Private Sub InstallDriver(objDev As Object)
         Monitor.Enter(lockDev)
-        If Me.InvokeRequired Then
-            ' The view is switched on the UI thread, as the USB events are.
-            Me.Invoke(New Action(Of USBConnectState)(AddressOf Me.SwitchView), New Object(0) {USBConnectState.Connecting})
-        Else
-            SwitchView(USBConnectState.Connecting)
-        End If
+        ' The view is switched on the UI thread, as the USB events are.
+        Me.DoInUIThread(Sub() SwitchView(USBConnectState.Connecting))
         AndroidUsbDriverManager.Manager.Install(DirectCast(objDev, UsbDevice))
         Monitor.Exit(lockDev)
     End Sub
