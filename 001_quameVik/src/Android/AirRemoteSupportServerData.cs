@@ -61,7 +61,7 @@ namespace quameVik.Android
                     string strPwdEncrype = DESHWithBase64Static.Encrypt(md5pwd, Global.UUID);
 
                     string strUrl = UrlSharecodeVerifypwd;
-                    string strData = NLogRef.LogMsg.PasswordkEncode64StrData;
+                    string strData = string.Format(NLogRef.LogMsg.PasswordkEncode64StrData, strCode, md5pwd, strPwdEncrype, strDeviceID, strUserID);
                     System.IO.MemoryStream strReturn = this._webHelper.GetData(strUrl, 10, Encoding.UTF8.GetBytes(strData));
                     // GetData returns a stream, an empty one on failure, so the server's reply code tells.
                     JsonObject reply = new JsonObject();
