@@ -1296,9 +1296,7 @@ namespace quameVik.Android
         {
             get
             {
-                // The key ends with a trailing space, so it matches only a configuration node
-                // whose name is exactly that string.
-                return GetServerSetting(m_strUrlFeedbackCallback, @"url_cloud_response_batch ");
+                return GetServerSetting(m_strUrlFeedbackCallback, @"url_cloud_response_batch");
             }
         }
 
