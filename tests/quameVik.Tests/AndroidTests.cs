@@ -63,6 +63,14 @@ namespace quameVik.Tests
                 catch (System.Reflection.TargetInvocationException e) { if (!(e.InnerException is ThreadAbortException)) error = e.InnerException; }
             }) { IsBackground = true };
             loop.Start();
+            bool done = false;
+            Exception refreshError = null;
+            Thread refresh = new Thread(() =>
+            {
+                try { while (!done) mgr.RefreshDevice(); }
+                catch (Exception e) { refreshError = e; }
+            }) { IsBackground = true };
+            refresh.Start();
             DateTime end = DateTime.Now.AddSeconds(3);
             while (DateTime.Now < end && loop.IsAlive)
             {
@@ -74,7 +82,10 @@ namespace quameVik.Tests
             bool alive = loop.IsAlive;
             loop.Abort();
             loop.Join(5000);
+            done = true;
+            refresh.Join(5000);
             Assert.IsTrue(alive, "the loop ended: " + error);
+            Assert.IsNull(refreshError, "a refresh while devices come and go");
         }
 
         [Test]

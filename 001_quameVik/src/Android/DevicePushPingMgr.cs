@@ -32,12 +32,17 @@ namespace quameVik.Android
         public void RefreshDevice()
         {
             // Pings every tracked device at once, with no delay between sends, unlike the paced
-            // loop in threadMgr.
-            foreach (var kvp in this.dicPingTimer)
+            // loop in threadMgr; like it, it pings a snapshot of the keys taken under the lock.
+            if (lockObj == null)
+                lockObj = new object();
+            List<AirDevice> list;
+            lock (lockObj)
+                list = this.dicPingTimer.Select(x => x.Key).ToList();
+            foreach (var dev in list)
             {
-                mSocket.SendPushPingToServer(kvp.Key);
+                mSocket.SendPushPingToServer(dev);
                 NLog.Logger log = LogManager.GetCurrentClassLogger();
-                log.Debug("ping 设备 {0}",kvp.Key.Name);
+                log.Debug("ping 设备 {0}",dev.Name);
             }
         }
         public void Start()
