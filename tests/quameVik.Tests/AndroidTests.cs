@@ -89,6 +89,32 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void TextCutBetweenTwoReadsArrivesWhole()
+        {
+            TcpListener phone = new TcpListener(IPAddress.Loopback, 0);
+            phone.Start();
+            Socket socket = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
+            socket.Connect(phone.LocalEndpoint);
+            AirTcpClient client = new AirTcpClient("ws://127.0.0.1") { Client = socket };
+            StringBuilder received = new StringBuilder();
+            client.MessageReceived += (s, e) => { lock (received) received.Append(e.Message); };
+            using (Socket peer = phone.AcceptSocket())
+            {
+                typeof(AirTcpClient).GetMethod("ConnectCompleted", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic)
+                    .Invoke(client, new object[] { socket, new SocketAsyncEventArgs() });
+                byte[] text = Encoding.Default.GetBytes("\u4e16\u754c");
+                peer.Send(text, 0, 1, SocketFlags.None);
+                Thread.Sleep(300);
+                peer.Send(text, 1, text.Length - 1, SocketFlags.None);
+                Thread.Sleep(300);
+                client.Close();
+            }
+            phone.Stop();
+            lock (received)
+                Assert.AreEqual("\u4e16\u754c", received.ToString());
+        }
+
+        [Test]
         public void UpdateCheckReadsTheServersAnswer()
         {
             string answer = "{\"code\":1,\"msg\":\"\",\"data\":{\"app_ver\":\"3.1.0\",\"inner_ver\":310,\"force_update\":true," +

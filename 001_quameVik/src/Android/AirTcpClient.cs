@@ -40,6 +40,8 @@ namespace quameVik.Android
 
         private MemoryStream MemoryStreamRecevie;
 
+        private Decoder decoderRecevie;
+
         public string Uri
         {
             get
@@ -89,6 +91,7 @@ namespace quameVik.Android
             socketAsyncEventArgsRecevie.Completed += new System.EventHandler<System.Net.Sockets.SocketAsyncEventArgs>(ReceiveCompleted);
             socketAsyncEventArgsRecevie.SetBuffer(new byte[1024 * 1024], 0, 1024 * 1024);
             MemoryStreamRecevie = new MemoryStream();
+            decoderRecevie = Encoding.Default.GetDecoder();
         }
 
         private void OnOpened()
@@ -260,11 +263,12 @@ namespace quameVik.Android
                 }
                 if (socketAsyncEventArgs.BytesTransferred > 0)
                 {
-                    // Each receive is decoded on its own with the system default code page, so one
-                    // message split across two reads arrives as two events, and a multi-byte
-                    // character cut at the split is decoded wrongly.
-                    string msg = Encoding.Default.GetString(socketAsyncEventArgs.Buffer, 0, socketAsyncEventArgs.BytesTransferred);
-                    OnMessageReceived(msg);
+                    // Each read is raised as it arrives, as Send adds no delimiter or length to frame
+                    // by; the decoder keeps the bytes of a character cut at the end of a read for the next.
+                    char[] chars = new char[Encoding.Default.GetMaxCharCount(socketAsyncEventArgs.BytesTransferred)];
+                    int charCount = decoderRecevie.GetChars(socketAsyncEventArgs.Buffer, 0, socketAsyncEventArgs.BytesTransferred, chars, 0);
+                    if (charCount > 0)
+                        OnMessageReceived(new string(chars, 0, charCount));
                     // Only one receive is pending at a time; the next starts after the handler
                     // returns, so a slow MessageReceived handler stalls reading.
                     BeginReceive();
