@@ -807,13 +807,14 @@ Public Class tbButtonSeparateMore
             ' offset.
             MyBase.Size = New Size((Me._iconSize.Width + (Me.Padding.Right + Me.Padding.Left)), ((Me._iconSize.Height + heightOffset) + (Me.Padding.Top + Me.Padding.Bottom)))
         Else
-            ' This needs _currentImage set and its Tag convertible to an Integer. That image comes
-            ' from OnMouseDown and can be Nothing.
-            Dim img As Image = Me._currentImage
+            ' _currentImage comes from OnMouseDown; before any press the image shown without a
+            ' press is used, the leave image or else the icon. With no image the size stays.
+            Dim img As Image = If(Me._currentImage, If(Me._tbIconImageMouseLeave, Me._tbIconImage))
             ' "/" divides as Double and CInt rounds the result. A 301 px image with Tag 3 gives
-            ' 100, plus twice the left padding. Right padding is not used here. A Tag of 0 gives
-            ' Infinity, and CInt then throws OverflowException.
-            MyBase.Size = New Size(CInt(((img.Width / CInt(img.Tag)) + (Me.Padding.Left * 2))), ((img.Height + heightOffset) + (Me.Padding.Top + Me.Padding.Bottom)))
+            ' 100, plus twice the left padding. Right padding is not used here. An image without a
+            ' numeric Tag counts as one frame. A Tag of 0 gives Infinity, and CInt then throws
+            ' OverflowException.
+            If img IsNot Nothing Then MyBase.Size = New Size(CInt(((img.Width / If(IsNumeric(img.Tag), CInt(img.Tag), 1)) + (Me.Padding.Left * 2))), ((img.Height + heightOffset) + (Me.Padding.Top + Me.Padding.Bottom)))
         End If
     End Sub
 

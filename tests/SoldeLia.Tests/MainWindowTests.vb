@@ -439,4 +439,14 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub MoreButtonSizesToItsIconBeforeAnyPress()
+        Using b As New SoldeLia.tbButtonSeparateMore()
+            Assert.DoesNotThrow(Sub() b.AutoSize = True)
+            b.tbIconImage = New Bitmap(30, 20)
+            b.tbAutoSize = True
+            Assert.AreEqual(New Size(30, 22), b.Size)
+        End Using
+    End Sub
+
 End Class
