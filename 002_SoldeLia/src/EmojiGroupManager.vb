@@ -36,13 +36,12 @@ Public Class EmojiGroupManager
     End Sub
 
     ''' <summary>
-    ''' Only an index equal to the value of EmojiGroupType.Norm reaches the default group, and that
-    ''' same value is used as the item position; every other index returns an empty string.
-    ''' SetEmojiGroup(Norm) must run first, since m_nlDefault is Nothing until then.
+    ''' The code at position inIndex of the default group; an index outside the group returns an
+    ''' empty string. SetEmojiGroup(Norm) must run first, since m_nlDefault is Nothing until then.
     ''' </summary>
     Public Function GetEmojiCode(inIndex As Integer) As String
         Select Case inIndex
-            Case EmojiGroupType.Norm
+            Case 0 To Me.m_nlDefault.Count - 1
                 Return Me.m_nlDefault(inIndex)
         End Select
         Return ""
