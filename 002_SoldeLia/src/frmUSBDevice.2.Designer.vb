@@ -12,6 +12,8 @@ Partial Class frmUSBDevice
             If disposing Then
                 RemoveHandler UsbManager.Manager.OnUsbChanged, AddressOf OnUsbChanged
                 RemoveHandler UsbManager.Manager.OnUsbStateChanged, AddressOf OnUsbStateChanged
+                ' The driver manager keeps the last window that took the driver work; a disposed one lets go of it.
+                If AndroidUsbDriverManager.Manager.DoDriverDownloadInstall?.Target Is Me Then AndroidUsbDriverManager.Manager.DoDriverDownloadInstall = Nothing
             End If
         Finally
             MyBase.Dispose(disposing)
