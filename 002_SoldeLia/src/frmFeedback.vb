@@ -26,6 +26,7 @@ Public Class frmFeedback
                 ' string changes once per day.
                 strUrl = strUrl + "?t=" + Date.Now.ToString("yyyyMMdd")
                 Dim frm As New frmFeedback(strEmail)
+                frm.WebBrowser.Navigate(strUrl)
                 frm.Show()
             Catch ex As System.Exception
                 quameVik.CoreFoundation.Common.Log(ex.ToString())
