@@ -295,18 +295,24 @@ namespace quameVik.Tests
             string path = Path.Combine(_dir, "tone.wav");
             File.WriteAllBytes(path, wav);
             MediaMaster master = new MediaMaster();
-            int ends = 0;
+            List<string> ends = new List<string>();
             using (ManualResetEvent ended = new ManualResetEvent(false))
             {
-                master.ConvertEnd += (s, e) => { Interlocked.Increment(ref ends); ended.Set(); };
+                master.ConvertEnd += (s, e) => { lock (ends) { ends.Add(e.FilePath); if (ends.Count == 3) ended.Set(); } };
                 // A task ahead of it that is not waiting does not hold up the list.
                 master.CreateMp4(Path.Combine(_dir, "busy.wav"), "u").State = MediaTaskState.Converting;
                 master.CreateM4r(path, false, "u");
-                Assert.IsTrue(ended.WaitOne(10000), "the timer converts the task");
+                // An mp3 task is exported through Bass alone; the ringtone after it is a second conversion.
+                MediaTask mp3 = master.CreateMp4(path, "u");
+                mp3.OutputFile = Path.Combine(_dir, "tone.mp3");
+                mp3.CodecName = "libmp3lame";
+                master.CreateM4r(path, false, "u");
+                Assert.IsTrue(ended.WaitOne(20000), "the timer converts the tasks");
                 Thread.Sleep(3000);
                 master.Dispose();
+                string m4r = Path.ChangeExtension(path, ".m4r");
+                CollectionAssert.AreEqual(new[] { m4r, mp3.OutputFile, m4r }, ends, "each task ends once, a converted one is not converted again on the next tick");
             }
-            Assert.AreEqual(1, ends, "a converted task is not converted again on the next tick");
             Assert.IsTrue(File.Exists(Path.ChangeExtension(path, ".m4r")), "the ringtone is written beside the source");
         }
 

@@ -172,6 +172,12 @@ namespace quameVik.CoreFoundation
 							if (flag4)
 							{
 								Bass.ExportMp3(mediaTask.InputFile, mediaTask.OutputFile);
+								// Bass has written the mp3, so the task ends here as a finished FFmpeg
+								// command ends it, without a second conversion of the same output.
+								this.FFmpeg_CommandEnd(this, new ConvertProgressArgs(mediaTask.OutputFile, ConvertMediaType.Video));
+								this.Delete(mediaTask);
+								mediaTask.State = MediaTaskState.Waiting;
+								break;
 							}
 							ArrayList arrayList = new ArrayList();
 							// Each argument is wrapped in braces, the input path sits after a line
@@ -199,10 +205,13 @@ namespace quameVik.CoreFoundation
 								// removed.
 								Tools.LOGInfo(text.Replace("{", "").Replace("}", "").Replace("\"", "") + "");
 							}
-							// These handlers are added again on every conversion, so after N runs
-							// each FFmpeg event reaches this class N times.
+							// Each handler is taken off before it is added, so however many runs there
+							// have been, each FFmpeg event reaches this class once.
+							FFmpeg.Handle().DataReceived -= this.FFmpeg_DataReceived;
 							FFmpeg.Handle().DataReceived += this.FFmpeg_DataReceived;
+							FFmpeg.Handle().CommandEvent -= this.FFmpeg_CommandEvent;
 							FFmpeg.Handle().CommandEvent += this.FFmpeg_CommandEvent;
+							FFmpeg.Handle().CommandEnd -= this.FFmpeg_CommandEnd;
 							FFmpeg.Handle().CommandEnd += this.FFmpeg_CommandEnd;
 							bool flag7 = mediaTask.MediaInfo != null;
 							if (flag7)
