@@ -231,6 +231,9 @@ namespace quameVik.Android
 						if (device.IsUseWssSignalType)
 						{
 							this._Client.SignalType = RTCSignalType.wss;
+							// The client is reused across starts, so the handler is taken off before
+							// it is added and each signal is sent once.
+							this._Client.WebSocketSignalSend -= this.OnRTC_WebSocketSignal_Send;
 							this._Client.WebSocketSignalSend += this.OnRTC_WebSocketSignal_Send;
 						}
 						
