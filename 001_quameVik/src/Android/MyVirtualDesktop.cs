@@ -405,6 +405,8 @@ namespace quameVik.Android
                     var memBits = bitmap.LockBits(new Rectangle(0, 0, width, height), ImageLockMode.ReadWrite, pixelFormat);
                     Marshal.Copy(buffer, 8, memBits.Scan0, width * height * 4);
                     bitmap.UnlockBits(memBits);
+                    // The frame goes to the subscribers as the sender; they own the bitmap from here.
+                    Callback?.Invoke(bitmap, new VirtualArgs());
                 }
             } catch (Exception e) {
                 Common.LogException(e.ToString(), "VirtualDesktop.VDReading");
