@@ -188,12 +188,13 @@ namespace quameVik.Android
                     x += interval / 1000;
                 }
 
-                // The wss signalling hookup is attached on every call that reaches here, while the
-                // client handlers above are attached only when the client is first created.
+                // The wss signalling hookup is taken off before it is added on every call that
+                // reaches here, so a reused client sends each signal once.
                 if (_device.IsUseWssSignalType)
                 {
                     // wss交换信令
                     this._Client.SignalType = RTCSignalType.wss;
+                    this._Client.WebSocketSignalSend -= OnRTC_WebSocketSignal_Send;
                     this._Client.WebSocketSignalSend += OnRTC_WebSocketSignal_Send;
                 }
 
