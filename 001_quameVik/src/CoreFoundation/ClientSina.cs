@@ -64,7 +64,12 @@ namespace quameVik.CoreFoundation
         {
             try
             {
-                GetCommand("account/verify_credentials");
+                JsonValue jsonObject = JsonObject.Parse(GetCommand("account/verify_credentials"));
+
+                this.UserID = jsonObject["id"];
+                this.UserName = jsonObject["screen_name"];
+                this.UserHead = jsonObject["profile_image_url"];
+
                 return true;
             }
             catch
