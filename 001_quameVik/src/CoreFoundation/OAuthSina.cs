@@ -88,8 +88,9 @@ namespace quameVik.CoreFoundation
 
         /// <summary>
         /// Builds the multipart body from every parameter except "pic". Parts are joined by
-        /// webSeparator, and no line break goes before the first part. Each part is the boundary, a
-        /// Content-Disposition line with the name, a blank line, then the value.
+        /// webSeparator, and no line break goes before the first part. Each part is "--" and the
+        /// boundary sent in the Content-Type header, a Content-Disposition line with the name, a
+        /// blank line, then the value; the closing boundary ends the body.
         /// </summary>
         protected override byte[] BuildPostData(string strBoundary, params WeiboParameter[] parameters)
         {
@@ -112,7 +113,7 @@ namespace quameVik.CoreFoundation
                     {
                         sbTemp.Append(OAuthBase.webSeparator);//换行
                     }
-                    sbTemp.Append(OAuthBase.Boundary);//添加内容分割线,赋实体微博时去掉
+                    sbTemp.Append("--" + strBoundary);//添加内容分割线,赋实体微博时去掉
                     sbTemp.Append(OAuthBase.webSeparator);
 
                     sbTemp.Append(OAuthBase.Content_Disposition);//内容描述
@@ -132,6 +133,7 @@ namespace quameVik.CoreFoundation
 
             if (sbTemp.Length > 0)
             {
+                sbTemp.Append(sep + "--" + strBoundary + "--" + sep);
                 // The body is encoded as GBK here, while the Tencent and Twitter versions use
                 // UTF-8.
                 entityBytes = System.Text.Encoding.GetEncoding("GBK").GetBytes(sbTemp.ToString());
