@@ -147,6 +147,24 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void FlowPanelThumbStaysWithTheContentOnTheWheel()
+        {
+            using (Form form = new Form { Size = new Size(600, 400) })
+            using (skFlowLayoutPanelWithScroll panel = new skFlowLayoutPanelWithScroll { Size = new Size(200, 150) })
+            {
+                form.Controls.Add(panel);
+                form.Show();
+                for (int i = 0; i < 20; i++)
+                    panel.AddControl(new Label { Size = new Size(180, 40) });
+                skPanel content = (skPanel)panel.Controls.Find("flpContent", false)[0];
+                skScrollbar bar = (skScrollbar)panel.Controls.Find("Scrollbar", false)[0];
+                Message wheelDown = Message.Create(content.Handle, 0x20A, new IntPtr(-120 << 16), IntPtr.Zero);
+                typeof(Control).GetMethod("WndProc", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(content, new object[] { wheelDown });
+                Assert.AreEqual(content.VerticalScroll.Value, bar.skValue);
+            }
+        }
+
+        [Test]
         public void TreeNodeExpandsAndCollapsesItsChildren()
         {
             using (Form form = new Form())

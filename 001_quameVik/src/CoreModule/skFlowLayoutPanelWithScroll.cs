@@ -516,11 +516,10 @@ namespace quameVik.CoreModule
 
         protected virtual void OnFlowLayoutPanel_MouseWheel(object sender, MouseEventArgs e)
         {
-            // A wheel-down (Delta <= 0) moves one LargeChange past the panel's current scroll
-            // value; a wheel-up uses the current value unchanged, because the panel has already
-            // scrolled itself by then. SetValueWithNoEvent keeps the thumb in step without raising
+            // The panel has already scrolled itself in either direction by then, so the thumb takes
+            // its scroll value. SetValueWithNoEvent keeps the thumb in step without raising
             // ValueChanged, which would scroll the panel a second time.
-            this.Scrollbar.SetValueWithNoEvent(this.flpContent.VerticalScroll.LargeChange * ((e.Delta <= 0) ? 1 : 0) + this.flpContent.VerticalScroll.Value);
+            this.Scrollbar.SetValueWithNoEvent(this.flpContent.VerticalScroll.Value);
         }
 
         protected virtual void OnScrollBar_ValueChanged(object sender, EventArgs e)
