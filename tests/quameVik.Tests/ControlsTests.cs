@@ -216,6 +216,20 @@ namespace quameVik.Tests
             }
         }
 
+        [Test]
+        public void SolidLineAfterADashedOneHasNoGaps()
+        {
+            using (Bitmap bmp = new Bitmap(200, 40))
+            using (Graphics g = Graphics.FromImage(bmp))
+            {
+                g.Clear(Color.White);
+                skGuiHelper.DrawLine(g, new Point(0, 10), new Point(200, 10), Color.Blue, 2, null);
+                skGuiHelper.DrawLine(g, new Point(0, 30), new Point(200, 30), Color.Blue, 2);
+                for (int x = 5; x < 195; x++)
+                    Assert.Less(bmp.GetPixel(x, 30).R, 128, "gap at x=" + x);
+            }
+        }
+
         [Test, Timeout(10000)]
         public void TreeNodeAddedTwiceUnderOneKeyIsListedOnce()
         {

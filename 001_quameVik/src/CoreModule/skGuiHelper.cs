@@ -158,8 +158,8 @@ namespace quameVik.CoreModule
 		public static Pen GetPen(Color color, int lineWidth = 1)
 		{
 			// The key combines Color.ToString and the width, so named and ARGB colours with the
-			// same value get separate pens. Cached pens are shared, so dash settings set by one
-			// caller persist for later callers of the same colour and width.
+			// same value get separate pens. Cached pens are shared, so a caller that dashes one
+			// sets it back to solid once it has drawn.
 			string strKey = color + "_" + lineWidth;
 
 			if (!dictPen.ContainsKey(strKey))
@@ -282,12 +282,13 @@ namespace quameVik.CoreModule
 		{
 			g.SmoothingMode = SmoothingMode.HighQuality;
 			var pen = GetPen(color, lineWidth);
-			// This mutates the shared cached pen; later solid-line draws with the same colour and
-			// width inherit Dash until something resets it.
+			// The shared cached pen is dashed for this draw only and set back to solid after it,
+			// so later solid draws with the same colour and width stay solid.
 			pen.DashStyle = DashStyle.Dash;
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawLine(pen, point1, point2);
+			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -317,6 +318,7 @@ namespace quameVik.CoreModule
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawPath(pen, path);
+			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -327,6 +329,7 @@ namespace quameVik.CoreModule
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawPath(pen, path);
+			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -337,6 +340,7 @@ namespace quameVik.CoreModule
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawPath(pen, path);
+			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -651,6 +655,7 @@ namespace quameVik.CoreModule
 				pen.DashPattern = arrDashLine;
 			pen.DashStyle = dashStyle;
 			g.DrawRectangle(pen, rect);
+			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -691,6 +696,7 @@ namespace quameVik.CoreModule
 					pen.DashPattern = arrDashLine;
 				pen.DashStyle = dashStyle;
 				g.DrawEllipse(pen, new Rectangle(rect.X, rect.Y, rect.Width, rect.Height));
+				pen.DashStyle = DashStyle.Solid;
 			}
 		}
 
