@@ -158,14 +158,15 @@ namespace quameVik.CoreModule
 		public static Pen GetPen(Color color, int lineWidth = 1)
 		{
 			// The key combines Color.ToString and the width, so named and ARGB colours with the
-			// same value get separate pens. Cached pens are shared, so a caller that dashes one
-			// sets it back to solid once it has drawn.
+			// same value get separate pens. Cached pens are shared, so each is handed out solid and
+			// a dash that one caller sets holds only for its own draw.
 			string strKey = color + "_" + lineWidth;
 
 			if (!dictPen.ContainsKey(strKey))
 			{
 				dictPen.Add(strKey, new Pen(color, lineWidth));
 			}
+			dictPen[strKey].DashStyle = DashStyle.Solid;
 			return dictPen[strKey];
 		}
 
@@ -282,13 +283,12 @@ namespace quameVik.CoreModule
 		{
 			g.SmoothingMode = SmoothingMode.HighQuality;
 			var pen = GetPen(color, lineWidth);
-			// The shared cached pen is dashed for this draw only and set back to solid after it,
+			// The shared cached pen is dashed for this draw only: GetPen hands it out solid again,
 			// so later solid draws with the same colour and width stay solid.
 			pen.DashStyle = DashStyle.Dash;
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawLine(pen, point1, point2);
-			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -318,7 +318,6 @@ namespace quameVik.CoreModule
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawPath(pen, path);
-			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -329,7 +328,6 @@ namespace quameVik.CoreModule
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawPath(pen, path);
-			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -340,7 +338,6 @@ namespace quameVik.CoreModule
 			if (arrDashLine != null)
 				pen.DashPattern = arrDashLine;
 			g.DrawPath(pen, path);
-			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -655,7 +652,6 @@ namespace quameVik.CoreModule
 				pen.DashPattern = arrDashLine;
 			pen.DashStyle = dashStyle;
 			g.DrawRectangle(pen, rect);
-			pen.DashStyle = DashStyle.Solid;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -696,7 +692,6 @@ namespace quameVik.CoreModule
 					pen.DashPattern = arrDashLine;
 				pen.DashStyle = dashStyle;
 				g.DrawEllipse(pen, new Rectangle(rect.X, rect.Y, rect.Width, rect.Height));
-				pen.DashStyle = DashStyle.Solid;
 			}
 		}
 
