@@ -281,6 +281,13 @@ namespace quameVik.Tests
             Encoding.ASCII.GetBytes("Xing").CopyTo(stream, 36);
             MediaInfo info = new MediaInfo(stream);
             Assert.AreEqual((info.FrameLength - 1) * 1152 * 1000.0 / 44100, info.GetMp3Duration(ref stream), 1, "1152 samples a frame at 44100 Hz");
+            Assert.AreEqual(16, info.Tail, "the tail is worked out from the header, not left at the tag offset");
+            Assert.AreEqual(0, info.GetAPELength(ref stream), "no APE tag, no length");
+
+            // The same stream after an empty ID3 tag is timed from the frame where it is found.
+            byte[] tagged = Encoding.ASCII.GetBytes("ID3\u0003\0\0\0\0\0\0").Concat(stream).Take(4096).ToArray();
+            info = new MediaInfo(tagged);
+            Assert.AreEqual((info.FrameLength - 1) * 1152 * 1000.0 / 44100, info.GetMp3Duration(ref tagged), 1, "a leading tag moves the first frame");
         }
 
         [Test]

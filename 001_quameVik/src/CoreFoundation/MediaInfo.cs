@@ -217,7 +217,7 @@ namespace quameVik.CoreFoundation
                 mLameTag = GetLameTag(ref Info);
                 FindMp3Begin(ref Info, ref mMp3Begin);
                 GetHeadLength(ref Info, ref headLength);
-                GetTailLength(ref Info, ref cutLength);
+                GetTailLength(ref Info, ref tailLength);
                 mHeadLength = headLength.ToString();
                 mCutLength = cutLength.ToString();
                 mTailLength = tailLength.ToString();
@@ -287,7 +287,7 @@ namespace quameVik.CoreFoundation
             mLameTag = GetLameTag(ref a);
             FindMp3Begin(ref a, ref mMp3Begin);
             GetHeadLength(ref a, ref headLength);
-            GetTailLength(ref a, ref cutLength);
+            GetTailLength(ref a, ref tailLength);
             mHeadLength = headLength.ToString();
             mCutLength = cutLength.ToString();
             mTailLength = tailLength.ToString();
@@ -404,22 +404,22 @@ namespace quameVik.CoreFoundation
         public double GetMp3Duration(ref byte[] info)
         {
             int samplePerFrame = 0;
-            FindFrameSync(ref info);
-            if (IsFrameHeader(ref info, mMp3Begin))
+            int frameSync = Math.Max(0, FindFrameSync(ref info));
+            if (IsFrameHeader(ref info, frameSync))
             {
                 // Version bits 11 = MPEG-1 ("1"); 10 = MPEG-2, 01 = reserved and 00 = MPEG-2.5 ("0",
                 // half the samples in a layer III frame). The two bits after them give the layer:
                 // 01 = III, 10 = II, 11 = I.
-                string layer = (4 - ((info[mMp3Begin + 1] >> 1) & 3)).ToString();
-                if ((info[mMp3Begin + 1] & 24 & 255) == 24)
+                string layer = (4 - ((info[frameSync + 1] >> 1) & 3)).ToString();
+                if ((info[frameSync + 1] & 24 & 255) == 24)
                     samplePerFrame = GetSamplePerFrame("1", layer);
-                else if ((info[mMp3Begin + 1] & 16 & 255) == 16)
+                else if ((info[frameSync + 1] & 16 & 255) == 16)
                     samplePerFrame = GetSamplePerFrame("0", layer);
-                else if ((info[mMp3Begin + 1] & 8 & 255) == 8)
+                else if ((info[frameSync + 1] & 8 & 255) == 8)
                     samplePerFrame = GetSamplePerFrame("0", layer);
-                else if ((info[mMp3Begin + 1] & 0 & 255) == 0)
+                else if ((info[frameSync + 1] & 0 & 255) == 0)
                     samplePerFrame = GetSamplePerFrame("0", layer);
-                mBitRate = GetBitRate(ref info, mMp3Begin);
+                mBitRate = GetBitRate(ref info, frameSync);
             }
 
             // Decide if the file is VBR or CBR
@@ -447,7 +447,7 @@ namespace quameVik.CoreFoundation
             }
 
             // If the file contain constart bite rate 
-            return getCBRTime(ref info, mMp3Begin);
+            return getCBRTime(ref info, frameSync);
         }
 
         public int GetSamplePerFrame(string version, string layer)
@@ -677,7 +677,7 @@ namespace quameVik.CoreFoundation
             APEOffset = 0;
             for (int i = 1; i <= 124; i += 4)
             {
-                if (!(ReadTagValue(ref Info, i)).ToString().Equals("APETAGEX"))
+                if ((ReadTagValue(ref Info, i)).ToString().Equals("APETAGEX"))
                 {
                     returnValue = Conversions.ToInteger((Microsoft.VisualBasic.Conversion.Fix((((int)Info[174 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] | (int)Info[180 + APEOffset / 2] << 16) << 8) / 8) + 32)
                                                     + ((int)Info[110 - APEOffset] + (int)Info[111 - APEOffset] + (int)Info[112 - APEOffset] + (int)Info[113 - APEOffset] << 8));
