@@ -179,6 +179,7 @@ Public Class frmUSBDevice
 
     Private Sub ShowConnecting()
         pnlMain.Controls.Clear()
+        pnlMain.Controls.AddRange({btnclose, pnlTop})
         Dim view As frmNotifyView = New frmNotifyView(Me)
         view.SetView(BootstrapURL.ReisterView.Running, quameVik.Components.TextResources.PhoneConnecting)
         pnlMain.Controls.Add(view)
@@ -186,6 +187,7 @@ Public Class frmUSBDevice
 
     Private Sub ShowConnectFail()
         pnlMain.Controls.Clear()
+        pnlMain.Controls.AddRange({btnclose, pnlTop})
         Dim view As frmNotifyView = New frmNotifyView(Me)
         view.SetView(BootstrapURL.ReisterView.KnowHowToEnableDebugMode)
         pnlMain.Controls.Add(view)
@@ -193,12 +195,14 @@ Public Class frmUSBDevice
 
     Private Sub ShowDriver(view As frmDriver)
         pnlMain.Controls.Clear()
+        pnlMain.Controls.AddRange({btnclose, pnlTop})
         view.Device = Me.Device
         pnlMain.Controls.Add(view)
     End Sub
 
     Private Sub ShowUsbDebugBriefGuide()
         pnlMain.Controls.Clear()
+        pnlMain.Controls.AddRange({btnclose, pnlTop})
 
         If 1 = 1 Then
             Dim view As New frmNotifyView(Me)

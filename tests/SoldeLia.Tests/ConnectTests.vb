@@ -244,6 +244,19 @@ Public Class ConnectTests
     End Sub
 
     <Test>
+    Public Sub UsbDeviceWindowClosesFromItsFailureView()
+        Using f As New SoldeLia.frmUSBDevice(Nothing)
+            f.Show()
+            f.SwitchView(SoldeLia.USBConnectState.Offline)
+            Assert.AreEqual(1, f.Controls.Find("pnlTop", True).Length, "the failure view took the top panel away")
+            Dim close As Control() = f.Controls.Find("btnclose", True)
+            Assert.AreEqual(1, close.Length, "the failure view took the close button away")
+            CType(close(0), Button).PerformClick()
+            Assert.IsTrue(f.IsDisposed)
+        End Using
+    End Sub
+
+    <Test>
     Public Sub SignOutClosesThePhoneLink()
         Dim folder As String = Nothing
         Dim phone As Phone.PhoneServer = StartPhone(folder)
