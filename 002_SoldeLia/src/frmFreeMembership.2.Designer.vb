@@ -22,7 +22,8 @@ Partial Class frmFreeMembership
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-
+        Me.components = New System.ComponentModel.Container()
+        Me.tmrClose = New System.Windows.Forms.Timer(Me.components)
     End Sub
 
 
