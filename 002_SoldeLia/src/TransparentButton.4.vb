@@ -7,7 +7,7 @@ Public Class TransparentButton
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            Return Nothing
+            Return MyBase.CreateParams
         End Get
     End Property
 
