@@ -740,7 +740,8 @@ namespace quameVik.Android
             else
             {
                 // android 在传输完大文件点击推送会出现推送不了的情况，这里发送disconnect让服务端去发起推送
-                s_list.Find((k) => k == null || k.m_strConnectId != strTarget)?.m_Device.SendJsonMessage(AirplayClient.DISCONNECT_MESSAGE);
+                // The disconnect goes only to the device that now has this connect id.
+                s_list.Find((k) => k != null && k.m_Device.mConnectId == strTarget)?.m_Device.SendJsonMessage(AirplayClient.DISCONNECT_MESSAGE);
             }
         }
 
