@@ -182,7 +182,7 @@ namespace quameVik.Android
 		/// <param name="intFeedbackID"></param>
 		public void SendLogs(string[] arrPath, int intFeedbackID)
 		{
-			SendFiles(arrPath, AirFileTransferStartForm.LogFile);
+			SendLogs(arrPath.Select(p => new SendFileInfo { SourcePath = p }).ToArray(), intFeedbackID);
 		}
 
 		/// <summary>
