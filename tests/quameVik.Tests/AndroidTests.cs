@@ -149,6 +149,17 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void ThreadCheckLeavesARunningThreadRunning()
+        {
+            Thread worker = new Thread(() => Thread.Sleep(1000)) { IsBackground = true };
+            worker.Start();
+            Assert.IsFalse(AirHelper.IsThreadStopped(worker), "a running thread is told stopped");
+            Assert.IsTrue(worker.IsAlive, "the check ended the thread");
+            worker.Join();
+            Assert.IsTrue(AirHelper.IsThreadStopped(worker));
+        }
+
+        [Test]
         public void StatisticsKeysEachHaveTheirOwnNumber()
         {
             string[] shared = Enum.GetNames(typeof(AirModelKey)).GroupBy(n => (int)Enum.Parse(typeof(AirModelKey), n))

@@ -2275,8 +2275,7 @@ namespace quameVik.Android
                 if (thd != null && !thd.IsAlive)
                     return true;
 
-                thd.Abort();
-                return true;
+                return false;
             }
             catch
             {
