@@ -441,14 +441,15 @@ namespace quameVik.Android
         }
         public string GetString(string url, int timeoutSecond, AndroidDevice dev)
         {
-            // URLs matching the marker that are not already prefixed get a domain and the https
-            // prefix put in front, in that order. The final URL starts with the prefix and then
-            // the domain.
+            // URLs matching the marker get a domain and the https prefix put in front, in that
+            // order: the web front's domain in place of the prefix of an already prefixed URL,
+            // else the storage domain. The final URL starts with the prefix once and then the
+            // domain.
             if (!url.ToLower().Contains(NLogRef.LogMsg.S9dEd) && url.Contains(NLogRef.LoggerAirWarning.Info5t0d))
             {
                 if (url.StartsWith(AirGlobal.HttpsPrefix))
                 {
-                    url = AirGlobal.DomainS3Www + url;
+                    url = AirGlobal.DomainS3Www + url.Substring(AirGlobal.HttpsPrefix.Length);
                 }
                 else
                 {
