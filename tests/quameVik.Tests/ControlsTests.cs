@@ -230,6 +230,18 @@ namespace quameVik.Tests
             }
         }
 
+        [Test]
+        public void LabelTextEndingInAnEmptyLineIsDrawn()
+        {
+            using (Bitmap bmp = new Bitmap(200, 100))
+            using (Graphics g = Graphics.FromImage(bmp))
+            using (Font font = new Font(FontFamily.GenericSansSerif, 10))
+            {
+                int bottom = skGuiHelper.DrawLabel(g, "ab\n\n", new Rectangle(0, 0, 200, 100), Color.Black, font, ContentAlignment.TopLeft, Padding.Empty);
+                Assert.Greater(bottom, font.Height);
+            }
+        }
+
         [Test, Timeout(10000)]
         public void TreeNodeAddedTwiceUnderOneKeyIsListedOnce()
         {

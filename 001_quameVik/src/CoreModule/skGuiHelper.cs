@@ -1236,10 +1236,13 @@ namespace quameVik.CoreModule
 				if (strContent[i].Equals('\n'))
 				{
 					// A newline is skipped and starts a new line at the left padding. Only a
-					// newline that lands at the start of a measured row is handled this way.
+					// newline that lands at the start of a measured row is handled this way; one
+					// that ends the text leaves nothing more to draw.
 					i++;
 					intTop += sizeFont.Height + lineDiff;
 					intLeft = rectContent.X + paddingContent.Left;
+					if (i == strContent.Length)
+						break;
 				}
 				int rowSize = 0;
 				// Grows the substring one character at a time until its measured height exceeds
