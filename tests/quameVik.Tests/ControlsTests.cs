@@ -231,6 +231,18 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void DisabledStripShowsItsFlaggedFrame()
+        {
+            using (Bitmap strip = Solid(20, Color.Red, Color.Lime, Color.Blue))
+            using (Bitmap bmp = new Bitmap(20, 20))
+            using (Graphics g = Graphics.FromImage(bmp))
+            {
+                skGuiHelper.DrawImage(g, new Rectangle(0, 0, 20, 20), new skSplit("0;0,0,1"), strip, false, skMouseState.MouseLeave, skImageState.ThreeState);
+                Assert.AreEqual(Color.Blue.ToArgb(), bmp.GetPixel(10, 10).ToArgb());
+            }
+        }
+
+        [Test]
         public void LabelTextEndingInAnEmptyLineIsDrawn()
         {
             using (Bitmap bmp = new Bitmap(200, 100))

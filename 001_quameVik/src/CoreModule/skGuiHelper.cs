@@ -800,8 +800,7 @@ namespace quameVik.CoreModule
 			{
 				int intIndex = 0;
 				// Disabled multi-state images use the first index whose TipDisable entry is 1, or
-				// frame 0 if none is. The strip is always cut into 6 frames here, whatever
-				// totalState says.
+				// frame 0 if none is. The strip is cut into as many frames as totalState says.
 				if (!enable && split.TipDisable.Length > 0)
 				{
 					for (int i = 0; i < split.TipDisable.Length; i++)
@@ -812,7 +811,7 @@ namespace quameVik.CoreModule
 							break;
 						}
 					}
-					Image img = GetImageByIndex(srcImage, intIndex, 6, imgLayout);
+					Image img = GetImageByIndex(srcImage, intIndex, (int)totalState, imgLayout);
 					DrawImage(g, img, rect);
 				}
 				else
