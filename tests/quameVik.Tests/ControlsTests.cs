@@ -243,6 +243,16 @@ namespace quameVik.Tests
         }
 
         [Test]
+        public void TextBesideACentredIconStartsAfterTheIcon()
+        {
+            Rectangle rect = new Rectangle(0, 0, 200, 40);
+            Size icon = new Size(20, 20), text = new Size(60, 16);
+            Point origin = skGuiHelper.CalcImageOrigin(rect, icon, skImageAlignment.MiddleCenter, Padding.Empty, text, 4, false);
+            Rectangle textRect = skGuiHelper.CalcTextRect(rect, icon, skImageAlignment.MiddleCenter, Padding.Empty, text, 4, false);
+            Assert.AreEqual(origin.X + icon.Width + 4, textRect.Left);
+        }
+
+        [Test]
         public void LabelTextEndingInAnEmptyLineIsDrawn()
         {
             using (Bitmap bmp = new Bitmap(200, 100))

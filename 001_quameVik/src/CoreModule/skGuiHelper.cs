@@ -405,7 +405,7 @@ namespace quameVik.CoreModule
 					else
 					{
 						intTop = rect.Y + (rect.Height - textSize.Height)/2;
-						intLeft = rect.X + rect.Width/2 + (imgSize.Width + iconPlaceText)/2;
+						intLeft = rect.X + rect.Width/2 + (imgSize.Width + iconPlaceText)/2 - textSize.Width/2;
 					}
 					break;
 				case skImageAlignment.MiddleRight:
