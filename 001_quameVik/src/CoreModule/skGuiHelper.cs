@@ -80,9 +80,11 @@ namespace quameVik.CoreModule
                     height = srcImage.Height / totalCount;
 					Rectangle destRect = new Rectangle(0, 0, width, height);
 					Bitmap destImage = new Bitmap(width, height);
-					Graphics g = Graphics.FromImage(destImage);
-					g.InterpolationMode = InterpolationMode.HighQualityBicubic;
-					g.DrawImage(srcImage, destRect, 0, height * index, width, height, GraphicsUnit.Pixel);
+					using (Graphics g = Graphics.FromImage(destImage))
+					{
+						g.InterpolationMode = InterpolationMode.HighQualityBicubic;
+						g.DrawImage(srcImage, destRect, 0, height * index, width, height, GraphicsUnit.Pixel);
+					}
 					return destImage;
 				}
 				else
@@ -91,9 +93,11 @@ namespace quameVik.CoreModule
 					height = srcImage.Height;
 					Rectangle destRect = new Rectangle(0, 0, width, height);
 					Bitmap destImage = new Bitmap(width, height);
-					Graphics g = Graphics.FromImage(destImage);
-					g.InterpolationMode = InterpolationMode.HighQualityBicubic;
-					g.DrawImage(srcImage, destRect, width * index, 0, width, height, GraphicsUnit.Pixel);
+					using (Graphics g = Graphics.FromImage(destImage))
+					{
+						g.InterpolationMode = InterpolationMode.HighQualityBicubic;
+						g.DrawImage(srcImage, destRect, width * index, 0, width, height, GraphicsUnit.Pixel);
+					}
 					return destImage;
 				}
 			}
@@ -811,8 +815,8 @@ namespace quameVik.CoreModule
 							break;
 						}
 					}
-					Image img = GetImageByIndex(srcImage, intIndex, (int)totalState, imgLayout);
-					DrawImage(g, img, rect);
+					using (Image img = GetImageByIndex(srcImage, intIndex, (int)totalState, imgLayout))
+						DrawImage(g, img, rect);
 				}
 				else
 				{
@@ -912,8 +916,8 @@ namespace quameVik.CoreModule
 			}
 			// totalState is cast to int as the frame count, so the enum values must equal 3, 6 and
 			// 9 for the strip split to match.
-			Image bgImg = GetImageByIndex(srcImage, intIndex, (int)totalState, imgLayout);
-			DrawImage(g, bgImg, rect);
+			using (Image bgImg = GetImageByIndex(srcImage, intIndex, (int)totalState, imgLayout))
+				DrawImage(g, bgImg, rect);
 
 		}
 
